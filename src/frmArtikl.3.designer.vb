@@ -1,0 +1,51 @@
+Partial Class frmArtikl
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmbRobUsl As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Button13 As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtTbr As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtMPC As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents btnOK As BHBut.BouncingHoverButton
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents btnOdustani As BHBut.BouncingHoverButton
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtPCsaPDV As System.Windows.Forms.TextBox
+    Friend WithEvents txtMjera As System.Windows.Forms.TextBox
+    Friend WithEvents txtMinKol As System.Windows.Forms.TextBox
+    Friend WithEvents txtPC As System.Windows.Forms.TextBox
+    Friend WithEvents txtProizvodac As System.Windows.Forms.TextBox
+    Friend WithEvents txtPCVal As System.Windows.Forms.TextBox
+    Friend WithEvents txtStopaPDV As System.Windows.Forms.TextBox
+    Friend WithEvents txtSpec As System.Windows.Forms.TextBox
+    Friend WithEvents txtArtikl As System.Windows.Forms.TextBox
+    Friend WithEvents txtNaziv As System.Windows.Forms.TextBox
+    Friend WithEvents txtSifra As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txtBarKod As System.Windows.Forms.TextBox
+    Friend WithEvents chkOpMarza As System.Windows.Forms.CheckBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents txtDatumUCD As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents txtGrupa As System.Windows.Forms.TextBox
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents txtNapomena2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtNapomena1 As System.Windows.Forms.TextBox
+End Class

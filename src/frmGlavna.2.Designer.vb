@@ -1,0 +1,57 @@
+Partial Class frmGlavna
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblKopija As System.Windows.Forms.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblVerzija As System.Windows.Forms.Label
+    Friend WithEvents pnlKorisnik As System.Windows.Forms.Panel
+    Friend WithEvents lblKorisnik As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblDemo As System.Windows.Forms.Label
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents tlbFirme As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlbPrimke As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbOtpremnice As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbPovrat As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbMedj As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlbRoba As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbKartice As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbDnevnik As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbListArt As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlbRadniNalozi As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbKupDob As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tlbClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbNordaza As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblGodina As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel3 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents lblSkladiste As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents KartotekaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuIzlaz As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KartotekaToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSkladista As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuZaposleni As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuFirme As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuListaTarifnihBrojeva As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuListArt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuListaGrupa As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuKupDob As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ObradaMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuInvent As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPocSt As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,176 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmPeriod
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPeriod))
+        Me.txtPocDatum = New System.Windows.Forms.DateTimePicker
+        Me.txtZavDatum = New System.Windows.Forms.DateTimePicker
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.btnOK = New BHBut.BouncingHoverButton
+        Me.btnOdustani = New BHBut.BouncingHoverButton
+        Me.chkSamoGodina = New System.Windows.Forms.CheckBox
+        Me.SuspendLayout()
+        '
+        'txtPocDatum
+        '
+        Me.txtPocDatum.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.txtPocDatum.Location = New System.Drawing.Point(64, 21)
+        Me.txtPocDatum.Name = "txtPocDatum"
+        Me.txtPocDatum.Size = New System.Drawing.Size(88, 20)
+        Me.txtPocDatum.TabIndex = 0
+        '
+        'txtZavDatum
+        '
+        Me.txtZavDatum.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.txtZavDatum.Location = New System.Drawing.Point(64, 51)
+        Me.txtZavDatum.Name = "txtZavDatum"
+        Me.txtZavDatum.Size = New System.Drawing.Size(88, 20)
+        Me.txtZavDatum.TabIndex = 1
+        '
+        'Label6
+        '
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.Location = New System.Drawing.Point(12, 21)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(38, 16)
+        Me.Label6.TabIndex = 136
+        Me.Label6.Text = "Od:"
+        '
+        'Label1
+        '
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Location = New System.Drawing.Point(12, 51)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(38, 16)
+        Me.Label1.TabIndex = 137
+        Me.Label1.Text = "Do:"
+        '
+        'Label2
+        '
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.Location = New System.Drawing.Point(158, 55)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(80, 16)
+        Me.Label2.TabIndex = 138
+        Me.Label2.Text = "(dd.mm.gggg)"
+        '
+        'Label3
+        '
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Location = New System.Drawing.Point(158, 25)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(80, 20)
+        Me.Label3.TabIndex = 139
+        Me.Label3.Text = "(dd.mm.gggg)"
+        '
+        'btnOK
+        '
+        Me.btnOK.BackColor1 = System.Drawing.SystemColors.Control
+        Me.btnOK.BackColor2 = System.Drawing.SystemColors.ControlDark
+        Me.btnOK.BorderHover = True
+        Me.btnOK.BorderHoverColor = System.Drawing.SystemColors.ControlText
+        Me.btnOK.BorderNormalColor = System.Drawing.SystemColors.ActiveBorder
+        Me.btnOK.ClickColor1 = System.Drawing.SystemColors.Highlight
+        Me.btnOK.ClickColor2 = System.Drawing.SystemColors.Window
+        Me.btnOK.DrawBorder = True
+        Me.btnOK.FlatStyle = BHBut.BouncingHoverButton.FltStyle.standard
+        Me.btnOK.HoverColor1 = System.Drawing.SystemColors.Window
+        Me.btnOK.HoverColor2 = System.Drawing.Color.SteelBlue
+        Me.btnOK.HoverForeColor = System.Drawing.SystemColors.ControlText
+        Me.btnOK.Image = CType(resources.GetObject("btnOK.Image"), System.Drawing.Image)
+        Me.btnOK.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnOK.Location = New System.Drawing.Point(135, 87)
+        Me.btnOK.Name = "btnOK"
+        Me.btnOK.Size = New System.Drawing.Size(103, 23)
+        Me.btnOK.TabIndex = 2
+        Me.btnOK.Text = "OK"
+        '
+        'btnOdustani
+        '
+        Me.btnOdustani.BackColor1 = System.Drawing.SystemColors.Control
+        Me.btnOdustani.BackColor2 = System.Drawing.SystemColors.ControlDark
+        Me.btnOdustani.BorderHover = True
+        Me.btnOdustani.BorderHoverColor = System.Drawing.SystemColors.ControlText
+        Me.btnOdustani.BorderNormalColor = System.Drawing.SystemColors.ActiveBorder
+        Me.btnOdustani.ClickColor1 = System.Drawing.SystemColors.Highlight
+        Me.btnOdustani.ClickColor2 = System.Drawing.SystemColors.Window
+        Me.btnOdustani.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnOdustani.DrawBorder = True
+        Me.btnOdustani.FlatStyle = BHBut.BouncingHoverButton.FltStyle.standard
+        Me.btnOdustani.HoverColor1 = System.Drawing.SystemColors.Window
+        Me.btnOdustani.HoverColor2 = System.Drawing.Color.SteelBlue
+        Me.btnOdustani.HoverForeColor = System.Drawing.SystemColors.ControlText
+        Me.btnOdustani.Image = CType(resources.GetObject("btnOdustani.Image"), System.Drawing.Image)
+        Me.btnOdustani.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnOdustani.Location = New System.Drawing.Point(12, 87)
+        Me.btnOdustani.Name = "btnOdustani"
+        Me.btnOdustani.Size = New System.Drawing.Size(103, 23)
+        Me.btnOdustani.TabIndex = 132
+        Me.btnOdustani.Text = "Odustani"
+        '
+        'chkSamoGodina
+        '
+        Me.chkSamoGodina.AutoSize = True
+        Me.chkSamoGodina.Location = New System.Drawing.Point(12, 129)
+        Me.chkSamoGodina.Name = "chkSamoGodina"
+        Me.chkSamoGodina.Size = New System.Drawing.Size(105, 17)
+        Me.chkSamoGodina.TabIndex = 178
+        Me.chkSamoGodina.Text = "chkSamoGodina"
+        Me.chkSamoGodina.UseVisualStyleBackColor = True
+        '
+        'frmPeriod
+        '
+        Me.AcceptButton = Me.btnOK
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.btnOdustani
+        Me.ClientSize = New System.Drawing.Size(250, 167)
+        Me.Controls.Add(Me.chkSamoGodina)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.txtZavDatum)
+        Me.Controls.Add(Me.txtPocDatum)
+        Me.Controls.Add(Me.btnOK)
+        Me.Controls.Add(Me.btnOdustani)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmPeriod"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Period"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents btnOK As BHBut.BouncingHoverButton
+    Friend WithEvents btnOdustani As BHBut.BouncingHoverButton
+    Friend WithEvents txtPocDatum As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtZavDatum As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents chkSamoGodina As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' All form setup lives in the designer partial; this part declares no members.
+''' </summary>
+Public Class frmStampajLPT
+
+End Class

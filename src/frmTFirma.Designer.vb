@@ -1,0 +1,56 @@
+Partial Class frmTFirma
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtPostBroj As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtAdresa As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtMjesto As System.Windows.Forms.TextBox
+    Friend WithEvents txtNaziv As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblNaziv As System.Windows.Forms.Label
+    Friend WithEvents dsFirme As System.Data.DataSet
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnOdustani As BHBut.BouncingHoverButton
+    Friend WithEvents dsListe As System.Data.DataSet
+    Friend WithEvents txtMobilni As TextBox
+    Friend WithEvents Label22 As Label
+    Friend WithEvents txtOIB As TextBox
+    Friend WithEvents Label23 As Label
+    Friend WithEvents txtPDVBr As TextBox
+    Friend WithEvents Label24 As Label
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents Label21 As Label
+    Friend WithEvents txtStopaPdvPolj As TextBox
+    Friend WithEvents txtStopaPPdv As TextBox
+    Friend WithEvents Label20 As Label
+    Friend WithEvents txtStopaPdv As TextBox
+    Friend WithEvents Label17 As Label
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents rbtNijeUPdv As RadioButton
+    Friend WithEvents rbJesteUPdv As RadioButton
+    Friend WithEvents grpSkladiste As GroupBox
+    Friend WithEvents Button2 As Button
+    Friend WithEvents lblSkladiste As Label
+    Friend WithEvents Label25 As Label
+    Friend WithEvents dsListaRadnihVremena As DataSet
+    Friend WithEvents dsTipoviObracuna As DataSet
+    Friend WithEvents txtJMBGVlasnika As TextBox
+    Friend WithEvents txtVlasnik As TextBox
+    Friend WithEvents Label27 As Label
+    Friend WithEvents Label28 As Label
+    Friend WithEvents chkProvjeriBaze As CheckBox
+    Friend WithEvents txtSifSjedFirme As TextBox
+    Friend WithEvents Label29 As Label
+    Friend WithEvents btnRiroRni As Button
+    Friend WithEvents txtIban As TextBox
+    Friend WithEvents txtSwift As TextBox
+    Friend WithEvents Label26 As Label
+    Friend WithEvents Label30 As Label
+    Friend WithEvents lblPorZast As Label
+    Friend WithEvents txtIspostava As TextBox
+    Friend WithEvents Label31 As Label
+    Friend WithEvents Label32 As Label
+    Friend WithEvents txtSifraOpcine As TextBox
+    Friend WithEvents btnOK As BHBut.BouncingHoverButton
+End Class
