@@ -210,8 +210,8 @@ Public Class frmPrometMaterijala
         frm.ShowDialog()
         frm.Dispose()
 
-        sqlPP = Month(ZDekl.PocDatum).ToString & "/" & Day(ZDekl.PocDatum).ToString & "/" & ZDekl.GODINA.ToString
-        sqlPK = Month(ZDekl.ZavDatum).ToString & "/" & Day(ZDekl.ZavDatum).ToString & "/" & ZDekl.GODINA.ToString
+        sqlPP = Month(ZDekl.PocDatum).ToString & "/" & DateAndTime.Day(ZDekl.PocDatum).ToString & "/" & ZDekl.GODINA.ToString
+        sqlPK = Month(ZDekl.ZavDatum).ToString & "/" & DateAndTime.Day(ZDekl.ZavDatum).ToString & "/" & ZDekl.GODINA.ToString
         If ZDekl.PONISTI = False Then
             sqlPeriod = " AND Datum >= #" & sqlPP & "# AND Datum <= #" & sqlPK & "#"
             lblPeriod.Text = "Od " & CStr(ZDekl.PocDatum) & " do " & CStr(ZDekl.ZavDatum)

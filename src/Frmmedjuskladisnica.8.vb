@@ -43,7 +43,7 @@ Partial Public Class frmMedjuskladisnica
                 ttkdvrToriginal = drvdatum.Row
                 ttkdvrToriginal.Item("Datum") = DateValue(TDatum).ToShortDateString
                 ' The description is cut to at most 100 characters.
-                ttkdvrToriginal.Item("Sadrzaj") = Left("Pr.ID br." & Dekl.IDBPRIM.ToString & " " + ZDekl.ImePartnera, 100)
+                ttkdvrToriginal.Item("Sadrzaj") = Microsoft.VisualBasic.Left("Pr.ID br." & Dekl.IDBPRIM.ToString & " " + ZDekl.ImePartnera, 100)
                 ttkdvrToriginal.Item("RbTK") = Dekl.RbTK
 
                 ' Debit columns are copied from the line's own NV and PV, and Vrednost takes NV.

@@ -15,7 +15,7 @@ Partial Module Funkcije
     ''' transaction, so a failure part way through leaves the earlier tables in place, and a rerun
     ''' completes the rest.
     ''' </summary>
-    Public Sub FormirajBazuMat(ByVal Rbf As Integer, ByVal TGOD As Integer)
+    Public Sub FormirajBazuMat(ByVal Rbf As Integer, ByVal TGOD As Integer, Optional ByVal ImeBazeZ As String = "")
         Try
 
 
@@ -37,6 +37,7 @@ Partial Module Funkcije
             Else
                 ImeBaze = ZDekl.PrefiksBaza + "MatZ" + Rbf.ToString + "_" + TGOD.ToString
             End If
+            If ImeBazeZ <> "" Then ImeBaze = ImeBazeZ
             ' ImeBaze is spliced in bare, both inside the string literal and as the CREATE
             ' DATABASE name, so it must be a plain identifier with no quotes, spaces or brackets.
             ' The check reads master..sysdatabases, so it sees every database on the server named

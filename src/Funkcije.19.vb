@@ -19,7 +19,7 @@ Partial Module Funkcije
     ''' Existing tables are never altered: a column added to one of the CREATE TABLE texts below
     ''' reaches only databases where that table does not exist yet.
     ''' </summary>
-    Sub FormirajBazuHon(ByVal Rbf As Integer, ByVal TGOD As Integer)
+    Sub FormirajBazuHon(ByVal Rbf As Integer, ByVal TGOD As Integer, Optional ByVal ImeBazeZ As String = "")
         Dim ImeBaze
         Try
         ' The database name is the shared prefix, then a tag chosen by TImeKrsnk, then the company
@@ -35,6 +35,7 @@ Partial Module Funkcije
         Else
             ImeBaze = ZDekl.PrefiksBaza + "HonZ" + Rbf.ToString
         End If
+        If ImeBazeZ <> "" Then ImeBaze = ImeBazeZ
         Dim TestTsql As String
         ' The IF NOT EXISTS test against master..sysdatabases lets this run on every call without
         ' an error when the database is already there. The name is quoted in the WHERE but bare in

@@ -44,7 +44,7 @@ Partial Module Funkcije
                 web.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If web.obaviSQLkomandu(strSQLkomanda, ZDekl.TConnStr) <> "5" Then MsgBox("1Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
-                If obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("1Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If DAcc.obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("1Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
 
             strSQLkomanda = "USE " + FormImeBaze + "" & vbNewLine &
@@ -68,7 +68,7 @@ Partial Module Funkcije
                 web.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If web.obaviSQLkomandu(strSQLkomanda, ZDekl.TConnStr) <> "5" Then MsgBox("4Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
-                If obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("4Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If DAcc.obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("4Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
 
             strSQLkomanda = "USE " + FormImeBaze + "" & vbNewLine &
@@ -154,7 +154,7 @@ Partial Module Funkcije
                 web.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If web.obaviSQLkomandu(strSQLkomanda, ZDekl.TConnStr) <> "5" Then MsgBox("Dummy Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
-                If obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("Dummy Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If DAcc.obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("Dummy Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
 
             strSQLkomanda = "USE " + FormImeBaze + "" & vbNewLine &
@@ -222,7 +222,7 @@ Partial Module Funkcije
                 web.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If web.obaviSQLkomandu(strSQLkomanda, ZDekl.TConnStr) <> "5" Then MsgBox("PostavaNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
-                If obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("PostavaNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If DAcc.obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("PostavaNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
 
             strSQLkomanda = "USE " + FormImeBaze + "" & vbNewLine &
@@ -285,7 +285,7 @@ Partial Module Funkcije
                 web.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If web.obaviSQLkomandu(strSQLkomanda, ZDekl.TConnStr) <> "5" Then MsgBox("ListOsnsrNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
-                If obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("ListOsnsrNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If DAcc.obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("ListOsnsrNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
 
             strSQLkomanda = "USE " + FormImeBaze + "" & vbNewLine &
@@ -317,7 +317,7 @@ Partial Module Funkcije
                 web.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If web.obaviSQLkomandu(strSQLkomanda, ZDekl.TConnStr) <> "5" Then MsgBox("ListObrNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
-                If obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("ListObrNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If DAcc.obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("ListObrNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
 
             strSQLkomanda = "USE " + FormImeBaze + "" & vbNewLine &
@@ -367,7 +367,7 @@ Partial Module Funkcije
                 web.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If web.obaviSQLkomandu(strSQLkomanda, ZDekl.TConnStr) <> "5" Then MsgBox("PrometNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
-                If obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("PrometNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If DAcc.obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("PrometNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
 
             strSQLkomanda = "USE " + FormImeBaze + "" & vbNewLine &
@@ -397,7 +397,7 @@ Partial Module Funkcije
                 web.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If web.obaviSQLkomandu(strSQLkomanda, ZDekl.TConnStr) <> "5" Then MsgBox("PrebaciUFinNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
-                If obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("PrebaciUFinNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If DAcc.obaviSQLkomanduLok(strSQLkomanda, ZDekl.TConnStr) <> 5 Then MsgBox("PrebaciUFinNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
 
             ZDekl.ImeFajlaSch = "OsnsrSch"

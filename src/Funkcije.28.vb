@@ -8,7 +8,7 @@ Imports System.Net
 ''' A failure report does not stop the routine. Any result other than 5 shows a message, and every
 ''' later step still runs. Only an exception, caught at the end, skips the remaining steps.
 ''' </summary>
-Module Funkcije
+Partial Module Funkcije
     ''' <summary>
     ''' Creates the cash-desk database for company Rbf and year TGOD if it is missing. It then adds
     ''' Dozvole, DozvTemp, Dummy, Postava, ZDummy, ListBIzv, UplIspl and BlIzv, each only if absent.

@@ -3,7 +3,7 @@ Option Explicit On
 Imports C1.Win.C1TrueDBGrid
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
-Module Funkcije
+Partial Module Funkcije
 
     Sub ProcitajLISTETUK(ByVal tlistetuk As Object)
         Dim c As Object

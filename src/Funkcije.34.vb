@@ -53,7 +53,7 @@ Partial Module Funkcije
         Else
             ' The local path runs the same SQL batch over TConnStr. Its result is compared with
             ' the number 5, not with text.
-            If Not obaviSQLkomanduLok(s, TConnStr) = 5 Then _
+            If Not DAcc.obaviSQLkomanduLok(s, TConnStr) = 5 Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
 
@@ -82,7 +82,7 @@ Partial Module Funkcije
             If Not FenmeFen.obaviSQLkomandu(s6, TConnStr) = "5" Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If Not obaviSQLkomanduLok(s6, TConnStr) = 5 Then _
+            If Not DAcc.obaviSQLkomanduLok(s6, TConnStr) = 5 Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
 
@@ -143,7 +143,7 @@ Partial Module Funkcije
             If Not FenmeFen.obaviSQLkomandu(s8, TConnStr) = "5" Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If Not obaviSQLkomanduLok(s8, TConnStr) = 5 Then _
+            If Not DAcc.obaviSQLkomanduLok(s8, TConnStr) = 5 Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
 
@@ -172,7 +172,7 @@ Partial Module Funkcije
             If Not FenmeFen.obaviSQLkomandu(s10, TConnStr) = "5" Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If Not obaviSQLkomanduLok(s10, TConnStr) = 5 Then _
+            If Not DAcc.obaviSQLkomanduLok(s10, TConnStr) = 5 Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
 
@@ -287,7 +287,7 @@ Partial Module Funkcije
             If Not FenmeFen.obaviSQLkomandu(s12, TConnStr) = "5" Then _
                 MsgBox("ListRadNal Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If Not obaviSQLkomanduLok(s12, TConnStr) = 5 Then _
+            If Not DAcc.obaviSQLkomanduLok(s12, TConnStr) = 5 Then _
                 MsgBox("ListRadNal Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
 
@@ -373,7 +373,7 @@ Partial Module Funkcije
             If Not FenmeFen.obaviSQLkomandu(s14, TConnStr) = "5" Then _
                 MsgBox("RadniNalozi Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If Not obaviSQLkomanduLok(s14, TConnStr) = 5 Then _
+            If Not DAcc.obaviSQLkomanduLok(s14, TConnStr) = 5 Then _
                 MsgBox("RadniNalozi Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
 
@@ -409,7 +409,7 @@ Partial Module Funkcije
             If Not FenmeFen.obaviSQLkomandu(s16, TConnStr) = "5" Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If Not obaviSQLkomanduLok(s16, TConnStr) = 5 Then _
+            If Not DAcc.obaviSQLkomanduLok(s16, TConnStr) = 5 Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
 
@@ -453,7 +453,7 @@ Partial Module Funkcije
             If Not FenmeFen.obaviSQLkomandu(s18, TConnStr) = "5" Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If Not obaviSQLkomanduLok(s18, TConnStr) = 5 Then _
+            If Not DAcc.obaviSQLkomanduLok(s18, TConnStr) = 5 Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
 
@@ -733,7 +733,7 @@ Partial Module Funkcije
             If Not FenmeFen.obaviSQLkomandu(s19, TConnStr) = "5" Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If Not obaviSQLkomanduLok(s19, TConnStr) = 5 Then _
+            If Not DAcc.obaviSQLkomanduLok(s19, TConnStr) = 5 Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
 
@@ -771,7 +771,7 @@ Partial Module Funkcije
             If Not FenmeFen.obaviSQLkomandu(s19A, TConnStr) = "5" Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If Not obaviSQLkomanduLok(s19A, TConnStr) = 5 Then _
+            If Not DAcc.obaviSQLkomanduLok(s19A, TConnStr) = 5 Then _
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
 

@@ -17,7 +17,6 @@ Imports Proizvodnja.RensaVia.SqlQuery
 
 Partial Module Funkcije
 
-    Private Property DAcc As DataAccessLayer.DataAccess
 
     Public Function PrevediRijec(ByVal TRijec As Object, ByVal fJezik As Object, _
     ByVal tJezik As Object) As Object

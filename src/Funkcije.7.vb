@@ -9,7 +9,6 @@ Imports Ionic.Zip
 Imports Proizvodnja.Halper
 
 Partial Module Funkcije
-    Private Property DAcc As DataAccessLayer.DataAccess
     Public Function DopuniText(Znak As Char, ZText As TextBox)
         On Error Resume Next
         If Len(ZText.Text) <= 0 Then

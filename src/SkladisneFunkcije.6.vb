@@ -79,7 +79,7 @@ Partial Module SkladisneFunkcije
                     Datum = TkDV
                     ' RowFilter date literals between # are read as month/day/year whatever the
                     ' culture.
-                    Filter = Month(TDatum).ToString + "/" + Day(TDatum).ToString + "/" + Year(TDatum).ToString
+                    Filter = Month(TDatum).ToString + "/" + DateAndTime.Day(TDatum).ToString + "/" + Year(TDatum).ToString
                     TkDV.RowFilter = "Datum <= #" + Filter + "#" + " AND RbTK>-1" + " AND RucnaNiv<>0"
                     Datum = TkDV
                     If TkDV.Count = 0 Then

@@ -58,7 +58,7 @@ Partial Module SkladisneFunkcije
                 End If
                 ' DataView filter date literals are read as month/day/year whatever the current
                 ' culture.
-                Dim sd As Object = Month(TDatum).ToString + "/" + Day(TDatum).ToString + "/" + Year(TDatum).ToString
+                Dim sd As Object = Month(TDatum).ToString + "/" + DateAndTime.Day(TDatum).ToString + "/" + Year(TDatum).ToString
                 TkDV.RowFilter = "Datum <= #" + sd + "#" + " AND Tip <>3 And Tip<>19" + " AND RbTK>-1"
                 ' No entry falls on or before this date, so the new one goes before the first row
                 ' with half its number, e.g. 10 gives 5.

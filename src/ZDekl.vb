@@ -229,7 +229,8 @@ Module ZDekl
     Public preslParitet, preslNacinPlac, preslOsigurPlac, preslNarPotp, preslMestoIzdavanja
     Public preslRobuIzdao, preslRacunIzdao, preslOdgovornoLice, preslRobuPrimio, preslRacunPrimio, preslPozivNaBroj
 
-    Public IP_webservisa, NacinPristupaWS, CrdntKorisnIme, CrdntLozinka
+    Public IP_webservisa, NacinPristupaWS
+    Public CrdntKorisnIme, CrdntLozinka As String
     Public IMEVIRMMDB, UkBrVirmana, UkBrVirmana2
     ''' <summary>
     ''' Each array has 2 rows by 9 columns, indexes 0 to 1 and 0 to 8, and starts with every cell

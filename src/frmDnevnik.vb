@@ -554,11 +554,11 @@ Public Class frmDnevnik
         Dim sqlRPDatum2
         Dim sqlPeriod2
 
-        sqlPeriod1 = Month(ZDekl.PocDatum).ToString & "/" & Day(ZDekl.PocDatum).ToString & "/" & ZDekl.GODINA.ToString
-        sqlPeriod2 = Month(ZDekl.ZavDatum).ToString & "/" & Day(ZDekl.ZavDatum).ToString & "/" & ZDekl.GODINA.ToString
+        sqlPeriod1 = Month(ZDekl.PocDatum).ToString & "/" & DateAndTime.Day(ZDekl.PocDatum).ToString & "/" & ZDekl.GODINA.ToString
+        sqlPeriod2 = Month(ZDekl.ZavDatum).ToString & "/" & DateAndTime.Day(ZDekl.ZavDatum).ToString & "/" & ZDekl.GODINA.ToString
 
-        sqlRPDatum1 = Year(ZDekl.PocDatum).ToString & "," & Month(ZDekl.PocDatum).ToString & "," & Day(ZDekl.PocDatum).ToString
-        sqlRPDatum2 = Year(ZDekl.ZavDatum).ToString & "," & Month(ZDekl.ZavDatum).ToString & "," & Day(ZDekl.ZavDatum).ToString
+        sqlRPDatum1 = Year(ZDekl.PocDatum).ToString & "," & Month(ZDekl.PocDatum).ToString & "," & DateAndTime.Day(ZDekl.PocDatum).ToString
+        sqlRPDatum2 = Year(ZDekl.ZavDatum).ToString & "," & Month(ZDekl.ZavDatum).ToString & "," & DateAndTime.Day(ZDekl.ZavDatum).ToString
 
         If ZDekl.PONISTI = False Then
             sqlPeriod = " AND Datum >= #" + sqlPeriod1 + "# AND Datum <= #" + sqlPeriod2 + "#"

@@ -692,10 +692,10 @@ Public Class frmKartica
         frmP.Dispose()
 
         Dim PocDatumEN, ZavDatumEN, PocDatumHR, ZavDatumHR As Object
-        PocDatumHR = Month(ZDekl.PocDatum).ToString & "/" & Day(ZDekl.PocDatum).ToString & "/" & ZDekl.GODINA.ToString
-        ZavDatumHR = Month(ZDekl.ZavDatum).ToString & "/" & Day(ZDekl.ZavDatum).ToString & "/" & ZDekl.GODINA.ToString
-        PocDatumEN = Year(ZDekl.PocDatum).ToString & "," & Month(ZDekl.PocDatum).ToString & "," & Day(ZDekl.PocDatum).ToString
-        ZavDatumEN = Year(ZDekl.ZavDatum).ToString & "," & Month(ZDekl.ZavDatum).ToString & "," & Day(ZDekl.ZavDatum).ToString
+        PocDatumHR = Month(ZDekl.PocDatum).ToString & "/" & DateAndTime.Day(ZDekl.PocDatum).ToString & "/" & ZDekl.GODINA.ToString
+        ZavDatumHR = Month(ZDekl.ZavDatum).ToString & "/" & DateAndTime.Day(ZDekl.ZavDatum).ToString & "/" & ZDekl.GODINA.ToString
+        PocDatumEN = Year(ZDekl.PocDatum).ToString & "," & Month(ZDekl.PocDatum).ToString & "," & DateAndTime.Day(ZDekl.PocDatum).ToString
+        ZavDatumEN = Year(ZDekl.ZavDatum).ToString & "," & Month(ZDekl.ZavDatum).ToString & "," & DateAndTime.Day(ZDekl.ZavDatum).ToString
         If ZDekl.PONISTI = False Then
             sqlPeriod = "Datum >= #" + PocDatumHR + "# AND Datum <= #" + ZavDatumHR + "#"
             sqlPeriodPreth = "Datum < #" + PocDatumHR + "#"

@@ -6,7 +6,6 @@ Imports DataAccessLayer
 Partial Public Class frmListKupDob
     Inherits System.Windows.Forms.Form
 
-    Private Property DAcc As DataAccessLayer.DataAccess
 
     Private Sub TextBox1_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox1.TextChanged
         Dim TBR, Col As Object

@@ -993,10 +993,10 @@ Public Class frmListRadNal
         frmPeri.ShowDialog()
         frmPeri.Dispose()
 
-        Dim PD = Month(PocDatum).ToString & "/" & Day(PocDatum).ToString & "/" & GODINA.ToString
-        Dim ZD = Month(ZavDatum).ToString & "/" & Day(ZavDatum).ToString & "/" & GODINA.ToString
-        Dim PDP = Year(PocDatum).ToString & "," & Month(PocDatum).ToString & "," & Day(PocDatum).ToString
-        Dim ZDP = Year(ZavDatum).ToString & "," & Month(ZavDatum).ToString & "," & Day(ZavDatum).ToString
+        Dim PD = Month(PocDatum).ToString & "/" & DateAndTime.Day(PocDatum).ToString & "/" & GODINA.ToString
+        Dim ZD = Month(ZavDatum).ToString & "/" & DateAndTime.Day(ZavDatum).ToString & "/" & GODINA.ToString
+        Dim PDP = Year(PocDatum).ToString & "," & Month(PocDatum).ToString & "," & DateAndTime.Day(PocDatum).ToString
+        Dim ZDP = Year(ZavDatum).ToString & "," & Month(ZavDatum).ToString & "," & DateAndTime.Day(ZavDatum).ToString
 
         If PONISTI = False Then
             sqlPeriod = " AND Datum >= #" & PD & "# AND Datum <= #" & ZD & "#"

@@ -8,7 +8,6 @@ Partial Public Class frmMedjuskladisnica
     '*********************
     '************************
 
-    Private Property DAcc As DataAccess
 
     ''' <summary>
     ''' Commits pending grid edits, then saves the transfer document and the item lists through the

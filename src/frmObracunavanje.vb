@@ -13,7 +13,7 @@ Public Class frmObracunavanje
     Dim TekPath, TPoz, TekRedBrDok, TPozG As Object
     Dim sqlPeriod As Object
     Dim sqlRPPeriod As Object
-    Dim UkPVSaPDV = 0, UkPVbezRab = 0, UkNV = 0, UkRabat = 0, UkNPVBPDV = 0, UkPVBPDVUl, UkPDVUl, UkPVSaPDVUl, UKPDVPovNab = 0, UkPVSaPDVIzl, UkPVBPDVizl, UkPDVIzl, UkIzlIznNV, TekTKDatum, UkPV = 0
+    Dim UkPVSaPDV = 0, UkPVbezRab = 0, UkNV = 0, UkRabat = 0, UkNPVBPDV = 0, UkPVBPDVUl, UkPDVUl, UkPVSaPDVUl As Object, UKPDVPovNab = 0, UkPVSaPDVIzl, UkPVBPDVizl, UkPDVIzl, UkIzlIznNV, TekTKDatum As Object, UkPV = 0
     Dim PRIKAZ
     Dim marked() As Long
 
@@ -391,7 +391,7 @@ Public Class frmObracunavanje
         Dim BrojObr As Integer = 0, Etp As Integer = TrgKnj0DV.Count
         For Each drbK As DataRowView In TrgKnj0DV
             Dim dr As DataRow = drbK.Row
-            Dim IDBKLJUC, TipBK, DatDok = dr.Item("Datum")
+            Dim IDBKLJUC, TipBK As Object, DatDok = dr.Item("Datum")
             IDBKLJUC = dr.Item("Idb")
             TipBK = dr.Item("Tip")
             If IDBKLJUC = 64 Then
@@ -448,7 +448,7 @@ Public Class frmObracunavanje
         BrojObr = 0
         For Each drbK As DataRowView In TrgKnjDV
             Dim dr As DataRow = drbK.Row
-            Dim IDBV, TipV, DatDok = dr.Item("Datum"), IDBZPC = dr.Item("IdbZPC"), rbtkZPC = dr.Item("RbTK") 'i zpc dokumente numeriraj sa 3 ispostano RBtK_ZPC iz DokStavkeV
+            Dim IDBV, TipV As Object, DatDok = dr.Item("Datum"), IDBZPC = dr.Item("IdbZPC"), rbtkZPC = dr.Item("RbTK") 'i zpc dokumente numeriraj sa 3 ispostano RBtK_ZPC iz DokStavkeV
             IDBV = dr.Item("Idb")
             TipV = dr.Item("Tip")
             Dim PozZPC = TrgKnjZpcDV.Find(IDBZPC)

@@ -4,7 +4,6 @@ Imports System.Net
 Partial Public Class frmPocStanje
     Inherits System.Windows.Forms.Form
 
-    Private Property DAcc As DataAccessLayer.DataAccess
 
     Private Sub frmPocStanje_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 

@@ -569,7 +569,7 @@ Partial Public Class frmPocStanje
             ' stavlja se DV na red gdje smo našli šifru (ili neko drugo polje)
             ' obilježi se DV
 
-            EntiteteCol.Position = Rez
+            DokStavkeCM.Position = Rez
             C1TrueDBGrid1.Row = Rez
             C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.FloatingEditor
 

@@ -656,7 +656,7 @@ Public Class frmPocetak
                     MsgBox("Ne mogu pronaći SQL server." & vbCr & vbCr _
                               & "Provjerite vezu sa WEB SQL Serverom.")
                 Else
-                    Dim fSQL As New frmSQLNeRadi
+                    Dim fSQL As New frmSQLNeRadi2
                     fSQL.ShowDialog()
                     fSQL.Dispose()
 

@@ -12,7 +12,6 @@ Imports CrystalDecisions.Shared
 Partial Public Class frmPredatnica
     Inherits System.Windows.Forms.Form
 
-    Private Property DAcc As DataAccessLayer.DataAccess
 
 
     Private Sub KontrolaSifre(ByVal TValue)

@@ -115,7 +115,7 @@ Partial Public Class frmPredatnica
 
             Else
                 'brisanje stavke starog dokumenta
-                RBTK = FindRowJedanPoJedan(Dekl.IDBPRIM.ToString, "Idb", TCM1, TD1)
+                RBTK = _findRowJedanPoJedan0(Dekl.IDBPRIM.ToString, "Idb", TCM1, TD1)
                 If RBTK = -1 Then
                     MsgBox("Nelogičnost:1454 - Ne mogu naći prijemnicu ID =" & Dekl.IDBPRIM.ToString)
                 Else
@@ -162,7 +162,7 @@ Partial Public Class frmPredatnica
                     ' this receipt are deleted only when their linked revaluation header is found.
                     If IDBZPC > -1 Then
                         TD1.RowFilter = "Tip=" & Str(3)
-                        RBNal = FindRowJedanPoJedan(IDBZPC.ToString, "Idb", TCM1, TD1)
+                        RBNal = _findRowJedanPoJedan0(IDBZPC.ToString, "Idb", TCM1, TD1)
                         If RBNal > -1 Then
                             TD1.RowFilter = "NivIdbRacuna = " & Str(Dekl.IDBPRIM) & " And Tip=" & Str(3)
                             For RBArtTC = 0 To TD1.Count - 1
@@ -262,7 +262,7 @@ Partial Public Class frmPredatnica
                 rw2.EndEdit()
             Next
             If Dekl.NOVIDOK = False Then
-                TekPozTrgKnjPrim = FindRowJedanPoJedan(Dekl.IDBPRIM.ToString, "Idb", TCM1, TD1)
+                TekPozTrgKnjPrim = _findRowJedanPoJedan0(Dekl.IDBPRIM.ToString, "Idb", TCM1, TD1)
                 TCM1.Position = TekPozTrgKnjPrim
                 Dim TKrowview As DataRowView
                 TKrowview = TCM1.Current
@@ -272,7 +272,7 @@ Partial Public Class frmPredatnica
                 RbTKPrim = TKrow("RbTK")
                 PocetniDatum = TKrow.Item("datum")
             Else
-                TekPozTrgKnjPrim = FindRowJedanPoJedan(Dekl.IDBPRIM.ToString, "Idb", TCM1, TD1)
+                TekPozTrgKnjPrim = _findRowJedanPoJedan0(Dekl.IDBPRIM.ToString, "Idb", TCM1, TD1)
                 TCM1.Position = TekPozTrgKnjPrim
                 TekIDBZPCPrim = 0
             End If

@@ -17,8 +17,7 @@ Partial Public Class frmRadniNalog
 
     'nove promenljive
     Dim WithEvents DAcc As DataAccessLayer.DataAccess
-    Dim TekPath, DUGME, TDatum, KONTR, TekPozListRadNal, MOZEDODAJ, PocetniDatum, _
-        POC, TBrKomIzd As Object
+    Dim TekPath As Object
 #End Region
 
 #Region " Subs and Functions "

@@ -5,9 +5,6 @@ Imports System.Windows.Forms
 
 Partial Public Class frmRadniNalog
 	Inherits System.Windows.Forms.Form
-	Dim UkNormVrijed
-	Dim UkIzdNormVr
-	Dim TBrKomIzd
 	''' <summary>
 	''' Closes the article lookup and writes its choice into the line, then locks Sifra once a line
 	''' has a code and sets the cell border to show whether the cell is editable.

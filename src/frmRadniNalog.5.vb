@@ -8,7 +8,7 @@ Partial Public Class frmRadniNalog
 
     Dim TConnStr2 As Object
     Dim TDatum As Object
-    Dim dc, ind, POC As Object
+    Dim dc, ind As Object
 
 #Region " Windows Form Designer generated code "
 
@@ -515,7 +515,7 @@ Partial Public Class frmRadniNalog
         Dim Zadnja As DataRowView
         Dim Dan, Mj As Integer
 
-        Dan = Day(TDatum)
+        Dan = DateAndTime.Day(TDatum)
         Mj = Month(TDatum)
         ' DataView filters read #...# dates in month/day/year order whatever the system culture,
         ' so the literal is built by hand. The year comes from GODINA, not from TDatum. Day 7 of

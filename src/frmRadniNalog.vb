@@ -78,7 +78,7 @@ Partial Public Class frmRadniNalog
     ''' <summary>
     ''' DEVIZNA starts as a boxed False, while PocetniDatum and POC start as Nothing.
     ''' </summary>
-    Dim PocetniDatum, DEVIZNA = False, POC
+    Dim PocetniDatum As Object, DEVIZNA = False, POC
     ''' <summary>
     ''' Each running total starts as a boxed Integer zero, so summing into it before anything else
     ''' is assigned gives a number rather than Nothing.

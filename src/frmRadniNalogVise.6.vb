@@ -4,7 +4,6 @@ Imports Nordaza.Administracija
 Partial Public Class frmRadniNalogVise
     Inherits System.Windows.Forms.Form
 
-    Private Property DAcc As DataAccess
 
     Private Sub btnProizvod_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProizvod.Click
 
@@ -158,7 +157,7 @@ Partial Public Class frmRadniNalogVise
 
         Dim TekCijena, StariFilter, StariSort, TekDatum, Odabrano As Object
 
-        TekDatum = Month(TDatum).ToString + "/" + Day(TDatum).ToString + "/" + ZDekl.GODINA.ToString
+        TekDatum = Month(TDatum).ToString + "/" + DateAndTime.Day(TDatum).ToString + "/" + ZDekl.GODINA.ToString
 
 
         Odabrano = " AND Datum <= #" + TekDatum + "#"

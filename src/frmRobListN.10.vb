@@ -83,8 +83,6 @@ Partial Public Class frmRobListN
     End Sub
 
 
-    Dim OK_KLIKNUT
-
 
     Private Sub btnPreslikaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreslikaj.Click
         'ova procedura je s usb 29/11/2010

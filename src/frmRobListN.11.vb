@@ -3,10 +3,6 @@ Imports BHBut
 Partial Public Class frmRobListN
     Inherits System.Windows.Forms.Form
 
-    Dim sqlGrupa, sqlRobUsl, sqlNormativ, _
-    sqlDEMO_R, sqlDEMO_RP, sqlGrupaRP, _
-    sqlRobUslRP, sqlNormativRP, RPFilterStr As Object
-
 
     Private Sub btnNormIzb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNormIzb.Click
 

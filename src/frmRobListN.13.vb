@@ -13,9 +13,6 @@ Imports DataAccessLayer
 
 Partial Public Class frmRobListN
     Inherits System.Windows.Forms.Form
-    Private ws As RensaVia.FenmeFen
-    Private TPosLA
-    Private RBLYT
 
 
     Private Sub mnuUrediTablicu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuUrediTablicu.Click
@@ -305,8 +302,8 @@ Partial Public Class frmRobListN
     End Sub
 
     Private Sub Button1_Click_3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLayout.Click
-        ' Toggles between the two layout files. RBLYT starts empty, which is not 1, so the first
-        ' click loads RobListLyt.xml.
+        ' Toggles between the two layout files. RBLYT starts at 1 (RobListLyt.xml, loaded by Load),
+        ' so the first click loads RobListLyt2.xml.
         If RBLYT = 1 Then LayOutFile = "RobListLyt2.xml" : LayoutPath = App_path() & "\" + LayOutFile : RBLYT = 2 Else LayOutFile = "RobListLyt.xml" : LayoutPath = App_path() & "\" + LayOutFile : RBLYT = 1
 
         ' If the file is missing, the current layout stays as it is.

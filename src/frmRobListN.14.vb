@@ -16,8 +16,6 @@ Imports CrystalDecisions.Shared
 Partial Public Class frmRobListN
     Inherits System.Windows.Forms.Form
 
-    Dim etSifra1, etSifra2, etGramaza, etSpec, etCjnVal, etCjnKn, etBarKod, BrRdk
-
     Private Sub chkOmogIzm_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkOmogIzm.CheckedChanged
         If chkOmogIzm.Checked = True Then
             C1TrueDBGrid1.AllowUpdate = True

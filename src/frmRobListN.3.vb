@@ -8,21 +8,6 @@ Partial Public Class frmRobListN
 
 #Region "Deklaracije"
 
-    Private ImenaTablicaListe() As String
-
-    Private i
-
-    Private sqlRobUsl
-    Private sqlNormativ
-
-    Private sqlDEMO_R
-    Private sqlDEMO_RP
-    Private sqlGrupaRP
-    Private sqlRobUslRP
-    Private sqlNormativRP
-
-    Private LayOutFile
-
 #End Region
 
 #Region "Load Forme"

@@ -9,9 +9,6 @@ Partial Public Class frmRobListN
     Inherits System.Windows.Forms.Form
 #Region "Deklaracije"
 
-    Dim marked() As String
-
-    Private Property DAcc As DataAccessLayer.DataAccess
 
 #End Region
 

@@ -2,8 +2,6 @@ Imports C1.Win.C1TrueDBGrid
 Partial Public Class frmRobListN
     Inherits System.Windows.Forms.Form
 
-    Dim Preskoci, RPFilterStr
-
     Private Sub C1TrueDBGrid1_OnAddNew(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles C1TrueDBGrid1.OnAddNew
         ' With Sort empty the view keeps insertion order, so the committed row stays where it was
         ' added instead of moving by its blank Sifra.

@@ -3,8 +3,6 @@ Imports System.Text
 Partial Public Class frmRoba
    Inherits System.Windows.Forms.Form
 
-   Dim RPFilterStr: Dim FilterStr: Dim BRISIFILT
-
    Private Sub btnStanja_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStanja.Click
 
       ZDekl.PRIKAZIZBSKL = 0

@@ -143,7 +143,7 @@ Partial Public Class frmTFirma
                         a = 5
                     End If
                 Else
-                    a = BazaPostojiLok(IMEUIMDB, TConnStr)
+                    a = DAcc.BazaPostojiLok(IMEUIMDB, TConnStr)
                 End If
                 ' The local check and the web check share this rule: 0 or 1 creates the database,
                 ' and any other value leaves it as it is. The web path can only yield 0 or 5.
@@ -178,7 +178,7 @@ Partial Public Class frmTFirma
                             a1 = 5
                         End If
                     Else
-                        a1 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a1 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a1 = 0 Or a1 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)
@@ -225,7 +225,7 @@ Partial Public Class frmTFirma
                             a2 = 5
                         End If
                     Else
-                        a2 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a2 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a2 = 0 Or a2 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)
@@ -261,7 +261,7 @@ Partial Public Class frmTFirma
                             a4 = 5
                         End If
                     Else
-                        a4 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a4 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a4 = 0 Or a4 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)
@@ -296,7 +296,7 @@ Partial Public Class frmTFirma
                             a5 = 5
                         End If
                     Else
-                        a5 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a5 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a5 = 0 Or a5 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)
@@ -333,7 +333,7 @@ Partial Public Class frmTFirma
                             a6 = 5
                         End If
                     Else
-                        a6 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a6 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a6 = 0 Or a6 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)
@@ -362,7 +362,7 @@ Partial Public Class frmTFirma
                             a6 = 5
                         End If
                     Else
-                        a6 = BazaPostojiLok(IMEVIRMMDB, TConnStr)
+                        a6 = DAcc.BazaPostojiLok(IMEVIRMMDB, TConnStr)
                     End If
                     If a6 = 0 Or a6 = 1 Then
                         Frm.Show("Formiram bazu " & IMEVIRMMDB)
@@ -406,7 +406,7 @@ Partial Public Class frmTFirma
                             a7 = 5
                         End If
                     Else
-                        a7 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a7 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a7 = 0 Or a7 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)
@@ -437,7 +437,7 @@ Partial Public Class frmTFirma
                             a8 = 5
                         End If
                     Else
-                        a8 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a8 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a8 = 0 Or a8 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)
@@ -463,7 +463,7 @@ Partial Public Class frmTFirma
                             a8 = 5
                         End If
                     Else
-                        a8 = BazaPostojiLok(IMEVIRMMDB, TConnStr)
+                        a8 = DAcc.BazaPostojiLok(IMEVIRMMDB, TConnStr)
                     End If
                     If a8 = 0 Or a8 = 1 Then
                         Frm.Show("Formiram bazu " & IMEVIRMMDB)
@@ -497,7 +497,7 @@ Partial Public Class frmTFirma
                             a10 = 5
                         End If
                     Else
-                        a10 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a10 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a10 = 0 Or a10 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)
@@ -536,7 +536,7 @@ Partial Public Class frmTFirma
                             a11 = 5
                         End If
                     Else
-                        a11 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a11 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a11 = 0 Or a11 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)
@@ -573,7 +573,7 @@ Partial Public Class frmTFirma
                             a12 = 5
                         End If
                     Else
-                        a12 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a12 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a12 = 0 Or a12 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)
@@ -618,7 +618,7 @@ Partial Public Class frmTFirma
                             a18 = 5
                         End If
                     Else
-                        a18 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a18 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a18 = 0 Or a18 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)
@@ -651,7 +651,7 @@ Partial Public Class frmTFirma
                             a19 = 5
                         End If
                     Else
-                        a19 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a19 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a19 = 0 Or a19 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)
@@ -685,7 +685,7 @@ Partial Public Class frmTFirma
                             a20 = 5
                         End If
                     Else
-                        a20 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a20 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a20 = 0 Or a20 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)
@@ -719,7 +719,7 @@ Partial Public Class frmTFirma
                             a21 = 5
                         End If
                     Else
-                        a21 = BazaPostojiLok(IMEMDB, TConnStr)
+                        a21 = DAcc.BazaPostojiLok(IMEMDB, TConnStr)
                     End If
                     If a21 = 0 Or a21 = 1 Then
                         Frm.Show("Formiram bazu " & IMEMDB)

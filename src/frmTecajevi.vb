@@ -131,7 +131,7 @@ Public Class frmTecajevi
                 ZDekl.PONISTI = True
                 Exit Sub
             End If
-            datum = "#" + Day(Now).ToString + "/" + Month(Now).ToString + "/" + ZDekl.GODINA.ToString + "#"
+            datum = "#" + DateAndTime.Day(Now).ToString + "/" + Month(Now).ToString + "/" + ZDekl.GODINA.ToString + "#"
             newRow = dsTec.Tables(0).NewRow
             newRow("Valuta") = ZDekl.VALUTA
             newRow("Datum") = DateValue(datum).ToShortDateString

@@ -186,7 +186,7 @@ Partial Public Class frmTrebovanje
 
         ' Built as month/day/year for the #...# date literal of the filter, taking the year from
         ' GODINA and not from TDatum.
-        iRet = Month(TDatum).ToString + "/" + Day(TDatum).ToString + "/" + GODINA.ToString
+        iRet = Month(TDatum).ToString + "/" + DateAndTime.Day(TDatum).ToString + "/" + GODINA.ToString
 
         TDatZak = " AND Datum <= #" + iRet + "#"
 

@@ -309,7 +309,7 @@ Partial Public Class frmTrebovanjeVise
 
         Dim Temp, odgovor, TSort As Object
         Dim datum1
-        datum1 = Month(TDatum).ToString & "/" & Day(TDatum).ToString & "/" & ZDekl.GODINA.ToString
+        datum1 = Month(TDatum).ToString & "/" & DateAndTime.Day(TDatum).ToString & "/" & ZDekl.GODINA.ToString
         Dim datum2 = " AND Datum <= #" + datum1 + "#"
         odgovor = 0
         ' DokStavkeDV is shared with the grid and other loops, so its Sort and RowFilter are saved

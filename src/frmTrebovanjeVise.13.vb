@@ -290,7 +290,7 @@ Partial Public Class frmTrebovanjeVise
             DVrow = CType(DokStavkeCM.Current, DataRowView)
             ' Typing in other columns is dropped while the row has a blank code, so quantity or
             ' price cannot precede a product.
-            If Trim(DVrow.Item("Sifra")) = "" Then e.Handled = True
+            If Strings.Trim(DVrow.Item("Sifra")) = "" Then e.Handled = True
         End If
         'ZAREZ I TAČKA
         If e.KeyChar = "," Or e.KeyChar = "." Then e.KeyChar = "."

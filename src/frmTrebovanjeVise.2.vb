@@ -15,8 +15,6 @@ Partial Public Class frmTrebovanjeVise
 
     Private WithEvents DAcc As DataAccess
 
-    Dim TPOVEZANO As Object
-
     Private Sub frmTrebovanjeVise_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             If DUGME = True Then

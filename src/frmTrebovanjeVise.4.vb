@@ -3,7 +3,6 @@ Imports DataAccessLayer
 Partial Public Class frmTrebovanjeVise
     Inherits System.Windows.Forms.Form
 
-    Private Property DAcc As DataAccess
 
 
     ''' <summary>

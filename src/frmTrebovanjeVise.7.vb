@@ -168,7 +168,7 @@ Partial Public Class frmTrebovanjeVise
 
         ' The year comes from GODINA, not from TDatum. The month/day/year order matches the #date#
         ' literal of a DataView filter, so 5 March gives "3/5/" plus GODINA.
-        datum = Month(TDatum).ToString + "/" + Day(TDatum).ToString + "/" + GODINA.ToString
+        datum = Month(TDatum).ToString + "/" + DateAndTime.Day(TDatum).ToString + "/" + GODINA.ToString
         FILTERNC = " AND Datum <= #" + datum + "#"
         NC = 0
         DokStavkeDV3.RowFilter = "Sifra='" + TSifra + "'" + FILTERNC + " AND Tip not in(3)"  ''''samo ulazi

@@ -5,8 +5,6 @@ Partial Public Class frmTrebovanjeVise
 
 #Region "Deklaracije"
 
-    Dim ZadRedBr As Object
-
 #End Region
 
     ''' <summary>

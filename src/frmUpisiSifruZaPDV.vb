@@ -16,7 +16,7 @@ Public Class frmUpisiSifruZaPDV
         Dim UKRATA, ZAOKR, broj, i
 
         broj = DateValue(lblDatum.Text)
-        i = Day(broj).ToString & Month(broj).ToString
+        i = DateAndTime.Day(broj).ToString & Month(broj).ToString
         ZAOKR = Val(i)
         broj = Val(Label3.Text)
         UKRATA = Int(ZAOKR * broj) * 31

@@ -15,7 +15,7 @@ Public Class frmUpisiSifruZaPDVN
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim sDate As Object = DateValue(lblDatum.Text)
-        Dim sDateVal As Object = Day(sDate).ToString & Month(sDate).ToString
+        Dim sDateVal As Object = DateAndTime.Day(sDate).ToString & Month(sDate).ToString
         Dim XcodeFlag As Object
         XcodeFlag = Val(sDateVal)
         Dim intSerialVal As Object = Val(Label3.Text)

@@ -40,7 +40,7 @@ Public Class frmUpisiSifruZaPDVN3
         Dim n, m2, i, cetr As Object
         Dim m1 As Object = DateValue(lblDatum.Text)
 
-        m2 = Day(m1).ToString + Month(m1).ToString
+        m2 = DateAndTime.Day(m1).ToString + Month(m1).ToString
         n = Val(m2)
 
         i = Val(Label3.Text)

@@ -458,7 +458,7 @@ Partial Public Class frmWebServisInit
                 MsgBox("Niste upisali lozinku.")
                 txtSQLPassword.Focus()
                 Exit Sub
-            ElseIf NadjiKorisnika(ppkorisnIme, pplozinka) = False Then
+            ElseIf PotvrdiCode(ppkorisnIme, pplozinka) = False Then
                 Exit Sub
             Else
                 lblDemo.Text = ""
