@@ -5,7 +5,9 @@ set -uo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build Proizvodnja.slnx -nologo -v q -clp:NoSummary || exit 1
-[ -f start-sqlserver.sh ] && . ./start-sqlserver.sh
+export SQLSERVER_PORT=14330 SQLSERVER_DATA=$(mktemp -d)
+. ./start-sqlserver.sh
+trap '[ -n "${SQLSERVER_PID:-}" ] && kill $SQLSERVER_PID; rm -rf "$SQLSERVER_DATA"' EXIT
 nunit=$(ls ~/.nuget/packages/nunit.consolerunner/*/tools/nunit3-console.exe | tail -1)
 out=tests/Proizvodnja.Tests/bin/Debug/net48
 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$nunit" "$out/Proizvodnja.Tests.dll" --inprocess --noheader \

@@ -22,6 +22,7 @@ Partial Public Class Session
         "NONCLUSTERED", "ROWGUIDCOL", "SPARSE", "FOREIGN"}
     Private Shared ReadOnly Renames As New Dictionary(Of String, String)(CI) From {
         {"ISNULL", "ifnull"}, {"SUBSTRING", "substr"}, {"LEFT", "tsleft"}, {"RIGHT", "tsright"}, {"SCOPE_IDENTITY", "last_insert_rowid"}}
+    Private Shared ReadOnly SqliteWords As New HashSet(Of String)(CI) From {"LIMIT", "GLOB", "REGEXP", "NOTNULL", "INDEXED", "AUTOINCREMENT", "RETURNING", "NOTHING"}
     Private Const NowSql = "strftime('%Y-%m-%d %H:%M:%f','now','localtime')"
     Private T As List(Of Tok), P As Integer, ForBrowse As Boolean
 
@@ -56,6 +57,7 @@ Partial Public Class Session
         SkipSemi()
         If P >= T.Count Then Throw New SqlError(102, "Incorrect syntax near the end of the batch.")
         Dim u = W(P)
+        If run AndAlso u <> "USE" Then RefreshStale()
         If u = "IF" Then
             P += 1
             Dim c = Collect(True)
@@ -81,10 +83,7 @@ Partial Public Class Session
         Else
             Dim s = Collect(False)
             If s.Count = 0 Then Throw New SqlError(102, $"Incorrect syntax near '{T(P).Val}'.")
-            If run Then
-                RefreshStale()
-                Simple(s)
-            End If
+            If run Then Simple(s)
         End If
     End Sub
 
@@ -223,7 +222,7 @@ Partial Public Class Session
                     MapDecl(x(0), c)
                     c.IsKey = x(2)
                     c.Identity = c.IsKey AndAlso CI.Equals(x(0), "INTEGER")
-                    c.Nullable = Not x(1) AndAlso Not c.Identity
+                    c.Nullable = Not x(1) AndAlso Not c.IsKey
                     c.Table = tb : c.BaseName = bc
                     c.Db = If(CI.Equals(cat, "main"), Nothing, cat)
                 End If
@@ -234,8 +233,8 @@ Partial Public Class Session
     End Function
 
     Private Shared Sub MapDecl(decl As String, c As Col)
-        Dim d = decl.ToLowerInvariant().Trim(), arg = "", ix = d.IndexOf("("c)
-        If ix >= 0 Then arg = d.Substring(ix + 1).Trim(")"c, " "c) : d = d.Substring(0, ix).Trim()
+        Dim d = BaseType(decl), arg = "", ix = decl.IndexOf("("c)
+        If ix >= 0 Then arg = decl.Substring(ix + 1).Trim(")"c, " "c).ToLowerInvariant()
         Dim n = 0
         Integer.TryParse(arg.Split(","c)(0), n)
         Select Case d
@@ -266,6 +265,7 @@ Partial Public Class Session
         For i = 0 To cols.Count - 1
             Dim c = cols(i), ix = i
             Dim vs = rows.Select(Function(x) x(ix)).Where(Function(x) x IsNot Nothing AndAlso Not TypeOf x Is DBNull).ToList()
+            If vs.Count < rows.Count Then c.Nullable = True
             If c.Kind < 0 Then
                 If vs.Count = 0 Then
                     c.Kind = K.I4
@@ -273,6 +273,8 @@ Partial Public Class Session
                     c.Kind = If(vs.All(Function(x) CLng(x) >= Integer.MinValue AndAlso CLng(x) <= Integer.MaxValue), K.I4, K.I8)
                 ElseIf vs.All(Function(x) TypeOf x Is Long OrElse TypeOf x Is Double) Then
                     c.Kind = K.F8
+                ElseIf vs.All(Function(x) TypeOf x Is String AndAlso CStr(x).Length = 23 AndAlso CStr(x)(4) = "-"c AndAlso CStr(x)(19) = "."c) Then
+                    c.Kind = K.DT
                 Else
                     c.Kind = If(vs.All(Function(x) TypeOf x Is Byte()), K.Bin, K.Str)
                 End If
@@ -353,7 +355,7 @@ Partial Public Class Session
 
     Private Function Tr(s As List(Of Tok), Optional a As Integer = 0, Optional e As Integer = -1) As String
         If e < 0 Then e = s.Count
-        Dim sb As New StringBuilder, lim As New Dictionary(Of Integer, String), depth = 0, i = a
+        Dim sb As New StringBuilder, lim As New Dictionary(Of Integer, String), depth = 0, i = a, tc As HashSet(Of String) = Nothing
         While i < e
             Dim k = s(i), nx = If(i + 1 < e, s(i + 1), Nothing), u = WU(s, i), prevU = If(i > a, WU(s, i - 1), "")
             sb.Append(" "c)
@@ -373,7 +375,18 @@ Partial Public Class Session
                         Case ")"
                             If lim.ContainsKey(depth) Then sb.Append("LIMIT ").Append(lim(depth)).Append(" ") : lim.Remove(depth)
                             depth -= 1 : sb.Append(")")
-                        Case "+" : sb.Append(If((i > a AndAlso s(i - 1).Kind = TK.Str) OrElse (nx IsNot Nothing AndAlso nx.Kind = TK.Str), "||", "+"))
+                        Case "+"
+                            Dim str = (i > a AndAlso s(i - 1).Kind = TK.Str) OrElse (nx IsNot Nothing AndAlso nx.Kind = TK.Str)
+                            If Not str Then
+                                Dim j = i + 1
+                                While j + 2 < e AndAlso s(j).Id IsNot Nothing AndAlso s(j + 1).IsOp(".") : j += 2 : End While
+                                Dim l = If(i > a, s(i - 1).Id, Nothing), r = If(j < e, s(j).Id, Nothing)
+                                If l IsNot Nothing OrElse r IsNot Nothing Then
+                                    tc = If(tc, TextCols(s))
+                                    str = (l IsNot Nothing AndAlso tc.Contains(l)) OrElse (r IsNot Nothing AndAlso tc.Contains(r))
+                                End If
+                            End If
+                            sb.Append(If(str, "||", "+"))
                         Case Else : sb.Append(k.Val)
                     End Select
                 Case Else
@@ -403,7 +416,8 @@ Partial Public Class Session
                     If i = a AndAlso ((u = "INSERT" AndAlso WU(s, i + 1) <> "INTO") OrElse (u = "DELETE" AndAlso WU(s, i + 1) <> "FROM")) Then
                         sb.Append(k.Val).Append(If(u = "INSERT", " INTO", " FROM")) : i += 1 : Continue While
                     End If
-                    Dim parts As New List(Of Tok) From {k}
+                    If k.Kind = TK.Word AndAlso SqliteWords.Contains(u) AndAlso Not (i + 1 < e AndAlso s(i + 1).IsOp(".")) Then sb.Append(Q(k.Val)) : i += 1 : Continue While
+                Dim parts As New List(Of Tok) From {k}
                     Dim j = i + 1
                     While j + 1 < e AndAlso s(j).IsOp(".")
                         If s(j + 1).IsOp(".") Then
@@ -423,6 +437,24 @@ Partial Public Class Session
         End While
         For Each kv In lim : sb.Append(" LIMIT ").Append(kv.Value) : Next
         Return sb.ToString()
+    End Function
+
+    ''' <summary>Text columns of the tables the statement names, so that + between them becomes ||.</summary>
+    Private Function TextCols(s As List(Of Tok)) As HashSet(Of String)
+        Dim r As New HashSet(Of String)(CI)
+        For i = 0 To s.Count - 2
+            If Not {"FROM", "JOIN", "UPDATE", "INTO"}.Contains(WU(s, i)) OrElse s(i + 1).Id Is Nothing Then Continue For
+            Dim j = i + 1, parts = NameParts(s, j)
+            Try
+                Dim sp = If(parts.Count >= 3 AndAlso parts(parts.Count - 3) <> "", Attach(parts(parts.Count - 3)), "main")
+                For Each c In ReadCols(sp, parts.Last())
+                    Dim t = c.Type.ToLowerInvariant()
+                    If (t.Contains("char") OrElse t.Contains("text")) AndAlso Not t.Contains("date") Then r.Add(c.Name)
+                Next
+            Catch ex As SqlError
+            End Try
+        Next
+        Return r
     End Function
 
     Private Function VarSql(v As String) As String
@@ -517,8 +549,8 @@ Partial Public Class Session
             Case "TABLES" : Return $"(SELECT {Lit(dbn)} AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name COLLATE CI AS TABLE_NAME, CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM {objs})"
         End Select
         Dim from = $"FROM {Q(sp)}.sqlite_master m JOIN pragma_table_info(m.name, {Lit(sp)}) p WHERE m.type IN ('table','view') AND m.name NOT LIKE 'sqlite!_%' ESCAPE '!'"
-        If cat = "SYSCOLUMNS" Then Return $"(SELECT m.rowid AS id, p.name COLLATE CI AS name, p.cid + 1 AS colid, typebase(p.type) AS type_name, typelen(p.type) AS length, 1 - p.""notnull"" AS isnullable {from})"
-        Return $"(SELECT {Lit(dbn)} AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name COLLATE CI AS TABLE_NAME, p.name COLLATE CI AS COLUMN_NAME, p.cid + 1 AS ORDINAL_POSITION, p.dflt_value AS COLUMN_DEFAULT, CASE p.""notnull"" WHEN 0 THEN 'YES' ELSE 'NO' END AS IS_NULLABLE, typebase(p.type) AS DATA_TYPE, typelen(p.type) AS CHARACTER_MAXIMUM_LENGTH {from})"
+        If cat = "SYSCOLUMNS" Then Return $"(SELECT m.rowid AS id, p.name COLLATE CI AS name, p.cid + 1 AS colid, typebase(p.type) AS type_name, typelen(p.type) AS length, CASE WHEN p.""notnull"" OR p.pk THEN 0 ELSE 1 END AS isnullable {from})"
+        Return $"(SELECT {Lit(dbn)} AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name COLLATE CI AS TABLE_NAME, p.name COLLATE CI AS COLUMN_NAME, p.cid + 1 AS ORDINAL_POSITION, p.dflt_value AS COLUMN_DEFAULT, CASE WHEN p.""notnull"" OR p.pk THEN 'NO' ELSE 'YES' END AS IS_NULLABLE, typebase(p.type) AS DATA_TYPE, typelen(p.type) AS CHARACTER_MAXIMUM_LENGTH {from})"
     End Function
 
     ' ---- databases ----
@@ -534,7 +566,7 @@ Partial Public Class Session
 
     Private Sub UseDb(name As String)
         Dim old = CurDb
-        If CI.Equals(Dbs.Find(name), CurDb) Then Return
+        If Cn IsNot Nothing AndAlso Dbs.GenOf(CurDb) = MainGen AndAlso CI.Equals(Dbs.Find(name), CurDb) Then Return
         If TranDepth > 0 Then Throw New SqlError(3902, "USE of another database inside a transaction is not supported by this server.")
         OpenMain(name)
         Out.EnvStr(1, CurDb, old)
@@ -543,13 +575,14 @@ Partial Public Class Session
 
     ''' <summary>Reopens files that another statement dropped, restored or took offline.</summary>
     Private Sub RefreshStale()
-        If Dbs.GenOf(CurDb) <> MainGen Then
-            Dim old = CurDb
+        If Cn Is Nothing OrElse Dbs.GenOf(CurDb) <> MainGen Then
             Try
                 OpenMain(CurDb)
             Catch ex As SqlError
-                OpenMain("master")
-                Out.EnvStr(1, CurDb, old)
+                ' the database is gone or offline: every statement fails until it is back
+                Cn?.Dispose()
+                Cn = Nothing : TranDepth = 0
+                Throw
             End Try
         End If
         For Each a In Attached.Where(Function(x) Dbs.GenOf(x.Key) <> x.Value).Select(Function(x) x.Key).ToList()
@@ -781,6 +814,9 @@ Partial Public Class Session
 
     Private Shared Function TableBody(cols As List(Of ColDef), pk As List(Of String), uniques As List(Of List(Of String))) As String
         Dim idc = cols.FirstOrDefault(Function(c) c.Identity)
+        For Each c In cols
+            If pk IsNot Nothing AndAlso pk.Contains(c.Name, CI) Then c.NotNull = True
+        Next
         Dim defs = cols.Select(Function(c) ColSql(c, c Is idc)).ToList()
         If pk IsNot Nothing Then
             If idc Is Nothing Then
@@ -796,9 +832,14 @@ Partial Public Class Session
     ''' <summary>SQLite column: the T-SQL type name is kept as declared type; text compares case-insensitively, dates as dates.</summary>
     Private Shared Function ColSql(c As ColDef, ident As Boolean) As String
         If ident Then Return Q(c.Name) & " INTEGER PRIMARY KEY AUTOINCREMENT"
-        Dim lt = c.Type.ToLowerInvariant()
-        Dim coll = If(lt.Contains("char") OrElse lt.Contains("text") OrElse lt = "sysname", " COLLATE CI", If(lt.Contains("date"), " COLLATE DT", ""))
-        Return Q(c.Name) & " " & c.Type & If(c.NotNull, " NOT NULL", "") & If(c.Def IsNot Nothing, " DEFAULT (" & c.Def & ")", "") & coll & If(c.Unique, " UNIQUE", "")
+        Dim lt = c.Type.ToLowerInvariant(), ty = c.Type
+        Dim coll = If(lt.Contains("char") OrElse lt.Contains("text") OrElse lt = "sysname", " COLLATE CI", "")
+        If lt.Contains("date") Then
+            ' " text" gives date columns TEXT affinity, so '20240104' is not compared as a number
+            coll = " COLLATE DT"
+            If Not lt.EndsWith(" text") Then ty &= " text"
+        End If
+        Return Q(c.Name) & " " & ty & If(c.NotNull, " NOT NULL", "") & If(c.Def IsNot Nothing, " DEFAULT (" & c.Def & ")", "") & coll & If(c.Unique, " UNIQUE", "")
     End Function
 
     Private Function ReadCols(sp As String, tbl As String) As List(Of ColDef)
@@ -919,13 +960,14 @@ Partial Public Class Session
 
     Private Sub ExecProc(name As String, args As List(Of KeyValuePair(Of String, Object)))
         Dim a = Function(i As Integer) If(i < args.Count, args(i).Value, Nothing)
+        RefreshStale()
         Dim proc = name.Split("."c).Last().Trim("["c, "]"c).ToLowerInvariant()
         Select Case proc
             Case "sp_executesql"
                 Dim saved = Params
                 Params = New Dictionary(Of String, Object)(saved)
                 For Each kv In args.Skip(2)
-                    If kv.Key IsNot Nothing Then Params(kv.Key.ToLowerInvariant()) = kv.Value
+                    If Not String.IsNullOrEmpty(kv.Key) Then Params(kv.Key.ToLowerInvariant()) = kv.Value
                 Next
                 Try
                     RunText(ToStr(a(0)))

@@ -140,11 +140,7 @@ Public Module Dbs
         c.CreateFunction(Of Object, Object)("db_name", Function(i) Nul(i, Function() CObj(NameById(ToLong(i)))))
         c.CreateFunction(Of Object, Object)("space", Function(n) Nul(n, Function() New String(" "c, CInt(ToLong(n)))))
         c.CreateFunction(Of Object, Object, Object)("replicate", Function(s, n) Nul(s, Function() String.Concat(Enumerable.Repeat(ToStr(s), CInt(ToLong(n))))))
-        c.CreateFunction(Of Object, Object)("typebase", Function(t) Nul(t, Function()
-                                                                              Dim s = ToStr(t).ToLowerInvariant(), k = s.IndexOf("("c)
-                                                                              If k >= 0 Then s = s.Substring(0, k).Trim()
-                                                                              Return If(s = "integer", "bigint", s)
-                                                                          End Function))
+        c.CreateFunction(Of Object, Object)("typebase", Function(t) Nul(t, Function() BaseType(ToStr(t))))
         c.CreateFunction(Of Object, Object)("typelen", Function(t) Nul(t, Function()
                                                                              Dim s = ToStr(t), k = s.IndexOf("("c)
                                                                              If k < 0 Then Return DBNull.Value
@@ -152,6 +148,15 @@ Public Module Dbs
                                                                              Return If(a.Equals("max", StringComparison.OrdinalIgnoreCase), -1L, CObj(ToLong(a)))
                                                                          End Function))
         Return c
+    End Function
+
+    ''' <summary>T-SQL type name of a declared SQLite column type: no length, no " text" marker, INTEGER (identity) as bigint.</summary>
+    Function BaseType(decl As String) As String
+        Dim s = decl.ToLowerInvariant(), k = s.IndexOf("("c)
+        If k >= 0 Then s = s.Substring(0, k)
+        s = s.Trim()
+        If s.EndsWith(" text") AndAlso s.Contains("date") Then s = s.Substring(0, s.Length - 5)
+        Return If(s = "integer", "bigint", s)
     End Function
 
     Private Function Nul(v As Object, f As Func(Of Object)) As Object

@@ -7,9 +7,10 @@ Imports System.Text
 Imports Microsoft.Data.Sqlite
 
 Partial Public Class Session
-    Private ReadOnly Sock As Socket, Net As NetworkStream
+    Private ReadOnly Net As NetworkStream
     Private PacketSize As Integer = 4096, PacketId As Integer
     Private Shared NextSpid As Integer = 50
+    Private Shared ReadOnly Trace As Boolean = Environment.GetEnvironmentVariable("SQLSERVER_TRACE") = "1"
     Private ReadOnly Spid As Integer
     Private Out As New TdsBuf
     Private Cn As SqliteConnection
@@ -20,7 +21,7 @@ Partial Public Class Session
     Private Params As New Dictionary(Of String, Object)
 
     Sub New(s As Socket)
-        Sock = s : Net = New NetworkStream(s, True)
+        Net = New NetworkStream(s, True)
         Spid = Threading.Interlocked.Increment(NextSpid)
     End Sub
 
@@ -35,8 +36,8 @@ Partial Public Class Session
             Do
                 m = ReadMsg(type, status)
                 If m Is Nothing Then Return
-                If (status And &H18) <> 0 Then Reset()
                 Out = New TdsBuf : Failed = False
+                If (status And &H18) <> 0 Then Reset()
                 Select Case type
                     Case 1 : Batch(m)
                     Case 3 : Rpc(m)
@@ -153,9 +154,8 @@ Partial Public Class Session
             Try : Exec("ROLLBACK") : Catch : End Try
         End If
         FmtOnly = False : Browse = False : NoCount = False
-        If Not String.Equals(CurDb, LoginDb, StringComparison.OrdinalIgnoreCase) Then
-            Try : OpenMain(LoginDb) : Catch : End Try
-        End If
+        ' the login database is opened again before the next statement
+        If Not String.Equals(CurDb, LoginDb, StringComparison.OrdinalIgnoreCase) Then CurDb = LoginDb : MainGen = -1
     End Sub
 
     ' ---- requests ----
@@ -163,6 +163,7 @@ Partial Public Class Session
         Dim r As New TdsRd(m)
         r.SkipHeaders()
         Dim sql = Encoding.Unicode.GetString(m, r.P, m.Length - r.P)
+        If Trace Then Console.WriteLine($"[{Spid}] batch {sql}")
         Try
             RunText(sql)
         Catch ex As Exception
@@ -190,6 +191,7 @@ Partial Public Class Session
                 args.Add(New KeyValuePair(Of String, Object)(n, v))
             End While
             InProc = True
+            If Trace Then Console.WriteLine($"[{Spid}] rpc {name} " & String.Join(", ", args.Select(Function(x) $"{x.Key}={x.Value}")))
             ExecProc(name, args)
         Catch ex As Exception
             Fail(ex, name)
@@ -205,6 +207,7 @@ Partial Public Class Session
         Dim r As New TdsRd(m)
         r.SkipHeaders()
         Try
+            RefreshStale()
             Select Case r.U16()
                 Case 5 : TranBegin()
                 Case 7 : If TranDepth > 0 Then TranDepth = 1 : TranEnd(True)
@@ -223,7 +226,7 @@ Partial Public Class Session
 
     Private Sub TranBegin()
         If TranDepth = 0 Then
-            Exec("BEGIN")
+            Exec("BEGIN IMMEDIATE")
             TranId += 1
             Out.EnvBin(8, TranDesc(), {})
         End If

@@ -103,19 +103,17 @@ Public Class TdsBuf
         For Each c In cols
             U32(0)
             Dim fl = If(c.Nullable, 1, 0) Or If(c.Identity, &H10, 0)
-            If c.Table IsNot Nothing AndAlso Not c.Identity Then fl = fl Or 4
+            If c.Table IsNot Nothing AndAlso Not c.Identity Then fl = fl Or 8
             U16(fl)
+            Dim fx = FixedType(c)
+            If fx <> 0 Then U8(fx)
             Select Case c.Kind
-                Case K.I1 : U8(&H26) : U8(1)
-                Case K.I2 : U8(&H26) : U8(2)
-                Case K.I4 : U8(&H26) : U8(4)
-                Case K.I8 : U8(&H26) : U8(8)
-                Case K.Bit : U8(&H68) : U8(1)
-                Case K.F4 : U8(&H6D) : U8(4)
-                Case K.F8 : U8(&H6D) : U8(8)
-                Case K.Money : U8(&H6E) : U8(8)
+                Case K.I1, K.I2, K.I4, K.I8 : If fx = 0 Then U8(&H26) : U8(Len(c))
+                Case K.Bit : If fx = 0 Then U8(&H68) : U8(1)
+                Case K.F4, K.F8 : If fx = 0 Then U8(&H6D) : U8(Len(c))
+                Case K.Money : If fx = 0 Then U8(&H6E) : U8(8)
+                Case K.DT : If fx = 0 Then U8(&H6F) : U8(8)
                 Case K.Dec : U8(&H6A) : U8(17) : U8(c.Prec) : U8(c.Scale)
-                Case K.DT : U8(&H6F) : U8(8)
                 Case K.Str : U8(&HE7) : U16(Math.Min(8000, Math.Max(2, c.Size * 2))) : Bytes(Collation)
                 Case K.NText : U8(&H63) : U32(&H7FFFFFFE) : Bytes(Collation) : U8(1) : UsVar(If(c.Table, "t"))
                 Case K.Image : U8(&H22) : U32(&H7FFFFFFF) : U8(1) : UsVar(If(c.Table, "t"))
@@ -149,10 +147,35 @@ Public Class TdsBuf
                     End Sub)
     End Sub
 
+    ''' <summary>NOT NULL numbers, bits, money and dates go as the fixed-length types, as SQL Server sends them.</summary>
+    Private Shared Function FixedType(c As Col) As Integer
+        If c.Nullable Then Return 0
+        Select Case c.Kind
+            Case K.I1 : Return &H30
+            Case K.I2 : Return &H34
+            Case K.I4 : Return &H38
+            Case K.I8 : Return &H7F
+            Case K.Bit : Return &H32
+            Case K.F4 : Return &H3B
+            Case K.F8 : Return &H3E
+            Case K.Money : Return &H3C
+            Case K.DT : Return &H3D
+        End Select
+        Return 0
+    End Function
+
+    Private Shared Function Len(c As Col) As Integer
+        Return If(c.Kind = K.I1, 1, If(c.Kind = K.I2, 2, If(c.Kind = K.I4 OrElse c.Kind = K.F4, 4, 8)))
+    End Function
+
     Private Shared Function TabKey(c As Col) As String
         If c.Table Is Nothing Then Return Nothing
         Return If(c.Db Is Nothing, c.Table, c.Db & ChrW(1) & "dbo" & ChrW(1) & c.Table)
     End Function
+
+    Private Sub Ln(fixedLen As Boolean, n As Integer)
+        If Not fixedLen Then U8(n)
+    End Sub
 
     ''' <summary>ROW token; values already converted to the .NET type of each column's kind.</summary>
     Sub Row(cols As List(Of Col), vals As Object())
@@ -163,17 +186,18 @@ Public Class TdsBuf
                 If c.Kind = K.Str OrElse c.Kind = K.Bin Then U16(&HFFFF) Else U8(0)
                 Continue For
             End If
+            Dim fx = FixedType(c) <> 0
             Select Case c.Kind
-                Case K.I1 : U8(1) : U8(CByte(v))
-                Case K.I2 : U8(2) : U16(CShort(v))
-                Case K.I4 : U8(4) : U32(CInt(v))
-                Case K.I8 : U8(8) : I64(CLng(v))
-                Case K.Bit : U8(1) : U8(If(CBool(v), 1, 0))
-                Case K.F4 : U8(4) : Bytes(BitConverter.GetBytes(CSng(v)))
-                Case K.F8 : U8(8) : Bytes(BitConverter.GetBytes(CDbl(v)))
+                Case K.I1 : Ln(fx, 1) : U8(CByte(v))
+                Case K.I2 : Ln(fx, 2) : U16(CShort(v))
+                Case K.I4 : Ln(fx, 4) : U32(CInt(v))
+                Case K.I8 : Ln(fx, 8) : I64(CLng(v))
+                Case K.Bit : Ln(fx, 1) : U8(If(CBool(v), 1, 0))
+                Case K.F4 : Ln(fx, 4) : Bytes(BitConverter.GetBytes(CSng(v)))
+                Case K.F8 : Ln(fx, 8) : Bytes(BitConverter.GetBytes(CDbl(v)))
                 Case K.Money
                     Dim m = CLng(Decimal.Round(CDec(v) * 10000D))
-                    U8(8) : U32(m >> 32) : U32(m)
+                    Ln(fx, 8) : U32(m >> 32) : U32(m)
                 Case K.Dec
                     Dim d = Decimal.Truncate(Decimal.Round(CDec(v), c.Scale) * CDec(Math.Pow(10, c.Scale)))
                     Dim bits = Decimal.GetBits(d)
@@ -183,7 +207,7 @@ Public Class TdsBuf
                     Dim days = (d.Date - New Date(1900, 1, 1)).Days
                     Dim t = CLng(Math.Round(d.TimeOfDay.Ticks * 300.0 / TimeSpan.TicksPerSecond))
                     If t >= 25920000L Then days += 1 : t = 0
-                    U8(8) : U32(days) : U32(t)
+                    Ln(fx, 8) : U32(days) : U32(t)
                 Case K.Str
                     Dim b = Encoding.Unicode.GetBytes(CStr(v))
                     U16(b.Length) : Bytes(b)
@@ -213,6 +237,10 @@ Public Class TdsRd
     Function U16() As Integer
         P += 2
         Return B(P - 2) Or (CInt(B(P - 1)) << 8)
+    End Function
+    Function I16() As Short
+        P += 2
+        Return BitConverter.ToInt16(B, P - 2)
     End Function
     Function I32() As Integer
         P += 4
@@ -264,7 +292,7 @@ Public Class TdsRd
         Select Case t
             Case &H30 : Return CByte(U8())
             Case &H32 : Return U8() <> 0
-            Case &H34 : Return CShort(U16())
+            Case &H34 : Return I16()
             Case &H38 : Return I32()
             Case &H7F : Return I64()
             Case &H3B : P += 4 : Return CDbl(BitConverter.ToSingle(B, P - 4))
@@ -284,7 +312,7 @@ Public Class TdsRd
                     Case &H26
                         Select Case len
                             Case 1 : Return CByte(U8())
-                            Case 2 : Return CShort(U16())
+                            Case 2 : Return I16()
                             Case 4 : Return I32()
                             Case Else : Return I64()
                         End Select
@@ -323,7 +351,7 @@ Public Class TdsRd
                 Dim ticks = tv * CLng(Math.Pow(10, 7 - scale))
                 If t = &H29 Then Return New Date(ticks)
                 Dim d = New Date(1, 1, 1).AddDays(Day3()).AddTicks(ticks)
-                If t = &H2B Then d = d.AddMinutes(CShort(U16()))
+                If t = &H2B Then d = d.AddMinutes(I16())
                 Return d
             Case &HE7, &HEF, &HA7, &HAF, &HA5, &HAD
                 Dim max = U16()

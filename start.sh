@@ -1,0 +1,11 @@
+#!/bin/bash
+# Starts the SQL Server stand-in (if none runs yet) and then the program, under Xvfb where there is no display.
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+[ -f src/bin/Debug/net48/Proizvodnja.exe ] || dotnet build Proizvodnja.slnx -nologo -v q || exit 1
+. ./start-sqlserver.sh
+if [ -n "${DISPLAY:-}" ]; then
+  mono src/bin/Debug/net48/Proizvodnja.exe
+else
+  xvfb-run -a -s "-screen 0 1280x1024x24" mono src/bin/Debug/net48/Proizvodnja.exe
+fi
