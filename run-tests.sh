@@ -3,7 +3,6 @@
 # under Mono and Xvfb. The last line reads 'N passed, N failed'.
 set -uo pipefail
 cd "$(dirname "$0")"
-export MONO_IOMAP=all
 dotnet build Proizvodnja.slnx -nologo -v q -clp:NoSummary || exit 1
 export SQLSERVER_PORT=14330 SQLSERVER_DATA=$(mktemp -d)
 . ./start-sqlserver.sh

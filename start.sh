@@ -1,7 +1,6 @@
 #!/bin/bash
 # Starts the SQL Server stand-in (if none runs yet) and then the program, under Xvfb where there is no display.
 cd "$(dirname "$0")"
-export MONO_IOMAP=all
 [ -f src/bin/Debug/net48/Proizvodnja.exe ] || dotnet build Proizvodnja.slnx -nologo -v q || exit 1
 . ./start-sqlserver.sh
 if [ -n "${DISPLAY:-}" ]; then

@@ -14,6 +14,8 @@ Namespace Global.DataAccessLayer
             Using cn As New SqlConnection(T_CONNECTION_STRING)
                 For i As Integer = 1 To Br
                     Using da As New SqlDataAdapter(CStr(StrSqlPolj(i)), cn)
+                        ' With the key the callers' Merge into their long-lived DataSets updates rows instead of adding them again.
+                        da.MissingSchemaAction = MissingSchemaAction.AddWithKey
                         da.Fill(ds, CStr(ImTab(i)))
                     End Using
                 Next

@@ -664,7 +664,6 @@ Public Class frmPocetak
                 Exit Sub
             End If
 
-            If WSERVER = 0 Then ProcitajblokPodatke()
 
             If Authent = 1 Then
                 TConnStr = "Server=" & ImeServera & "; DataBase=" & ";Integrated Security=SSPI"
@@ -677,6 +676,7 @@ Public Class frmPocetak
                 fSTATUS.Show("Formiram bazu podataka " & PrefiksBaza & "AdInitZ")
                 FormirajBazuAdInit("AdInitZ")
             End If
+            If WSERVER = 0 Then ProcitajblokPodatke()
 
 
             If BazaPostoji(PrefiksBaza & "KnjigZ") = False Then
@@ -941,7 +941,6 @@ Public Class frmPocetak
 
             If WSERVER = 0 Then ProcitajblokPodatke()
 
-            Me.Dispose()
             If NEPROVERAVAJBAZE = False Then
                 If PostojiMDB = True Then
                     NadopuniBazu()
