@@ -6,6 +6,8 @@ cd "$(dirname "$0")"
 dotnet build Proizvodnja.slnx -nologo -v q -clp:NoSummary || exit 1
 export SQLSERVER_PORT=14330 SQLSERVER_DATA=$(mktemp -d)
 . ./start-sqlserver.sh
+# The program keeps its schema files in c:\NordazaSchemeZ; under Mono that is a folder of the current one.
+mkdir -p c:/NordazaSchemeZ
 trap '[ -n "${SQLSERVER_PID:-}" ] && kill $SQLSERVER_PID; rm -rf "$SQLSERVER_DATA"' EXIT
 nunit=$(ls ~/.nuget/packages/nunit.consolerunner/*/tools/nunit3-console.exe | tail -1)
 out=tests/Proizvodnja.Tests/bin/Debug/net48
