@@ -8,5 +8,6 @@ mkdir -p c:/NordazaSchemeZ
 if [ -n "${DISPLAY:-}" ]; then
   mono src/bin/Debug/net48/Proizvodnja.exe
 else
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono src/bin/Debug/net48/Proizvodnja.exe
+  # openbox activates new windows, as a desktop does; some forms act on Activated.
+  xvfb-run -a -s "-screen 0 1280x1024x24" sh -c "openbox & mono src/bin/Debug/net48/Proizvodnja.exe"
 fi
