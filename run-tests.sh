@@ -4,7 +4,7 @@
 set -uo pipefail
 cd "$(dirname "$0")"
 dotnet build Proizvodnja.slnx -nologo -v q -clp:NoSummary || exit 1
-export SQLSERVER_PORT=14330 SQLSERVER_DATA=$(mktemp -d)
+export SQLSERVER_PORT=${TEST_SQLSERVER_PORT:-14330} SQLSERVER_DATA=$(mktemp -d)
 . ./start-sqlserver.sh
 # The program keeps its schema files in c:\NordazaSchemeZ; under Mono that is a folder of the current one.
 mkdir -p c:/NordazaSchemeZ

@@ -30,9 +30,13 @@ Public Class Sesija
                                              Ekran.Tipkaj(f.txtSifra, "121212")
                                              f.button1.PerformClick()
                                          End Sub)
+        ZDekl.TMODUL = 11 ' the module, as the main window's Shown handler sets it
         Glavna = New frmGlavna
         Dim poc As New frmPocetak With {.glForm = Glavna}
         poc.ShowDialog()
+        ' The date formats that the login stored, as the main window's Shown handler reads them on
+        ' the next start.
+        Funkcije.ProcitajInterxp()
         Assert.That(ZDekl.IMEMDB, [Is].EqualTo("MatZ1_" & ZDekl.GODINA), String.Join(vbLf, Ekran.Poruke))
     End Sub
 

@@ -1,0 +1,297 @@
+Imports C1.Win.C1TrueDBGrid
+Imports Proizvodnja
+
+''' <summary>
+''' Stock documents (receipts, issues, returns, transfers, write-offs) entered through their list
+''' forms from the main menu as a user does, and the forms that show the stock: the stock list, the
+''' stock card, the journal, the material turnover and the turnover calculation.
+''' </summary>
+<TestFixture>
+Public Class Dokumenti
+
+    Private Shared greska As Exception
+
+    <OneTimeSetUp>
+    Public Sub Pripremi()
+        Liste("INSERT INTO ListPart (Idb,Broj,StrBroj,Tip,Ime_partnera,Sjediste,Matbr,OIB,RabKat,Adresa,Post_broj,Ime_osobe) VALUES (901,901,'901',2,'Dobavljac Dok','Split','1','12345678901',0,'Obala 1','21000','Ana')")
+    End Sub
+
+    <SetUp>
+    Public Sub Pocni()
+        Ekran.Ponisti()
+        greska = Nothing
+    End Sub
+
+    <TearDown>
+    Public Sub Zavrsi()
+        If greska IsNot Nothing Then Assert.Fail(greska.ToString())
+    End Sub
+
+    Private Shared Function Liste(sql As String) As DataTable
+        Return Sesija.Upit(ZDekl.IMELISTMDB, sql)
+    End Function
+
+    Private Shared Function Baza(sql As String) As DataTable
+        Return Sesija.Upit(ZDekl.IMEMDB, sql)
+    End Function
+
+    ''' <summary>An article without stock, as the article list stores it (robUsl 0: a service).</summary>
+    Private Shared Sub Artikl(sifra As String, Optional robUsl As Integer = 1)
+        Liste("INSERT INTO Roba (Rb,Sifra,Naziv,Artikl,Spec,BarKod,Jed_mj,SifraGrupe,PC,MPC,PCVal,Mjera,StopaPDV,PCsaPDV,TipPoreza,MinKol,Proizvodac,RobUsl,Normativ,GotProizv,Oznaka," &
+            ZDekl.GTekKol & "," & ZDekl.GTekSaldN & "," & ZDekl.GTekSaldP & ") VALUES (900,'" & sifra & "','Vijak " & sifra & "','Vijak','M8','','kom','',2,2.5,0,1,25,2.5,'0',0,''," & robUsl & ",0,0,0,0,0,0)")
+    End Sub
+
+    ''' <summary>As Ekran.KadSeOtvori; a failing action closes its form and fails the test.</summary>
+    Private Shared Sub Kad(Of T As Form)(akcija As Action(Of T))
+        Ekran.KadSeOtvori(Of T)(Sub(f)
+                                    Try
+                                        akcija(f)
+                                    Catch ex As Exception
+                                        If greska Is Nothing Then greska = ex
+                                        f.Close()
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ''' <summary>A control of form f by name.</summary>
+    Private Shared Function K(f As Form, ime As String) As Object
+        Return f.Controls.Find(ime, True).First()
+    End Function
+
+    ''' <summary>Types tekst into a cell of the current line as a user does, and ends the edit.</summary>
+    Private Shared Sub Upisi(g As C1TrueDBGrid, polje As String, tekst As String)
+        g.Col = g.Splits(0).DisplayColumns.IndexOf(g.Splits(0).DisplayColumns(polje))
+        Ekran.Cekaj(Function() False, 0)
+        g.BeginEdit(True)
+        g.Columns(polje).Text = tekst
+        g.EndEdit()
+        Ekran.Cekaj(Function() False, 0)
+    End Sub
+
+    ''' <summary>Adds a line to document f: the code picked from the list that opens under it (Enter), then the other cells.</summary>
+    Private Shared Sub Stavka(f As Form, sifra As String, ParamArray polja() As String)
+        K(f, "btnDodaj").PerformClick()
+        Upisi(K(f, "C1TrueDBGrid1"), "Sifra", sifra)
+        Assert.That(K(f, "Table3").Visible, "the list of codes")
+        Ekran.Tipkaj(K(f, "Table3"), vbCr)
+        For i = 0 To polja.Length - 1 Step 2
+            Upisi(K(f, "C1TrueDBGrid1"), polja(i), polja(i + 1))
+        Next
+    End Sub
+
+    ''' <summary>Opens list form L from the menu, presses "Nova", and fills and saves the document D that opens.</summary>
+    Private Shared Sub Dokument(Of L As Form, D As Form)(meni As ToolStripMenuItem, popuni As Action(Of D))
+        Kad(Of D)(Sub(f)
+                      popuni(f)
+                      If f.Visible Then K(f, "btnOK").PerformClick()
+                  End Sub)
+        Kad(Of L)(Sub(f)
+                      K(f, "btnNova").PerformClick()
+                      f.Close()
+                  End Sub)
+        meni.PerformClick()
+    End Sub
+
+    ''' <summary>A receipt from the supplier, a line of the article for each quantity and price.</summary>
+    Private Shared Sub Primka(sifra As String, ParamArray kolicinaCijena() As String)
+        Dokument(Of frmListaPrimki, frmPrimka)(Sesija.Glavna.mnuPrimke, Sub(f)
+                                                                              f.txtDobavljac.Text = "Dobavljac Dok"
+                                                                              For i = 0 To kolicinaCijena.Length - 1 Step 2
+                                                                                  Stavka(f, sifra, "Kolicina", kolicinaCijena(i), "NabJcj", kolicinaCijena(i + 1))
+                                                                              Next
+                                                                          End Sub)
+    End Sub
+
+    Private Shared Sub Izdatnica(sifra As String, kolicina As String)
+        Kad(Of frmTipTrebovanja)(Sub(f)
+                                     f.rbtObično.Checked = True
+                                     f.btnNastavi.PerformClick()
+                                 End Sub)
+        Dokument(Of frmListaTrebovanja, frmTrebovanjeVise)(Sesija.Glavna.mnuIntIzd, Sub(f) Stavka(f, sifra, "Kolicina", kolicina))
+    End Sub
+
+    ''' <summary>The article's quantity on the stock list frmRoba.</summary>
+    Private Shared Function Stanje(sifra As String) As Double
+        Dim st As Double = Double.NaN
+        Kad(Of frmRoba)(Sub(f)
+                            Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                            st = CDbl(dv(dv.Find(sifra))(CStr(ZDekl.GTekKol)))
+                            f.Close()
+                        End Sub)
+        Sesija.Glavna.mnuSkladiste.PerformClick()
+        Return st
+    End Function
+
+    <Test>
+    Public Sub ReceiptShowsOnTheStockCardAndAnIssueLowersTheStock()
+        Artikl("DOK1")
+        Primka("DOK1", "10", "1.5", "4", "2")
+        Dim kartica As String() = Nothing
+        Kad(Of frmIzbArt)(Sub(f)
+                              Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                              f.C1TrueDBGrid1.Row = dv.Find("DOK1")
+                              f.btnPrikazi.PerformClick()
+                              f.Close()
+                          End Sub)
+        Kad(Of frmKartica)(Sub(f)
+                               kartica = {f.lblSifra.Text, f.lblukUlaz.Text, f.lblukIzlaz.Text, f.lblPrometSt.Text}
+                               f.Close()
+                           End Sub)
+        Sesija.Glavna.mnuKartice.PerformClick()
+        Assert.That(kartica, [Is].EqualTo({"DOK1", "14", "0", "14"}))
+
+        Izdatnica("DOK1", "6")
+        Assert.That(Stanje("DOK1"), [Is].EqualTo(8))
+        ' The issue is valued at the average purchase price: (10 * 1.5 + 4 * 2) / 14.
+        Assert.That(CDbl(Baza("SELECT NV FROM DokStavke WHERE Sifra='DOK1' AND Tip=23").Rows(0)(0)), [Is].EqualTo(6 * 23 / 14).Within(0.0001))
+        Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
+    <Test>
+    Public Sub ReturnToTheSupplierLowersTheStock()
+        Artikl("DOK2")
+        Primka("DOK2", "5", "2")
+        ' A return not tied to a receipt.
+        Kad(Of frmNovaPovr)(Sub(f) f.btnOK.PerformClick())
+        Dokument(Of frmListaPovratnica, frmPovratnicaNab)(Sesija.Glavna.mnuPovratnice, Sub(f)
+                                                                                         f.txtDobavljac.Text = "Dobavljac Dok"
+                                                                                         Stavka(f, "DOK2", "Kolicina", "2")
+                                                                                     End Sub)
+        Assert.That(Stanje("DOK2"), [Is].EqualTo(3))
+        Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
+    <Test>
+    Public Sub TransferMovesTheStockToTheOtherWarehouse()
+        Artikl("DOK3")
+        Liste("INSERT INTO Skladista (Red_br,ImeSkl,Tip,ImeTipa) VALUES (9,'Skladiste Dok',2,'Materijalno')")
+        Primka("DOK3", "5", "2")
+        Kad(Of frmSkladista)(Sub(f)
+                                 Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                 f.C1TrueDBGrid1.Row = dv.Find(9)
+                                 f.btnPreslikaj.PerformClick()
+                             End Sub)
+        Dokument(Of frmListaMedjuskladisnica, frmMedjuskladisnica)(Sesija.Glavna.mnuMedjuskl, Sub(f)
+                                                                                                  f.Button1.PerformClick()
+                                                                                                  Stavka(f, "DOK3", "Kolicina", "3")
+                                                                                              End Sub)
+        Assert.That(Stanje("DOK3"), [Is].EqualTo(2))
+        Assert.That(Liste("SELECT TekKol9 FROM Roba WHERE Sifra='DOK3'").Rows(0)(0), [Is].EqualTo(3))
+        ' The other warehouse receives the goods on a receipt.
+        Assert.That(Baza("SELECT Kolicina FROM DokStavke WHERE Sifra='DOK3' AND BrSkl=9 AND Tip=1").Rows(0)(0), [Is].EqualTo(3))
+        Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
+    <Test>
+    Public Sub WriteOffLowersTheStock()
+        Artikl("DOK4")
+        Primka("DOK4", "5", "2")
+        Dokument(Of frmListaOtpisa, frmOtpis)(Sesija.Glavna.mnuOtpis, Sub(f) Stavka(f, "DOK4", "Kolicina", "2"))
+        Assert.That(Stanje("DOK4"), [Is].EqualTo(3))
+        Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
+    <Test>
+    Public Sub MaterialTurnoverAndJournalShowTheDocuments()
+        Artikl("DOK5")
+        Primka("DOK5", "7", "3")
+        Izdatnica("DOK5", "3")
+        Dim red As DataRowView = Nothing, tipovi As List(Of Object) = Nothing
+        Kad(Of frmPrometMaterijala)(Sub(f)
+                                        f.btnIzracunaj.PerformClick()
+                                        Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                        red = dv(dv.Find("DOK5"))
+                                        f.Close()
+                                    End Sub)
+        Sesija.Glavna.mnuPrometMaterijala.PerformClick()
+        Assert.That({red("Ulaz"), red("Izlaz"), red("Stanje"), red("DugujeN"), red("PotrazujeN")}, [Is].EqualTo({7, 3, 4, 21, 9}))
+        ' The journal with only the issues picked out.
+        Kad(Of frmDokumentiDnevnik)(Sub(f)
+                                        f.chkIzdat.Checked = True
+                                        f.btnPreslikaj.PerformClick()
+                                    End Sub)
+        Kad(Of frmIzdvajanjaDnevnik)(Sub(f)
+                                         f.btnDokumenti.PerformClick()
+                                         f.btnPreslikaj.PerformClick()
+                                     End Sub)
+        Kad(Of frmDnevnik)(Sub(f)
+                               f.btnIzdvajanja.PerformClick()
+                               tipovi = CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) r("Tip")).Distinct().ToList()
+                               f.Close()
+                           End Sub)
+        Sesija.Glavna.mnuDnevnik.PerformClick()
+        Assert.That(tipovi, [Is].EqualTo({23}))
+        Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
+    <Test>
+    Public Sub TurnoverCalculationRestoresTheStock()
+        Artikl("DOK7")
+        Primka("DOK7", "4", "2")
+        Liste("UPDATE Roba SET " & ZDekl.GTekKol & "=99 WHERE Sifra='DOK7'")
+        Kad(Of frmObracunavanje)(Sub(f)
+                                     f.btnObracunajSve.PerformClick()
+                                     f.Close()
+                                 End Sub)
+        Sesija.Glavna.mnuObracunavanje.PerformClick()
+        Assert.That(Stanje("DOK7"), [Is].EqualTo(4))
+        Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
+    <Test>
+    Public Sub SavedReceiptIsChangedOnlyWithChangesAllowed()
+        Artikl("DOK8")
+        Primka("DOK8", "5", "2")
+        Dim idb = Baza("SELECT Idb FROM DokStavke WHERE Sifra='DOK8'").Rows(0)(0)
+        Kad(Of frmPrimka)(Sub(f)
+                              Assert.That(f.C1TrueDBGrid1.Splits(0).Locked)
+                              f.chkOmogIzm.Checked = True
+                              Upisi(f.C1TrueDBGrid1, "Kolicina", "8")
+                              f.btnOK.PerformClick()
+                          End Sub)
+        Kad(Of frmListaPrimki)(Sub(f)
+                                   Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                   f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) dv(i)("Idb").Equals(idb))
+                                   f.btnOtvori.PerformClick()
+                                   f.Close()
+                               End Sub)
+        Sesija.Glavna.mnuPrimke.PerformClick()
+        Assert.That(Stanje("DOK8"), [Is].EqualTo(8))
+        Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
+    <Test>
+    Public Sub ReceiptWithAnEmptyLineIsSavedOnlyOnceTheLineIsDeleted()
+        Artikl("DOK9")
+        Dim otvoren As Boolean
+        Dokument(Of frmListaPrimki, frmPrimka)(Sesija.Glavna.mnuPrimke, Sub(f)
+                                                                              f.txtDobavljac.Text = "Dobavljac Dok"
+                                                                              Stavka(f, "DOK9", "Kolicina", "5", "NabJcj", "2")
+                                                                              f.btnDodaj.PerformClick()
+                                                                              f.btnOK.PerformClick()
+                                                                              otvoren = f.Visible
+                                                                              f.btnBrisi.PerformClick()
+                                                                          End Sub)
+        Assert.That(otvoren, "the receipt stays open")
+        ' The refusal, then the question before the line is deleted.
+        Assert.That(Ekran.Poruke.Count, [Is].EqualTo(2))
+        Assert.That(Ekran.Poruke(1), Does.StartWith("Brišete redak?"))
+        Assert.That(Baza("SELECT Kolicina FROM DokStavke WHERE Sifra='DOK9'").Rows.Count, [Is].EqualTo(1))
+        Assert.That(Stanje("DOK9"), [Is].EqualTo(5))
+    End Sub
+
+    <Test>
+    Public Sub ServiceIsRefusedAndTheCancelledReceiptLeavesNoDocument()
+        Artikl("DOKU", 0)
+        Dim prije = Baza("SELECT Idb FROM TrgKnj").Rows.Count
+        Dokument(Of frmListaPrimki, frmPrimka)(Sesija.Glavna.mnuPrimke, Sub(f)
+                                                                              f.btnDodaj.PerformClick()
+                                                                              Upisi(f.C1TrueDBGrid1, "Sifra", "DOKU")
+                                                                              f.btnOdustani.PerformClick()
+                                                                          End Sub)
+        Assert.That(Ekran.Poruke, [Is].EqualTo({"Šifra DOKU je upotrebljena za uslugu Vijak DOKU.", "Jeste li sigurni da želite odustati od nove primke?"}))
+        Assert.That(Baza("SELECT Idb FROM TrgKnj").Rows.Count, [Is].EqualTo(prije))
+        Assert.That(Baza("SELECT Idb FROM DokStavke WHERE Sifra='DOKU'").Rows, [Is].Empty)
+    End Sub
+
+End Class
