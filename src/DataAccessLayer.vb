@@ -25,10 +25,31 @@ Namespace Global.DataAccessLayer
 
         ''' <summary>Writes the inserts, updates and deletes of table IMTAB back through its SELECT.</summary>
         Public Sub UpdateDstLok(ByVal StrSqlPolj As String, ByVal IMEBAZE As String, ByVal IMTAB As String, ByVal XTDS As DataSet, ByVal SConn As String)
+            ' An inserted row takes the server's IDENTITY key (new rows first get keys below zero, so none
+            ' collides), so that a later update or delete of it through the same DataSet finds it.
+            Dim kljuc = XTDS.Tables(IMTAB)?.PrimaryKey.FirstOrDefault(Function(c) c.AutoIncrement)
+            Dim zasticen = kljuc IsNot Nothing AndAlso kljuc.ReadOnly
+            If kljuc IsNot Nothing Then
+                kljuc.ReadOnly = False
+                Dim n = 0
+                For Each r As DataRow In kljuc.Table.Select("", "", DataViewRowState.Added)
+                    n -= 1 : r(kljuc) = n
+                Next
+            End If
             Using cn As New SqlConnection(SConn)
                 Using da As New SqlDataAdapter(StrSqlPolj, cn)
                     Using cb As New SqlCommandBuilder(da)
-                        da.Update(XTDS, IMTAB)
+                        AddHandler da.RowUpdated, Sub(s, e)
+                                                      If kljuc Is Nothing OrElse e.StatementType <> StatementType.Insert OrElse e.Status <> UpdateStatus.Continue Then Return
+                                                      Using id As New SqlCommand("SELECT @@IDENTITY", cn)
+                                                          e.Row(kljuc) = id.ExecuteScalar()
+                                                      End Using
+                                                  End Sub
+                        Try
+                            da.Update(XTDS, IMTAB)
+                        Finally
+                            If kljuc IsNot Nothing Then kljuc.ReadOnly = zasticen
+                        End Try
                     End Using
                 End Using
             End Using

@@ -719,6 +719,10 @@ Module ProizvFunkcije
                 MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
         End If
+        ' frmListaJedMj reads ListJedMj from IMEMDB, which only FormirajBazuUgost created.
+        comand = "USE " + IMEMDB + vbCrLf + "IF NOT EXISTS (SELECT * FROM " + IMEMDB + ".dbo.sysobjects WHERE Name = 'ListJedMj' AND TYPE = 'u')" & vbCrLf & _
+            "BEGIN" & vbCrLf & "CREATE TABLE ListJedMj (Counter bigint IDENTITY,Broj int,Jed_mj NVarChar(5),CONSTRAINT [LMJ_Counter] PRIMARY KEY CLUSTERED (Counter))" & vbCrLf & "END"
+        If PREKO_WEB_SERVISA = True Then ws.obaviSQLkomandu(comand, TConnStr) Else DodajTableAdres.DAcc.obaviSQLkomanduLok(comand, TConnStr)
 
     End Sub
     Public Sub DodajTabluRadNalProizv()

@@ -94,7 +94,7 @@ Partial Public Class frmBrisiGodinu
             Dim frm3 As New frmStatus
 
             ' Answering No returns before anything is dropped.
-            If MessageBox.Show("Oprez!" & Chr(13) & "Jeste li zaista sigurni da želite obrisati " + ModulStr + Chr(13) + "knjigovodstvo za firmu " + ZDekl.BrisiImeFirme + " za godinu " + ZDekl.GODINA.ToString + "?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then
+            If MessageBox.Show("Oprez!" & Chr(13) & "Jeste li zaista sigurni da želite obrisati " + ModulStr + Chr(13) + "knjigovodstvo za firmu " + ZDekl.ime_firme + " za godinu " + ZDekl.GODINA.ToString + "?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then
                 Exit Sub
             End If
 
@@ -172,7 +172,7 @@ Partial Public Class frmBrisiGodinu
                     If ws.obaviSQLkomandu(SqlStr1, ZDekl.TConnStr) <> 5 Then
                         MsgBox(prc("Nije uspjelo brisanje baze podataka") + " " + ZDekl.IMEMDB + " ." + Chr(13) + Chr(13) + prc("Netko od korisnika drži tu bazu otvorenom.") + Chr(13) + Chr(13) + "1. Svi korisnici neka izađu van iz programa. Ponovo uđite, pa onda pokušajte obrisati.")
                     Else
-                        MsgBox(prc("Obrisani podaci za firmu") + " " + ZDekl.BrisiImeFirme + " " + prc("za godinu") + " " + ZDekl.GODINA.ToString + Chr(13) + Chr(13) + "(Baza podataka: " + BrisiImeFinDB + ")")
+                        MsgBox(prc("Obrisani podaci za firmu") + " " + ZDekl.ime_firme + " " + prc("za godinu") + " " + ZDekl.GODINA.ToString + Chr(13) + Chr(13) + "(Baza podataka: " + BrisiImeFinDB + ")")
 
                     End If
 
@@ -186,7 +186,7 @@ Partial Public Class frmBrisiGodinu
                         Exit Sub
                     Else
 
-                        MsgBox(prc("Obrisani podaci za firmu") + " " + ZDekl.BrisiImeFirme + " " + prc("za godinu") + " " + ZDekl.GODINA.ToString + Chr(13) + Chr(13) + "(Baza podataka: " + BrisiImeFinDB + ")")
+                        MsgBox(prc("Obrisani podaci za firmu") + " " + ZDekl.ime_firme + " " + prc("za godinu") + " " + ZDekl.GODINA.ToString + Chr(13) + Chr(13) + "(Baza podataka: " + BrisiImeFinDB + ")")
                     End If
 
                     ' Recreating an empty database happens only after a successful local drop,
@@ -292,7 +292,7 @@ Partial Public Class frmBrisiGodinu
                     If ws.obaviSQLkomandu(SqlStr1, ZDekl.TConnStr) <> 5 Then
                         MsgBox(prc("Nije uspjelo brisanje baze podataka") + " " + ZDekl.BrisiIMEUIMDB + " ." + Chr(13) + Chr(13) + prc("Netko od korisnika drži tu bazu otvorenom.") + Chr(13) + Chr(13) + "1. Svi korisnici neka izađu van iz programa. Ponovo uđite, pa onda pokušajte obrisati.")
                     Else
-                        MsgBox(prc("Obrisani podaci URA/IRA za firmu") + " " + ZDekl.BrisiImeFirme + " " + prc("za godinu") + " " + ZDekl.GODINA.ToString + Chr(13) + Chr(13) + "(Baza podataka: " + ZDekl.BrisiIMEUIMDB + ")")
+                        MsgBox(prc("Obrisani podaci URA/IRA za firmu") + " " + ZDekl.ime_firme + " " + prc("za godinu") + " " + ZDekl.GODINA.ToString + Chr(13) + Chr(13) + "(Baza podataka: " + ZDekl.BrisiIMEUIMDB + ")")
 
                     End If
 
@@ -301,10 +301,10 @@ Partial Public Class frmBrisiGodinu
                     ' Unlike the module drop, a failure here does not return, so the form still
                     ' closes.
                     If DAcc.obaviSQLkomanduLok(SqlStr1, ZDekl.TConnStr) <> 5 Then
-                        MsgBox(prc("Nije uspjelo brisanje baze podataka") + " " + ZDekl.BrisiImeFirme + " ." + Chr(13) + Chr(13) + prc("Netko od korisnika drži tu bazu otvorenom.") + Chr(13) + Chr(13) + "1. Svi korisnici neka izađu van iz programa. Ponovo uđite, pa onda pokušajte obrisati.")
+                        MsgBox(prc("Nije uspjelo brisanje baze podataka") + " " + ZDekl.ime_firme + " ." + Chr(13) + Chr(13) + prc("Netko od korisnika drži tu bazu otvorenom.") + Chr(13) + Chr(13) + "1. Svi korisnici neka izađu van iz programa. Ponovo uđite, pa onda pokušajte obrisati.")
                     Else
 
-                        MsgBox(prc("Obrisani podaci URA/IRA za firmu") + " " + ZDekl.BrisiImeFirme + " " + prc("za godinu") + " " + ZDekl.GODINA.ToString + Chr(13) + Chr(13) + "(Baza podataka: " + ZDekl.BrisiIMEUIMDB + ")")
+                        MsgBox(prc("Obrisani podaci URA/IRA za firmu") + " " + ZDekl.ime_firme + " " + prc("za godinu") + " " + ZDekl.GODINA.ToString + Chr(13) + Chr(13) + "(Baza podataka: " + ZDekl.BrisiIMEUIMDB + ")")
 
                         Dim BazaPostoji
 

@@ -51,10 +51,9 @@ Partial Public Class frmPocStanje
 
     Private TConnStr2, TConnStr3 As Object
     ''' <summary>
-    ''' In this shared declaration all four are String arrays; each stays Nothing until it is
-    ''' assigned.
+    ''' The queries and their table names, filled from index 1.
     ''' </summary>
-    Private StrSQLP(), ImenaTablica(), StrSQLListe(), ImenaTablicaListe() As String
+    Private StrSQLP(5), ImenaTablica(5), StrSQLListe(2), ImenaTablicaListe(2) As String
     Private ws As Proizvodnja.RensaVia.FenmeFen
     Private TrgKnjDV, DokStavkeDV, RobaDV, DokStavkeZpcDV As DataView
     Private TrgKnjCM, DokStavkeCM, RobaCM, DokStavkeZpcCM As CurrencyManager

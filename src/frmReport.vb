@@ -141,7 +141,7 @@ Public Class frmReport
             Exit Sub
         End If
 
-        Dim PN As Object = ImeReporta + Now.ToShortDateString() + "_ID-" + IDB.ToString
+        Dim PN As Object = ImeReporta + Now.ToString("dd.MM.yyyy") + "_ID-" + IDB.ToString
         SpremiReport(PN, 2)
         Dim F As New frmSaljiMailForm
         F.ovajtekst = "Komoiu"

@@ -97,11 +97,6 @@ Partial Public Class frmRobListN
 
             C1TrueDBGrid1.SetDataBinding(RobaDV, "", True)
 
-            If ZDekl.ZArtikl <> "" Then
-                Dim iPointer = _findRowJedanPoJedan0(ZDekl.ZArtikl, "Sifra", RobaCM, RobaDV)
-                If iPointer > -1 Then RobaCM.Position = iPointer
-            End If
-
 #End Region
 
 #Region "ListGrp"
@@ -235,6 +230,10 @@ Partial Public Class frmRobListN
             End If
 
             RobaDV.RowFilter = sqlRobUsl + sqlNormativ + sqlGrupa + sqlDEMO_R
+            If ZDekl.ZArtikl <> "" Then
+                Dim iPointer = _findRowJedanPoJedan0(ZDekl.ZArtikl, "Sifra", RobaCM, RobaDV)
+                If iPointer > -1 Then RobaCM.Position = iPointer
+            End If
 
             GroupBox2.Visible = False
             GroupBox1.Height = 97

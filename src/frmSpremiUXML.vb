@@ -345,6 +345,8 @@ Public Class frmSpremiUXML
             ' The database is dropped first. If the drop fails (GlobalGRESKA), loading stops
             ' before anything is created or written.
             If chkBrisi.Checked = True Then
+                ' The drop and the creators connect through TConnStr, which a save (UcitajTabliceIzBaze) left naming this database.
+                TConnStr = Replace(TekConnStr, "DataBase=" + ImeBazeG, "DataBase=")
                 StatusFrm.Show("Brišem bazu podataka " + TekBazaT)
                 BrisiBazu(TekBazaT)
                 If GlobalGRESKA = True Then

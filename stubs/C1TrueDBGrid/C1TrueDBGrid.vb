@@ -32,7 +32,7 @@ Namespace C1.Win.C1TrueDBGrid
         Private ReadOnly filterBoxes As New Dictionary(Of C1DataColumn, TextBox)
         Private mMarquee As MarqueeEnum = MarqueeEnum.DottedCellBorder
         Private mAllowUpdate As Boolean = True, mAllowSort As Boolean = True, mAllowFilter As Boolean = True
-        Private mFilterBar, mAlternating, mExtend, mEmptyRows, syncing, editDirty, resetQueued, cleared As Boolean
+        Private mFilterBar, mAlternating, mExtend, mEmptyRows, syncing, editDirty, resetQueued, cleared, inAfter As Boolean
         Private mCol As Integer, mRowHeight As Integer = 15, lastRow As Integer = -1, lastCol As Integer = -1
         Private addedRow As Integer = -1, pendingAfter As Integer = -1, anchorRow As Integer = -1
         Private editor As Control
@@ -428,7 +428,9 @@ Namespace C1.Win.C1TrueDBGrid
         End Sub
 
         Public Sub LoadLayout(filename As String)
-            ApplyLayout(XElement.Load(filename))
+            Using r = IO.File.OpenText(filename)
+                ApplyLayout(XElement.Load(r))
+            End Using
         End Sub
 
         Private Function LayoutXml() As XElement
@@ -939,7 +941,7 @@ Namespace C1.Win.C1TrueDBGrid
             MyBase.OnCellValidating(e)
             If e.Cancel OrElse syncing Then Return
             Dim c = ByGrid(e.ColumnIndex)
-            If c IsNot Nothing AndAlso IsCurrentCellInEditMode AndAlso (editDirty OrElse IsCurrentCellDirty) Then
+            If c IsNot Nothing AndAlso Not inAfter AndAlso IsCurrentCellInEditMode AndAlso (editDirty OrElse IsCurrentCellDirty) Then
                 Dim a As New BeforeColUpdateEventArgs(mColumns.List.IndexOf(c), c.Display, CurrentCell.Value)
                 RaiseEvent BeforeColUpdate(Me, a)
                 If a.Cancel Then e.Cancel = True : Return
@@ -960,7 +962,14 @@ Namespace C1.Win.C1TrueDBGrid
             If pendingAfter <> x OrElse x < 0 Then Return
             pendingAfter = -1
             Dim c = ByGrid(x)
-            If c IsNot Nothing Then RaiseEvent AfterColUpdate(Me, New ColEventArgs(mColumns.List.IndexOf(c), c.Display))
+            If c Is Nothing Then Return
+            ' A move made by the handler commits the same edit again: that is no new update.
+            inAfter = True
+            Try
+                RaiseEvent AfterColUpdate(Me, New ColEventArgs(mColumns.List.IndexOf(c), c.Display))
+            Finally
+                inAfter = False
+            End Try
         End Sub
 
         Protected Overrides Sub OnUserDeletedRow(e As DataGridViewRowEventArgs)

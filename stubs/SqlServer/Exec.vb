@@ -996,6 +996,16 @@ Partial Public Class Session
                 Dim mb = New FileInfo(Dbs.NewPath(CurDb)).Length / 1048576.0
                 Dim cols = {"database_name", "database_size", "unallocated space"}.Select(Function(x) New Col With {.Name = x, .Kind = K.Str, .Size = 128}).ToList()
                 SendRows(cols, New List(Of Object()) From {New Object() {CurDb, mb.ToString("0.00", Inv) & " MB", "0.00 MB"}}, False)
+            Case "sp_columns_managed"
+                ' SqlConnection.GetSchema("Columns"): catalog, owner, table and column, NULL for any.
+                Dim saved = Params
+                Params = New Dictionary(Of String, Object)(saved)
+                For i = 0 To 3 : Params("@r" & i) = If(a(i), DBNull.Value) : Next
+                Try
+                    RunText("SELECT * FROM INFORMATION_SCHEMA.COLUMNS WHERE (TABLE_CATALOG = @r0 OR @r0 IS NULL) AND (TABLE_SCHEMA = @r1 OR @r1 IS NULL) AND (TABLE_NAME = @r2 OR @r2 IS NULL) AND (COLUMN_NAME = @r3 OR @r3 IS NULL) ORDER BY TABLE_NAME, ORDINAL_POSITION")
+                Finally
+                    Params = saved
+                End Try
             Case Else
                 Throw New SqlError(2812, $"Could not find stored procedure '{name}'.")
         End Select

@@ -1,0 +1,259 @@
+Imports Proizvodnja
+
+''' <summary>The article list and card (frmRobListN, frmArtikl, fmTipArtikla, frmIzbArt) and the partner list (frmListKupDob, frmKupDob).</summary>
+<TestFixture>
+Public Class Artikli
+
+    <SetUp>
+    Public Sub Priprema()
+        Ekran.Ponisti()
+    End Sub
+
+    ''' <summary>Runs radnja on the next form of type T that opens; an exception it throws is kept as a message and closes the form.</summary>
+    Private Shared Sub Na(Of T As Form)(radnja As Action(Of T))
+        Ekran.KadSeOtvori(Of T)(Sub(f)
+            Try
+                radnja(f)
+            Catch ex As Exception
+                Ekran.Poruke.Add(ex.ToString())
+                f.Close()
+            End Try
+        End Sub)
+    End Sub
+
+    ''' <summary>Opens the article list from the main menu (on article sifra), turns editing on, runs radnja, leaves by Izlaz.</summary>
+    Private Shared Sub Lista(radnja As Action(Of frmRobListN), Optional sifra As String = "")
+        ZDekl.ZArtikl = sifra
+        Na(Of frmRobListN)(Sub(f)
+            f.chkOmogIzm.Checked = True
+            radnja(f)
+            f.btnIzlaz.PerformClick()
+        End Sub)
+        Sesija.Glavna.mnuListArt.PerformClick()
+    End Sub
+
+    ''' <summary>Fills the next article card with a code and a name, then runs kraj (OK by default).</summary>
+    Private Shared Sub Kartica(sifra As String, naziv As String, Optional kraj As Action(Of frmArtikl) = Nothing)
+        Na(Of frmArtikl)(Sub(k)
+            k.txtSifra.Text = sifra
+            Ekran.Tipkaj(k.txtNaziv, naziv)
+            If kraj Is Nothing Then k.btnOK.PerformClick() Else kraj(k)
+        End Sub)
+    End Sub
+
+    Private Shared Function Roba(sifra As String) As DataTable
+        Return Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM Roba WHERE Sifra='" & sifra & "'")
+    End Function
+
+    ''' <summary>An article put straight into the list's table, with kolicina on stock in the first warehouse.</summary>
+    Private Shared Sub UpisiArtikl(sifra As String, naziv As String, kolicina As Integer)
+        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra,Naziv,Artikl,Spec,Jed_mj,BarKod,PC,MPC,PCVal,Mjera,TipPoreza,PCsaPDV,StopaPDV,Tbr,RobUsl,Normativ,GotProizv,TekKol1) " &
+                    "VALUES ('" & sifra & "','" & naziv & "','','','kom','',10,0,0,1,'0',12.5,25,3,1,0,0," & kolicina & ")")
+    End Sub
+
+    Private Shared Function Partneri(uvjet As String) As DataTable
+        Return Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM ListPart WHERE " & uvjet)
+    End Function
+
+    ''' <summary>Opens the partner list from the main menu (on partner idb), runs radnja, leaves by Izlaz.</summary>
+    Private Shared Sub ListaPartnera(radnja As Action(Of frmListKupDob), Optional idb As Integer = -1)
+        ZDekl.IDPartnPartnera = idb
+        Na(Of frmListKupDob)(Sub(f)
+            radnja(f)
+            f.button4.PerformClick()
+        End Sub)
+        Sesija.Glavna.mnuKupDob.PerformClick()
+    End Sub
+
+    <Test>
+    Public Sub NewArticleFromTheListIsSavedInRoba()
+        Kartica("ART1", "Vijak M8")
+        Lista(Sub(f) f.btnNovi.PerformClick())
+        Dim t = Roba("ART1")
+        Assert.That(t.Rows.Count, [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
+        Assert.That({t.Rows(0)("Naziv"), t.Rows(0)("Jed_mj"), t.Rows(0)("RobUsl")}, [Is].EqualTo({"Vijak M8", "kom", 1}))
+    End Sub
+
+    ''' <summary>The card's FormClosing: its X is a cancel, also after a failed OK, even when an earlier card was confirmed.</summary>
+    <Test>
+    Public Sub ClosingTheCardWithItsXAddsNothing()
+        Dim broj = -1
+        Kartica("ART2", "Matica M8")
+        Lista(Sub(f)
+            f.btnNovi.PerformClick()
+            Kartica("ART3", "Podloška", Sub(k) k.Close())
+            f.btnNovi.PerformClick()
+            Kartica("ART3", "", Sub(k)
+                k.btnOK.PerformClick()
+                k.Close()
+            End Sub)
+            f.btnNovi.PerformClick()
+            broj = f.dsRobList.Tables("Roba").Select("Sifra='ART3'").Length
+        End Sub)
+        Assert.That(broj, [Is].EqualTo(0))
+        Assert.That(Ekran.Poruke, [Is].EqualTo({"Niste upisali naziv."}))
+        Assert.That(Roba("ART2").Rows.Count, [Is].EqualTo(1))
+        Assert.That(Roba("ART3").Rows.Count, [Is].EqualTo(0))
+    End Sub
+
+    ''' <summary>izrStopuTrosarine as the excise boxes of an opened article are typed into; the list saves the rate.</summary>
+    <Test>
+    Public Sub ExciseRateIsTheSumOfTheRateBoxes()
+        UpisiArtikl("ART4", "Ulje", 0)
+        Dim stopa = ""
+        Na(Of frmArtikl)(Sub(k)
+            For Each b In {k.TextBox1, k.TextBox2, k.TextBox3, k.TextBox4, k.TextBox5}
+                b.Text = ""
+            Next
+            Ekran.Tipkaj(k.TextBox1, "5")
+            Ekran.Tipkaj(k.TextBox3, "2,5")
+            stopa = k.txtStopaTrosarine.Text
+            k.btnOK.PerformClick()
+        End Sub)
+        Lista(Sub(f) f.btnOtvori.PerformClick(), "ART4")
+        Assert.That(stopa, [Is].EqualTo("7.5"), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Roba("ART4").Rows(0)("StopaTros"), [Is].EqualTo(7.5))
+    End Sub
+
+    <Test>
+    Public Sub ArticleCodeAlreadyInTheListIsNotAddedAgain()
+        UpisiArtikl("ART5", "Lim", 0)
+        Kartica("ART5", "Drugi lim")
+        Lista(Sub(f) f.btnNovi.PerformClick())
+        Assert.That(Ekran.Poruke.Single(), [Does].StartWith("Artikl sa šifrom ART5 već postoji"))
+        Assert.That(Roba("ART5").Rows.Cast(Of DataRow).Select(Function(r) r("Naziv")), [Is].EqualTo({"Lim"}))
+    End Sub
+
+    <Test>
+    Public Sub OnlyAnArticleWithoutStockIsDeleted()
+        UpisiArtikl("ART6", "Cijev", 4)
+        UpisiArtikl("ART7", "Profil", 0)
+        Lista(Sub(f) f.btnBrisi.PerformClick(), "ART6")
+        Lista(Sub(f) f.btnBrisi.PerformClick(), "ART7")
+        Assert.That(Ekran.Poruke.Where(Function(p) p.Contains("nije na nuli")).Count(), [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Roba("ART6").Rows.Count, [Is].EqualTo(1))
+        Assert.That(Roba("ART7").Rows.Count, [Is].EqualTo(0))
+    End Sub
+
+    ''' <summary>Opened to pick for a document (services hidden), the list stands on the last article used; Preslikaj hands it over.</summary>
+    <Test>
+    Public Sub PickingListStandsOnTheLastArticleUsed()
+        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra,Naziv,Jed_mj,RobUsl) VALUES ('ARU1','Prijevoz','kom',0)")
+        UpisiArtikl("ARX1", "Ljepilo", 0)
+        UpisiArtikl("ARX2", "Kist", 0)
+        Dim stanje = {ZDekl.PRESLIKAJ, ZDekl.PRIKAZUJ_USLUGE, ZDekl.PRIKAZUJ_NORMATIV}
+        ZDekl.PRESLIKAJ = True : ZDekl.PRIKAZUJ_USLUGE = False : ZDekl.PRIKAZUJ_NORMATIV = False
+        ZDekl.ZArtikl = "ARX1"
+        Na(Of frmRobListN)(Sub(f) f.btnPreslikaj.PerformClick())
+        Try
+            Dim lista As New frmRobListN
+            lista.ShowDialog()
+            lista.Dispose()
+        Finally
+            ZDekl.PRESLIKAJ = stanje(0) : ZDekl.PRIKAZUJ_USLUGE = stanje(1) : ZDekl.PRIKAZUJ_NORMATIV = stanje(2)
+        End Try
+        Assert.That(ZDekl.PONISTI, [Is].False, String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Dekl.preslSifra, [Is].EqualTo("ARX1"))
+    End Sub
+
+    ''' <summary>fmTipArtikla from the list's Normativ button: a composite article is marked in Roba.</summary>
+    <Test>
+    Public Sub ArticleTypeComposedIsSaved()
+        UpisiArtikl("ART8", "Stol", 0)
+        Na(Of fmTipArtikla)(Sub(t)
+            t.rbtSlozeni.Checked = True
+            t.btnOK.PerformClick()
+        End Sub)
+        Lista(Sub(f) f.btnNormativ.PerformClick(), "ART8")
+        Assert.That(Roba("ART8").Rows(0)("Normativ"), [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
+    ''' <summary>The stock-card picker (frmIzbArt) finds the typed code and opens the card for it.</summary>
+    <Test>
+    Public Sub ArticlePickerOpensTheCardOfTheFoundArticle()
+        UpisiArtikl("ARP9", "Brusna ploča", 0)
+        UpisiArtikl("ART9", "Brusni papir", 0)
+        Dim sifra = ""
+        Na(Of frmKartica)(Sub(k)
+            sifra = k.lblSifra.Text & " " & k.lblNaziv.Text
+            k.Close()
+        End Sub)
+        Na(Of frmIzbArt)(Sub(f)
+            Dim stupci = f.C1TrueDBGrid1.Splits(0).DisplayColumns
+            f.C1TrueDBGrid1.Col = stupci.IndexOf(stupci("Sifra"))
+            f.TextBox1.Text = "ART9"
+            f.btnPrikazi.PerformClick()
+            f.button4.PerformClick()
+        End Sub)
+        Sesija.Glavna.mnuKartice.PerformClick()
+        Assert.That(sifra, [Is].EqualTo("ART9 Brusni papir"), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
+    ''' <summary>Two partners added through frmKupDob get the next Broj and Idb, and StrBroj from Broj.</summary>
+    <Test>
+    Public Sub NewPartnerFromThePartnerListIsSavedInListPart()
+        Dim prije = Sesija.Upit(ZDekl.IMELISTMDB, "SELECT ISNULL(MAX(Broj),0)+1, ISNULL(MAX(Idb),0)+1 FROM ListPart").Rows(0)
+        Dim broj = CInt(prije(0)), idb = CLng(prije(1))
+        Dim ime = "Drvo d.o.o."
+        Na(Of frmKupDob)(Sub(k)
+            Ekran.Tipkaj(k.txtNaziv, ime)
+            k.txtOIB.Text = "12345678901"
+            k.rbtDobavljac.Checked = True
+            k.btnSpremi.PerformClick()
+        End Sub)
+        ListaPartnera(Sub(f)
+            f.btnDodaj.PerformClick()
+            ime = "Metal d.o.o."
+            f.btnDodaj.PerformClick()
+        End Sub)
+        Dim t = Partneri("Ime_partnera IN ('Drvo d.o.o.','Metal d.o.o.') ORDER BY Broj")
+        Assert.That(t.Rows.Count, [Is].EqualTo(2), String.Join(vbLf, Ekran.Poruke))
+        Assert.That({t.Rows(0)("OIB"), t.Rows(0)("Tip")}, [Is].EqualTo({"12345678901", 2}))
+        Assert.That({t.Rows(0)("Broj"), t.Rows(1)("Broj")}, [Is].EqualTo({broj, broj + 1}))
+        Assert.That({t.Rows(0)("Idb"), t.Rows(1)("Idb")}, [Is].EqualTo({idb, idb + 1}))
+        Assert.That(t.Rows(1)("StrBroj"), [Is].EqualTo(Format(broj + 1, "000")))
+    End Sub
+
+    <Test>
+    Public Sub PartnerWithoutANameIsNotSaved()
+        Dim broj = Partneri("1=1").Rows.Count
+        Na(Of frmKupDob)(Sub(k)
+            k.txtOIB.Text = "98765432109"
+            k.btnSpremi.PerformClick()
+            k.btnOdustani.PerformClick()
+        End Sub)
+        ListaPartnera(Sub(f) f.btnDodaj.PerformClick())
+        Assert.That(Ekran.Poruke, [Is].EqualTo({"Niste upisali naziv partnera."}))
+        Assert.That(Partneri("1=1").Rows.Count, [Is].EqualTo(broj))
+    End Sub
+
+    ''' <summary>Prikaži opens the current partner in frmKupDob; Spremi changes its row, adding none.</summary>
+    <Test>
+    Public Sub EditedPartnerIsSavedInItsRow()
+        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO ListPart (Idb,Broj,StrBroj,Ime_partnera,Tip,Adresa) VALUES (901,901,'901','Boje d.o.o.',1,'Ilica 1')")
+        Dim adresa = ""
+        Na(Of frmKupDob)(Sub(k)
+            adresa = k.txtAdresa.Text
+            k.txtAdresa.Text = "Vukovarska 5"
+            k.btnSpremi.PerformClick()
+        End Sub)
+        ListaPartnera(Sub(f) f.btnPrikazi.PerformClick(), 901)
+        Assert.That(adresa, [Is].EqualTo("Ilica 1"))
+        Dim t = Partneri("Ime_partnera='Boje d.o.o.'")
+        Assert.That(t.Rows.Count, [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(t.Rows(0)("Adresa"), [Is].EqualTo("Vukovarska 5"))
+    End Sub
+
+    ''' <summary>Deleting a partner also deletes its accounts (ListaKupDobKonta) and their chart rows (KonPlan).</summary>
+    <Test>
+    Public Sub DeletedPartnerTakesItsAccountsAlong()
+        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO ListPart (Idb,Broj,StrBroj,Ime_partnera,Tip) VALUES (902,902,'902','Staklo d.o.o.',1);" &
+                    "INSERT INTO ListaKupDobKonta (Idb,Broj,Konto,Opis) VALUES (902,1,'1200902','Staklo d.o.o.');" &
+                    "INSERT INTO KonPlan (Konto,Opis) VALUES ('1200902','Staklo d.o.o.')")
+        ListaPartnera(Sub(f) f.btnBrisi.PerformClick(), 902)
+        Assert.That(Partneri("Idb=902").Rows.Count, [Is].EqualTo(0), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM ListaKupDobKonta WHERE Idb=902").Rows.Count, [Is].EqualTo(0))
+        Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM KonPlan WHERE Konto='1200902'").Rows.Count, [Is].EqualTo(0))
+    End Sub
+
+End Class

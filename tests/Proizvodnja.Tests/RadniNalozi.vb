@@ -1,0 +1,281 @@
+Imports System.Data.SqlClient
+Imports C1.Win.C1TrueDBGrid
+Imports Proizvodnja
+
+''' <summary>
+''' Work orders, hand-over notes, products and norms; opening stock and inventories. The tests work
+''' in a materials warehouse of their own (number Skl), chosen as frmSkladista's OK does.
+''' </summary>
+<TestFixture>
+Public Class RadniNalozi
+
+    Private Const Skl = 17
+    Private staro As Object(), kultura As Globalization.CultureInfo
+
+    <OneTimeSetUp>
+    Public Sub Priprema()
+        Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Skladista (Red_br, ImeSkl, Tip, ImeTipa) VALUES (@p0, 'Proizvodnja RN', 2, 'Materijalno')", Skl)
+    End Sub
+
+    ''' <summary>Dates go as short date text into hr-HR data sets, as on the Croatian Windows the program is made for; the
+    ''' module is the one the main window sets when it is shown.</summary>
+    <SetUp>
+    Public Sub Pocetak()
+        Ekran.Ponisti()
+        kultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("hr-HR")
+        staro = {Dekl.SklBroj, ZDekl.TMODUL}
+        ZDekl.TMODUL = 11
+        Dekl.SklBroj = Skl
+        SkladisneFunkcije.OdrediGTekKol(Skl)
+    End Sub
+
+    <TearDown>
+    Public Sub Kraj()
+        Threading.Thread.CurrentThread.CurrentCulture = kultura
+        Dekl.SklBroj = staro(0)
+        ZDekl.TMODUL = staro(1)
+        SkladisneFunkcije.OdrediGTekKol(Dekl.SklBroj)
+    End Sub
+
+    ''' <summary>A product added in the products list gets a norm, and a work order for 3 of it lists the norm's material at
+    ''' 3 times its norm.</summary>
+    <Test>
+    Public Sub WorkOrderTakesTheMaterialsOfTheProductsNorm()
+        Artikl("RN-M1", "Lim", 0)
+        Ekran.KadSeOtvori(Of fmTipArtikla)(
+            Sub(f)
+                f.btnDodaj.PerformClick()
+                Upisi(f.C1TrueDBGrid1, "Sifra", "RN-M1")
+                Upisi(f.C1TrueDBGrid1, "Kolicina", "2")
+                f.btnOK.PerformClick()
+            End Sub)
+        Ekran.KadSeOtvori(Of frmListaProizvoda)(
+            Sub(f)
+                Raspored(f.C1TrueDBGrid1, "Sifra", "Naziv")
+                f.btnDodaj.PerformClick()
+                Upisi(f.C1TrueDBGrid1, "Sifra", "RN-P1")
+                Upisi(f.C1TrueDBGrid1, "Naziv", "Ormar")
+                f.btnNormativ.PerformClick()
+                f.btnIzlaz.PerformClick()
+            End Sub)
+        Sesija.Glavna.mnuListaProizvoda.PerformClick()
+        Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM Normativ WHERE SifrNorm='RN-P1' AND Sifra='RN-M1' AND Kolicina=2").Rows.Count, [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
+
+        Ekran.KadSeOtvori(Of frmRadniNalogVise)(
+            Sub(f)
+                f.btnDodProizv.PerformClick()
+                Upisi(f.C1TrueDBGrid2, "SifProiz", "RN-P1")
+                Upisi(f.C1TrueDBGrid2, "Kolicina", "3")
+                f.btnOK.PerformClick()
+            End Sub)
+        Ekran.KadSeOtvori(Of frmListRadNal)(
+            Sub(f)
+                f.btnNova.PerformClick()
+                f.Close()
+            End Sub)
+        Sesija.Glavna.mnuRadniNalozi.PerformClick()
+        Dim rn = Sesija.Upit(ZDekl.IMEMDB, "SELECT r.Sifra, r.NarKol FROM RadniNalozi r, RadNalProizv p WHERE r.Idb=p.Idb AND p.SifProiz='RN-P1' AND p.Kolicina=3")
+        Assert.That(rn.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)), [Is].EqualTo({"RN-M1 6"}), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
+    ''' <summary>A hand-over note of a work order's product to a sales warehouse takes its pieces into that warehouse's stock,
+    ''' as a receipt in the wholesale books at the order's cost, and marks them delivered on the order.</summary>
+    <Test>
+    Public Sub HandOverNotePutsTheWorkOrdersProductIntoStock()
+        Artikl("RN-P2", "Stolica", 1, 0, 80)
+        Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Skladista (Red_br, ImeSkl, Tip, ImeTipa) VALUES (@p0, 'Prodaja RN', 1, 'Veleprodaja')", Skl + 1)
+        Funkcije.FormirajBazuRob(ZDekl.RbFirme, ZDekl.GODINA)
+        Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0))
+        Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
+               "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 0, 0, 0, 0, 0, 0, 0)", idb, New Date(CInt(ZDekl.GODINA), 3, 1))
+        Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadNalProizv (Idb, Red_br, SifProiz, Naziv, Kolicina, BrKomIzd, BrKomSkl, UkRNPVr) VALUES (@p0, 1, 'RN-P2', 'Stolica', 4, 0, 0, 200)", idb)
+        Ekran.KadSeOtvori(Of frmSkladista)(
+            Sub(f)
+                Redak(f.C1TrueDBGrid1, "Red_br", Skl + 1)
+                f.btnPreslikaj.PerformClick()
+            End Sub)
+        Ekran.KadSeOtvori(Of frmListRadNal)(
+            Sub(f)
+                Redak(f.C1TrueDBGrid1, "Idb", idb)
+                f.btnPreslikaj.PerformClick()
+            End Sub)
+        Ekran.KadSeOtvori(Of frmPredatnica)(
+            Sub(f)
+                f.Button1.PerformClick()
+                f.btnListaRN.PerformClick()
+                f.btnOK.PerformClick()
+            End Sub)
+        Ekran.KadSeOtvori(Of frmListaPredatnica)(
+            Sub(f)
+                f.btnNova.PerformClick()
+                f.Close()
+            End Sub)
+        Sesija.Glavna.mnuPredatnice.PerformClick()
+        Dim poruke = String.Join(vbLf, Ekran.Poruke)
+        Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT TekKol" & (Skl + 1) & " FROM Roba WHERE Sifra='RN-P2'").Rows(0)(0), [Is].EqualTo(4), poruke)
+        Dim primka = Sesija.Upit("ROBZ" & ZDekl.RbFirme & "_" & ZDekl.GODINA, "SELECT Ulaz, NV FROM DokStavke WHERE Sifra='RN-P2'")
+        Assert.That(primka.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)), [Is].EqualTo({"4 200"}), poruke)
+        Dim rn = Sesija.Upit(ZDekl.IMEMDB, "SELECT l.Status, p.BrKomSkl FROM ListRadNal l, RadNalProizv p WHERE l.Idb=p.Idb AND p.Idb=" & idb)
+        Assert.That(rn.Rows(0)("Status") & " " & rn.Rows(0)("BrKomSkl"), [Is].EqualTo("x 4"), poruke)
+    End Sub
+
+    ''' <summary>Opening stock of 10 at 2 shows in the warehouse's stock; an inventory that counts 7 gives a shortage of 3 in
+    ''' the differences and leaves 7 in stock.</summary>
+    <Test>
+    Public Sub OpeningStockShowsInStockAndInventoryGivesTheDifference()
+        Artikl("RN-M3", "Vijak", 0)
+        Ekran.KadSeOtvori(Of frmPocStanje)(
+            Sub(f)
+                f.btnDodaj.PerformClick()
+                Upisi(f.C1TrueDBGrid1, "Sifra", "RN-M3")
+                Upisi(f.C1TrueDBGrid1, "Kolicina", "10")
+                Upisi(f.C1TrueDBGrid1, "Jed_cj", "2")
+                f.btnOK.PerformClick()
+            End Sub)
+        Sesija.Glavna.mnuPocSt.PerformClick()
+        Dim stanje = Function() Sesija.Upit(ZDekl.IMELISTMDB, "SELECT TekKol" & Skl & ", TekSaldN" & Skl & " FROM Roba WHERE Sifra='RN-M3'").Rows(0).ItemArray
+        Assert.That(stanje(), [Is].EqualTo({10, 20}), String.Join(vbLf, Ekran.Poruke))
+
+        Dim razlike As DataView = Nothing
+        Ekran.KadSeOtvori(Of frmInventura)(
+            Sub(f)
+                Redak(f.C1TrueDBGrid1, "Sifra", "RN-M3")
+                Upisi(f.C1TrueDBGrid1, "InvStanje", "7")
+                f.btnOK.PerformClick()
+            End Sub)
+        Ekran.KadSeOtvori(Of frmInvRazlike)(
+            Sub(f)
+                razlike = CType(CType(f.C1TrueDBGrid1, DataGridView).DataSource, DataView)
+                f.btnIzlaz.PerformClick()
+            End Sub)
+        Ekran.KadSeOtvori(Of frmListaInventura)(
+            Sub(f)
+                f.btnNova.PerformClick()
+                f.btnRazlike.PerformClick()
+                f.Close()
+            End Sub)
+        Sesija.Glavna.mnuInvent.PerformClick()
+        Assert.That(razlike.Cast(Of DataRowView).Select(Function(r) r("Sifra") & " " & r("Tip") & " " & r("Kolicina")), [Is].EqualTo({"RN-M3 18 3"}), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(stanje()(0), [Is].EqualTo(7))
+    End Sub
+
+    ''' <summary>A material's code is refused as a work order's product, and the order given up on entry leaves nothing.</summary>
+    <Test>
+    Public Sub WorkOrderRefusesAMaterialAsProductAndLeavesNothingWhenGivenUp()
+        Artikl("RN-M4", "Boja", 0)
+        Dim nalozi = Function() Sesija.Upit(ZDekl.IMEMDB, "SELECT COUNT(*) FROM ListRadNal").Rows(0)(0)
+        Dim prije = nalozi()
+        Ekran.KadSeOtvori(Of frmRadniNalogVise)(
+            Sub(f)
+                f.btnDodProizv.PerformClick()
+                Upisi(f.C1TrueDBGrid2, "SifProiz", "RN-M4")
+                CType(f.C1TrueDBGrid2, DataGridView).CancelEdit()
+                f.btnOdustani.PerformClick()
+            End Sub)
+        Ekran.KadSeOtvori(Of frmListRadNal)(
+            Sub(f)
+                f.btnNova.PerformClick()
+                f.Close()
+            End Sub)
+        Sesija.Glavna.mnuRadniNalozi.PerformClick()
+        Assert.That(Ekran.Poruke, Has.Member("Šifre RN-M4 nema u listi proizvoda."))
+        Assert.That(nalozi(), [Is].EqualTo(prije), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Sesija.Upit(ZDekl.IMEMDB, "SELECT * FROM RadNalProizv WHERE SifProiz='RN-M4'").Rows.Count, [Is].EqualTo(0))
+    End Sub
+
+    ''' <summary>A product still in stock is not removed from the products list.</summary>
+    <Test>
+    Public Sub ProductInStockIsNotRemovedFromTheList()
+        Artikl("RN-P5", "Polica", 1, 5, 10)
+        Ekran.KadSeOtvori(Of frmListaProizvoda)(
+            Sub(f)
+                Redak(f.C1TrueDBGrid1, "Sifra", "RN-P5")
+                f.btnBrisi.PerformClick()
+                f.btnIzlaz.PerformClick()
+            End Sub)
+        Sesija.Glavna.mnuListaProizvoda.PerformClick()
+        Assert.That(Ekran.Poruke, Has.Member("Ne možete izbaciti sa popisa" & Chr(13) & "artikl čije stanje nije na nuli."))
+        Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM Roba WHERE Sifra='RN-P5'").Rows.Count, [Is].EqualTo(1))
+    End Sub
+
+    ''' <summary>Copying another product's norm (chosen in frmListaPrizvodaZaNormativ) adds its quantities to the materials
+    ''' already in the norm and adds the others.</summary>
+    <Test>
+    Public Sub CopiedNormAddsToTheMaterialsAlreadyThere()
+        Artikl("RN-M5", "Daska", 0)
+        Artikl("RN-M6", "Ljepilo", 0)
+        Artikl("RN-P6", "Klupa", 1)
+        Artikl("RN-P7", "Stol", 1)
+        For Each n In {"RN-P6 RN-M5 2", "RN-P6 RN-M6 1", "RN-P7 RN-M5 1"}
+            Dim d = n.Split(" "c)
+            Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Normativ (Red_br, SifrNorm, Sifra, Naziv, Jed_mj, Kolicina) VALUES (1, @p0, @p1, @p1, 'kom', @p2)", d(0), d(1), CInt(d(2)))
+        Next
+        Ekran.KadSeOtvori(Of frmListaPrizvodaZaNormativ)(
+            Sub(f)
+                Redak(f.C1TrueDBGrid1, "Sifra", "RN-P6")
+                f.btnPreslikaj.PerformClick()
+            End Sub)
+        Ekran.KadSeOtvori(Of fmTipArtikla)(
+            Sub(f)
+                f.btnPrekopiraj.PerformClick()
+                f.btnOK.PerformClick()
+            End Sub)
+        Ekran.KadSeOtvori(Of frmListaProizvoda)(
+            Sub(f)
+                Redak(f.C1TrueDBGrid1, "Sifra", "RN-P7")
+                f.btnNormativ.PerformClick()
+                f.btnIzlaz.PerformClick()
+            End Sub)
+        Sesija.Glavna.mnuListaProizvoda.PerformClick()
+        Dim norm = Sesija.Upit(ZDekl.IMELISTMDB, "SELECT Sifra, Kolicina FROM Normativ WHERE SifrNorm='RN-P7' ORDER BY Sifra")
+        Assert.That(norm.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)), [Is].EqualTo({"RN-M5 3", "RN-M6 1"}), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
+    ''' <summary>Puts an article (a material when normativ is 0, a product when 1) into the list, with the columns the forms
+    ''' read, and kol of it at cijena in warehouse Skl.</summary>
+    Private Shared Sub Artikl(sifra As String, naziv As String, normativ As Integer, Optional kol As Double = 0, Optional cijena As Double = 0)
+        Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Rb, Sifra, Naziv, Artikl, Spec, SifraGrupe, Jed_mj, BarKod, PC, MPC, PCVal, PCsaPDV, StopaPDV, StopaPPotr, " &
+               "TipPoreza, Proizvodac, Mjera, MinKol, Normativ, GotProizv, RobUsl, DodanArt, TekKol" & Skl & ", TekSaldN" & Skl & ", TekSaldP" & Skl & ") " &
+               "VALUES (1, @p0, @p1, '', '', '', 'kom', '', @p2, @p2, 0, @p2, 0, 0, '0', '', 1, 0, @p3, 0, 1, 2, @p4, @p5, @p5)", sifra, naziv, cijena, normativ, kol, kol * cijena)
+    End Sub
+
+    ''' <summary>Runs sql on baza with @p0, @p1... taken from vrijednosti.</summary>
+    Private Shared Sub Izvrsi(baza As String, sql As String, ParamArray vrijednosti() As Object)
+        Using c As New SqlConnection("Server=" & Sesija.Server & ";Database=" & baza & ";User Id=sa;Password=lozinka"), k As New SqlCommand(sql, c)
+            For i = 0 To vrijednosti.Length - 1
+                k.Parameters.AddWithValue("@p" & i, vrijednosti(i))
+            Next
+            c.Open()
+            k.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>Puts the columns first in this order, as the form's grid layout (a resource this build lacks) has them.</summary>
+    Private Shared Sub Raspored(g As DataGridView, ParamArray polja() As String)
+        Dim stupci = g.Columns.Cast(Of DataGridViewColumn)().OrderBy(Function(c) If(polja.Contains(c.DataPropertyName), Array.IndexOf(polja, c.DataPropertyName), 1000 + c.DisplayIndex)).ToList()
+        For i = 0 To stupci.Count - 1
+            stupci(i).DisplayIndex = i
+        Next
+    End Sub
+
+    ''' <summary>Clicks the grid's row whose polje holds vrijednost.</summary>
+    Private Shared Sub Redak(g As DataGridView, polje As String, vrijednost As Object)
+        Dim x = g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = polje).Index
+        g.CurrentCell = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) Equals(r.Cells(x).Value?.ToString(), vrijednost.ToString())).Cells(x)
+    End Sub
+
+    ''' <summary>Clicks the current row's cell of the column and types tekst into it as the keyboard does, ending with Enter.</summary>
+    Private Shared Sub Upisi(g As C1TrueDBGrid, stupac As String, tekst As String)
+        g.Focus()
+        Dim k = g.Splits(0).DisplayColumns.IndexOf(g.Splits(0).DisplayColumns(stupac))
+        If g.Col <> k Then g.Col = k
+        Dim dg As DataGridView = g
+        dg.CurrentCell = dg.Rows(dg.CurrentCellAddress.Y).Cells(dg.CurrentCellAddress.X)
+        g.EditActive = True
+        g.EditingControl.Text = ""
+        Ekran.Tipkaj(g.EditingControl, tekst & vbCr)
+        Ekran.Cekaj(Function() Not g.EditActive, 5)
+    End Sub
+
+End Class
