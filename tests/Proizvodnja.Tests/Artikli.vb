@@ -47,8 +47,8 @@ Public Class Artikli
 
     ''' <summary>An article put straight into the list's table, with kolicina on stock in the first warehouse.</summary>
     Private Shared Sub UpisiArtikl(sifra As String, naziv As String, kolicina As Integer)
-        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra,Naziv,Artikl,Spec,Jed_mj,BarKod,PC,MPC,PCVal,Mjera,TipPoreza,PCsaPDV,StopaPDV,Tbr,RobUsl,Normativ,GotProizv,TekKol1) " &
-                    "VALUES ('" & sifra & "','" & naziv & "','','','kom','',10,0,0,1,'0',12.5,25,3,1,0,0," & kolicina & ")")
+        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra,Naziv,Artikl,Spec,Jed_mj,BarKod,Proizvodac,SifraGrupe,PC,MPC,PCVal,Mjera,TipPoreza,PCsaPDV,StopaPDV,StopaPPotr,Tbr,RobUsl,Normativ,GotProizv,TekKol1) " &
+                    "VALUES ('" & sifra & "','" & naziv & "','','','kom','','','',10,0,0,1,'0',12.5,25,0,3,1,0,0," & kolicina & ")")
     End Sub
 
     Private Shared Function Partneri(uvjet As String) As DataTable

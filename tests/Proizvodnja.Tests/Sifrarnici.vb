@@ -1,0 +1,254 @@
+Imports C1.Win.C1TrueDBGrid
+Imports Proizvodnja
+
+''' <summary>Companies, warehouses, the business year and the code lists (units, tax rates, groups, employees).</summary>
+<TestFixture>
+Public Class Sifrarnici
+
+    Private Greska As Exception
+    Private modul As Object, korisnik As Object()
+
+    ''' <summary>What frmGlavna_Shown does before the login and the session skips: the module, and the licensed user's data.</summary>
+    <OneTimeSetUp>
+    Public Sub Modul11()
+        modul = ZDekl.TMODUL
+        korisnik = {ZDekl.TImeKrsnk, ZDekl.TSerBrojKrsnk, ZDekl.TGradKrsnk, ZDekl.TAdresaKrsnk, ZDekl.TBrojFirmiKrsnk, ZDekl.WebServisKrsnk, ZDekl.MrezaKrsnk, ZDekl.VERZIJAARH}
+        ZDekl.TMODUL = 11
+        UzmiKorisnike()
+        ProcitajKorisnika(ZDekl.TBrojKrsnk)
+    End Sub
+
+    <OneTimeTearDown>
+    Public Sub Vrati()
+        ZDekl.TMODUL = modul
+        ZDekl.TImeKrsnk = korisnik(0) : ZDekl.TSerBrojKrsnk = korisnik(1) : ZDekl.TGradKrsnk = korisnik(2) : ZDekl.TAdresaKrsnk = korisnik(3)
+        ZDekl.TBrojFirmiKrsnk = korisnik(4) : ZDekl.WebServisKrsnk = korisnik(5) : ZDekl.MrezaKrsnk = korisnik(6) : ZDekl.VERZIJAARH = korisnik(7)
+    End Sub
+
+    <SetUp>
+    Public Sub Pocni()
+        Ekran.Ponisti()
+        Greska = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' Like Ekran.KadSeOtvori, but the steps wait until the form's Load has returned (a status window
+    ''' shown from Load pumps messages), and a failing step closes the dialog and is reported by the test.
+    ''' </summary>
+    Private Sub Kad(Of T As Form)(akcija As Action(Of T))
+        Ekran.KadSeOtvori(Of T)(Sub(f) Izvedi(f, akcija))
+    End Sub
+
+    Private Sub Izvedi(Of T As Form)(f As T, akcija As Action(Of T))
+        If New StackTrace().GetFrames().Any(Function(s) s.GetMethod() Is UcitajForme) Then
+            Dim sat As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler sat.Tick, Sub()
+                                     sat.Dispose()
+                                     Izvedi(f, akcija)
+                                 End Sub
+            Return
+        End If
+        Try
+            akcija(f)
+        Catch ex As Exception
+            Greska = ex
+            f.DialogResult = DialogResult.Cancel
+        End Try
+    End Sub
+
+    Private Shared ReadOnly UcitajForme As Reflection.MethodBase = GetType(Form).GetMethod("OnLoad", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+
+    Private Sub Provjeri()
+        If Greska IsNot Nothing Then Assert.Fail(Greska.ToString() & vbLf & String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
+    ''' <summary>
+    ''' Types tekst over (or, with zamijeni False, after) the current row's cell of column polje, as the
+    ''' keyboard does; returns the text the cell took.
+    ''' </summary>
+    Private Shared Function Upisi(g As C1TrueDBGrid, polje As String, tekst As String, Optional zamijeni As Boolean = True) As String
+        Dim dg As DataGridView = g
+        Dim stupac = dg.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = polje)
+        dg.CurrentCell = dg.Rows(dg.CurrentCellAddress.Y).Cells(stupac.Index)
+        dg.BeginEdit(True)
+        If zamijeni Then dg.EditingControl.Text = ""
+        Ekran.Tipkaj(dg.EditingControl, tekst)
+        Dim upisano = dg.EditingControl.Text
+        dg.EndEdit()
+        Return upisano
+    End Function
+
+    Private Shared Function Stupac(baza As String, sql As String) As List(Of String)
+        Return Sesija.Upit(baza, sql).Rows.Cast(Of DataRow)().Select(Function(r) Convert.ToString(r(0))).ToList()
+    End Function
+
+    ''' <summary>Units of measure: the grid shows the default units; a unit added with Dodaj and typed in the grid is saved on exit.</summary>
+    <Test>
+    Public Sub UnitOfMeasureAddedInGridIsSaved()
+        Dim redaka = -1
+        Kad(Of frmListaJedMj)(Sub(f)
+                                  redaka = CType(f.C1TrueDBGrid1, DataGridView).Rows.Count
+                                  f.chkOmogIzmj.Checked = True
+                                  f.btnDodaj.PerformClick()
+                                  Upisi(f.C1TrueDBGrid1, "Jed_mj", "pak")
+                                  f.btnIzlaz.PerformClick()
+                              End Sub)
+        ZDekl.PRESLIKAJ = True
+        Using f As New frmListaJedMj
+            f.ShowDialog()
+        End Using
+        Provjeri()
+        Assert.That(redaka, [Is].GreaterThanOrEqualTo(5))
+        Dim t = Sesija.Upit(ZDekl.IMEMDB, "SELECT Broj, Jed_mj FROM ListJedMj ORDER BY Broj")
+        Assert.That(t.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Jed_mj"))), Has.Member("kom").And.Member("pak"))
+        Assert.That(t.Rows(t.Rows.Count - 1)("Jed_mj"), [Is].EqualTo("pak"))
+    End Sub
+
+    ''' <summary>
+    ''' Tax rates: entering the grid's add-new row adds a rate numbered after the last one (RowColChange);
+    ''' its number cannot be typed while its rate is 0 (KeyPress); the rate typed is saved on exit.
+    ''' </summary>
+    <Test>
+    Public Sub TaxRateAddedFromGridsNewRowIsSaved()
+        Dim prije = Stupac(ZDekl.IMELISTMDB, "SELECT Tbr FROM ListTbr")
+        Dim tbr = ""
+        Kad(Of frmListTBR)(Sub(f)
+                               Dim g = f.C1TrueDBGrid1, n = f.dsListTbr.Tables(0).Rows.Count
+                               f.chkOmogIzmj.Checked = True
+                               g.Row = CType(g, DataGridView).NewRowIndex
+                               Ekran.Cekaj(Function() f.dsListTbr.Tables(0).Rows.Count > n, 5)
+                               tbr = Upisi(g, "Tbr", "9", False)
+                               Upisi(g, "StopaPDV", "13")
+                               f.btnIzlaz.PerformClick()
+                           End Sub)
+        Sesija.Glavna.mnuListaTarifnihBrojeva.PerformClick()
+        Provjeri()
+        Dim t = Sesija.Upit(ZDekl.IMELISTMDB, "SELECT Tbr, StopaPDV FROM ListTbr WHERE StopaPDV = 13")
+        Assert.That(t.Rows.Count, [Is].EqualTo(1))
+        Assert.That(CInt(t.Rows(0)("Tbr")), [Is].EqualTo(prije.Select(Function(x) CInt(x)).DefaultIfEmpty(4).Max() + 1))
+        Assert.That(tbr, [Is].EqualTo(CStr(t.Rows(0)("Tbr"))), "the number of a 0 % rate took a key")
+    End Sub
+
+    ''' <summary>Article groups: a group added with Dodaj, code then name typed in the grid, is saved on exit.</summary>
+    <Test>
+    Public Sub ArticleGroupAddedInGridIsSaved()
+        Kad(Of frmGrupe)(Sub(f)
+                             f.chkOmogIzmj.Checked = True
+                             f.btnDodaj.PerformClick()
+                             Upisi(f.C1TrueDBGrid1, "Sifra", "G7")
+                             Upisi(f.C1TrueDBGrid1, "Naziv", "Vijci")
+                             f.btnIzlaz.PerformClick()
+                         End Sub)
+        Sesija.Glavna.mnuListaGrupa.PerformClick()
+        Provjeri()
+        Assert.That(Stupac(ZDekl.IMELISTMDB, "SELECT Naziv FROM ListGrp WHERE Sifra = 'G7'"), [Is].EqualTo({"Vijci"}))
+    End Sub
+
+    ''' <summary>Employees: an employee added with Dodaj gets the next number and id; the name and code typed are saved.</summary>
+    <Test>
+    Public Sub EmployeeAddedInGridIsSaved()
+        Kad(Of frmListaZaposlenih)(Sub(f)
+                                       f.chkOmogIzmj.Checked = True
+                                       f.btnDodaj.PerformClick()
+                                       Upisi(f.C1TrueDBGrid1, "Ime", "Ana Horvat")
+                                       Upisi(f.C1TrueDBGrid1, "Sifra", "3434")
+                                       f.btnIzlaz.PerformClick()
+                                   End Sub)
+        Sesija.Glavna.mnuZaposleni.PerformClick()
+        Provjeri()
+        Dim t = Sesija.Upit(ZDekl.IMELISTMDB, "SELECT Red_br, IDZap, Sifra FROM Zaposleni WHERE Ime = 'Ana Horvat'")
+        Assert.That(t.Rows.Count, [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(t.Rows(0)("Sifra"), [Is].EqualTo("3434"))
+        Assert.That(CInt(t.Rows(0)("IDZap")), [Is].GreaterThan(1))
+    End Sub
+
+    ''' <summary>An employee row left without a name keeps the list open with a message, until it is named.</summary>
+    <Test>
+    Public Sub EmployeeWithoutNameIsNotSaved()
+        Dim otvoren = False
+        Kad(Of frmListaZaposlenih)(Sub(f)
+                                       f.chkOmogIzmj.Checked = True
+                                       f.btnDodaj.PerformClick()
+                                       f.btnIzlaz.PerformClick()
+                                       otvoren = f.Visible
+                                       Upisi(f.C1TrueDBGrid1, "Ime", "Ivo")
+                                       Upisi(f.C1TrueDBGrid1, "Sifra", "77")
+                                       f.btnIzlaz.PerformClick()
+                                   End Sub)
+        Sesija.Glavna.mnuZaposleni.PerformClick()
+        Provjeri()
+        Assert.That(otvoren)
+        Assert.That(Ekran.Poruke, Has.Some.StartsWith("Niste upisali ime."))
+        Assert.That(Stupac(ZDekl.IMELISTMDB, "SELECT Ime FROM Zaposleni WHERE Ime = '' OR Ime IS NULL"), [Is].Empty)
+    End Sub
+
+    ''' <summary>Warehouses: with changes enabled a warehouse is added and chosen with OK; it is saved and becomes the current one.</summary>
+    <Test>
+    Public Sub WarehouseAddedAndChosenBecomesCurrent()
+        Dim sklBroj = Dekl.SklBroj, tekSkl = Dekl.TekSkladiste
+        Kad(Of frmSkladista)(Sub(f)
+                                 f.CheckBox1.Checked = True
+                                 f.btnDodaj.PerformClick()
+                                 Upisi(f.C1TrueDBGrid1, "ImeSkl", "Glavno")
+                                 f.btnOK.PerformClick()
+                             End Sub)
+        Try
+            Sesija.Glavna.mnuSkladista.PerformClick()
+            Provjeri()
+            Dim t = Sesija.Upit(ZDekl.IMELISTMDB, "SELECT Red_br, Tip FROM Skladista WHERE ImeSkl = 'Glavno'")
+            Assert.That(t.Rows.Count, [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
+            Assert.That(t.Rows(0)("Tip"), [Is].EqualTo(2))
+            Assert.That(Dekl.SklBroj, [Is].EqualTo(t.Rows(0)("Red_br")))
+            Assert.That(ZDekl.GTekKol, [Is].EqualTo("TekKol" & t.Rows(0)("Red_br").ToString()))
+            Assert.That(Sesija.Glavna.lblSkladiste.Text, [Is].EqualTo("Glavno"))
+        Finally
+            Dekl.SklBroj = sklBroj : Dekl.TekSkladiste = tekSkl
+            OdrediGTekKol(sklBroj)
+        End Try
+    End Sub
+
+    ''' <summary>A new business year from the menu creates that year's module and URA/IRA databases; switching back keeps them.</summary>
+    <Test>
+    Public Sub NewBusinessYearCreatesItsDatabases()
+        Dim godina = CInt(ZDekl.GODINA), mdb = ZDekl.IMEMDB
+        Kad(Of frmGodina)(Sub(f)
+                              f.txtGodina.Value = godina + 1
+                              f.chkProvjeriBaze.Checked = True
+                              f.Button2.PerformClick()
+                          End Sub)
+        Try
+            Sesija.Glavna.mnuGodina.PerformClick()
+            Provjeri()
+            Assert.That(CInt(ZDekl.GODINA), [Is].EqualTo(godina + 1), String.Join(vbLf, Ekran.Poruke))
+            Assert.That(ZDekl.IMEMDB, [Is].EqualTo("MatZ" & ZDekl.RbFirme & "_" & (godina + 1)))
+            Assert.That(Sesija.Glavna.lblGodina.Text, [Is].EqualTo(CStr(godina + 1)))
+            Assert.That(Stupac("master", "SELECT name FROM master..sysdatabases"), [Is].SupersetOf({ZDekl.IMEMDB, ZDekl.IMEUIMDB}))
+        Finally
+            Kad(Of frmGodina)(Sub(f)
+                                  f.txtGodina.Value = godina
+                                  f.Button2.PerformClick()
+                              End Sub)
+            Sesija.Glavna.mnuGodina.PerformClick()
+        End Try
+        Assert.That(ZDekl.IMEMDB, [Is].EqualTo(mdb))
+    End Sub
+
+    ''' <summary>A year that is not four digits keeps the year dialog open with a message; the year stays as it was.</summary>
+    <Test>
+    Public Sub YearOfThreeDigitsIsRefused()
+        Dim godina = CInt(ZDekl.GODINA), otvoren = False
+        Kad(Of frmGodina)(Sub(f)
+                              f.txtGodina.Value = 999
+                              f.Button2.PerformClick()
+                              otvoren = f.Visible
+                              f.txtGodina.Value = godina
+                              f.Button2.PerformClick()
+                          End Sub)
+        Sesija.Glavna.mnuGodina.PerformClick()
+        Provjeri()
+        Assert.That(otvoren)
+        Assert.That(Ekran.Poruke, Has.Member("Nepravilno upisana godina."))
+        Assert.That(CInt(ZDekl.GODINA), [Is].EqualTo(godina))
+    End Sub
+
+End Class
