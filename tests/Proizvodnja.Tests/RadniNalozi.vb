@@ -43,40 +43,35 @@ Public Class RadniNalozi
     <Test>
     Public Sub WorkOrderTakesTheMaterialsOfTheProductsNorm()
         Artikl("RN-M1", "Lim", 0)
-        Ekran.KadSeOtvori(Of fmTipArtikla)(
-            Sub(f)
-                f.btnDodaj.PerformClick()
-                Upisi(f.C1TrueDBGrid1, "Sifra", "RN-M1")
-                Upisi(f.C1TrueDBGrid1, "Kolicina", "2")
-                f.btnOK.PerformClick()
-            End Sub)
-        Ekran.KadSeOtvori(Of frmListaProizvoda)(
-            Sub(f)
-                Raspored(f.C1TrueDBGrid1, "Sifra", "Naziv")
-                f.btnDodaj.PerformClick()
-                Upisi(f.C1TrueDBGrid1, "Sifra", "RN-P1")
-                Upisi(f.C1TrueDBGrid1, "Naziv", "Ormar")
-                f.btnNormativ.PerformClick()
-                f.btnIzlaz.PerformClick()
-            End Sub)
+        Ekran.KadSeOtvori(Of fmTipArtikla)(Sub(f)
+            f.btnDodaj.PerformClick()
+            Upisi(f.C1TrueDBGrid1, "Sifra", "RN-M1")
+            Upisi(f.C1TrueDBGrid1, "Kolicina", "2")
+            f.btnOK.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListaProizvoda)(Sub(f)
+            Raspored(f.C1TrueDBGrid1, "Sifra", "Naziv")
+            f.btnDodaj.PerformClick()
+            Upisi(f.C1TrueDBGrid1, "Sifra", "RN-P1")
+            Upisi(f.C1TrueDBGrid1, "Naziv", "Ormar")
+            f.btnNormativ.PerformClick()
+            f.btnIzlaz.PerformClick()
+        End Sub)
         Sesija.Glavna.mnuListaProizvoda.PerformClick()
-        Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM Normativ WHERE SifrNorm='RN-P1' AND Sifra='RN-M1' AND Kolicina=2").Rows.Count, [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
-
-        Ekran.KadSeOtvori(Of frmRadniNalogVise)(
-            Sub(f)
-                f.btnDodProizv.PerformClick()
-                Upisi(f.C1TrueDBGrid2, "SifProiz", "RN-P1")
-                Upisi(f.C1TrueDBGrid2, "Kolicina", "3")
-                f.btnOK.PerformClick()
-            End Sub)
-        Ekran.KadSeOtvori(Of frmListRadNal)(
-            Sub(f)
-                f.btnNova.PerformClick()
-                f.Close()
-            End Sub)
+        Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT Sifra, Kolicina FROM Normativ WHERE SifrNorm='RN-P1'"), [Is].EqualTo({"RN-M1 2"}), Poruke)
+        Ekran.KadSeOtvori(Of frmRadniNalogVise)(Sub(f)
+            f.btnDodProizv.PerformClick()
+            Upisi(f.C1TrueDBGrid2, "SifProiz", "RN-P1")
+            Upisi(f.C1TrueDBGrid2, "Kolicina", "3")
+            f.btnOK.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListRadNal)(Sub(f)
+            f.btnNova.PerformClick()
+            f.Close()
+        End Sub)
         Sesija.Glavna.mnuRadniNalozi.PerformClick()
-        Dim rn = Sesija.Upit(ZDekl.IMEMDB, "SELECT r.Sifra, r.NarKol FROM RadniNalozi r, RadNalProizv p WHERE r.Idb=p.Idb AND p.SifProiz='RN-P1' AND p.Kolicina=3")
-        Assert.That(rn.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)), [Is].EqualTo({"RN-M1 6"}), String.Join(vbLf, Ekran.Poruke))
+        Dim sql = "SELECT r.Sifra, r.NarKol FROM RadniNalozi r, RadNalProizv p WHERE r.Idb=p.Idb AND p.SifProiz='RN-P1' AND p.Kolicina=3"
+        Assert.That(Redovi(ZDekl.IMEMDB, sql), [Is].EqualTo({"RN-M1 6"}), Poruke)
     End Sub
 
     ''' <summary>A hand-over note of a work order's product to a sales warehouse takes its pieces into that warehouse's stock,
@@ -90,34 +85,27 @@ Public Class RadniNalozi
         Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
                "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 0, 0, 0, 0, 0, 0, 0)", idb, New Date(CInt(ZDekl.GODINA), 3, 1))
         Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadNalProizv (Idb, Red_br, SifProiz, Naziv, Kolicina, BrKomIzd, BrKomSkl, UkRNPVr) VALUES (@p0, 1, 'RN-P2', 'Stolica', 4, 0, 0, 200)", idb)
-        Ekran.KadSeOtvori(Of frmSkladista)(
-            Sub(f)
-                Redak(f.C1TrueDBGrid1, "Red_br", Skl + 1)
-                f.btnPreslikaj.PerformClick()
-            End Sub)
-        Ekran.KadSeOtvori(Of frmListRadNal)(
-            Sub(f)
-                Redak(f.C1TrueDBGrid1, "Idb", idb)
-                f.btnPreslikaj.PerformClick()
-            End Sub)
-        Ekran.KadSeOtvori(Of frmPredatnica)(
-            Sub(f)
-                f.Button1.PerformClick()
-                f.btnListaRN.PerformClick()
-                f.btnOK.PerformClick()
-            End Sub)
-        Ekran.KadSeOtvori(Of frmListaPredatnica)(
-            Sub(f)
-                f.btnNova.PerformClick()
-                f.Close()
-            End Sub)
+        Ekran.KadSeOtvori(Of frmSkladista)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Red_br", Skl + 1)
+            f.btnPreslikaj.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListRadNal)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Idb", idb)
+            f.btnPreslikaj.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmPredatnica)(Sub(f)
+            f.Button1.PerformClick()
+            f.btnListaRN.PerformClick()
+            f.btnOK.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListaPredatnica)(Sub(f)
+            f.btnNova.PerformClick()
+            f.Close()
+        End Sub)
         Sesija.Glavna.mnuPredatnice.PerformClick()
-        Dim poruke = String.Join(vbLf, Ekran.Poruke)
-        Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT TekKol" & (Skl + 1) & " FROM Roba WHERE Sifra='RN-P2'").Rows(0)(0), [Is].EqualTo(4), poruke)
-        Dim primka = Sesija.Upit("ROBZ" & ZDekl.RbFirme & "_" & ZDekl.GODINA, "SELECT Ulaz, NV FROM DokStavke WHERE Sifra='RN-P2'")
-        Assert.That(primka.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)), [Is].EqualTo({"4 200"}), poruke)
-        Dim rn = Sesija.Upit(ZDekl.IMEMDB, "SELECT l.Status, p.BrKomSkl FROM ListRadNal l, RadNalProizv p WHERE l.Idb=p.Idb AND p.Idb=" & idb)
-        Assert.That(rn.Rows(0)("Status") & " " & rn.Rows(0)("BrKomSkl"), [Is].EqualTo("x 4"), poruke)
+        Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT TekKol" & (Skl + 1) & " FROM Roba WHERE Sifra='RN-P2'"), [Is].EqualTo({"4"}), Poruke)
+        Assert.That(Redovi("ROBZ" & ZDekl.RbFirme & "_" & ZDekl.GODINA, "SELECT Ulaz, NV FROM DokStavke WHERE Sifra='RN-P2'"), [Is].EqualTo({"4 200"}))
+        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT l.Status, p.BrKomSkl FROM ListRadNal l, RadNalProizv p WHERE l.Idb=p.Idb AND p.Idb=" & idb), [Is].EqualTo({"x 4"}))
     End Sub
 
     ''' <summary>Opening stock of 10 at 2 shows in the warehouse's stock; an inventory that counts 7 gives a shortage of 3 in
@@ -125,78 +113,69 @@ Public Class RadniNalozi
     <Test>
     Public Sub OpeningStockShowsInStockAndInventoryGivesTheDifference()
         Artikl("RN-M3", "Vijak", 0)
-        Ekran.KadSeOtvori(Of frmPocStanje)(
-            Sub(f)
-                f.btnDodaj.PerformClick()
-                Upisi(f.C1TrueDBGrid1, "Sifra", "RN-M3")
-                Upisi(f.C1TrueDBGrid1, "Kolicina", "10")
-                Upisi(f.C1TrueDBGrid1, "Jed_cj", "2")
-                f.btnOK.PerformClick()
-            End Sub)
+        Ekran.KadSeOtvori(Of frmPocStanje)(Sub(f)
+            f.btnDodaj.PerformClick()
+            Upisi(f.C1TrueDBGrid1, "Sifra", "RN-M3")
+            Upisi(f.C1TrueDBGrid1, "Kolicina", "10")
+            Upisi(f.C1TrueDBGrid1, "Jed_cj", "2")
+            f.btnOK.PerformClick()
+        End Sub)
         Sesija.Glavna.mnuPocSt.PerformClick()
-        Dim stanje = Function() Sesija.Upit(ZDekl.IMELISTMDB, "SELECT TekKol" & Skl & ", TekSaldN" & Skl & " FROM Roba WHERE Sifra='RN-M3'").Rows(0).ItemArray
-        Assert.That(stanje(), [Is].EqualTo({10, 20}), String.Join(vbLf, Ekran.Poruke))
-
+        Dim stanje = "SELECT TekKol" & Skl & ", TekSaldN" & Skl & " FROM Roba WHERE Sifra='RN-M3'"
+        Assert.That(Redovi(ZDekl.IMELISTMDB, stanje), [Is].EqualTo({"10 20"}), Poruke)
         Dim razlike As DataView = Nothing
-        Ekran.KadSeOtvori(Of frmInventura)(
-            Sub(f)
-                Redak(f.C1TrueDBGrid1, "Sifra", "RN-M3")
-                Upisi(f.C1TrueDBGrid1, "InvStanje", "7")
-                f.btnOK.PerformClick()
-            End Sub)
-        Ekran.KadSeOtvori(Of frmInvRazlike)(
-            Sub(f)
-                razlike = CType(CType(f.C1TrueDBGrid1, DataGridView).DataSource, DataView)
-                f.btnIzlaz.PerformClick()
-            End Sub)
-        Ekran.KadSeOtvori(Of frmListaInventura)(
-            Sub(f)
-                f.btnNova.PerformClick()
-                f.btnRazlike.PerformClick()
-                f.Close()
-            End Sub)
+        Ekran.KadSeOtvori(Of frmInventura)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Sifra", "RN-M3")
+            Upisi(f.C1TrueDBGrid1, "InvStanje", "7")
+            f.btnOK.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmInvRazlike)(Sub(f)
+            razlike = CType(CType(f.C1TrueDBGrid1, DataGridView).DataSource, DataView)
+            f.btnIzlaz.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListaInventura)(Sub(f)
+            f.btnNova.PerformClick()
+            f.btnRazlike.PerformClick()
+            f.Close()
+        End Sub)
         Sesija.Glavna.mnuInvent.PerformClick()
-        Assert.That(razlike.Cast(Of DataRowView).Select(Function(r) r("Sifra") & " " & r("Tip") & " " & r("Kolicina")), [Is].EqualTo({"RN-M3 18 3"}), String.Join(vbLf, Ekran.Poruke))
-        Assert.That(stanje()(0), [Is].EqualTo(7))
+        Assert.That(razlike.Cast(Of DataRowView).Select(Function(r) r("Sifra") & " " & r("Tip") & " " & r("Kolicina")), [Is].EqualTo({"RN-M3 18 3"}), Poruke)
+        Assert.That(Redovi(ZDekl.IMELISTMDB, stanje)(0), Does.StartWith("7 "))
     End Sub
 
     ''' <summary>A material's code is refused as a work order's product, and the order given up on entry leaves nothing.</summary>
     <Test>
     Public Sub WorkOrderRefusesAMaterialAsProductAndLeavesNothingWhenGivenUp()
         Artikl("RN-M4", "Boja", 0)
-        Dim nalozi = Function() Sesija.Upit(ZDekl.IMEMDB, "SELECT COUNT(*) FROM ListRadNal").Rows(0)(0)
-        Dim prije = nalozi()
-        Ekran.KadSeOtvori(Of frmRadniNalogVise)(
-            Sub(f)
-                f.btnDodProizv.PerformClick()
-                Upisi(f.C1TrueDBGrid2, "SifProiz", "RN-M4")
-                CType(f.C1TrueDBGrid2, DataGridView).CancelEdit()
-                f.btnOdustani.PerformClick()
-            End Sub)
-        Ekran.KadSeOtvori(Of frmListRadNal)(
-            Sub(f)
-                f.btnNova.PerformClick()
-                f.Close()
-            End Sub)
+        Dim prije = Redovi(ZDekl.IMEMDB, "SELECT COUNT(*) FROM ListRadNal")
+        Ekran.KadSeOtvori(Of frmRadniNalogVise)(Sub(f)
+            f.btnDodProizv.PerformClick()
+            Upisi(f.C1TrueDBGrid2, "SifProiz", "RN-M4")
+            CType(f.C1TrueDBGrid2, DataGridView).CancelEdit()
+            f.btnOdustani.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListRadNal)(Sub(f)
+            f.btnNova.PerformClick()
+            f.Close()
+        End Sub)
         Sesija.Glavna.mnuRadniNalozi.PerformClick()
         Assert.That(Ekran.Poruke, Has.Member("Šifre RN-M4 nema u listi proizvoda."))
-        Assert.That(nalozi(), [Is].EqualTo(prije), String.Join(vbLf, Ekran.Poruke))
-        Assert.That(Sesija.Upit(ZDekl.IMEMDB, "SELECT * FROM RadNalProizv WHERE SifProiz='RN-M4'").Rows.Count, [Is].EqualTo(0))
+        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT COUNT(*) FROM ListRadNal"), [Is].EqualTo(prije), Poruke)
+        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT Idb FROM RadNalProizv WHERE SifProiz='RN-M4'"), [Is].Empty)
     End Sub
 
     ''' <summary>A product still in stock is not removed from the products list.</summary>
     <Test>
     Public Sub ProductInStockIsNotRemovedFromTheList()
         Artikl("RN-P5", "Polica", 1, 5, 10)
-        Ekran.KadSeOtvori(Of frmListaProizvoda)(
-            Sub(f)
-                Redak(f.C1TrueDBGrid1, "Sifra", "RN-P5")
-                f.btnBrisi.PerformClick()
-                f.btnIzlaz.PerformClick()
-            End Sub)
+        Ekran.KadSeOtvori(Of frmListaProizvoda)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Sifra", "RN-P5")
+            f.btnBrisi.PerformClick()
+            f.btnIzlaz.PerformClick()
+        End Sub)
         Sesija.Glavna.mnuListaProizvoda.PerformClick()
         Assert.That(Ekran.Poruke, Has.Member("Ne možete izbaciti sa popisa" & Chr(13) & "artikl čije stanje nije na nuli."))
-        Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM Roba WHERE Sifra='RN-P5'").Rows.Count, [Is].EqualTo(1))
+        Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT Naziv FROM Roba WHERE Sifra='RN-P5'"), [Is].EqualTo({"Polica"}))
     End Sub
 
     ''' <summary>Copying another product's norm (chosen in frmListaPrizvodaZaNormativ) adds its quantities to the materials
@@ -211,25 +190,21 @@ Public Class RadniNalozi
             Dim d = n.Split(" "c)
             Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Normativ (Red_br, SifrNorm, Sifra, Naziv, Jed_mj, Kolicina) VALUES (1, @p0, @p1, @p1, 'kom', @p2)", d(0), d(1), CInt(d(2)))
         Next
-        Ekran.KadSeOtvori(Of frmListaPrizvodaZaNormativ)(
-            Sub(f)
-                Redak(f.C1TrueDBGrid1, "Sifra", "RN-P6")
-                f.btnPreslikaj.PerformClick()
-            End Sub)
-        Ekran.KadSeOtvori(Of fmTipArtikla)(
-            Sub(f)
-                f.btnPrekopiraj.PerformClick()
-                f.btnOK.PerformClick()
-            End Sub)
-        Ekran.KadSeOtvori(Of frmListaProizvoda)(
-            Sub(f)
-                Redak(f.C1TrueDBGrid1, "Sifra", "RN-P7")
-                f.btnNormativ.PerformClick()
-                f.btnIzlaz.PerformClick()
-            End Sub)
+        Ekran.KadSeOtvori(Of frmListaPrizvodaZaNormativ)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Sifra", "RN-P6")
+            f.btnPreslikaj.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of fmTipArtikla)(Sub(f)
+            f.btnPrekopiraj.PerformClick()
+            f.btnOK.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListaProizvoda)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Sifra", "RN-P7")
+            f.btnNormativ.PerformClick()
+            f.btnIzlaz.PerformClick()
+        End Sub)
         Sesija.Glavna.mnuListaProizvoda.PerformClick()
-        Dim norm = Sesija.Upit(ZDekl.IMELISTMDB, "SELECT Sifra, Kolicina FROM Normativ WHERE SifrNorm='RN-P7' ORDER BY Sifra")
-        Assert.That(norm.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)), [Is].EqualTo({"RN-M5 3", "RN-M6 1"}), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT Sifra, Kolicina FROM Normativ WHERE SifrNorm='RN-P7' ORDER BY Sifra"), [Is].EqualTo({"RN-M5 3", "RN-M6 1"}), Poruke)
     End Sub
 
     ''' <summary>Puts an article (a material when normativ is 0, a product when 1) into the list, with the columns the forms
@@ -239,6 +214,15 @@ Public Class RadniNalozi
                "TipPoreza, Proizvodac, Mjera, MinKol, Normativ, GotProizv, RobUsl, DodanArt, TekKol" & Skl & ", TekSaldN" & Skl & ", TekSaldP" & Skl & ") " &
                "VALUES (1, @p0, @p1, '', '', '', 'kom', '', @p2, @p2, 0, @p2, 0, 0, '0', '', 1, 0, @p3, 0, 1, 2, @p4, @p5, @p5)", sifra, naziv, cijena, normativ, kol, kol * cijena)
     End Sub
+
+    ''' <summary>The rows of a query on baza, each as its values joined by spaces.</summary>
+    Private Shared Function Redovi(baza As String, sql As String) As String()
+        Return Sesija.Upit(baza, sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray()
+    End Function
+
+    Private Shared Function Poruke() As String
+        Return String.Join(vbLf, Ekran.Poruke)
+    End Function
 
     ''' <summary>Runs sql on baza with @p0, @p1... taken from vrijednosti.</summary>
     Private Shared Sub Izvrsi(baza As String, sql As String, ParamArray vrijednosti() As Object)

@@ -1,0 +1,360 @@
+Imports System.Data.SqlClient
+Imports Proizvodnja
+
+''' <summary>
+''' Year end and upkeep: closing and deleting a year, archives, stepping the stock back, the working
+''' copy, deleting a company, the databases as XML, options, languages, permissions and the user.
+''' </summary>
+<TestFixture>
+Public Class Godina
+
+    Private Kultura As Globalization.CultureInfo, Modul As Object
+
+    <SetUp>
+    Public Sub Pocetak()
+        ' The program writes dates as short date text into hr-HR data sets, as on the Croatian Windows it is made for.
+        Kultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("hr-HR")
+        Ekran.Ponisti()
+        ' The main window sets the module when it is first shown, which the session skips.
+        Modul = ZDekl.TMODUL
+        ZDekl.TMODUL = 11
+    End Sub
+
+    <TearDown>
+    Public Sub Kraj()
+        Threading.Thread.CurrentThread.CurrentCulture = Kultura
+        ZDekl.TMODUL = Modul
+    End Sub
+
+    ''' <summary>Runs sql on baza with @p0, @p1... taken from vrijednosti.</summary>
+    Private Shared Sub Izvrsi(baza As String, sql As String, ParamArray vrijednosti() As Object)
+        Using cn As New SqlConnection("Server=" & Sesija.Server & ";Database=" & baza & ";User Id=sa;Password=lozinka;Pooling=false"), cmd As New SqlCommand(sql, cn)
+            cmd.Parameters.AddRange(vrijednosti.Select(Function(v, i) New SqlParameter("@p" & i, v)).ToArray())
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>The first column of the query's rows.</summary>
+    Private Shared Function Stupac(baza As String, sql As String) As Object()
+        Return Sesija.Upit(baza, sql).Rows.Cast(Of DataRow).Select(Function(r) r(0)).ToArray()
+    End Function
+
+    Private Shared Function Vrijednost(baza As String, sql As String) As Object
+        Return Stupac(baza, sql).FirstOrDefault()
+    End Function
+
+    ''' <summary>The installation folder (Alati, Arhiviranje): two directories above the program's, as the program reaches it.</summary>
+    Private Shared Function Instalacija() As String
+        Return IO.Directory.GetParent(IO.Directory.GetParent(AppDomain.CurrentDomain.SetupInformation.ApplicationBase).FullName).FullName
+    End Function
+
+    ''' <summary>
+    ''' Puts an installation file where the program looks for it: Mono takes the Windows separators
+    ''' literally when it tests and writes files, but as separators when it reads XML.
+    ''' </summary>
+    Private Shared Sub Instaliraj(putanja As String, zapisi As Action(Of String))
+        zapisi(putanja)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(putanja.Replace("\", "/")))
+        zapisi(putanja.Replace("\", "/"))
+    End Sub
+
+    ''' <summary>A receipt of kolicina pieces of article sifra at 2.00 (selling price 3.00) into warehouse 1, on its card.</summary>
+    Private Shared Sub Primka(sifra As String, idb As Integer, kolicina As Double, datum As Date)
+        If Vrijednost(ZDekl.IMELISTMDB, "SELECT COUNT(*) FROM Roba WHERE Sifra='" & sifra & "'") = 0 Then
+            Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra, Naziv, Jed_mj, PC, StopaPDV, Mjera) VALUES (@p0, @p0, 'kom', 3, 25, 1)", sifra)
+        End If
+        Dim prije = Vrijednost(ZDekl.IMEMDB, "SELECT SUM(Ulaz - Izlaz) FROM DokStavke WHERE Tip<>20 AND Sifra='" & sifra & "'")
+        Dim stanje = kolicina + If(IsDBNull(prije), 0, prije)
+        Izvrsi(ZDekl.IMEMDB, "INSERT INTO TrgKnj (Idb, Tip, BrSkl, RbTK, Opis, Datum) VALUES (@p0, 1, 1, @p0, 'Primka', @p1)", idb, datum)
+        Izvrsi(ZDekl.IMEMDB, "INSERT INTO DokStavke (Idb, Ids, Tip, BrSkl, RbTK, Datum, Sifra, Naziv, Jed_mj, StopaPDV, Mjera, Kolicina, NC, PC, NV, PV, Ulaz, Izlaz, Stanje, NSaldo, PSaldo) " &
+               "VALUES (@p0, '1', 1, 1, @p0, @p1, @p2, @p2, 'kom', 25, 1, @p3, 2, 3, @p3 * 2, @p3 * 3, @p3, 0, @p4, @p4 * 2, @p4 * 3)", idb, datum, sifra, kolicina, stanje)
+    End Sub
+
+    ''' <summary>Closing the year creates next year's databases and carries each card's stock into them as opening stock.</summary>
+    <Test>
+    Public Sub ClosingTheYearCarriesTheStockIntoTheNextYear()
+        Primka("GZ1", 90001, 10, New Date(ZDekl.GODINA, 3, 1))
+        Ekran.KadSeOtvori(Of frmZakljucak)(Sub(f) f.btnOK.PerformClick())
+        Sesija.Glavna.mnuZakljuci.PerformClick()
+        Dim iduca = "MatZ1_" & (ZDekl.GODINA + 1)
+        Assert.That(Vrijednost("master", "SELECT COUNT(*) FROM sysdatabases WHERE name IN ('" & iduca & "', 'UraIraZ1_" & (ZDekl.GODINA + 1) & "')"), [Is].EqualTo(2), String.Join(vbLf, Ekran.Poruke))
+        Dim poc = Sesija.Upit(iduca, "SELECT Kolicina, NSaldo, PSaldo, Datum FROM DokStavke WHERE Tip=0 AND Sifra='GZ1'").Rows.Cast(Of DataRow).Select(Function(r) r.ItemArray)
+        Assert.That(poc, [Is].EqualTo({New Object() {10.0, 20.0, 30.0, New Date(ZDekl.GODINA + 1, 1, 1)}}))
+        Assert.That(Vrijednost(ZDekl.IMEMDB, "SELECT Ulaz FROM DokStavke WHERE Tip=20 AND Sifra='GZ1'"), [Is].EqualTo(-10.0))
+        Assert.That(Vrijednost(iduca, "SELECT COUNT(*) FROM TrgKnj WHERE Tip=0"), [Is].EqualTo(1))
+    End Sub
+
+    ''' <summary>Closing again after a new receipt replaces the opening stock and the closing entry instead of adding to them.</summary>
+    <Test>
+    Public Sub ClosingAgainReplacesTheOpeningStock()
+        Primka("GZ2", 90002, 4, New Date(ZDekl.GODINA, 3, 2))
+        Ekran.KadSeOtvori(Of frmZakljucak)(Sub(f) f.btnOK.PerformClick())
+        Sesija.Glavna.mnuZakljuci.PerformClick()
+        Primka("GZ2", 90003, 5, New Date(ZDekl.GODINA, 3, 3))
+        Sesija.Glavna.mnuZakljuci.PerformClick()
+        Assert.That(Stupac("MatZ1_" & (ZDekl.GODINA + 1), "SELECT Ulaz FROM DokStavke WHERE Tip=0 AND Sifra='GZ2'"), [Is].EqualTo({9.0}), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Stupac(ZDekl.IMEMDB, "SELECT Ulaz FROM DokStavke WHERE Tip=20 AND Sifra='GZ2'"), [Is].EqualTo({-9.0}))
+    End Sub
+
+    ''' <summary>Deleting a year drops its database and makes it again, empty; for retail through FormirajBazuMalopr.</summary>
+    <Test>
+    Public Sub DeletingTheYearLeavesAnEmptyDatabase()
+        Dim baza = ZDekl.IMEMDB, malopr = "MaloprZ1_" & ZDekl.GODINA
+        Izvrsi("master", "CREATE DATABASE " & malopr)
+        Izvrsi(malopr, "CREATE TABLE Stari (Broj int)")
+        Ekran.KadSeOtvori(Of frmBrisiGodinu)(Sub(f)
+                                                 f.btnNastavi.PerformClick() : f.chkUraIra.Checked = False : f.btnBrisi.PerformClick()
+                                             End Sub)
+        Try
+            ZDekl.TMODUL = 6 : ZDekl.IMEMDB = malopr
+            Sesija.Glavna.mnuBrisiGod.PerformClick()
+        Finally
+            ZDekl.IMEMDB = baza
+        End Try
+        StringAssert.Contains("knjigovodstvo za firmu " & ZDekl.ime_firme & " za godinu", Ekran.Poruke.FirstOrDefault())
+        Assert.That(Stupac(malopr, "SELECT name FROM sysobjects WHERE type='U'"), [Is].SupersetOf({"TrgKnj", "DokStavke", "InvListe"}).And.Not.Contains("Stari"), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Vrijednost(malopr, "SELECT COUNT(*) FROM DokStavke"), [Is].EqualTo(0))
+    End Sub
+
+    ''' <summary>Stepping the stock back deletes the last document with its lines and sets the article's stock back.</summary>
+    <Test>
+    Public Sub SteppingBackDeletesTheLastDocument()
+        Primka("GZ3", 99001, 6, New Date(ZDekl.GODINA, 12, 30))
+        Primka("GZ3", 99002, 2, New Date(ZDekl.GODINA, 12, 31))
+        Ekran.KadSeOtvori(Of frmVratiStanje)(Sub(f)
+                                                 f.btnVratiZaKorak.PerformClick() : f.Close()
+                                             End Sub)
+        Sesija.Glavna.mnuNastimavanje.PerformClick()
+        Assert.That(Vrijednost(ZDekl.IMEMDB, "SELECT COUNT(*) FROM TrgKnj WHERE Idb=99002"), [Is].EqualTo(0), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Stupac(ZDekl.IMEMDB, "SELECT Idb FROM DokStavke WHERE Sifra='GZ3'"), [Is].EqualTo({99001}))
+        Assert.That(Vrijednost(ZDekl.IMELISTMDB, "SELECT " & ZDekl.GTekKol & " FROM Roba WHERE Sifra='GZ3'"), [Is].EqualTo(6.0))
+    End Sub
+
+    ''' <summary>Working in a copy: going back to the original drops what was changed in the copy.</summary>
+    <Test>
+    Public Sub GoingBackFromTheCopyRestoresTheOriginal()
+        Ekran.KadSeOtvori(Of frmKopija)(Sub(f) f.Button2.PerformClick())
+        Sesija.Glavna.mnuKopija.PerformClick()
+        Assert.That(ZDekl.KOPIJA, [Is].True, String.Join(vbLf, Ekran.Poruke))
+        StringAssert.EndsWith("(KOPIJA)", Sesija.Glavna.Text)
+        Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra, Naziv) VALUES ('GZK', 'Samo u kopiji')")
+        Sesija.Glavna.mnuKopija.PerformClick()
+        Assert.That(ZDekl.KOPIJA, [Is].False)
+        Assert.That(Vrijednost(ZDekl.IMELISTMDB, "SELECT COUNT(*) FROM Roba WHERE Sifra='GZK'"), [Is].EqualTo(0))
+        Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
+    ''' <summary>Deleting a company from the company list drops all its databases and its row; the company in use is refused.</summary>
+    <Test>
+    Public Sub DeletingACompanyDropsItsDatabases()
+        Izvrsi("KnjigZ", "INSERT INTO Firme (Rbr, Naziv) VALUES (7, 'Firma za brisanje')")
+        For Each b In {"ListeZ7", "MatZ7_" & ZDekl.GODINA, "UraIraZ7_" & ZDekl.GODINA}
+            Izvrsi("master", "CREATE DATABASE " & b)
+        Next
+        Ekran.KadSeOtvori(Of frmBrisiFirmu)(Sub(f)
+                                                f.btnNastavi.PerformClick() : f.btnBrisi.PerformClick()
+                                            End Sub)
+        Ekran.KadSeOtvori(Of frmListaFirmi)(Sub(f)
+                                                Dim firme = CType(f.C1TrueDBGrid2.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CInt(r("Rbr"))).ToList()
+                                                f.BindingContext(f.C1TrueDBGrid2.DataSource).Position = firme.IndexOf(CInt(ZDekl.RbFirme)) : f.btnBrisi.PerformClick()
+                                                f.BindingContext(f.C1TrueDBGrid2.DataSource).Position = firme.IndexOf(7) : f.btnBrisi.PerformClick() : f.Close()
+                                            End Sub)
+        Sesija.Glavna.mnuFirme.PerformClick()
+        StringAssert.StartsWith("Ne možete obrisati firmu na kojoj trenutno radite.", Ekran.Poruke.FirstOrDefault())
+        Assert.That(Stupac("master", "SELECT name FROM sysdatabases WHERE name LIKE '%Z7%' OR name = 'ListeZ1'"), [Is].EqualTo({"ListeZ1"}), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Stupac("KnjigZ", "SELECT Naziv FROM Firme"), Has.Member(ZDekl.ime_firme).And.No.Member("Firma za brisanje"))
+    End Sub
+
+    ''' <summary>
+    ''' Archiving from the module backs up and compresses the common, list, invoice and materials
+    ''' databases into a daily archive, which the archive list then offers for the module.
+    ''' </summary>
+    <Test>
+    Public Sub ArchivingBacksUpTheCompanysDatabases()
+        Dim postava = ZDekl.PostavaPath, veza = ZDekl.TConnStr, ponudjene As DataView = Nothing
+        IO.Directory.CreateDirectory(Instalacija() & "\Arhiviranje")
+        Instaliraj(Instalacija() & "\Arhiviranje\ArhIni.XML", Sub(p) IO.File.WriteAllText(p, "<xml><Postava><Stavka type=""IDLArh"">1</Stavka></Postava></xml>"))
+        Ekran.KadSeOtvori(Of frmNovaArhiva)(Sub(f)
+                                                f.btnArhiviraj.PerformClick() : f.btnNatrag.PerformClick()
+                                            End Sub)
+        Ekran.KadSeOtvori(Of frmArhive)(Sub(f)
+                                            ponudjene = f.C1TrueDBGrid1.DataSource : f.btnNatrag.PerformClick()
+                                        End Sub)
+        Ekran.KadSeOtvori(Of frmIzborArhive)(Sub(f)
+                                                 f.btnSpremiN.PerformClick() : f.btnUzmiArhivuN.PerformClick() : f.btnIzlaz.PerformClick()
+                                             End Sub)
+        Try
+            Sesija.Glavna.mnuArhiviranje.PerformClick()
+        Finally
+            ZDekl.PostavaPath = postava : ZDekl.TConnStr = veza
+            ' The XML copies land beside bin, as "bin\<database>_ds.XML".
+            Dim testovi = IO.Path.GetDirectoryName(IO.Path.GetDirectoryName(Instalacija()))
+            For Each x In IO.Directory.GetFiles(testovi).Where(Function(n) IO.Path.GetFileName(n).StartsWith("bin\"))
+                IO.File.Delete(x)
+            Next
+        End Try
+        Dim arhive = Sesija.Upit("Arhiva", "SELECT Modul, Staza, ImeFajla FROM Arhive ORDER BY Red_br")
+        Assert.That(arhive.Rows.Cast(Of DataRow).Select(Function(r) r(0)), [Is].EqualTo({"KnjigZ", "ListeZ", "Ura/Ira", "Materijalno/proizvodnja"}), String.Join(vbLf, Ekran.Poruke))
+        For Each r As DataRow In arhive.Rows
+            Assert.That(IO.File.Exists(IO.Path.Combine(r("Staza"), r("ImeFajla") & ".kompres")), r("ImeFajla"))
+        Next
+        StringAssert.EndsWith("MatZ1_" & ZDekl.GODINA, arhive.Rows(3)("ImeFajla"))
+        Assert.That(ponudjene.Cast(Of DataRowView).Select(Function(r) r("ImeFajla")), [Is].EqualTo({arhive.Rows(3)("ImeFajla")}))
+    End Sub
+
+    ''' <summary>A database saved as an XML data file and loaded back is dropped, made again and refilled from the file.</summary>
+    <Test>
+    Public Sub SavedXmlLoadsBackIntoTheDatabase()
+        Izvrsi(ZDekl.IMEUIMDB, "INSERT INTO Dummy (Text1) VALUES ('GZ-XML')")
+        Dim fajl = "", izabran = ""
+        Ekran.KadSeOtvori(Of frmSpremiUXML)(Sub(f)
+                                                f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMEUIMDB : f.btnNapred.PerformClick()
+                                                f.RadioButton2.Checked = True
+                                                For i = 1 To 3 : f.btnNapred.PerformClick() : Next
+                                                fajl = f.lblLokacija.Text & "\" & f.lblFajl.Text
+                                                izabran = IO.Path.Combine(f.lblLokacija.Text, f.lblFajl.Text) : f.Close()
+                                            End Sub)
+        Sesija.Glavna.mnuSpremiXML.PerformClick()
+        ' The file as an open dialog gives it: Mono reads the backslash of the written name as a separator.
+        IO.File.Copy(fajl, izabran, True)
+        Izvrsi(ZDekl.IMEUIMDB, "DELETE FROM Dummy WHERE Text1='GZ-XML'")
+        Ekran.KadSeOtvori(Of frmSpremiUXML)(Sub(f)
+                                                f.RadioButton3.Checked = True : f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMEUIMDB
+                                                For i = 1 To 3 : f.btnNapred.PerformClick() : Next
+                                                f.lblLokacija.Text = izabran & ".nema" : f.btnUcitaj.PerformClick() : f.lblLokacija.Text = izabran
+                                                f.btnUcitaj.PerformClick() : f.Close()
+                                            End Sub)
+        Sesija.Glavna.mnuSpremiXML.PerformClick()
+        IO.File.Delete(fajl) : IO.File.Delete(izabran)
+        StringAssert.EndsWith("ne postoji.", Ekran.Poruke.FirstOrDefault())
+        Assert.That(Vrijednost(ZDekl.IMEUIMDB, "SELECT COUNT(*) FROM Dummy WHERE Text1='GZ-XML'"), [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
+    ''' <summary>
+    ''' Saving the databases for sending writes each as XML into the working folder c:\TempBaze and
+    ''' notes company, module and year in the common database (zipping needs the installation's PKZIP).
+    ''' </summary>
+    <Test>
+    Public Sub SavingForSendingWritesTheDatabasesAsXml()
+        Ekran.KadSeOtvori(Of frmSpremiSaljiBaze)(Sub(f)
+                                                     f.btnNapred.PerformClick() : f.btnPretvori.PerformClick() : f.Close()
+                                                 End Sub)
+        Sesija.Glavna.mnuSnimiZapakuj.PerformClick()
+        Dim ds As New DataSet
+        Using tok = IO.File.OpenRead("c:\TempBaze\ListeZ1.XML")
+            ds.ReadXml(tok)
+        End Using
+        Assert.That(ds.Tables.Contains("Roba"), String.Join(vbLf, Ekran.Poruke))
+        Assert.That({"MatZ1", "UraIraZ1", "Knjg" & ZDekl.GODINA}.Where(Function(b) Not IO.File.Exists("c:\TempBaze\" & b & ".XML")), [Is].Empty)
+        Dim d = Sesija.Upit("KnjigZ", "SELECT Text1, Text2, Text4, Broj1 FROM Dummy").Rows(0)
+        Assert.That(d.ItemArray, [Is].EqualTo({ZDekl.ime_firme, "Proizvodnja", CStr(ZDekl.GODINA), 1.0}))
+    End Sub
+
+    ''' <summary>The options dialogs hand their settings back on closing; leaving levelling for later is warned about.</summary>
+    <Test>
+    Public Sub OptionsAreTakenOverOnClosing()
+        Ekran.KadSeOtvori(Of frmOpcije)(Sub(f)
+                                            f.chkObrNiv.Checked = False : f.lblBoja.BackColor = Drawing.Color.LightBlue : f.Button1.PerformClick()
+                                        End Sub)
+        Ekran.KadSeOtvori(Of frmOpcijeProiz)(Sub(f)
+                                                 f.rbtJedan.Checked = True : f.btnOK.PerformClick()
+                                             End Sub)
+        Dim boja = Sesija.Glavna.BackColor
+        Try
+            Sesija.Glavna.mnuOpcije.PerformClick()
+            Sesija.Glavna.mnuOpcijeProizvodnje.PerformClick()
+            Assert.That({ZDekl.OBRNIV, Sesija.Glavna.BackColor.ToArgb, Dekl.BRPROIZPODOK}, [Is].EqualTo({False, Drawing.Color.LightBlue.ToArgb, 1}))
+            StringAssert.StartsWith("Skinuli ste oznaku", Ekran.Poruke.FirstOrDefault())
+        Finally
+            ZDekl.OBRNIV = True : Dekl.BRPROIZPODOK = 2 : Sesija.Glavna.BackColor = boja
+        End Try
+    End Sub
+
+    ''' <summary>A word added in the dictionary is saved, and choosing English translates the language dialog by it.</summary>
+    <Test>
+    Public Sub DictionaryWordTranslatesTheChosenLanguage()
+        Dim shema = Instalacija() & "\Alati\DictSch.xml", rjecnik = Instalacija() & "\Alati\Dictionary.xml", jezik = ZDekl.JEZIK, gumb = ""
+        Dim prazan As New DataSet("dsRjecnik")
+        prazan.Tables.Add("Rjecnik").Columns.Add("ID", GetType(Integer))
+        For Each j In {"HRV", "ENG", "GER", "ITA", "ESP", "SLO", "ALB"}
+            prazan.Tables(0).Columns.Add(j)
+        Next
+        Instaliraj(shema, AddressOf prazan.WriteXmlSchema)
+        Ekran.KadSeOtvori(Of frmRjecnik)(Sub(f)
+                                             f.btnDodaj.PerformClick() : Dim red = CType(f.C1TrueDBGrid1.DataSource, DataView)(0)
+                                             red("HRV") = "Odustani" : red("ENG") = "Cancel" : red.EndEdit() : f.btnOK.PerformClick()
+                                         End Sub)
+        Ekran.KadSeOtvori(Of frmJezici)(Sub(f)
+                                            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.LBLRjecnik, {EventArgs.Empty})
+                                            f.ComboBox1.SelectedItem = "English" : gumb = f.btnOdustani.Text : f.btnOK.PerformClick()
+                                        End Sub)
+        Try
+            ZDekl.JEZIK = 0
+            ' Opened as the login dialog's language label opens it.
+            Dim jezici As New frmJezici
+            jezici.ShowDialog()
+            jezici.Dispose()
+            Assert.That({ZDekl.JEZIK, gumb}, [Is].EqualTo({1, "Cancel"}), String.Join(vbLf, Ekran.Poruke))
+            Dim spremljen As New DataSet
+            Using tok = IO.File.OpenRead(rjecnik)
+                spremljen.ReadXml(tok)
+            End Using
+            Assert.That(spremljen.Tables("Rjecnik").Rows(0)("ENG"), [Is].EqualTo("Cancel"))
+        Finally
+            ZDekl.JEZIK = jezik : ZDekl.RJECNIKUCITAN = False
+            IO.File.Delete(shema) : IO.File.Delete(rjecnik)
+        End Try
+    End Sub
+
+    ''' <summary>An employee made view-only keeps it, with the list of options that can be allowed.</summary>
+    <Test>
+    Public Sub PermissionsAreSavedForTheEmployee()
+        Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Zaposleni (Red_br, IDZap, Ime, Sifra, StatDozv, ZabrIzmjene) VALUES (77, 77, 'Djelatnik', 'GZD', 1, 0)")
+        Ekran.KadSeOtvori(Of frmDozvole)(Sub(f)
+                                             f.rbtSamoPregled.Checked = True : f.btnIzlaz.PerformClick()
+                                         End Sub)
+        Ekran.KadSeOtvori(Of frmListaZaposlenih)(Sub(f)
+                                                     Dim zaposleni As DataView = f.C1TrueDBGrid1.DataSource
+                                                     f.BindingContext(zaposleni).Position = zaposleni.Cast(Of DataRowView).ToList().FindIndex(Function(r) r("Sifra") = "GZD")
+                                                     f.Button1.PerformClick() : f.btnIzlaz.PerformClick()
+                                                 End Sub)
+        Sesija.Glavna.mnuZaposleni.PerformClick()
+        Assert.That(Vrijednost(ZDekl.IMELISTMDB, "SELECT StatDozv FROM Zaposleni WHERE IDZap=77"), [Is].EqualTo(3), String.Join(vbLf, Ekran.Poruke))
+        ' SpremiXML is added after the defaults were first saved, so it is saved by an update after inserts.
+        Assert.That(Stupac(ZDekl.IMEMDB, "SELECT Sifra FROM DozvTemp WHERE IDZap=77"), [Is].SupersetOf({"ZakljGod", "BrisiGod", "Arhiviranje", "Kopija", "SpremiXML"}), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
+    ''' <summary>A view-only login (permission 3) can open closing and deleting a year but not run them.</summary>
+    <Test>
+    Public Sub ViewOnlyLoginCannotCloseOrDeleteTheYear()
+        Dim dozvola = ZDekl.STATDOZV, omoguceni As New List(Of Boolean)
+        Ekran.KadSeOtvori(Of frmZakljucak)(Sub(f)
+                                               omoguceni.Add(f.btnOK.Enabled) : f.btnOdustani.PerformClick()
+                                           End Sub)
+        Ekran.KadSeOtvori(Of frmBrisiGodinu)(Sub(f)
+                                                 omoguceni.Add(f.btnNastavi.Enabled) : f.btnOdustani.PerformClick()
+                                             End Sub)
+        Try
+            ZDekl.STATDOZV = 3
+            Sesija.Glavna.mnuZakljuci.PerformClick()
+            Sesija.Glavna.mnuBrisiGod.PerformClick()
+        Finally
+            ZDekl.STATDOZV = dozvola
+        End Try
+        Assert.That(omoguceni, [Is].EqualTo({False, False}))
+    End Sub
+
+    ''' <summary>The user dialog shows the licensed user the program read.</summary>
+    <Test>
+    Public Sub UserDialogShowsTheLicensedUser()
+        Dim podaci = ""
+        Ekran.KadSeOtvori(Of frmKorisnik)(Sub(f)
+                                              podaci = f.lblPodaci.Text : f.btnIzlaz.PerformClick()
+                                          End Sub)
+        Sesija.Glavna.mnuKorisnik.PerformClick()
+        Assert.That(podaci.Split({vbCrLf}, StringSplitOptions.None), [Is].EqualTo({ZDekl.TImeKrsnk, ZDekl.TAdresaKrsnk, ZDekl.TGradKrsnk, ZDekl.TSerBrojKrsnk, CStr(ZDekl.TBrojFirmiKrsnk)}))
+    End Sub
+
+End Class
