@@ -120,6 +120,7 @@ Partial Public Class frmTFirma
             If Val(pomRow("StopaPdv")) = 0 Then pomRow("StopaPdv") = ZDekl.StopaPDV
             If Val(pomRow("StopaPDVP")) = 0 Then pomRow("StopaPDVP") = ZDekl.StopaPDVP
             If Val(pomRow("StopaPdvPolj")) = 0 Then pomRow("StopaPdvPolj") = ZDekl.StopaPDVPolj
+            FirmeCM.Refresh()
 
             PrevImeListMdb = ZDekl.IMELISTMDB
 

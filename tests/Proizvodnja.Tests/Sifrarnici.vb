@@ -182,6 +182,32 @@ Public Class Sifrarnici
         Assert.That(Stupac(ZDekl.IMELISTMDB, "SELECT Ime FROM Zaposleni WHERE Ime = '' OR Ime IS NULL"), [Is].Empty)
     End Sub
 
+    ''' <summary>A new company from the company list is saved under the next number and becomes the open one, with its own databases; the first one opens again.</summary>
+    <Test>
+    Public Sub NewCompanyIsSavedAndOpened()
+        Dim rb = CInt(ZDekl.RbFirme)
+        Kad(Of frmTFirma)(Sub(f)
+                              f.txtNaziv.Text = "Druga firma"
+                              f.btnOK.PerformClick()
+                          End Sub)
+        Kad(Of frmListaFirmi)(Sub(f) f.btnNova.PerformClick())
+        Try
+            Sesija.Glavna.mnuFirme.PerformClick()
+            Provjeri()
+            Dim nova = Stupac("KnjigZ", "SELECT Rbr FROM Firme WHERE Naziv = 'Druga firma'")
+            Assert.That(nova, [Is].EqualTo({CStr(ZDekl.RbFirme)}), String.Join(vbLf, Ekran.Poruke))
+            Assert.That(Stupac("master", "SELECT name FROM master..sysdatabases"), [Is].SupersetOf({"MatZ" & nova(0) & "_" & ZDekl.GODINA, "UraIraZ" & nova(0) & "_" & ZDekl.GODINA}))
+        Finally
+            Kad(Of frmTFirma)(Sub(f) f.btnOK.PerformClick())
+            Kad(Of frmListaFirmi)(Sub(f)
+                                      Dim firme = CType(f.C1TrueDBGrid2.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CInt(r("Rbr"))).ToList()
+                                      f.BindingContext(f.C1TrueDBGrid2.DataSource).Position = firme.IndexOf(rb) : f.btnOtvori.PerformClick()
+                                  End Sub)
+            Sesija.Glavna.mnuFirme.PerformClick()
+        End Try
+        Assert.That(CInt(ZDekl.RbFirme), [Is].EqualTo(rb))
+    End Sub
+
     ''' <summary>Warehouses: with changes enabled a warehouse is added and chosen with OK; it is saved and becomes the current one.</summary>
     <Test>
     Public Sub WarehouseAddedAndChosenBecomesCurrent()
