@@ -5,6 +5,8 @@ cd "$(dirname "$0")"
 . ./start-sqlserver.sh
 # The program keeps its schema files in c:\NordazaSchemeZ; under Mono that is a folder of the current one.
 mkdir -p c:/NordazaSchemeZ
+# The forms' Windows font is looked up as a font of Arial's widths (see fonts.conf).
+export FONTCONFIG_FILE="$PWD/fonts.conf"
 if [ -n "${DISPLAY:-}" ]; then
   mono src/bin/Debug/net48/Proizvodnja.exe
 else
