@@ -115,8 +115,8 @@ Public Class frmBrojEtiketa
 
             Ficeri = 0
             If TOZN = 1 Then
-                For Ficeri = 0 To RobaDV.Count - 1
-                    Povratna = RobaDV.Find(SSifre(Ficeri).ToString)
+                For Ficeri = 0 To UBound(SSifre)
+                    Povratna = RobaDV.Find("" & SSifre(Ficeri))
                     If Povratna > -1 Then
                         RobaCM.Position = CType(Povratna, Integer)
                         DRow2 = RobaCM.Current

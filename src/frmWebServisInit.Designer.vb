@@ -69,7 +69,6 @@ Partial Class frmWebServisInit
         '
         'btnIzlaz
         '
-        Me.btnIzlaz.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnIzlaz.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
         Me.btnIzlaz.Location = New System.Drawing.Point(221, 266)
         Me.btnIzlaz.Name = "btnIzlaz"
