@@ -663,8 +663,8 @@ Namespace C1.Win.C1TrueDBGrid
             End Get
             Set(value As Integer)
                 mRowHeight = value
-                ' Never lower than the font needs, or the cell text is not drawn at all.
-                value = Math.Max(value, Font.Height + 5)
+                ' Never lower than the font needs, or the cell text is not drawn at all (raised borders take a pixel more).
+                value = Math.Max(value, Font.Height + If(CellBorderStyle = DataGridViewCellBorderStyle.Raised, 6, 5))
                 RowTemplate.Height = value
                 For Each r As DataGridViewRow In Rows
                     r.Height = value
@@ -915,6 +915,19 @@ Namespace C1.Win.C1TrueDBGrid
             EnterKey(e)
             If Not e.Handled Then MyBase.OnKeyPress(e)
         End Sub
+
+        ' The DataGridView takes Enter as a dialog key (to the next row) before any KeyDown or KeyPress:
+        ' here it goes to the form's handlers, as the other keys do; one that moves the focus away ends it.
+        Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
+            If keyData <> Keys.Enter Then Return MyBase.ProcessDialogKey(keyData)
+            Dim kd As New KeyEventArgs(keyData)
+            RaiseEvent KeyDown(Me, kd)
+            If kd.Handled OrElse Not ContainsFocus Then Return True
+            Dim kp As New KeyPressEventArgs(ChrW(13))
+            RaiseEvent KeyPress(Me, kp)
+            EnterKey(kp)
+            Return True
+        End Function
 
         ''' <summary>Enter not taken by the form's handlers ends the edit and moves to the next column.</summary>
         Private Sub EnterKey(e As KeyPressEventArgs)
