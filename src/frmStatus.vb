@@ -10,6 +10,13 @@ Public Class frmStatus
 
     End Sub
 
+    ' Under Mono a window without a taskbar button, shown while a modal dialog runs, ignores Close and
+    ' stays on screen over the others; it is hidden first.
+    Public Shadows Sub Close()
+        Me.Hide()
+        MyBase.Close()
+    End Sub
+
     Private Sub lblStatus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblStatus.Click
         Exit Sub
     End Sub
