@@ -27,14 +27,6 @@ Public Class Godina
         ZDekl.TMODUL = Modul
     End Sub
 
-    ''' <summary>Runs sql on baza with @p0, @p1... taken from vrijednosti.</summary>
-    Private Shared Sub Izvrsi(baza As String, sql As String, ParamArray vrijednosti() As Object)
-        Using cn As New SqlConnection("Server=" & Sesija.Server & ";Database=" & baza & ";User Id=sa;Password=lozinka;Pooling=false"), cmd As New SqlCommand(sql, cn)
-            cmd.Parameters.AddRange(vrijednosti.Select(Function(v, i) New SqlParameter("@p" & i, v)).ToArray())
-            cn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
 
     ''' <summary>The first column of the query's rows.</summary>
     Private Shared Function Stupac(baza As String, sql As String) As Object()
@@ -63,12 +55,12 @@ Public Class Godina
     ''' <summary>A receipt of kolicina pieces of article sifra at 2.00 (selling price 3.00) into warehouse 1, on its card.</summary>
     Private Shared Sub Primka(sifra As String, idb As Integer, kolicina As Double, datum As Date)
         If Vrijednost(ZDekl.IMELISTMDB, "SELECT COUNT(*) FROM Roba WHERE Sifra='" & sifra & "'") = 0 Then
-            Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra, Naziv, Jed_mj, PC, StopaPDV, Mjera) VALUES (@p0, @p0, 'kom', 3, 25, 1)", sifra)
+            Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra, Naziv, Jed_mj, PC, StopaPDV, Mjera) VALUES (@p0, @p0, 'kom', 3, 25, 1)", sifra)
         End If
         Dim prije = Vrijednost(ZDekl.IMEMDB, "SELECT SUM(Ulaz - Izlaz) FROM DokStavke WHERE Tip<>20 AND Sifra='" & sifra & "'")
         Dim stanje = kolicina + If(IsDBNull(prije), 0, prije)
-        Izvrsi(ZDekl.IMEMDB, "INSERT INTO TrgKnj (Idb, Tip, BrSkl, RbTK, Opis, Datum) VALUES (@p0, 1, 1, @p0, 'Primka', @p1)", idb, datum)
-        Izvrsi(ZDekl.IMEMDB, "INSERT INTO DokStavke (Idb, Ids, Tip, BrSkl, RbTK, Datum, Sifra, Naziv, Jed_mj, StopaPDV, Mjera, Kolicina, NC, PC, NV, PV, Ulaz, Izlaz, Stanje, NSaldo, PSaldo) " &
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO TrgKnj (Idb, Tip, BrSkl, RbTK, Opis, Datum) VALUES (@p0, 1, 1, @p0, 'Primka', @p1)", idb, datum)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO DokStavke (Idb, Ids, Tip, BrSkl, RbTK, Datum, Sifra, Naziv, Jed_mj, StopaPDV, Mjera, Kolicina, NC, PC, NV, PV, Ulaz, Izlaz, Stanje, NSaldo, PSaldo) " &
                "VALUES (@p0, '1', 1, 1, @p0, @p1, @p2, @p2, 'kom', 25, 1, @p3, 2, 3, @p3 * 2, @p3 * 3, @p3, 0, @p4, @p4 * 2, @p4 * 3)", idb, datum, sifra, kolicina, stanje)
     End Sub
 
@@ -102,8 +94,8 @@ Public Class Godina
     <Test>
     Public Sub DeletingTheYearLeavesAnEmptyDatabase()
         Dim baza = ZDekl.IMEMDB, malopr = "MaloprZ1_" & ZDekl.GODINA
-        Izvrsi("master", "CREATE DATABASE " & malopr)
-        Izvrsi(malopr, "CREATE TABLE Stari (Broj int)")
+        Sesija.Izvrsi("master", "CREATE DATABASE " & malopr)
+        Sesija.Izvrsi(malopr, "CREATE TABLE Stari (Broj int)")
         Ekran.KadSeOtvori(Of frmBrisiGodinu)(Sub(f)
                                                  f.btnNastavi.PerformClick() : f.chkUraIra.Checked = False : f.btnBrisi.PerformClick()
                                              End Sub)
@@ -139,7 +131,7 @@ Public Class Godina
         Sesija.Glavna.mnuKopija.PerformClick()
         Assert.That(ZDekl.KOPIJA, [Is].True, String.Join(vbLf, Ekran.Poruke))
         StringAssert.EndsWith("(KOPIJA)", Sesija.Glavna.Text)
-        Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra, Naziv) VALUES ('GZK', 'Samo u kopiji')")
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra, Naziv) VALUES ('GZK', 'Samo u kopiji')")
         Sesija.Glavna.mnuKopija.PerformClick()
         Assert.That(ZDekl.KOPIJA, [Is].False)
         Assert.That(Vrijednost(ZDekl.IMELISTMDB, "SELECT COUNT(*) FROM Roba WHERE Sifra='GZK'"), [Is].EqualTo(0))
@@ -149,9 +141,9 @@ Public Class Godina
     ''' <summary>Deleting a company from the company list drops all its databases and its row; the company in use is refused.</summary>
     <Test>
     Public Sub DeletingACompanyDropsItsDatabases()
-        Izvrsi("KnjigZ", "INSERT INTO Firme (Rbr, Naziv) VALUES (7, 'Firma za brisanje')")
+        Sesija.Izvrsi("KnjigZ", "INSERT INTO Firme (Rbr, Naziv) VALUES (7, 'Firma za brisanje')")
         For Each b In {"ListeZ7", "MatZ7_" & ZDekl.GODINA, "UraIraZ7_" & ZDekl.GODINA}
-            Izvrsi("master", "CREATE DATABASE " & b)
+            Sesija.Izvrsi("master", "CREATE DATABASE " & b)
         Next
         Ekran.KadSeOtvori(Of frmBrisiFirmu)(Sub(f)
                                                 f.btnNastavi.PerformClick() : f.btnBrisi.PerformClick()
@@ -207,7 +199,7 @@ Public Class Godina
     ''' <summary>A database saved as an XML data file and loaded back is dropped, made again and refilled from the file.</summary>
     <Test>
     Public Sub SavedXmlLoadsBackIntoTheDatabase()
-        Izvrsi(ZDekl.IMEUIMDB, "INSERT INTO Dummy (Text1) VALUES ('GZ-XML')")
+        Sesija.Izvrsi(ZDekl.IMEUIMDB, "INSERT INTO Dummy (Text1) VALUES ('GZ-XML')")
         Dim fajl = "", izabran = ""
         Ekran.KadSeOtvori(Of frmSpremiUXML)(Sub(f)
                                                 f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMEUIMDB : f.btnNapred.PerformClick()
@@ -219,7 +211,7 @@ Public Class Godina
         Sesija.Glavna.mnuSpremiXML.PerformClick()
         ' The file as an open dialog gives it: Mono reads the backslash of the written name as a separator.
         IO.File.Copy(fajl, izabran, True)
-        Izvrsi(ZDekl.IMEUIMDB, "DELETE FROM Dummy WHERE Text1='GZ-XML'")
+        Sesija.Izvrsi(ZDekl.IMEUIMDB, "DELETE FROM Dummy WHERE Text1='GZ-XML'")
         Ekran.KadSeOtvori(Of frmSpremiUXML)(Sub(f)
                                                 f.RadioButton3.Checked = True : f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMEUIMDB
                                                 For i = 1 To 3 : f.btnNapred.PerformClick() : Next
@@ -311,7 +303,7 @@ Public Class Godina
     ''' <summary>An employee made view-only keeps it, with the list of options that can be allowed.</summary>
     <Test>
     Public Sub PermissionsAreSavedForTheEmployee()
-        Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Zaposleni (Red_br, IDZap, Ime, Sifra, StatDozv, ZabrIzmjene) VALUES (77, 77, 'Djelatnik', 'GZD', 1, 0)")
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Zaposleni (Red_br, IDZap, Ime, Sifra, StatDozv, ZabrIzmjene) VALUES (77, 77, 'Djelatnik', 'GZD', 1, 0)")
         Ekran.KadSeOtvori(Of frmDozvole)(Sub(f)
                                              f.rbtSamoPregled.Checked = True : f.btnIzlaz.PerformClick()
                                          End Sub)

@@ -14,7 +14,7 @@ Public Class RadniNalozi
 
     <OneTimeSetUp>
     Public Sub Priprema()
-        Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Skladista (Red_br, ImeSkl, Tip, ImeTipa) VALUES (@p0, 'Proizvodnja RN', 2, 'Materijalno')", Skl)
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Skladista (Red_br, ImeSkl, Tip, ImeTipa) VALUES (@p0, 'Proizvodnja RN', 2, 'Materijalno')", Skl)
     End Sub
 
     ''' <summary>Dates go as short date text into hr-HR data sets, as on the Croatian Windows the program is made for; the
@@ -79,12 +79,12 @@ Public Class RadniNalozi
     <Test>
     Public Sub HandOverNotePutsTheWorkOrdersProductIntoStock()
         Artikl("RN-P2", "Stolica", 1, 0, 80)
-        Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Skladista (Red_br, ImeSkl, Tip, ImeTipa) VALUES (@p0, 'Prodaja RN', 1, 'Veleprodaja')", Skl + 1)
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Skladista (Red_br, ImeSkl, Tip, ImeTipa) VALUES (@p0, 'Prodaja RN', 1, 'Veleprodaja')", Skl + 1)
         Funkcije.FormirajBazuRob(ZDekl.RbFirme, ZDekl.GODINA)
         Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0))
-        Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
                "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 0, 0, 0, 0, 0, 0, 0)", idb, New Date(CInt(ZDekl.GODINA), 3, 1))
-        Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadNalProizv (Idb, Red_br, SifProiz, Naziv, Kolicina, BrKomIzd, BrKomSkl, UkRNPVr) VALUES (@p0, 1, 'RN-P2', 'Stolica', 4, 0, 0, 200)", idb)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadNalProizv (Idb, Red_br, SifProiz, Naziv, Kolicina, BrKomIzd, BrKomSkl, UkRNPVr) VALUES (@p0, 1, 'RN-P2', 'Stolica', 4, 0, 0, 200)", idb)
         Ekran.KadSeOtvori(Of frmSkladista)(Sub(f)
             Redak(f.C1TrueDBGrid1, "Red_br", Skl + 1)
             f.btnPreslikaj.PerformClick()
@@ -188,7 +188,7 @@ Public Class RadniNalozi
         Artikl("RN-P7", "Stol", 1)
         For Each n In {"RN-P6 RN-M5 2", "RN-P6 RN-M6 1", "RN-P7 RN-M5 1"}
             Dim d = n.Split(" "c)
-            Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Normativ (Red_br, SifrNorm, Sifra, Naziv, Jed_mj, Kolicina) VALUES (1, @p0, @p1, @p1, 'kom', @p2)", d(0), d(1), CInt(d(2)))
+            Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Normativ (Red_br, SifrNorm, Sifra, Naziv, Jed_mj, Kolicina) VALUES (1, @p0, @p1, @p1, 'kom', @p2)", d(0), d(1), CInt(d(2)))
         Next
         Ekran.KadSeOtvori(Of frmListaPrizvodaZaNormativ)(Sub(f)
             Redak(f.C1TrueDBGrid1, "Sifra", "RN-P6")
@@ -210,7 +210,7 @@ Public Class RadniNalozi
     ''' <summary>Puts an article (a material when normativ is 0, a product when 1) into the list, with the columns the forms
     ''' read, and kol of it at cijena in warehouse Skl.</summary>
     Private Shared Sub Artikl(sifra As String, naziv As String, normativ As Integer, Optional kol As Double = 0, Optional cijena As Double = 0)
-        Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Rb, Sifra, Naziv, Artikl, Spec, SifraGrupe, Jed_mj, BarKod, PC, MPC, PCVal, PCsaPDV, StopaPDV, StopaPPotr, " &
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Rb, Sifra, Naziv, Artikl, Spec, SifraGrupe, Jed_mj, BarKod, PC, MPC, PCVal, PCsaPDV, StopaPDV, StopaPPotr, " &
                "TipPoreza, Proizvodac, Mjera, MinKol, Normativ, GotProizv, RobUsl, DodanArt, TekKol" & Skl & ", TekSaldN" & Skl & ", TekSaldP" & Skl & ") " &
                "VALUES (1, @p0, @p1, '', '', '', 'kom', '', @p2, @p2, 0, @p2, 0, 0, '0', '', 1, 0, @p3, 0, 1, 2, @p4, @p5, @p5)", sifra, naziv, cijena, normativ, kol, kol * cijena)
     End Sub
@@ -223,17 +223,6 @@ Public Class RadniNalozi
     Private Shared Function Poruke() As String
         Return String.Join(vbLf, Ekran.Poruke)
     End Function
-
-    ''' <summary>Runs sql on baza with @p0, @p1... taken from vrijednosti.</summary>
-    Private Shared Sub Izvrsi(baza As String, sql As String, ParamArray vrijednosti() As Object)
-        Using c As New SqlConnection("Server=" & Sesija.Server & ";Database=" & baza & ";User Id=sa;Password=lozinka"), k As New SqlCommand(sql, c)
-            For i = 0 To vrijednosti.Length - 1
-                k.Parameters.AddWithValue("@p" & i, vrijednosti(i))
-            Next
-            c.Open()
-            k.ExecuteNonQuery()
-        End Using
-    End Sub
 
     ''' <summary>Puts the columns first in this order, as the form's grid layout (a resource this build lacks) has them.</summary>
     Private Shared Sub Raspored(g As DataGridView, ParamArray polja() As String)

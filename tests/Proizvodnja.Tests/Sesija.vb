@@ -49,4 +49,13 @@ Public Class Sesija
         Return t
     End Function
 
+    ''' <summary>Runs sql on baza with @p0, @p1... taken from vrijednosti.</summary>
+    Friend Shared Sub Izvrsi(baza As String, sql As String, ParamArray vrijednosti() As Object)
+        Using cn As New SqlConnection("Server=" & Server & ";Database=" & baza & ";User Id=sa;Password=lozinka;Pooling=false"), cmd As New SqlCommand(sql, cn)
+            cmd.Parameters.AddRange(vrijednosti.Select(Function(v, i) New SqlParameter("@p" & i, v)).ToArray())
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
 End Class
