@@ -6,6 +6,7 @@ cd "$(dirname "$0")"
 dotnet build Proizvodnja.slnx -nologo -v q -clp:NoSummary || exit 1
 export SQLSERVER_PORT=${TEST_SQLSERVER_PORT:-14330} SQLSERVER_DATA=$(mktemp -d)
 . ./start-sqlserver.sh
+. ./start-cups.sh
 # The program keeps its schema files in c:\NordazaSchemeZ; under Mono that is a folder of the current one.
 mkdir -p c:/NordazaSchemeZ
 trap '[ -n "${SQLSERVER_PID:-}" ] && kill $SQLSERVER_PID; rm -rf "$SQLSERVER_DATA"' EXIT

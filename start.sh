@@ -3,6 +3,7 @@
 cd "$(dirname "$0")"
 [ -f src/bin/Debug/net48/Proizvodnja.exe ] || dotnet build Proizvodnja.slnx -nologo -v q || exit 1
 . ./start-sqlserver.sh
+. ./start-cups.sh
 # The program keeps its schema files in c:\NordazaSchemeZ; under Mono that is a folder of the current one.
 mkdir -p c:/NordazaSchemeZ
 # The forms' Windows font is looked up as a font of Arial's widths (see fonts.conf).
