@@ -196,7 +196,9 @@ Namespace CrystalDecisions.CrystalReports.Engine
                 doc.DocumentName = Path.GetFileNameWithoutExtension(mFile)
                 AddHandler doc.PrintPage,
                     Sub(s, e)
-                        Dim b = e.MarginBounds, lh = fnt.GetHeight(e.Graphics) + 2
+                        ' Under Mono text on a printer page in its default unit (1/100 inch) lands at 1/72 inch, outside its clip; in points both agree.
+                        e.Graphics.PageUnit = GraphicsUnit.Point
+                        Dim m = e.MarginBounds, b As New RectangleF(m.X * 0.72F, m.Y * 0.72F, m.Width * 0.72F, m.Height * 0.72F), lh = fnt.GetHeight(e.Graphics) + 2
                         Dim per = Math.Max(1, CInt(Math.Floor(b.Height / lh)) - 1)
                         If row < 0 Then
                             page = Math.Max(0, firstPage - 1) : row = page * per
