@@ -132,6 +132,34 @@ Public Class Ispis
         Assert.That(ZDekl.RPTSortTableIme, [Is].Empty)
     End Sub
 
+    ''' <summary>A report on paper, as the lists' "Na printer" prints one: its rows reach the default printer, the PDF printer that run-tests.sh sets up, which writes them to ~/PDF.</summary>
+    <Test>
+    Public Sub ReportOnPaperPrintsItsRowsToThePrinter()
+        Dim t As New DataTable("Roba")
+        t.Columns.Add("Sifra") : t.Columns.Add("Naziv")
+        t.Rows.Add("PR 1", "Vijak M8") : t.Rows.Add("PR 2", "Matica M8")
+        ZDekl.dsRPT = New DataSet : ZDekl.dsRPT.Tables.Add(t)
+        ZDekl.PunoImeReporta = IO.Path.GetTempFileName() ' an empty layout
+        ZDekl.ReportFormula = ""
+        Dim pdf = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        IO.Directory.CreateDirectory(pdf)
+        Dim prije = IO.Directory.GetFiles(pdf), izlaz = "", tekst = ""
+        Funkcije.stampajReportNaPapir(1)
+        IO.File.Delete(ZDekl.PunoImeReporta)
+        ' The PDF printer writes its file a few seconds later; its text is read with pdftotext.
+        Ekran.Cekaj(Function()
+                        For Each f In IO.Directory.GetFiles(pdf, "*.pdf").Except(prije)
+                            Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & f & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+                            tekst = p.StandardOutput.ReadToEnd()
+                            p.WaitForExit()
+                            If tekst.Contains("Matica M8") Then izlaz = f : Return True
+                        Next
+                        Return False
+                    End Function)
+        If izlaz <> "" Then IO.File.Delete(izlaz)
+        Assert.That(tekst, Does.Match("Sifra +Naziv\s+PR 1 +Vijak M8\s+PR 2 +Matica M8"), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     ''' <summary>Web-service mode, as the start shows it: a service that does not answer (on this machine, where none listens) fails its test and cannot be chosen; direct mode can.</summary>
     <Test>
     Public Sub WebServiceThatDoesNotAnswerCannotBeChosen()
