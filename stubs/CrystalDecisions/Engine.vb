@@ -189,7 +189,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
         Friend Sub PrintRows(v As DataView, ps As PrinterSettings, firstPage As Integer, lastPage As Integer)
             Dim cols = v.Table.Columns.Cast(Of DataColumn).ToArray
-            Dim row = -1, page = 0
+            Dim row = -1, page = 0, xs As New List(Of Single)
             Using doc As New PrintDocument, fnt As New Font("Arial", 8), bold As New Font("Arial", 8, FontStyle.Bold), sf As New StringFormat(StringFormatFlags.NoWrap)
                 sf.Trimming = StringTrimming.EllipsisCharacter
                 doc.PrinterSettings = ps
@@ -202,18 +202,25 @@ Namespace CrystalDecisions.CrystalReports.Engine
                         Dim per = Math.Max(1, CInt(Math.Floor(b.Height / lh)) - 1)
                         If row < 0 Then
                             page = Math.Max(0, firstPage - 1) : row = page * per
+                            ' Columns as wide as their widest text (at most a third of the page), as many as fit across.
+                            xs.Add(b.Left)
+                            For Each c In cols
+                                Dim w = Math.Min(b.Width / 3, 4 + v.Cast(Of DataRowView).Select(Function(r) Fmt(r(c.Ordinal))).Append(c.ColumnName).Max(Function(t) e.Graphics.MeasureString(t, bold).Width))
+                                If xs.Last + w > b.Right Then Exit For
+                                xs.Add(xs.Last + w)
+                            Next
                         End If
                         page += 1
-                        Dim w = b.Width / Math.Max(1, cols.Length), y As Single = b.Top
-                        For i = 0 To cols.Length - 1
-                            e.Graphics.DrawString(cols(i).ColumnName, bold, Brushes.Black, New RectangleF(b.Left + i * w, y, w, lh), sf)
+                        Dim y As Single = b.Top
+                        For i = 0 To xs.Count - 2
+                            e.Graphics.DrawString(cols(i).ColumnName, bold, Brushes.Black, New RectangleF(xs(i), y, xs(i + 1) - xs(i), lh), sf)
                         Next
                         y += lh
                         e.Graphics.DrawLine(Pens.Black, b.Left, y - 1, b.Right, y - 1)
                         For n = 1 To per
                             If row >= v.Count Then Exit For
-                            For i = 0 To cols.Length - 1
-                                e.Graphics.DrawString(Fmt(v(row)(i)), fnt, Brushes.Black, New RectangleF(b.Left + i * w, y, w, lh), sf)
+                            For i = 0 To xs.Count - 2
+                                e.Graphics.DrawString(Fmt(v(row)(i)), fnt, Brushes.Black, New RectangleF(xs(i), y, xs(i + 1) - xs(i), lh), sf)
                             Next
                             row += 1 : y += lh
                         Next
