@@ -79,14 +79,19 @@ Public Class RadniNalozi
     <Test>
     Public Sub HandOverNotePutsTheWorkOrdersProductIntoStock()
         Artikl("RN-P2", "Stolica", 1, 0, 80)
-        Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Skladista (Red_br, ImeSkl, Tip, ImeTipa) VALUES (@p0, 'Prodaja RN', 1, 'Veleprodaja')", Skl + 1)
-        Funkcije.FormirajBazuRob(ZDekl.RbFirme, ZDekl.GODINA)
+        ' The program's settings, saved as when its window is left, tell the wholesale program's stand-in the open company
+        ' and year; it makes the wholesale warehouse and books.
+        Dim postava As New frmPostava
+        postava.Show()
+        postava.Close()
+        Global.Veleprodaja.Main({ZDekl.PostavaPath})
+        Dim prodaja = Sesija.Upit(ZDekl.IMELISTMDB, "SELECT Red_br FROM Skladista WHERE Tip=1").Rows(0)(0)
         Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0))
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
                "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 0, 0, 0, 0, 0, 0, 0)", idb, New Date(CInt(ZDekl.GODINA), 3, 1))
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadNalProizv (Idb, Red_br, SifProiz, Naziv, Kolicina, BrKomIzd, BrKomSkl, UkRNPVr) VALUES (@p0, 1, 'RN-P2', 'Stolica', 4, 0, 0, 200)", idb)
         Ekran.KadSeOtvori(Of frmSkladista)(Sub(f)
-            Redak(f.C1TrueDBGrid1, "Red_br", Skl + 1)
+            Redak(f.C1TrueDBGrid1, "Red_br", prodaja)
             f.btnPreslikaj.PerformClick()
         End Sub)
         Ekran.KadSeOtvori(Of frmListRadNal)(Sub(f)
@@ -103,7 +108,7 @@ Public Class RadniNalozi
             f.Close()
         End Sub)
         Sesija.Glavna.mnuPredatnice.PerformClick()
-        Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT TekKol" & (Skl + 1) & " FROM Roba WHERE Sifra='RN-P2'"), [Is].EqualTo({"4"}), Poruke)
+        Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT TekKol" & prodaja & " FROM Roba WHERE Sifra='RN-P2'"), [Is].EqualTo({"4"}), Poruke)
         Assert.That(Redovi("ROBZ" & ZDekl.RbFirme & "_" & ZDekl.GODINA, "SELECT Ulaz, NV FROM DokStavke WHERE Sifra='RN-P2'"), [Is].EqualTo({"4 200"}))
         Assert.That(Redovi(ZDekl.IMEMDB, "SELECT l.Status, p.BrKomSkl FROM ListRadNal l, RadNalProizv p WHERE l.Idb=p.Idb AND p.Idb=" & idb), [Is].EqualTo({"x 4"}))
     End Sub
