@@ -240,12 +240,11 @@ Partial Public Class frmPredatnica
         Dim SIFRabota As Object = ""
         Dim SifProiz As Object = ""
 
-        Dim KolMax
         Dim drK As DataRowView
         Dim drV As DataRow
         Dim DVR As DataRowView
-        ' This adds to BrKomSkl and does not replace it, so running it twice for the same note
-        ' counts the quantities twice.
+        ' A line's work order product gets as BrKomSkl the sum of the saved notes' lines for that
+        ' order and product, so saving a note again does not count its quantities twice.
         For Each DVR In PredatniceDV
             drV = DVR.Row
             IDBRadNal = DVR("RNIdb")
@@ -259,21 +258,16 @@ Partial Public Class frmPredatnica
                 drK.Item("BrKomSkl") = DVR("Kolicina")
                 drK.Item("Status") = "x"
                 drK.EndEdit()
+                RadNalProizvDV.RowFilter = "Idb=" + Str(IDBRadNal)
+                For Each drK In RadNalProizvDV
+                    drV = drK.Row
+                    SifProiz = drV.Item("SifProiz")
+                    If SIFRabota = SifProiz Then
+                        drV.Item("BrKomSkl") = dsPredatnice.Tables("Predatnice").Compute("SUM(Kolicina)", "RNIdb=" + Str(IDBRadNal) + " AND Sifra='" + SifProiz + "'")
+                        drV.EndEdit()
+                    End If
+                Next
             End If
-            ' The inner loop filters on PreslIDBRadNal for every note line, not on that line's
-            ' RNIdb.
-            RadNalProizvDV.RowFilter = "Idb=" + Str(PreslIDBRadNal)
-            For Each drK In RadNalProizvDV
-                drV = drK.Row
-                KolMax = drV.Item("BrKomSkl")
-                ' A missing delivered count is treated as 0 before the line quantity is added.
-                If IsDBNull(KolMax) Then KolMax = 0
-                SifProiz = drV.Item("SifProiz")
-                If SIFRabota = SifProiz Then
-                    drV.Item("BrKomSkl") = KolMax + DVR("Kolicina")
-                    drV.EndEdit()
-                End If
-            Next
         Next
     End Sub
     

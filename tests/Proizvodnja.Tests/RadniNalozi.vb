@@ -75,7 +75,8 @@ Public Class RadniNalozi
     End Sub
 
     ''' <summary>A hand-over note of a work order's product to a sales warehouse takes its pieces into that warehouse's stock,
-    ''' as a receipt in the wholesale books at the order's cost, and marks them delivered on the order.</summary>
+    ''' as a receipt in the wholesale books at the order's cost, and marks them delivered on the order, once even when the note
+    ''' is saved again.</summary>
     <Test>
     Public Sub HandOverNotePutsTheWorkOrdersProductIntoStock()
         Artikl("RN-P2", "Stolica", 1, 0, 80)
@@ -111,6 +112,17 @@ Public Class RadniNalozi
         Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT TekKol" & prodaja & " FROM Roba WHERE Sifra='RN-P2'"), [Is].EqualTo({"4"}), Poruke)
         Assert.That(Redovi("ROBZ" & ZDekl.RbFirme & "_" & ZDekl.GODINA, "SELECT Ulaz, NV FROM DokStavke WHERE Sifra='RN-P2'"), [Is].EqualTo({"4 200"}))
         Assert.That(Redovi(ZDekl.IMEMDB, "SELECT l.Status, p.BrKomSkl FROM ListRadNal l, RadNalProizv p WHERE l.Idb=p.Idb AND p.Idb=" & idb), [Is].EqualTo({"x 4"}))
+        ' Saved again, the note leaves the pieces delivered as they were.
+        Ekran.KadSeOtvori(Of frmPredatnica)(Sub(f)
+            f.chkOmogIzm.Checked = True
+            f.btnOK.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListaPredatnica)(Sub(f)
+            f.btnOtvori.PerformClick()
+            f.Close()
+        End Sub)
+        Sesija.Glavna.mnuPredatnice.PerformClick()
+        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT BrKomSkl FROM RadNalProizv WHERE Idb=" & idb), [Is].EqualTo({"4"}), Poruke)
     End Sub
 
     ''' <summary>Opening stock of 10 at 2 shows in the warehouse's stock; an inventory that counts 7 gives a shortage of 3 in
