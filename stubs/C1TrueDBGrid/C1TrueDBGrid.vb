@@ -1,5 +1,9 @@
 ' Replacement written for this project: stands in for ComponentOne's C1TrueDBGrid data grid control,
 ' built on the WinForms DataGridView (one split, C1-style columns, events, filter bar, layouts).
+' Layouts (PropBag from the .resx, LoadLayout/SaveLayout) are XML: <Layout><Column DataField="Sifra" Button="True"/>
+' <Column DataField="Naziv"/></Layout>. The columns come in the order given, then the data's fields the
+' layout does not name. Each Column may also give Caption, Width, Visible, Locked, Align, HeadAlign and
+' NumberFormat; Button="True" draws the button at the right of the cells whose click raises ButtonClick.
 Imports System.ComponentModel
 Imports System.Xml.Linq
 
@@ -409,7 +413,7 @@ Namespace C1.Win.C1TrueDBGrid
             If mExtend Then PerformLayout()
         End Sub
 
-        ''' <summary>The grid's layout string: the columns' fields, captions, widths, visibility, locks and alignment.</summary>
+        ''' <summary>The grid's layout string: the columns' fields, captions, widths, visibility, locks, alignment and buttons.</summary>
         Public Property PropBag As String
             Get
                 Return LayoutXml().ToString(SaveOptions.DisableFormatting)
@@ -440,7 +444,7 @@ Namespace C1.Win.C1TrueDBGrid
                 root.Add(New XElement("Column", New XAttribute("DataField", c.DataField), New XAttribute("Caption", c.Caption),
                     New XAttribute("Width", d.Width), New XAttribute("Visible", d.Visible), New XAttribute("Locked", d.Locked),
                     New XAttribute("Align", CInt(d.Style.HorizontalAlignment)), New XAttribute("HeadAlign", CInt(d.HeadingStyle.HorizontalAlignment)),
-                    New XAttribute("NumberFormat", c.NumberFormat)))
+                    New XAttribute("NumberFormat", c.NumberFormat), New XAttribute("Button", d.Button)))
             Next
             Return root
         End Function
@@ -455,7 +459,7 @@ Namespace C1.Win.C1TrueDBGrid
             EndEdit()
             syncing = True
             Try
-                AutoGenerateColumns = False
+                ' Binding adds the data's other fields after these (the DataGridView skips fields already bound).
                 MyBase.Columns.Clear()
                 mColumns.List.Clear()
                 For Each x In items
@@ -468,6 +472,7 @@ Namespace C1.Win.C1TrueDBGrid
                     If a("Locked") IsNot Nothing Then c.Display.Locked = CBool(a("Locked"))
                     If a("Align") IsNot Nothing Then c.Display.Style.HorizontalAlignment = CType(CInt(a("Align")), AlignHorzEnum)
                     If a("HeadAlign") IsNot Nothing Then c.Display.HeadingStyle.HorizontalAlignment = CType(CInt(a("HeadAlign")), AlignHorzEnum)
+                    If a("Button") IsNot Nothing Then c.Display.Button = CBool(a("Button"))
                     mColumns.List.Add(c)
                     MyBase.Columns.Add(New DataGridViewTextBoxColumn With {.Name = c.DataField, .DataPropertyName = c.DataField, .HeaderText = c.Caption})
                 Next
@@ -512,7 +517,8 @@ Namespace C1.Win.C1TrueDBGrid
                 If f Is Nothing Then Return
                 x = f.Index
             End If
-            If CurrentCellAddress.X = x AndAlso CurrentCellAddress.Y = r Then Return
+            ' Under Mono a row added above the current cell moves the cell but not its address: compare both.
+            If CurrentCellAddress.X = x AndAlso CurrentCellAddress.Y = r AndAlso CurrentCell.RowIndex = r Then Return
             Try
                 CurrentCell = Rows(r).Cells(x)
             Catch ex As InvalidOperationException
@@ -775,7 +781,8 @@ Namespace C1.Win.C1TrueDBGrid
             MyBase.OnCurrentCellChanged(e)
             Dim p = CurrentCellAddress
             If p.X < 0 Then cleared = Not syncing
-            If syncing OrElse p.X < 0 Then Return
+            ' The add-new row of a grid without data (layout columns before binding) is no row of the grid's.
+            If syncing OrElse p.X < 0 OrElse (DataSource Is Nothing AndAlso p.Y = NewRowIndex) Then Return
             If cleared Then
                 ' The rows were rebuilt (list reset): stay in the column the user was in.
                 cleared = False
