@@ -74,6 +74,20 @@ Public Class Artikli
         Assert.That({t.Rows(0)("Naziv"), t.Rows(0)("Jed_mj"), t.Rows(0)("RobUsl")}, [Is].EqualTo({"Vijak M8", "kom", 1}))
     End Sub
 
+    ''' <summary>Dodaj redak: the new line's Šifra and Naziv are typed in the grid, and the list saves the article.</summary>
+    <Test>
+    Public Sub ArticleTypedIntoANewLineOfTheListIsSaved()
+        Dim sifraOtkljucana = False
+        Lista(Sub(f)
+            f.btnDodaj.PerformClick()
+            sifraOtkljucana = Not f.C1TrueDBGrid1.Splits(0).DisplayColumns("Sifra").Locked
+            Dokumenti.Upisi(f.C1TrueDBGrid1, "Sifra", "ART10")
+            Dokumenti.Upisi(f.C1TrueDBGrid1, "Naziv", "Zakovica")
+        End Sub)
+        Assert.That(sifraOtkljucana, String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Roba("ART10").Rows.Cast(Of DataRow).Select(Function(r) r("Naziv")), [Is].EqualTo({"Zakovica"}), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     ''' <summary>The card's FormClosing: its X is a cancel, also after a failed OK, even when an earlier card was confirmed.</summary>
     <Test>
     Public Sub ClosingTheCardWithItsXAddsNothing()

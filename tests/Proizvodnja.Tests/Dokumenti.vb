@@ -35,6 +35,22 @@ Public Class Dokumenti
         Return Sesija.Upit(ZDekl.IMEMDB, sql)
     End Function
 
+    ''' <summary>Dodaj redak, then a click on the button of the new line's Šifra cell; in the article list that opens, the articles sifre are picked (one as the current row, more marked) and Preslikaj hands them over.</summary>
+    Private Shared Sub IzListe(f As frmPrimka, ParamArray sifre() As String)
+        Kad(Of frmRobListN)(Sub(l)
+                                Dim dv = CType(l.C1TrueDBGrid1.DataSource, DataView)
+                                Dim redovi = Enumerable.Range(0, dv.Count).Where(Function(i) sifre.Contains(CStr(dv(i)("Sifra")))).ToList()
+                                If redovi.Count = 1 Then l.C1TrueDBGrid1.Row = redovi(0) Else redovi.ForEach(Sub(i) l.C1TrueDBGrid1.SelectedRows.Add(i))
+                                l.btnPreslikaj.PerformClick()
+                            End Sub)
+        f.btnDodaj.PerformClick()
+        Dim g = f.C1TrueDBGrid1
+        Dim k = g.Columns.Cast(Of C1DataColumn).ToList().FindIndex(Function(c) c.DataField = "Sifra")
+        Dim r = g.GetCellDisplayRectangle(k, g.Row, False)
+        Dim klik = GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        klik.Invoke(g, {New DataGridViewCellMouseEventArgs(k, g.Row, r.Width - 5, 5, New MouseEventArgs(MouseButtons.Left, 1, r.Right - 5, r.Top + 5, 0))})
+    End Sub
+
     ''' <summary>An article without stock, as the article list stores it (robUsl 0: a service).</summary>
     Private Shared Sub Artikl(sifra As String, Optional robUsl As Integer = 1)
         Liste("INSERT INTO Roba (Rb,Sifra,Naziv,Artikl,Spec,BarKod,Jed_mj,SifraGrupe,PC,MPC,PCVal,Mjera,StopaPDV,PCsaPDV,TipPoreza,MinKol,Proizvodac,RobUsl,Normativ,GotProizv,Oznaka," &
@@ -59,7 +75,7 @@ Public Class Dokumenti
     End Function
 
     ''' <summary>Types tekst into a cell of the current line as a user does, and ends the edit.</summary>
-    Private Shared Sub Upisi(g As C1TrueDBGrid, polje As String, tekst As String)
+    Friend Shared Sub Upisi(g As C1TrueDBGrid, polje As String, tekst As String)
         g.Col = g.Splits(0).DisplayColumns.IndexOf(g.Splits(0).DisplayColumns(polje))
         Ekran.Cekaj(Function() False, 0)
         g.BeginEdit(True)
@@ -145,6 +161,21 @@ Public Class Dokumenti
         ' The issue is valued at the average purchase price: (10 * 1.5 + 4 * 2) / 14.
         Assert.That(CDbl(Baza("SELECT NV FROM DokStavke WHERE Sifra='DOK1' AND Tip=23").Rows(0)(0)), [Is].EqualTo(6 * 23 / 14).Within(0.0001))
         Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
+    <Test>
+    Public Sub ArticleListBehindTheCodeCellFillsTheLines()
+        Artikl("DOK7") : Artikl("DOK8") : Artikl("DOK9")
+        Dim sifre As New List(Of String)
+        Dokument(Of frmListaPrimki, frmPrimka)(Sesija.Glavna.mnuPrimke, Sub(f)
+                                                                              f.txtDobavljac.Text = "Dobavljac Dok"
+                                                                              IzListe(f, "DOK7")
+                                                                              IzListe(f, "DOK8", "DOK9")
+                                                                              Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                                                              sifre.AddRange(dv.Cast(Of DataRowView).Select(Function(r) CStr(r("Sifra"))))
+                                                                              f.btnOdustani.PerformClick()
+                                                                          End Sub)
+        Assert.That(sifre, [Is].EqualTo({"DOK7", "DOK8", "DOK9"}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
     <Test>
