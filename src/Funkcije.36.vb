@@ -180,9 +180,9 @@ Partial Module Funkcije
         ApplicationPath = System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase
         parentpath = System.IO.Directory.GetParent(ApplicationPath).FullName
         parentpath = System.IO.Directory.GetParent(parentpath).FullName
-        path = parentpath & "\Alati"
+        path = IO.Path.Combine(parentpath, "Alati")
         Dim rjecnikschema As Object
-        rjecnikschema = path + "\DictSch.xml"
+        rjecnikschema = IO.Path.Combine(path, "DictSch.xml")
         If File.Exists(rjecnikschema) Then
             dsRjecnik.ReadXmlSchema(rjecnikschema)
         Else
@@ -206,8 +206,8 @@ Partial Module Funkcije
             ApplicationPath2 = System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase
             parentpath1 = System.IO.Directory.GetParent(ApplicationPath2).FullName
             parentpath1 = System.IO.Directory.GetParent(parentpath1).FullName
-            basepath = parentpath & "\Alati"
-            rjecnikxml = basepath & "\Dictionary.xml"
+            basepath = IO.Path.Combine(parentpath, "Alati")
+            rjecnikxml = IO.Path.Combine(basepath, "Dictionary.xml")
         End If
         ' The new dataset holds only the schema here, so the view is empty and the XML is read
         ' whenever the file exists.

@@ -197,7 +197,7 @@ Partial Module Funkcije
 
             Dim Ime_ As String
             Ime_ = TIMeBaze + "_sbz.XML"
-            datatabletemp.WriteXml(TLokacija + "\" + Ime_)
+            datatabletemp.WriteXml(IO.Path.Combine(TLokacija, Ime_))
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)

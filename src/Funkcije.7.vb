@@ -121,6 +121,7 @@ Partial Module Funkcije
         Dim frstatus As New frmStatus
         frstatus.Show("Kreiram report ...")
         Dim frReport2 As New frmReport
+        PunoImeReporta = PunoImeReporta.Replace("\"c, Path.DirectorySeparatorChar)
         If File.Exists(PunoImeReporta) = False Then
             MsgBox("Nema reporta." & vbCr & vbCr & "Nedostaje fajl:" & vbCr & "(" + PunoImeReporta + ")")
             frstatus.Close()
@@ -139,6 +140,7 @@ Partial Module Funkcije
         Dim frstatus As New frmStatus
         frstatus.Show("Kreiram report ...")
         Dim frReport2 As New frmReport
+        PunoImeReporta = PunoImeReporta.Replace("\"c, Path.DirectorySeparatorChar)
         If File.Exists(PunoImeReporta) = False Then
             MsgBox("Nema reporta." & vbCr & vbCr & "Nedostaje fajl:" & vbCr & "(" + PunoImeReporta + ")")
             frstatus.Close()

@@ -72,8 +72,8 @@ Greska:
         strAppPath = AppDomain.CurrentDomain.SetupInformation.ApplicationBase
         strParentDir = System.IO.Directory.GetParent(strAppPath).FullName
         strParentDir = System.IO.Directory.GetParent(strParentDir).FullName 'dodat mi krug, pa uklanjam jedan direktorij vise
-        strArhiviranje = strParentDir & "\Arhiviranje"
-        PostavaPath = strArhiviranje & "\ArhIni.XML"
+        strArhiviranje = IO.Path.Combine(strParentDir, "Arhiviranje")
+        PostavaPath = IO.Path.Combine(strArhiviranje, "ArhIni.XML")
         ' DodajPostavu loads from PostavaPath but saves to mstrModifyFile, so the two must stay
         ' the same path.
         mstrModifyFile = PostavaPath

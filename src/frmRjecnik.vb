@@ -44,10 +44,10 @@ Public Class frmRjecnik
             ' C:\App\bin\ gives C:\App\bin, then C:\App, so Alati is C:\App\Alati.
             Dim Path1 As String = IO.Directory.GetParent(Path).FullName
             Path1 = IO.Directory.GetParent(Path1).FullName
-            AlatiDir1 = Path1 + "\Alati"
+            AlatiDir1 = IO.Path.Combine(Path1, "Alati")
 
 
-            SchP = AlatiDir1 + "\DictSch.xml"
+            SchP = IO.Path.Combine(AlatiDir1, "DictSch.xml")
             ' The Rjecnik table and its columns come from this schema, and the view below binds to
             ' that table, so the schema must be read first.
             If IO.File.Exists(SchP) Then
@@ -72,9 +72,9 @@ Public Class frmRjecnik
                 Dim Path2 As Object = AppDomain.CurrentDomain.SetupInformation.ApplicationBase
                 Dim Path3 As String = IO.Directory.GetParent(Path2).FullName
                 Path3 = IO.Directory.GetParent(Path3).FullName
-                AlatiDir1 = Path3 + "\Alati"
-                RjecnikPath = AlatiDir1 + "\Dictionary.xml"
-                SchP = AlatiDir1 + "\DictSch.xml"
+                AlatiDir1 = IO.Path.Combine(Path3, "Alati")
+                RjecnikPath = IO.Path.Combine(AlatiDir1, "Dictionary.xml")
+                SchP = IO.Path.Combine(AlatiDir1, "DictSch.xml")
 
             End If
             RjecnikSchemaPath = SchP

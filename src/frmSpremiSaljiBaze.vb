@@ -216,7 +216,7 @@ Public Class frmSpremiSaljiBaze
         grpSacekaj.Refresh()
         Dim FullPathZIP As Object = radniDir
         Dim fstr As String
-        If System.IO.File.Exists(TekPath + "\Ionic.Zip.dll") = False Then
+        If System.IO.File.Exists(IO.Path.Combine(TekPath, "Ionic.Zip.dll")) = False Then
             MsgBox("Nema fajla " + TekPath + "\Ionic.Zip.dll")
         Else
             fstr = ""

@@ -272,10 +272,10 @@ Public Class frmSpremiUXML
         Try
 
             If RadioButton1.Checked = True Then
-                dsDataset.WriteXmlSchema(Me.lblLokacija.Text & "\" & Me.lblFajl.Text)
+                dsDataset.WriteXmlSchema(IO.Path.Combine(Me.lblLokacija.Text, Me.lblFajl.Text))
             End If
             If RadioButton2.Checked = True Then
-                dsDataset.WriteXml(Me.lblLokacija.Text & "\" & Me.lblFajl.Text)
+                dsDataset.WriteXml(IO.Path.Combine(Me.lblLokacija.Text, Me.lblFajl.Text))
             End If
 
             SpremiSchemuBz(ImeBazeG, lblLokacija.Text, dsDataset)
@@ -390,7 +390,7 @@ Public Class frmSpremiUXML
                     ' the chosen data file.
                     Dim DirektorijX As Object = System.IO.Path.GetDirectoryName(Me.lblLokacija.Text)
 
-                    If Not System.IO.File.Exists(DirektorijX + "\" + ImeFajlaBz) Then
+                    If Not System.IO.File.Exists(IO.Path.Combine(DirektorijX, ImeFajlaBz)) Then
                         MsgBox("Fajl " + Me.lblLokacija.Text + "\" + ImeFajlaBz + "ne postoji.")
                         Exit Sub
                     End If
@@ -398,7 +398,7 @@ Public Class frmSpremiUXML
                     Dim TempDataSet As New DataSet
                     Dim TempDataTable As New DataTable
 
-                    TempDataSet.ReadXml(DirektorijX + "\" + ImeFajlaBz)
+                    TempDataSet.ReadXml(IO.Path.Combine(DirektorijX, ImeFajlaBz))
                     TempDataTable = TempDataSet.Tables(0).Copy
 
                     ' Rows are applied in file order, so a table's Vrsta 1 row has to come before

@@ -42,16 +42,6 @@ Public Class Godina
         Return IO.Directory.GetParent(IO.Directory.GetParent(AppDomain.CurrentDomain.SetupInformation.ApplicationBase).FullName).FullName
     End Function
 
-    ''' <summary>
-    ''' Puts an installation file where the program looks for it: Mono takes the Windows separators
-    ''' literally when it tests and writes files, but as separators when it reads XML.
-    ''' </summary>
-    Private Shared Sub Instaliraj(putanja As String, zapisi As Action(Of String))
-        zapisi(putanja)
-        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(putanja.Replace("\", "/")))
-        zapisi(putanja.Replace("\", "/"))
-    End Sub
-
     ''' <summary>A receipt of kolicina pieces of article sifra at 2.00 (selling price 3.00) into warehouse 1, on its card.</summary>
     Private Shared Sub Primka(sifra As String, idb As Integer, kolicina As Double, datum As Date)
         If Vrijednost(ZDekl.IMELISTMDB, "SELECT COUNT(*) FROM Roba WHERE Sifra='" & sifra & "'") = 0 Then
@@ -166,8 +156,6 @@ Public Class Godina
     <Test>
     Public Sub ArchivingBacksUpTheCompanysDatabases()
         Dim postava = ZDekl.PostavaPath, veza = ZDekl.TConnStr, ponudjene As DataView = Nothing
-        IO.Directory.CreateDirectory(Instalacija() & "\Arhiviranje")
-        Instaliraj(Instalacija() & "\Arhiviranje\ArhIni.XML", Sub(p) IO.File.WriteAllText(p, "<xml><Postava><Stavka type=""IDLArh"">1</Stavka></Postava></xml>"))
         Ekran.KadSeOtvori(Of frmNovaArhiva)(Sub(f)
                                                 f.btnArhiviraj.PerformClick() : f.btnNatrag.PerformClick()
                                             End Sub)
@@ -200,17 +188,14 @@ Public Class Godina
     <Test>
     Public Sub SavedXmlLoadsBackIntoTheDatabase()
         Sesija.Izvrsi(ZDekl.IMEUIMDB, "INSERT INTO Dummy (Text1) VALUES ('GZ-XML')")
-        Dim fajl = "", izabran = ""
+        Dim izabran = ""
         Ekran.KadSeOtvori(Of frmSpremiUXML)(Sub(f)
                                                 f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMEUIMDB : f.btnNapred.PerformClick()
                                                 f.RadioButton2.Checked = True
                                                 For i = 1 To 3 : f.btnNapred.PerformClick() : Next
-                                                fajl = f.lblLokacija.Text & "\" & f.lblFajl.Text
                                                 izabran = IO.Path.Combine(f.lblLokacija.Text, f.lblFajl.Text) : f.Close()
                                             End Sub)
         Sesija.Glavna.mnuSpremiXML.PerformClick()
-        ' The file as an open dialog gives it: Mono reads the backslash of the written name as a separator.
-        IO.File.Copy(fajl, izabran, True)
         Sesija.Izvrsi(ZDekl.IMEUIMDB, "DELETE FROM Dummy WHERE Text1='GZ-XML'")
         Ekran.KadSeOtvori(Of frmSpremiUXML)(Sub(f)
                                                 f.RadioButton3.Checked = True : f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMEUIMDB
@@ -219,7 +204,7 @@ Public Class Godina
                                                 f.btnUcitaj.PerformClick() : f.Close()
                                             End Sub)
         Sesija.Glavna.mnuSpremiXML.PerformClick()
-        IO.File.Delete(fajl) : IO.File.Delete(izabran)
+        IO.File.Delete(izabran)
         StringAssert.EndsWith("ne postoji.", Ekran.Poruke.FirstOrDefault())
         Assert.That(Vrijednost(ZDekl.IMEUIMDB, "SELECT COUNT(*) FROM Dummy WHERE Text1='GZ-XML'"), [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
     End Sub
@@ -267,13 +252,7 @@ Public Class Godina
     ''' <summary>A word added in the dictionary is saved, and choosing English translates the language dialog by it.</summary>
     <Test>
     Public Sub DictionaryWordTranslatesTheChosenLanguage()
-        Dim shema = Instalacija() & "\Alati\DictSch.xml", rjecnik = Instalacija() & "\Alati\Dictionary.xml", jezik = ZDekl.JEZIK, gumb = ""
-        Dim prazan As New DataSet("dsRjecnik")
-        prazan.Tables.Add("Rjecnik").Columns.Add("ID", GetType(Integer))
-        For Each j In {"HRV", "ENG", "GER", "ITA", "ESP", "SLO", "ALB"}
-            prazan.Tables(0).Columns.Add(j)
-        Next
-        Instaliraj(shema, AddressOf prazan.WriteXmlSchema)
+        Dim rjecnik = IO.Path.Combine(Instalacija(), "Alati", "Dictionary.xml"), jezik = ZDekl.JEZIK, gumb = ""
         Ekran.KadSeOtvori(Of frmRjecnik)(Sub(f)
                                              f.btnDodaj.PerformClick() : Dim red = CType(f.C1TrueDBGrid1.DataSource, DataView)(0)
                                              red("HRV") = "Odustani" : red("ENG") = "Cancel" : red.EndEdit() : f.btnOK.PerformClick()
@@ -296,7 +275,7 @@ Public Class Godina
             Assert.That(spremljen.Tables("Rjecnik").Rows(0)("ENG"), [Is].EqualTo("Cancel"))
         Finally
             ZDekl.JEZIK = jezik : ZDekl.RJECNIKUCITAN = False
-            IO.File.Delete(shema) : IO.File.Delete(rjecnik)
+            IO.File.Delete(rjecnik)
         End Try
     End Sub
 

@@ -63,9 +63,6 @@ Public Class Ispis
         For Each r In {"'ET 1', 'Etiketa ET 1', 0", "'ET 2', 'Bez vrste', NULL", "'ET 3', 'Bez vrste', NULL"}
             Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra, Naziv, RobUsl, Normativ) VALUES (" & r & ", 0)")
         Next
-        ' The report layouts are not part of the sources; an empty one stands in for layout 1.
-        Dim layout = Knjig & "\KnjigReporti\Etikete1.rpt"
-        IO.File.WriteAllText(layout, "")
         Dim izvjestaj As New List(Of Object)
         Na(Of frmRobListN)(Sub(f)
                                Dim dv As DataView = CType(f.C1TrueDBGrid1, DataGridView).DataSource
@@ -94,7 +91,6 @@ Public Class Ispis
                              f.Button1.PerformClick()
                          End Sub)
         Sesija.Glavna.mnuListArt.PerformClick()
-        IO.File.Delete(layout)
         Dim et = Sesija.Upit(ZDekl.IMELISTMDB, "SELECT Tip, BrKom, Tekst1, Tekst2 FROM Etikete")
         Assert.That(et.Rows.Count, [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
         Assert.That(et.Rows(0).ItemArray, [Is].EqualTo({1, 1, "ET 1", "Etiketa ET 1"}))
