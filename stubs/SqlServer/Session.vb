@@ -1,6 +1,7 @@
 ' SQL Server stand-in written for this project (stubs/SqlServer): one client connection. PRELOGIN
-' (no encryption), LOGIN7 (SQL login; integrated security is refused), then SQL batches, RPC calls
-' (sp_executesql and the few procedures the program calls) and transaction-manager requests.
+' (no encryption), LOGIN7 (SQL login, or integrated security through NTLM in SPNEGO; neither is checked),
+' then SQL batches, RPC calls (sp_executesql and the few procedures the program calls) and
+' transaction-manager requests.
 Imports System.IO
 Imports System.Net.Sockets
 Imports System.Text
@@ -113,15 +114,47 @@ Partial Public Class Session
         Return b.ToArray()
     End Function
 
+    ''' <summary>An SPNEGO NegTokenResp (accept-incomplete, NTLM) carrying an NTLM CHALLENGE message (MS-NLMP 2.2.1.2).</summary>
+    Private Shared Function Challenge() As Byte()
+        Dim name = Encoding.Unicode.GetBytes(Environment.MachineName.ToUpperInvariant())
+        Dim info As New TdsBuf                                   ' AV_PAIRs: NetBIOS domain and computer name, EOL
+        For Each id In {2, 1}
+            info.U16(id) : info.U16(name.Length) : info.Bytes(name)
+        Next
+        info.U32(0)
+        Dim c As New TdsBuf
+        c.Bytes(Encoding.ASCII.GetBytes("NTLMSSP" & ChrW(0))) : c.U32(2)
+        c.U16(name.Length) : c.U16(name.Length) : c.U32(56)      ' TargetName
+        ' UNICODE, REQUEST_TARGET, SIGN, SEAL, NTLM, ALWAYS_SIGN, TARGET_TYPE_DOMAIN, EXTENDED_SESSIONSECURITY, TARGET_INFO, 128, KEY_EXCH, 56
+        c.U32(&HE0898235L)
+        c.Bytes(Security.Cryptography.RandomNumberGenerator.GetBytes(8)) : c.I64(0)
+        c.U16(info.S.Length) : c.U16(info.S.Length) : c.U32(56 + name.Length) : c.I64(0)
+        c.Bytes(name) : c.Bytes(info.ToArray())
+        Dim der = Function(tag As Integer, body As Byte()) As Byte()
+                      Dim n = body.Length
+                      Dim len = If(n < 128, {CByte(n)}, If(n < 256, {CByte(&H81), CByte(n)}, {CByte(&H82), CByte(n >> 8), CByte(n And 255)}))
+                      Return {CByte(tag)}.Concat(len).Concat(body).ToArray()
+                  End Function
+        Dim ntlmOid As Byte() = {&H2B, 6, 1, 4, 1, &H82, &H37, 2, 2, &HA}
+        Return der(&HA1, der(&H30, der(&HA0, New Byte() {10, 1, 1}).Concat(der(&HA1, der(6, ntlmOid))).Concat(der(&HA2, der(4, c.ToArray()))).ToArray()))
+    End Function
+
     Private Function Login(m As Byte()) As Boolean
         Dim field = Function(o As Integer) Encoding.Unicode.GetString(m, BitConverter.ToUInt16(m, o), BitConverter.ToUInt16(m, o + 2) * 2)
         Dim ver = BitConverter.ToInt32(m, 4), pkt = BitConverter.ToInt32(m, 8)
         Dim user = field(40), db = field(68)
         Out = New TdsBuf
         If (m(25) And &H80) <> 0 Then
-            Out.Msg(True, 18452, 14, "Login failed. The login is from an untrusted domain and cannot be used with Integrated authentication.", 1)
-            Out.Done(&HFD, 2, 0, 0) : Send(4, Out.ToArray())
-            Return False
+            ' Integrated security: the SSPI data carries an NTLM NEGOTIATE; answer with a CHALLENGE in an SSPI token,
+            ' then the client's SSPI message carries its AUTHENTICATE, whose user is taken as it is.
+            Out.Token(&HED, Sub(b) b.Bytes(Challenge()))
+            Send(4, Out.ToArray())
+            Out = New TdsBuf
+            Dim t As Integer, a = ReadMsg(t, 0)
+            If a Is Nothing OrElse t <> &H11 Then Return False
+            Dim i = Encoding.ASCII.GetString(a).IndexOf("NTLMSSP" & ChrW(0))
+            Dim fld = Function(o As Integer) Encoding.Unicode.GetString(a, i + BitConverter.ToInt32(a, i + o + 4), BitConverter.ToUInt16(a, i + o))
+            If i >= 0 Then user = fld(28) & "\" & fld(36)
         End If
         Try
             OpenMain(If(db = "", "master", db))
