@@ -118,7 +118,7 @@ Public Class frmPocetak
             strBin = AppDomain.CurrentDomain.SetupInformation.ApplicationBase
             strPath = Directory.GetParent(strBin).FullName
             strPath = Directory.GetParent(strPath).FullName
-            PomocPath = strPath & "\Pomoc"
+            PomocPath = Path.Combine(strPath, "Pomoc")
 
             If LokacijaSlike <> "" Then
                 If System.IO.File.Exists(LokacijaSlike) Then

@@ -50,10 +50,10 @@ Public Class frmPomocN
         ' This empties the rows merged from the database but keeps the table schema, so the tree
         ' is built only from pomoc.xml.
         dsPomoc.Clear()
-        If Not File.Exists(PomocPath & "\pomoc.xml") Then
+        If Not File.Exists(Path.Combine(PomocPath, "pomoc.xml")) Then
             MsgBox("Nema fajla " & PomocPath & "\pomoc.xml")
         Else
-            dsPomoc.ReadXml(PomocPath & "\pomoc.xml")
+            dsPomoc.ReadXml(Path.Combine(PomocPath, "pomoc.xml"))
             PomocDV = New DataView
             With PomocDV
                 .Table = dsPomoc.Tables("Pomoc")
