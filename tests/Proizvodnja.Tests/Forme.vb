@@ -5,8 +5,8 @@ Imports System.Reflection
 Public Class Forme
 
     ''' <summary>
-    ''' Forms that cannot open on this machine, for reasons outside the program: frmPomocN logs in
-    ''' with Windows integrated security, which Mono's SqlClient cannot do without Kerberos;
+    ''' Forms that cannot open on this machine, for reasons outside the program: frmPomocN reads its
+    ''' table from the SQL Server at "(local)", port 1433 of this machine, not the tests' stand-in;
     ''' frmUpisiSifruZaPDVN3 reads Environment.SystemDirectory, which is empty off Windows; frmDatum
     ''' and frmPeriod put an unset period (Date.MinValue, which VB writes as a time alone) into a
     ''' DateTimePicker, whose Mono version cannot parse a time alone.

@@ -9,4 +9,25 @@ Public Class Prijava
         Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM Roba").Columns.Contains("Sifra"))
     End Sub
 
+    ''' <summary>frmLoginN logs in with Windows integrated security (NTLM through the stand-in) and keeps that choice.</summary>
+    <Test>
+    Public Sub IntegratedLoginOnTheLoginDialog()
+        Dim bilo = {ZDekl.Authent, ZDekl.LoginID, ZDekl.Password}
+        Ekran.Ponisti()
+        Ekran.KadSeOtvori(Of frmLoginN)(Sub(f)
+                                            f.txtServer.Text = Sesija.Server
+                                            f.rbtWindows.Checked = True
+                                            f.btnLogiraj.PerformClick()
+                                            f.Close() ' a failed login leaves the dialog open
+                                        End Sub)
+        Try
+            Using f As New frmLoginN
+                f.ShowDialog()
+            End Using
+            Assert.That({ZDekl.PONISTI, ZDekl.Authent}, [Is].EqualTo({False, 1}), String.Join(vbLf, Ekran.Poruke))
+        Finally
+            ZDekl.Authent = bilo(0) : ZDekl.LoginID = bilo(1) : ZDekl.Password = bilo(2)
+        End Try
+    End Sub
+
 End Class
