@@ -151,9 +151,9 @@ Partial Class frmRestauriram
                 lblFajl.Text = ImeBaze
                 status.Show(prc("Restauriram ...") + Chr(13) + ImeBaze)
                 If rbtSQL.Checked Then
-                    UnCompressFile(Staza + "\" + ImeBaze + Nastavak)
-                    Restauriraj(Staza + "\" + ImeBaze, ImeBaze)
-                    IO.File.Delete(Staza + "\" + ImeBaze)
+                    UnCompressFile(IO.Path.Combine(Staza, ImeBaze + Nastavak))
+                    Restauriraj(IO.Path.Combine(Staza, ImeBaze), ImeBaze)
+                    IO.File.Delete(IO.Path.Combine(Staza, ImeBaze))
                 Else
                     RestaurirajXML(Staza, ImeBaze)
                 End If
@@ -170,8 +170,8 @@ Partial Class frmRestauriram
 
     ''' <summary>Drops the database, builds its tables from the schema file and loads the rows.</summary>
     Private Sub RestaurirajXML(ByVal Staza As String, ByVal ImeBaze As String)
-        imeXMLFajla_ds = Staza + "\" + ImeBaze + "_ds.XML"
-        imeXMLFajla_sbz = Staza + "\" + ImeBaze + "_sbz.XML"
+        imeXMLFajla_ds = IO.Path.Combine(Staza, ImeBaze + "_ds.XML")
+        imeXMLFajla_sbz = IO.Path.Combine(Staza, ImeBaze + "_sbz.XML")
         BrisiBazu(ImeBaze)
         If GlobalGRESKA = True Then Throw New Exception(prc("Nije uspjelo brisanje baze podataka") + " " + ImeBaze)
         FormirajNovuBazu(ImeBaze)

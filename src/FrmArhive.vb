@@ -77,7 +77,7 @@ Public Class frmArhive
             End If
 
             If ZDekl.IZARHIVAXML = True Then
-                dsArhive.ReadXml(TekPath + "\" + "Arhiva.XML")
+                dsArhive.ReadXml(IO.Path.Combine(TekPath, "Arhiva.XML"))
             End If
 
             ListaArhivaDV = New DataView                                                    'pogled nad tablicom ListaArhiva

@@ -64,7 +64,7 @@ Public Class frmListaArhiva
             End If
 
             If IzArhivaXML = True Then
-                dsListaArhiva.ReadXml(TekPath + "\" + "Arhiva.XML")
+                dsListaArhiva.ReadXml(IO.Path.Combine(TekPath, "Arhiva.XML"))
             End If
 
             ' Definira se prvi DataView nad dsListaArhiva iz ktorog se podatci sortiraju i filtriraju

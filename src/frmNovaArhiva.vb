@@ -101,7 +101,7 @@ Public Class frmNovaArhiva
             End If
 
             If ZDekl.IZARHIVAXML = True Then
-                dsNovaArhiva.ReadXml(TekPath + "\" + "Arhiva.XML")
+                dsNovaArhiva.ReadXml(IO.Path.Combine(TekPath, "Arhiva.XML"))
             End If
 
             ListaArhivaDV = New DataView
@@ -372,7 +372,7 @@ Public Class frmNovaArhiva
             Arhiviraj(0)
             Me.Height = 240
 
-            dsNovaArhiva.WriteXml(TekPath + "\" + "Arhiva.XML")
+            dsNovaArhiva.WriteXml(IO.Path.Combine(TekPath, "Arhiva.XML"))
 
             MsgBox("Arhiviranje završeno.", MsgBoxStyle.OkOnly, "Arhiviranje - završetak")
         Catch ex As Exception
@@ -387,13 +387,13 @@ Public Class frmNovaArhiva
 
     Private Sub FormirajArhivaPath()
         ' Pronadi i formiraj puni put do direktorija za snimanje arhive
-        Dim put = ZDekl.ArhivaPath + "\Arhiva"
+        Dim put = IO.Path.Combine(ZDekl.ArhivaPath, "Arhiva")
         If Not Directory.Exists(put) Then
             My.Computer.FileSystem.CreateDirectory(put)
         End If
         GrantFullControlToEveryone(put)
         ' Pronadi i formiraj puni put do direktorija za postojeću ili novu dnevnu arhivu
-        ZDekl.ArhivaPathDan = ZDekl.ArhivaPath + "\Arhiva\" + ImeDana
+        ZDekl.ArhivaPathDan = IO.Path.Combine(ZDekl.ArhivaPath, "Arhiva", ImeDana)
         If Not Directory.Exists(ZDekl.ArhivaPathDan) Then
             My.Computer.FileSystem.CreateDirectory(ZDekl.ArhivaPathDan)
         End If
@@ -538,11 +538,11 @@ Public Class frmNovaArhiva
         TGodina = 0
 
         If BazaPostoji(TImeBaze) = True Then
-            Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
+            Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
         End If
-        CompressFile(DestinationPath + "\" + TImeBaze)
-        If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-            My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+        CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+        If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+            My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
         End If
 
         '*********** Izbjegni koracanje po kartici firme ...
@@ -564,10 +564,10 @@ Public Class frmNovaArhiva
 
                 If BazaPostoji(TImeBaze) = True Then
 
-                    Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                    CompressFile(DestinationPath + "\" + TImeBaze)
-                    If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                        My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                    Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                    CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                    If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                        My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                     End If
                 End If
             End If
@@ -589,10 +589,10 @@ Public Class frmNovaArhiva
 
                     If BazaPostoji(TImeBaze) = True Then
 
-                        Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                        CompressFile(DestinationPath + "\" + TImeBaze)
-                        If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                            My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                        Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                        CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                        If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                            My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                         End If
                     End If
                 End If
@@ -628,10 +628,10 @@ Public Class frmNovaArhiva
 
                         ' Kopiraj bazu ako ona postoji na serveru ...
                         If BazaPostoji(TImeBaze) = True Then
-                            Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                            CompressFile(DestinationPath + "\" + TImeBaze)
-                            If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                                My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                            Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                            CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                            If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                                My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                             End If
                         End If
                     End If
@@ -670,10 +670,10 @@ Public Class frmNovaArhiva
 
                         ' Kopiraj bazu ako ona postoji na serveru ...
                         If BazaPostoji(TImeBaze) = True Then
-                            Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                            CompressFile(DestinationPath + "\" + TImeBaze)
-                            If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                                My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                            Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                            CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                            If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                                My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                             End If
 
                         Else
@@ -719,10 +719,10 @@ Public Class frmNovaArhiva
 
                         ' Kopiraj bazu ako ona postoji na serveru ...
                         If BazaPostoji(TImeBaze) = True Then
-                            Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                            CompressFile(DestinationPath + "\" + TImeBaze)
-                            If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                                My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                            Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                            CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                            If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                                My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                             End If
                         Else
                             lblBaza.Text = TImeBaze
@@ -766,10 +766,10 @@ Public Class frmNovaArhiva
 
                         ' Kopiraj bazu ako ona postoji na serveru ...
                         If BazaPostoji(TImeBaze) = True Then
-                            Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                            CompressFile(DestinationPath + "\" + TImeBaze)
-                            If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                                My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                            Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                            CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                            If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                                My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                             End If
                         Else
                             lblBaza.Text = TImeBaze
@@ -805,10 +805,10 @@ Public Class frmNovaArhiva
 
                     ' Kopiraj bazu ako ona postoji na serveru ...
                     If BazaPostoji(TImeBaze) = True Then
-                        Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                        CompressFile(DestinationPath + "\" + TImeBaze)
-                        If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                            My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                        Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                        CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                        If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                            My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                         End If
                     Else
                         lblBaza.Text = TImeBaze
@@ -837,10 +837,10 @@ Public Class frmNovaArhiva
 
                     ' Kopiraj bazu ako ona postoji na serveru ...
                     If BazaPostoji(TImeBaze) = True Then
-                        Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                        CompressFile(DestinationPath + "\" + TImeBaze)
-                        If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                            My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                        Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                        CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                        If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                            My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                         End If
                     Else
                         lblBaza.Text = TImeBaze
@@ -870,10 +870,10 @@ Public Class frmNovaArhiva
 
                     ' Kopiraj bazu ako ona postoji na serveru ...
                     If BazaPostoji(TImeBaze) = True Then
-                        Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                        CompressFile(DestinationPath + "\" + TImeBaze)
-                        If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                            My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                        Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                        CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                        If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                            My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                         End If
                     End If
                 End If
@@ -906,10 +906,10 @@ Public Class frmNovaArhiva
 
                         ' Kopiraj bazu ako ona postoji na serveru ...
                         If BazaPostoji(TImeBaze) = True Then
-                            Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                            CompressFile(DestinationPath + "\" + TImeBaze)
-                            If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                                My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                            Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                            CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                            If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                                My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                             End If
                         End If
                     End If
@@ -949,10 +949,10 @@ Public Class frmNovaArhiva
 
                         ' Kopiraj bazu ako ona postoji na serveru ...
                         If BazaPostoji(TImeBaze) = True Then
-                            Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                            CompressFile(DestinationPath + "\" + TImeBaze)
-                            If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                                My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                            Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                            CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                            If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                                My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                             End If
                         End If
                     End If
@@ -990,10 +990,10 @@ Public Class frmNovaArhiva
 
                         ' Kopiraj bazu ako ona postoji na serveru ...
                         If BazaPostoji(TImeBaze) = True Then
-                            Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                            CompressFile(DestinationPath + "\" + TImeBaze)
-                            If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                                My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                            Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                            CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                            If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                                My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                             End If
                         End If
                     End If
@@ -1031,10 +1031,10 @@ Public Class frmNovaArhiva
 
                         ' Kopiraj bazu ako ona postoji na serveru ...
                         If BazaPostoji(TImeBaze) = True Then
-                            Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                            CompressFile(DestinationPath + "\" + TImeBaze)
-                            If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                                My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                            Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                            CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                            If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                                My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                             End If
                         End If
                     End If
@@ -1071,10 +1071,10 @@ Public Class frmNovaArhiva
 
                         ' Kopiraj bazu ako ona postoji na serveru ...
                         If BazaPostoji(TImeBaze) = True Then
-                            Kopiraj(TImeBaze, DestinationPath + "\" + TImeBaze)
-                            CompressFile(DestinationPath + "\" + TImeBaze)
-                            If System.IO.File.Exists(DestinationPath + "\" + TImeBaze) Then
-                                My.Computer.FileSystem.DeleteFile(DestinationPath + "\" + TImeBaze)
+                            Kopiraj(TImeBaze, IO.Path.Combine(DestinationPath, TImeBaze))
+                            CompressFile(IO.Path.Combine(DestinationPath, TImeBaze))
+                            If System.IO.File.Exists(IO.Path.Combine(DestinationPath, TImeBaze)) Then
+                                My.Computer.FileSystem.DeleteFile(IO.Path.Combine(DestinationPath, TImeBaze))
                             End If
                         End If
                     End If
@@ -1181,7 +1181,7 @@ Public Class frmNovaArhiva
 
             Nxml = Ime_baze + "_ds.XML"
 
-            dsDataset.WriteXml(Direktorij + "\" + Nxml)
+            dsDataset.WriteXml(IO.Path.Combine(Direktorij, Nxml))
 
             SpremiSchemuBz(Ime_baze, Direktorij, dsDataset)
 
@@ -1367,7 +1367,7 @@ Public Class frmNovaArhiva
 
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim put = ZDekl.ArhivaPath + "\Arhiva"
+        Dim put = IO.Path.Combine(ZDekl.ArhivaPath, "Arhiva")
         GrantFullControlToEveryone(put)
     End Sub
 

@@ -84,7 +84,7 @@ Public Class frmRestauriram
         fileName = System.IO.Path.GetFileNameWithoutExtension(pFileName)
         directoryName = System.IO.Path.GetDirectoryName(pFileName)
 
-        Dim originalFile As FileStream = New FileStream(directoryName + "\" + fileName, FileMode.Create)
+        Dim originalFile As FileStream = New FileStream(IO.Path.Combine(directoryName, fileName), FileMode.Create)
         Dim decompressedstream As Stream = New System.IO.Compression.DeflateStream(compressedFile, System.IO.Compression.CompressionMode.Decompress)
         Dim buffer(4095) As Byte
         Dim bytesRead As Integer

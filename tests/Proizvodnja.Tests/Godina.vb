@@ -151,7 +151,8 @@ Public Class Godina
 
     ''' <summary>
     ''' Archiving from the module backs up and compresses the common, list, invoice and materials
-    ''' databases into a daily archive, which the archive list then offers for the module.
+    ''' databases into a daily archive, which the archive list then offers for the module; restoring
+    ''' the module's archive brings its database back as it was archived.
     ''' </summary>
     <Test>
     Public Sub ArchivingBacksUpTheCompanysDatabases()
@@ -160,8 +161,11 @@ Public Class Godina
                                                 f.btnArhiviraj.PerformClick() : f.btnNatrag.PerformClick()
                                             End Sub)
         Ekran.KadSeOtvori(Of frmArhive)(Sub(f)
-                                            ponudjene = f.C1TrueDBGrid1.DataSource : f.btnNatrag.PerformClick()
+                                            ponudjene = f.C1TrueDBGrid1.DataSource
+                                            Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO TrgKnj (Idb, Opis) VALUES (99990, 'Poslije arhive')")
+                                            f.btnRestauriraj.PerformClick() : f.btnNatrag.PerformClick()
                                         End Sub)
+        Ekran.KadSeOtvori(Of frmRestauriram)(Sub(f) f.btnOK.PerformClick())
         Ekran.KadSeOtvori(Of frmIzborArhive)(Sub(f)
                                                  f.btnSpremiN.PerformClick() : f.btnUzmiArhivuN.PerformClick() : f.btnIzlaz.PerformClick()
                                              End Sub)
@@ -169,11 +173,6 @@ Public Class Godina
             Sesija.Glavna.mnuArhiviranje.PerformClick()
         Finally
             ZDekl.PostavaPath = postava : ZDekl.TConnStr = veza
-            ' The XML copies land beside bin, as "bin\<database>_ds.XML".
-            Dim testovi = IO.Path.GetDirectoryName(IO.Path.GetDirectoryName(Instalacija()))
-            For Each x In IO.Directory.GetFiles(testovi).Where(Function(n) IO.Path.GetFileName(n).StartsWith("bin\"))
-                IO.File.Delete(x)
-            Next
         End Try
         Dim arhive = Sesija.Upit("Arhiva", "SELECT Modul, Staza, ImeFajla FROM Arhive ORDER BY Red_br")
         Assert.That(arhive.Rows.Cast(Of DataRow).Select(Function(r) r(0)), [Is].EqualTo({"KnjigZ", "ListeZ", "Ura/Ira", "Materijalno/proizvodnja"}), String.Join(vbLf, Ekran.Poruke))
@@ -182,6 +181,8 @@ Public Class Godina
         Next
         StringAssert.EndsWith("MatZ1_" & ZDekl.GODINA, arhive.Rows(3)("ImeFajla"))
         Assert.That(ponudjene.Cast(Of DataRowView).Select(Function(r) r("ImeFajla")), [Is].EqualTo({arhive.Rows(3)("ImeFajla")}))
+        Assert.That(Ekran.Poruke, Has.Member("Podaci iz arhive uspješno restaurirani."))
+        Assert.That(Vrijednost(ZDekl.IMEMDB, "SELECT COUNT(*) FROM TrgKnj WHERE Idb=99990"), [Is].EqualTo(0))
     End Sub
 
     ''' <summary>A database saved as an XML data file and loaded back is dropped, made again and refilled from the file.</summary>
