@@ -185,21 +185,25 @@ Public Class Godina
         Assert.That(Vrijednost(ZDekl.IMEMDB, "SELECT COUNT(*) FROM TrgKnj WHERE Idb=99990"), [Is].EqualTo(0))
     End Sub
 
-    ''' <summary>A database saved as an XML data file and loaded back is dropped, made again and refilled from the file.</summary>
+    ''' <summary>
+    ''' A database saved as an XML data file and loaded back is dropped, made again and refilled from
+    ''' the file: an article renamed after the save has its old name back, and no row is lost.
+    ''' </summary>
     <Test>
     Public Sub SavedXmlLoadsBackIntoTheDatabase()
-        Sesija.Izvrsi(ZDekl.IMEUIMDB, "INSERT INTO Dummy (Text1) VALUES ('GZ-XML')")
-        Dim izabran = ""
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra, Naziv) VALUES ('GZX', 'Prije spremanja')")
+        Dim redovi = Function() Stupac(ZDekl.IMELISTMDB, "SELECT name FROM sysobjects WHERE type='U' ORDER BY name").Select(Function(t) t & " " & Vrijednost(ZDekl.IMELISTMDB, "SELECT COUNT(*) FROM [" & t & "]")).ToList()
+        Dim izabran = "", prije = redovi()
         Ekran.KadSeOtvori(Of frmSpremiUXML)(Sub(f)
-                                                f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMEUIMDB : f.btnNapred.PerformClick()
+                                                f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMELISTMDB : f.btnNapred.PerformClick()
                                                 f.RadioButton2.Checked = True
                                                 For i = 1 To 3 : f.btnNapred.PerformClick() : Next
                                                 izabran = IO.Path.Combine(f.lblLokacija.Text, f.lblFajl.Text) : f.Close()
                                             End Sub)
         Sesija.Glavna.mnuSpremiXML.PerformClick()
-        Sesija.Izvrsi(ZDekl.IMEUIMDB, "DELETE FROM Dummy WHERE Text1='GZ-XML'")
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "UPDATE Roba SET Naziv='Poslije spremanja' WHERE Sifra='GZX'")
         Ekran.KadSeOtvori(Of frmSpremiUXML)(Sub(f)
-                                                f.RadioButton3.Checked = True : f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMEUIMDB
+                                                f.RadioButton3.Checked = True : f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMELISTMDB
                                                 For i = 1 To 3 : f.btnNapred.PerformClick() : Next
                                                 f.lblLokacija.Text = izabran & ".nema" : f.btnUcitaj.PerformClick() : f.lblLokacija.Text = izabran
                                                 f.btnUcitaj.PerformClick() : f.Close()
@@ -207,7 +211,8 @@ Public Class Godina
         Sesija.Glavna.mnuSpremiXML.PerformClick()
         IO.File.Delete(izabran)
         StringAssert.EndsWith("ne postoji.", Ekran.Poruke.FirstOrDefault())
-        Assert.That(Vrijednost(ZDekl.IMEUIMDB, "SELECT COUNT(*) FROM Dummy WHERE Text1='GZ-XML'"), [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Vrijednost(ZDekl.IMELISTMDB, "SELECT Naziv FROM Roba WHERE Sifra='GZX'"), [Is].EqualTo("Prije spremanja"), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(redovi(), [Is].EqualTo(prije))
     End Sub
 
     ''' <summary>
