@@ -90,7 +90,8 @@ Public Class frmSpremiSaljiBaze
         KORAK = 0
         btnNapred.Left = 260
         btnNapred.Enabled = True
-        radniDir = "c:\TempBaze"
+        ' Under Mono c: is a folder of the current one; a full path keeps the XML readers from taking it for a drive.
+        radniDir = Path.GetFullPath("c:\TempBaze".Replace("\"c, Path.DirectorySeparatorChar))
 
         Prevedi(Me, 0, JEZIK)
 
@@ -123,7 +124,7 @@ Public Class frmSpremiSaljiBaze
 
             lblFajl.Text = "Baze.zip"
 
-            lblLokacija.Text = radniDir + "\" + "Baze.zip"
+            lblLokacija.Text = IO.Path.Combine(radniDir, "Baze.zip")
 
         End If
         KORAK = 1
@@ -188,7 +189,7 @@ Public Class frmSpremiSaljiBaze
     End Sub
     Private Sub Snimi(ByVal TDir, ByVal TFile)
         Try
-            dsDataset.WriteXml(TDir + "\" + TFile)
+            dsDataset.WriteXml(IO.Path.Combine(TDir, TFile))
             btnNapred.Enabled = False
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -204,14 +205,14 @@ Public Class frmSpremiSaljiBaze
         npath = AppDomain.CurrentDomain.SetupInformation.ApplicationBase
         npath2 = IO.Directory.GetParent(npath).FullName
         npath = IO.Directory.GetParent(npath2).FullName
-        fullpath = npath & "\Alati"
-        Dim Tadrzaj2 As Object = radniDir + "\Zip"
+        fullpath = IO.Path.Combine(npath, "Alati")
+        Dim Tadrzaj2 As Object = IO.Path.Combine(radniDir, "Zip")
         If System.IO.Directory.Exists(Tadrzaj2) = False Then
             System.IO.Directory.CreateDirectory(Tadrzaj2)
         End If
-        System.IO.File.Copy(fullpath & "\Zip\PKZIP.EXE", Tadrzaj2 + "\PKZIP.EXE", True)
-        System.IO.File.Copy(fullpath & "\Zip\PKUNZIP.EXE", Tadrzaj2 + "\PKUNZIP.EXE", True)
-        System.IO.File.Copy(fullpath & "\Zip\ZIP2EXE.EXE", Tadrzaj2 + "\ZIP2EXE.EXE", True)
+        System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "PKZIP.EXE"), IO.Path.Combine(Tadrzaj2, "PKZIP.EXE"), True)
+        System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "PKUNZIP.EXE"), IO.Path.Combine(Tadrzaj2, "PKUNZIP.EXE"), True)
+        System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "ZIP2EXE.EXE"), IO.Path.Combine(Tadrzaj2, "ZIP2EXE.EXE"), True)
         grpSacekaj.Visible = True
         grpSacekaj.Refresh()
         Dim FullPathZIP As Object = radniDir
@@ -234,7 +235,7 @@ Public Class frmSpremiSaljiBaze
                     Dim yy As Object = fi.FullName
                     zip.AddFile(CType(yy, String), "")
                 Next
-                zip.Save(radniDir + "\Baze.zip ")
+                zip.Save(IO.Path.Combine(radniDir, "Baze.zip"))
             End Using
             Dim ImeFajlaG As Object
             ImeFajlaG = radniDir + "\" + IMEMDB_2
@@ -389,7 +390,7 @@ Public Class frmSpremiSaljiBaze
         grp0.Visible = False
         grp1.Visible = True
         lblDir.Text = radniDir
-        lblDir2.Text = radniDir + "\Baze.zip"
+        lblDir2.Text = IO.Path.Combine(radniDir, "Baze.zip")
         btnPretvori.Enabled = False
         btnNapred.Enabled = True
         btnNazad.Visible = True
@@ -412,6 +413,8 @@ Public Class frmSpremiSaljiBaze
                 End If
                 '--------------------------------------
 
+                ' The package is read first: it may lie in the working folder, which is deleted here.
+                Dim Paket As Byte() = System.IO.File.ReadAllBytes(lblLokacija.Text)
                 'Prvo radni direktorij obriši i napravi ga nanovo
                 If System.IO.Directory.Exists(radniDir) = True Then
                     System.IO.Directory.Delete(radniDir, True)
@@ -424,9 +427,7 @@ Public Class frmSpremiSaljiBaze
 
 
                 'Kopiraj zip fajl u radni direktorij kao Baze.zip
-                If Trim(UCase(lblLokacija.Text)) <> Trim(UCase(radniDir & "\Baze.zip")) Then
-                    System.IO.File.Copy(lblLokacija.Text, radniDir & "\Baze.zip", True)
-                End If
+                System.IO.File.WriteAllBytes(IO.Path.Combine(radniDir, "Baze.zip"), Paket)
                 '---------------------------------------
 
 
@@ -449,27 +450,27 @@ Public Class frmSpremiSaljiBaze
                 'Napravi direktorij Zip unutar radnog direktorija i snimi u njemu PKZIP, UNZIP, te ZIP2EXE
                 npath = AppDomain.CurrentDomain.SetupInformation.ApplicationBase
 
-                If Microsoft.VisualBasic.Right(npath, 1) = "\" Then
+                If Microsoft.VisualBasic.Right(npath, 1) = Path.DirectorySeparatorChar Then
                     npath = Microsoft.VisualBasic.Left(npath, Microsoft.VisualBasic.Len(npath) - 1)
                 End If
 
                 npath2 = IO.Directory.GetParent(npath).FullName
-                fullpath = npath2 & "\Alati"
-                Tadrzaj2 = radniDir + "\Zip"
+                fullpath = IO.Path.Combine(npath2, "Alati")
+                Tadrzaj2 = IO.Path.Combine(radniDir, "Zip")
                 If System.IO.Directory.Exists(Tadrzaj2) = False Then
                     System.IO.Directory.CreateDirectory(Tadrzaj2)
                 End If
 
-                System.IO.File.Copy(fullpath & "\Zip\PKZIP.EXE", Tadrzaj2 + "\PKZIP.EXE", True)
-                System.IO.File.Copy(fullpath & "\Zip\PKUNZIP.EXE", Tadrzaj2 + "\PKUNZIP.EXE", True)
-                System.IO.File.Copy(fullpath & "\Zip\ZIP2EXE.EXE", Tadrzaj2 + "\ZIP2EXE.EXE", True)
+                System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "PKZIP.EXE"), IO.Path.Combine(Tadrzaj2, "PKZIP.EXE"), True)
+                System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "PKUNZIP.EXE"), IO.Path.Combine(Tadrzaj2, "PKUNZIP.EXE"), True)
+                System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "ZIP2EXE.EXE"), IO.Path.Combine(Tadrzaj2, "ZIP2EXE.EXE"), True)
                 '-------------------------------------------------
 
                 'Raspakiravam zip fajl
                 Dim FullPathZIP, PathZIP As Object
 
 
-                FullPathZIP = radniDir + "\Baze.zip"
+                FullPathZIP = IO.Path.Combine(radniDir, "Baze.zip")
                 PathZIP = radniDir
 
 
@@ -576,7 +577,7 @@ Public Class frmSpremiSaljiBaze
                     If UCase(Microsoft.VisualBasic.Left(TImeFajla, 4)) = "KNJG" Then
                         Dim x As Object = i.FullName
                         Dim pp2 As String = radniDir
-                        Dim s1 As Object = pp2 & "\KNJIGZ.xml"
+                        Dim s1 As Object = IO.Path.Combine(pp2, "KnjigZ.XML")
                         If System.IO.File.Exists(s1) = True Then
                             System.IO.File.Delete(s1)
                         End If
@@ -590,11 +591,11 @@ Public Class frmSpremiSaljiBaze
                     I3 = UCase(Microsoft.VisualBasic.Left(TImeFajla, 4))
                     If I3 = "ROBZ" Or I3 = "MATZ" Or I3 = "FINZ" Or I3 = "SZRZ" Or I3 = "BLAG" Then
                         Dim Iime As Object = TImeFajla
-                        If Microsoft.VisualBasic.Right(TImeFajla, 9) <> "_" & TGodina & ".xml" Then
+                        If Microsoft.VisualBasic.Right(TImeFajla, 9) <> "_" & TGodina & ".XML" Then
                             Iime = Microsoft.VisualBasic.Left(TImeFajla, Microsoft.VisualBasic.Len(TImeFajla) - 4)
                             Dim x As Object = i.FullName
                             Dim pp2 As String = radniDir
-                            Dim s1 As Object = pp2 + "\" + Iime + "_" + TGodina + ".xml"
+                            Dim s1 As Object = IO.Path.Combine(pp2, Iime + "_" + TGodina + ".XML")
                             If System.IO.File.Exists(s1) = True Then
                                 System.IO.File.Delete(s1)
                             End If
@@ -612,7 +613,7 @@ Public Class frmSpremiSaljiBaze
                         oIme = Microsoft.VisualBasic.Left(TImeFajla, Microsoft.VisualBasic.Len(TImeFajla) - 4)
                         Dim x As Object = i.FullName
                         Dim pp2 As String = radniDir
-                        Dim s1 As Object = pp2 + "\" + oIme + "_" + TGodina + ".xml"
+                        Dim s1 As Object = IO.Path.Combine(pp2, oIme + "_" + TGodina + ".XML")
                         If System.IO.File.Exists(s1) = True Then
                             System.IO.File.Delete(s1)
                         End If
@@ -627,7 +628,7 @@ Public Class frmSpremiSaljiBaze
                         oIme = Microsoft.VisualBasic.Left(TImeFajla, Microsoft.VisualBasic.Len(TImeFajla) - 4)
                         Dim x As Object = i.FullName
                         Dim pp2 As String = radniDir
-                        Dim s1 As Object = pp2 + "\" + oIme + "_" + TGodina + ".xml"
+                        Dim s1 As Object = IO.Path.Combine(pp2, oIme + "_" + TGodina + ".XML")
                         If System.IO.File.Exists(s1) = True Then
                             System.IO.File.Delete(s1)
                         End If
@@ -642,7 +643,7 @@ Public Class frmSpremiSaljiBaze
                         oIme = Microsoft.VisualBasic.Left(TImeFajla, Microsoft.VisualBasic.Len(TImeFajla) - 4)
                         Dim x As Object = i.FullName
                         Dim pp2 As String = radniDir
-                        Dim s1 As Object = pp2 + "\" + oIme + "_" + TGodina + ".xml"
+                        Dim s1 As Object = IO.Path.Combine(pp2, oIme + "_" + TGodina + ".XML")
                         If System.IO.File.Exists(s1) = True Then
                             System.IO.File.Delete(s1)
                         End If
@@ -766,7 +767,7 @@ Public Class frmSpremiSaljiBaze
 
 
             For jjj = 1 To 4
-                FName = radniDir + "\" + DBnames(jjj) + ".XML"
+                FName = IO.Path.Combine(radniDir, DBnames(jjj) + ".XML")
                 ImeBazeG = DBnames(jjj)
                 If System.IO.File.Exists(FName) = False Then
                     MsgBox("Fajl " + FName + " ne postoji.")
@@ -1139,7 +1140,7 @@ Public Class frmSpremiSaljiBaze
             Else
                 ime_baze_knjig = PrefiksBaza + "EXT_KnjigZ"
             End If
-            Kraj = radniDir + "\" + ime_baze_knjig + ".XML"
+            Kraj = IO.Path.Combine(radniDir, ime_baze_knjig + ".XML")
 
 
 
@@ -1182,7 +1183,7 @@ Public Class frmSpremiSaljiBaze
 
             Dim TIme As Object
             ImeFirme = PrefiksBaza + "UraIraZ" + TBrojFirme.ToString
-            TIme = radniDir + "\" + ImeFirme + "_" + TGodina + ".XML"
+            TIme = IO.Path.Combine(radniDir, ImeFirme + "_" + TGodina + ".XML")
 
             bKlastered = False
             If System.IO.File.Exists(TIme) = True Then
@@ -1238,7 +1239,7 @@ Public Class frmSpremiSaljiBaze
     Private Sub btnSmesti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSmesti.Click
         PohranaFajl = "Baze.zip"
         PohranaDir = radniDir
-        PohranaPath = radniDir & "\Baze.zip"
+        PohranaPath = IO.Path.Combine(radniDir, "Baze.zip")
         PohranaTip = 2
         PohranaImeTipa = "Baze podataka"
         PohranaDatum = Now.ToShortDateString

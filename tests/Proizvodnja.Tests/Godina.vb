@@ -216,21 +216,38 @@ Public Class Godina
     End Sub
 
     ''' <summary>
-    ''' Saving the databases for sending writes each as XML into the working folder c:\TempBaze and
-    ''' notes company, module and year in the common database (zipping needs the installation's PKZIP).
+    ''' Saving the databases for sending writes each as XML into the working folder c:\TempBaze, notes
+    ''' company, module and year in the common database and zips them into Baze.zip; loading that
+    ''' package back makes the company's databases again from it.
     ''' </summary>
     <Test>
-    Public Sub SavingForSendingWritesTheDatabasesAsXml()
+    Public Sub PackedDatabasesLoadBack()
+        Dim veza = ZDekl.TConnStr, radni = IO.Path.Combine("c:", "TempBaze")
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra, Naziv) VALUES ('GZP', 'Prije pakiranja')")
         Ekran.KadSeOtvori(Of frmSpremiSaljiBaze)(Sub(f)
-                                                     f.btnNapred.PerformClick() : f.btnPretvori.PerformClick() : f.Close()
+                                                     f.btnNapred.PerformClick() : f.btnPretvori.PerformClick() : f.btnZapakuj.PerformClick() : f.Close()
                                                  End Sub)
         Sesija.Glavna.mnuSnimiZapakuj.PerformClick()
         Dim ds As New DataSet
-        Using tok = IO.File.OpenRead("c:\TempBaze\ListeZ1.XML")
+        Using tok = IO.File.OpenRead(IO.Path.Combine(radni, "ListeZ1.XML"))
             ds.ReadXml(tok)
         End Using
         Assert.That(ds.Tables.Contains("Roba"), String.Join(vbLf, Ekran.Poruke))
-        Assert.That({"MatZ1", "UraIraZ1", "Knjg" & ZDekl.GODINA}.Where(Function(b) Not IO.File.Exists("c:\TempBaze\" & b & ".XML")), [Is].Empty)
+        Assert.That({"MatZ1", "UraIraZ1", "Knjg" & ZDekl.GODINA}.Where(Function(b) Not IO.File.Exists(IO.Path.Combine(radni, b & ".XML"))), [Is].Empty)
+        Assert.That(IO.File.Exists(IO.Path.Combine(radni, "Baze.zip")), String.Join(vbLf, Ekran.Poruke))
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "UPDATE Roba SET Naziv='Poslije pakiranja' WHERE Sifra='GZP'")
+        Ekran.KadSeOtvori(Of frmSpremiSaljiBaze)(Sub(f)
+                                                     f.rbtUcitavanje.Checked = True : f.btnNapred.PerformClick() : f.btnNapred2.PerformClick()
+                                                     f.btnUcitaj.PerformClick() : f.Close()
+                                                 End Sub)
+        Try
+            Sesija.Glavna.mnuSnimiZapakuj.PerformClick()
+        Finally
+            ' As opening the loaded company from the company list does.
+            ZDekl.TConnStr = veza : omoguci(Sesija.Glavna, True)
+        End Try
+        Assert.That(Ekran.Poruke, Has.Some.StartsWith("Baze učitane."), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Vrijednost(ZDekl.IMELISTMDB, "SELECT Naziv FROM Roba WHERE Sifra='GZP'"), [Is].EqualTo("Prije pakiranja"))
         Dim d = Sesija.Upit("KnjigZ", "SELECT Text1, Text2, Text4, Broj1 FROM Dummy").Rows(0)
         Assert.That(d.ItemArray, [Is].EqualTo({ZDekl.ime_firme, "Proizvodnja", CStr(ZDekl.GODINA), 1.0}))
     End Sub
