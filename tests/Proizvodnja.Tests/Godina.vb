@@ -151,7 +151,8 @@ Public Class Godina
 
     ''' <summary>
     ''' Archiving from the module backs up and compresses the common, list, invoice and materials
-    ''' databases into a daily archive, which the archive list then offers for the module.
+    ''' databases into a daily archive, which the archive list then offers for the module; restoring
+    ''' the module's archive brings its database back as it was archived.
     ''' </summary>
     <Test>
     Public Sub ArchivingBacksUpTheCompanysDatabases()
@@ -160,8 +161,11 @@ Public Class Godina
                                                 f.btnArhiviraj.PerformClick() : f.btnNatrag.PerformClick()
                                             End Sub)
         Ekran.KadSeOtvori(Of frmArhive)(Sub(f)
-                                            ponudjene = f.C1TrueDBGrid1.DataSource : f.btnNatrag.PerformClick()
+                                            ponudjene = f.C1TrueDBGrid1.DataSource
+                                            Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO TrgKnj (Idb, Opis) VALUES (99990, 'Poslije arhive')")
+                                            f.btnRestauriraj.PerformClick() : f.btnNatrag.PerformClick()
                                         End Sub)
+        Ekran.KadSeOtvori(Of frmRestauriram)(Sub(f) f.btnOK.PerformClick())
         Ekran.KadSeOtvori(Of frmIzborArhive)(Sub(f)
                                                  f.btnSpremiN.PerformClick() : f.btnUzmiArhivuN.PerformClick() : f.btnIzlaz.PerformClick()
                                              End Sub)
@@ -169,11 +173,6 @@ Public Class Godina
             Sesija.Glavna.mnuArhiviranje.PerformClick()
         Finally
             ZDekl.PostavaPath = postava : ZDekl.TConnStr = veza
-            ' The XML copies land beside bin, as "bin\<database>_ds.XML".
-            Dim testovi = IO.Path.GetDirectoryName(IO.Path.GetDirectoryName(Instalacija()))
-            For Each x In IO.Directory.GetFiles(testovi).Where(Function(n) IO.Path.GetFileName(n).StartsWith("bin\"))
-                IO.File.Delete(x)
-            Next
         End Try
         Dim arhive = Sesija.Upit("Arhiva", "SELECT Modul, Staza, ImeFajla FROM Arhive ORDER BY Red_br")
         Assert.That(arhive.Rows.Cast(Of DataRow).Select(Function(r) r(0)), [Is].EqualTo({"KnjigZ", "ListeZ", "Ura/Ira", "Materijalno/proizvodnja"}), String.Join(vbLf, Ekran.Poruke))
@@ -182,23 +181,29 @@ Public Class Godina
         Next
         StringAssert.EndsWith("MatZ1_" & ZDekl.GODINA, arhive.Rows(3)("ImeFajla"))
         Assert.That(ponudjene.Cast(Of DataRowView).Select(Function(r) r("ImeFajla")), [Is].EqualTo({arhive.Rows(3)("ImeFajla")}))
+        Assert.That(Ekran.Poruke, Has.Member("Podaci iz arhive uspješno restaurirani."))
+        Assert.That(Vrijednost(ZDekl.IMEMDB, "SELECT COUNT(*) FROM TrgKnj WHERE Idb=99990"), [Is].EqualTo(0))
     End Sub
 
-    ''' <summary>A database saved as an XML data file and loaded back is dropped, made again and refilled from the file.</summary>
+    ''' <summary>
+    ''' A database saved as an XML data file and loaded back is dropped, made again and refilled from
+    ''' the file: an article renamed after the save has its old name back, and no row is lost.
+    ''' </summary>
     <Test>
     Public Sub SavedXmlLoadsBackIntoTheDatabase()
-        Sesija.Izvrsi(ZDekl.IMEUIMDB, "INSERT INTO Dummy (Text1) VALUES ('GZ-XML')")
-        Dim izabran = ""
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra, Naziv) VALUES ('GZX', 'Prije spremanja')")
+        Dim redovi = Function() Stupac(ZDekl.IMELISTMDB, "SELECT name FROM sysobjects WHERE type='U' ORDER BY name").Select(Function(t) t & " " & Vrijednost(ZDekl.IMELISTMDB, "SELECT COUNT(*) FROM [" & t & "]")).ToList()
+        Dim izabran = "", prije = redovi()
         Ekran.KadSeOtvori(Of frmSpremiUXML)(Sub(f)
-                                                f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMEUIMDB : f.btnNapred.PerformClick()
+                                                f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMELISTMDB : f.btnNapred.PerformClick()
                                                 f.RadioButton2.Checked = True
                                                 For i = 1 To 3 : f.btnNapred.PerformClick() : Next
                                                 izabran = IO.Path.Combine(f.lblLokacija.Text, f.lblFajl.Text) : f.Close()
                                             End Sub)
         Sesija.Glavna.mnuSpremiXML.PerformClick()
-        Sesija.Izvrsi(ZDekl.IMEUIMDB, "DELETE FROM Dummy WHERE Text1='GZ-XML'")
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "UPDATE Roba SET Naziv='Poslije spremanja' WHERE Sifra='GZX'")
         Ekran.KadSeOtvori(Of frmSpremiUXML)(Sub(f)
-                                                f.RadioButton3.Checked = True : f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMEUIMDB
+                                                f.RadioButton3.Checked = True : f.btnNapred.PerformClick() : f.ListBox1.SelectedItem = ZDekl.IMELISTMDB
                                                 For i = 1 To 3 : f.btnNapred.PerformClick() : Next
                                                 f.lblLokacija.Text = izabran & ".nema" : f.btnUcitaj.PerformClick() : f.lblLokacija.Text = izabran
                                                 f.btnUcitaj.PerformClick() : f.Close()
@@ -206,25 +211,43 @@ Public Class Godina
         Sesija.Glavna.mnuSpremiXML.PerformClick()
         IO.File.Delete(izabran)
         StringAssert.EndsWith("ne postoji.", Ekran.Poruke.FirstOrDefault())
-        Assert.That(Vrijednost(ZDekl.IMEUIMDB, "SELECT COUNT(*) FROM Dummy WHERE Text1='GZ-XML'"), [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Vrijednost(ZDekl.IMELISTMDB, "SELECT Naziv FROM Roba WHERE Sifra='GZX'"), [Is].EqualTo("Prije spremanja"), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(redovi(), [Is].EqualTo(prije))
     End Sub
 
     ''' <summary>
-    ''' Saving the databases for sending writes each as XML into the working folder c:\TempBaze and
-    ''' notes company, module and year in the common database (zipping needs the installation's PKZIP).
+    ''' Saving the databases for sending writes each as XML into the working folder c:\TempBaze, notes
+    ''' company, module and year in the common database and zips them into Baze.zip; loading that
+    ''' package back makes the company's databases again from it.
     ''' </summary>
     <Test>
-    Public Sub SavingForSendingWritesTheDatabasesAsXml()
+    Public Sub PackedDatabasesLoadBack()
+        Dim veza = ZDekl.TConnStr, radni = IO.Path.Combine("c:", "TempBaze")
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra, Naziv) VALUES ('GZP', 'Prije pakiranja')")
         Ekran.KadSeOtvori(Of frmSpremiSaljiBaze)(Sub(f)
-                                                     f.btnNapred.PerformClick() : f.btnPretvori.PerformClick() : f.Close()
+                                                     f.btnNapred.PerformClick() : f.btnPretvori.PerformClick() : f.btnZapakuj.PerformClick() : f.Close()
                                                  End Sub)
         Sesija.Glavna.mnuSnimiZapakuj.PerformClick()
         Dim ds As New DataSet
-        Using tok = IO.File.OpenRead("c:\TempBaze\ListeZ1.XML")
+        Using tok = IO.File.OpenRead(IO.Path.Combine(radni, "ListeZ1.XML"))
             ds.ReadXml(tok)
         End Using
         Assert.That(ds.Tables.Contains("Roba"), String.Join(vbLf, Ekran.Poruke))
-        Assert.That({"MatZ1", "UraIraZ1", "Knjg" & ZDekl.GODINA}.Where(Function(b) Not IO.File.Exists("c:\TempBaze\" & b & ".XML")), [Is].Empty)
+        Assert.That({"MatZ1", "UraIraZ1", "Knjg" & ZDekl.GODINA}.Where(Function(b) Not IO.File.Exists(IO.Path.Combine(radni, b & ".XML"))), [Is].Empty)
+        Assert.That(IO.File.Exists(IO.Path.Combine(radni, "Baze.zip")), String.Join(vbLf, Ekran.Poruke))
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "UPDATE Roba SET Naziv='Poslije pakiranja' WHERE Sifra='GZP'")
+        Ekran.KadSeOtvori(Of frmSpremiSaljiBaze)(Sub(f)
+                                                     f.rbtUcitavanje.Checked = True : f.btnNapred.PerformClick() : f.btnNapred2.PerformClick()
+                                                     f.btnUcitaj.PerformClick() : f.Close()
+                                                 End Sub)
+        Try
+            Sesija.Glavna.mnuSnimiZapakuj.PerformClick()
+        Finally
+            ' As opening the loaded company from the company list does.
+            ZDekl.TConnStr = veza : omoguci(Sesija.Glavna, True)
+        End Try
+        Assert.That(Ekran.Poruke, Has.Some.StartsWith("Baze učitane."), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Vrijednost(ZDekl.IMELISTMDB, "SELECT Naziv FROM Roba WHERE Sifra='GZP'"), [Is].EqualTo("Prije pakiranja"))
         Dim d = Sesija.Upit("KnjigZ", "SELECT Text1, Text2, Text4, Broj1 FROM Dummy").Rows(0)
         Assert.That(d.ItemArray, [Is].EqualTo({ZDekl.ime_firme, "Proizvodnja", CStr(ZDekl.GODINA), 1.0}))
     End Sub
