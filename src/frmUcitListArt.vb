@@ -261,7 +261,7 @@ Public Class frmUcitListArt
                 For Each col In dsRobListTemp.Tables("Roba").Columns
                     us = ""
                     us = col.ColumnName
-                    If ColumnExists(dsRobList.Tables("Roba"), us) = True Then
+                    If ColumnExists(dsRobList.Tables("Roba"), us) = True And us <> "Counter" Then
                         row(us) = rowX.Item(us)
                     End If
                 Next
@@ -322,10 +322,10 @@ Public Class frmUcitListArt
     End Sub
 
     Private Sub btnUcitajAd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUcitajAd.Click
-        Me.Close()
         Dim frmUcitListArtAd As New Proizvodnja.frmUcitListArtAd
         frmUcitListArtAd.ShowDialog()
         frmUcitListArtAd.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub btnIzlaz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIzlaz.Click

@@ -499,9 +499,8 @@ Public Class frmUcitListPartn
                 Exit Sub
             End If
 
-            Me.Close()
-
             MsgBox("Gotovo. Partneri prekopirani.", 0, "Kopiranje - završetak")
+            Me.Close()
             grpPrekopiraj.Enabled = False
 
         Catch ex As Exception
@@ -568,11 +567,10 @@ Public Class frmUcitListPartn
 
     Private Sub btnUcitajAd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUcitajAd.Click
 
-        Me.Dispose()
-        Me.Close()
         Dim UcitavanjeAdacci As New frmUcitListPartnAd
         UcitavanjeAdacci.ShowDialog()
         UcitavanjeAdacci.Dispose()
+        Me.Close()
 
     End Sub
 

@@ -51,6 +51,13 @@ Public Class Artikli
                     "VALUES ('" & sifra & "','" & naziv & "','','','kom','','','',10,0,0,1,'0',12.5,25,0,3,1,0,0," & kolicina & ")")
     End Sub
 
+    ''' <summary>The user's list saved as an XML file: the rows, then the Dummy row giving the list's type.</summary>
+    Private Shared Function XmlLista(tip As Integer, redovi As String) As String
+        Dim fajl = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(fajl, "<NewDataSet>" & redovi & "<Dummy><Broj1>" & tip & "</Broj1><Text1>Lista</Text1><Text2>1.12.2026.</Text2><Text3>Druga firma</Text3></Dummy></NewDataSet>")
+        Return fajl
+    End Function
+
     Private Shared Function Partneri(uvjet As String) As DataTable
         Return Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM ListPart WHERE " & uvjet)
     End Function
@@ -254,6 +261,43 @@ Public Class Artikli
         Assert.That(Partneri("Idb=902").Rows.Count, [Is].EqualTo(0), String.Join(vbLf, Ekran.Poruke))
         Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM ListaKupDobKonta WHERE Idb=902").Rows.Count, [Is].EqualTo(0))
         Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM KonPlan WHERE Konto='1200902'").Rows.Count, [Is].EqualTo(0))
+    End Sub
+
+    ''' <summary>Učitaj listu artikala: every article of the user's XML list that the list lacks is added.</summary>
+    <Test>
+    Public Sub ArticlesOfAnXmlListAreAllAdded()
+        UpisiArtikl("UV0", "Lim", 0)
+        Dim fajl = XmlLista(2, String.Concat({"UV1", "UV2", "UV3"}.Select(Function(s) "<Roba><Sifra>" & s & "</Sifra><Naziv>Uvoz</Naziv></Roba>")))
+        Na(Of frmUcitListArt)(Sub(u)
+            u.lblDir.Text = fajl
+            u.btnUzmi.PerformClick()
+            u.btnPrekopiraj.PerformClick()
+            u.btnIzlaz.PerformClick()
+        End Sub)
+        Lista(Sub(f) f.btnUcitaj.PerformClick())
+        IO.File.Delete(fajl)
+        Assert.That(Ekran.Poruke, [Is].EqualTo({"Gotovo. Artikli prekopirani."}))
+        Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT Sifra FROM Roba WHERE Naziv='Uvoz' ORDER BY Sifra").Rows.Cast(Of DataRow).Select(Function(r) r(0)), [Is].EqualTo({"UV1", "UV2", "UV3"}))
+    End Sub
+
+    ''' <summary>Učitaj of the partner list: the partners of the user's XML list are added, and the import dialog returns to the list.</summary>
+    <Test>
+    Public Sub PartnersOfAnXmlListAreAddedAndTheListGoesOn()
+        Dim fajl = XmlLista(1, "<ListPart><Ime_partnera>Uvoz d.o.o.</Ime_partnera><Tip>1</Tip></ListPart>")
+        Dim natrag = False
+        Na(Of frmUcitListPartn)(Sub(u)
+            u.lblDir.Text = fajl
+            u.btnUzmi.PerformClick()
+            u.btnPrekopiraj.PerformClick()
+        End Sub)
+        ListaPartnera(Sub(f)
+            f.btnUcitaj.PerformClick()
+            natrag = True
+        End Sub)
+        IO.File.Delete(fajl)
+        Assert.That(natrag)
+        Assert.That(Ekran.Poruke, [Is].EqualTo({"Gotovo. Partneri prekopirani."}))
+        Assert.That(Partneri("Ime_partnera='Uvoz d.o.o.'").Rows.Count, [Is].EqualTo(1))
     End Sub
 
 End Class
