@@ -373,6 +373,7 @@ Public Class frmZakljucak
                 ProgressBar1.Refresh()
             Next
 
+            DokStavkeNDV.RowFilter = "BrSkl=" & Str(TBrskl) & " AND Tip=" & Str(0)
             IzrUk()
             TrgKnjSDV.RowFilter = "BrSkl=" & Str(TBrskl)
             Dim ZPos As Object

@@ -76,6 +76,10 @@ Public Class Godina
         Assert.That(poc, [Is].EqualTo({New Object() {10.0, 20.0, 30.0, New Date(ZDekl.GODINA + 1, 1, 1)}}))
         Assert.That(Vrijednost(ZDekl.IMEMDB, "SELECT Ulaz FROM DokStavke WHERE Tip=20 AND Sifra='GZ1'"), [Is].EqualTo(-10.0))
         Assert.That(Vrijednost(iduca, "SELECT COUNT(*) FROM TrgKnj WHERE Tip=0"), [Is].EqualTo(1))
+        ' The closing document and the opening one carry the value of the closing lines.
+        Dim ukupno = Vrijednost(ZDekl.IMEMDB, "SELECT SUM(NV) FROM DokStavke WHERE Tip=20")
+        Assert.That(ukupno, [Is].GreaterThanOrEqualTo(20.0))
+        Assert.That({Vrijednost(iduca, "SELECT UlIznNV FROM TrgKnj WHERE Tip=0"), -Vrijednost(ZDekl.IMEMDB, "SELECT UlIznNV FROM TrgKnj WHERE Tip=20")}, [Is].EqualTo({ukupno, ukupno}).Within(0.001))
     End Sub
 
     ''' <summary>Closing again after a new receipt replaces the opening stock and the closing entry instead of adding to them.</summary>
