@@ -215,7 +215,6 @@ Partial Class frmVratiStanje
     ''' btnVratiZaKorak deletes the last document.
     ''' </summary>
     Private Sub btnVratiNaDatum_Click(ByVal sender As Object, ByVal e As EventArgs)
-        If PocDatum = Date.MinValue Then PocDatum = Today
         Dim fDatum As New frmDatum
         fDatum.ShowDialog()
         fDatum.Dispose()

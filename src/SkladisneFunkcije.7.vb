@@ -111,6 +111,7 @@ Partial Module SkladisneFunkcije
 
 
 			If BrM = 1 Or BrM = 0 Or BrM = 6 Or BrM = 17 Or BrM = 21 Then
+				U = 0
 				For Each odCurMbrr In TDSDV
 
 					odRowVr = odCurMbrr.Row

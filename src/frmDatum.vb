@@ -18,7 +18,7 @@ Public Class frmDatum
         poc = True
 
 
-        txtPocDatum.Text = PocDatum
+        txtPocDatum.Value = Date.Parse(PocDatum)
 
 
         ' With no colour given, MakeTransparent uses the bitmap's lower-left pixel as the

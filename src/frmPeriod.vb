@@ -17,8 +17,8 @@ Public Class frmPeriod
         ' PONISTI starts True so that closing the form any way other than a successful OK leaves
         ' it marked as cancelled.
         PONISTI = True
-        txtPocDatum.Text = PocDatum
-        txtZavDatum.Text = ZavDatum
+        txtPocDatum.Value = Date.Parse(PocDatum)
+        txtZavDatum.Value = Date.Parse(ZavDatum)
 
         ' odredjeno je da se pita za medjuperiod/samogodinu obracuna
         If VISEGODINA = True Then

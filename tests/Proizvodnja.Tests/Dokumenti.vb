@@ -133,12 +133,16 @@ Public Class Dokumenti
                               f.btnPrikazi.PerformClick()
                               f.Close()
                           End Sub)
+        ' Then Period, as the period dialog opens (today to today), which holds the receipt.
+        Kad(Of frmPeriod)(Sub(f) f.btnOK.PerformClick())
         Kad(Of frmKartica)(Sub(f)
                                kartica = {f.lblSifra.Text, f.lblukUlaz.Text, f.lblukIzlaz.Text, f.lblPrometSt.Text}
+                               f.btnPeriod.PerformClick()
+                               kartica = kartica.Concat({f.lblPeriod.Text, f.lblukUlaz.Text}).ToArray()
                                f.Close()
                            End Sub)
         Sesija.Glavna.mnuKartice.PerformClick()
-        Assert.That(kartica, [Is].EqualTo({"DOK1", "14", "0", "14"}))
+        Assert.That(kartica, [Is].EqualTo({"DOK1", "14", "0", "14", "Od " & Today & " do " & Today, "14"}))
 
         Izdatnica("DOK1", "6")
         Assert.That(Stanje("DOK1"), [Is].EqualTo(8))
@@ -179,6 +183,29 @@ Public Class Dokumenti
         Assert.That(Liste("SELECT TekKol9 FROM Roba WHERE Sifra='DOK3'").Rows(0)(0), [Is].EqualTo(3))
         ' The other warehouse receives the goods on a receipt.
         Assert.That(Baza("SELECT Kolicina FROM DokStavke WHERE Sifra='DOK3' AND BrSkl=9 AND Tip=1").Rows(0)(0), [Is].EqualTo(3))
+        Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
+    ''' <summary>A return from production (Tip 6) raises the stock; its header carries the value of its lines.</summary>
+    <Test>
+    Public Sub ProductionReturnRaisesTheStockAtTheValueOfItsLines()
+        Artikl("DOK6")
+        Primka("DOK6", "5", "2")
+        Izdatnica("DOK6", "4")
+        Kad(Of frmNovaPovr)(Sub(f) f.btnOK.PerformClick())
+        Kad(Of frmPovratnicaProd)(Sub(f)
+                                      Stavka(f, "DOK6", "Kolicina", "3")
+                                      f.btnOK.PerformClick()
+                                  End Sub)
+        Kad(Of frmListaPovratnica)(Sub(f)
+                                       f.rbtProdRobe.Checked = True
+                                       f.btnNova.PerformClick()
+                                       f.Close()
+                                   End Sub)
+        Sesija.Glavna.mnuPovratnice.PerformClick()
+        Assert.That(Stanje("DOK6"), [Is].EqualTo(4))
+        Dim idb = Baza("SELECT Idb FROM DokStavke WHERE Sifra='DOK6' AND Tip=6").Rows(0)(0)
+        Assert.That(Baza("SELECT UlIznNV FROM TrgKnj WHERE Tip=6 AND Idb=" & idb).Rows(0)(0), [Is].EqualTo(6))
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 

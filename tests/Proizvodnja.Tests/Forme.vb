@@ -7,11 +7,9 @@ Public Class Forme
     ''' <summary>
     ''' Forms that cannot open on this machine, for reasons outside the program: frmPomocN logs in
     ''' with Windows integrated security, which Mono's SqlClient cannot do without Kerberos;
-    ''' frmUpisiSifruZaPDVN3 reads Environment.SystemDirectory, which is empty off Windows; frmDatum
-    ''' and frmPeriod put an unset period (Date.MinValue, which VB writes as a time alone) into a
-    ''' DateTimePicker, whose Mono version cannot parse a time alone.
+    ''' frmUpisiSifruZaPDVN3 reads Environment.SystemDirectory, which is empty off Windows.
     ''' </summary>
-    Private Shared ReadOnly NeOtvarajuSeOvdje As String() = {"frmPomocN", "frmUpisiSifruZaPDVN3", "frmDatum", "frmPeriod"}
+    Private Shared ReadOnly NeOtvarajuSeOvdje As String() = {"frmPomocN", "frmUpisiSifruZaPDVN3"}
 
     <Test>
     Public Sub EveryFormOpens()
