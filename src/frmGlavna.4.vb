@@ -152,6 +152,10 @@ Partial Public Class frmGlavna
         End If
     End Sub
 
+    Private Sub mnuIzlaz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuIzlaz.Click
+        Me.Close()
+    End Sub
+
     Private Sub btnToolBar0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolBar0.Click
         If Not ToolStrip1.Visible Then
             ToolStrip1.Visible = True

@@ -31,4 +31,13 @@ Public Class Start
         End Try
     End Sub
 
+    ''' <summary>Izlaz of the main menu closes the main window, which ends the program.</summary>
+    <Test>
+    Public Sub IzlazClosesTheMainWindow()
+        Dim glavna As New Proizvodnja.frmGlavna
+        glavna.Show()
+        glavna.mnuIzlaz.PerformClick()
+        Assert.That(glavna.IsDisposed)
+    End Sub
+
 End Class
