@@ -1037,6 +1037,8 @@ Namespace C1.Win.C1TrueDBGrid
             If c Is Nothing OrElse e.RowIndex < 0 OrElse e.Button <> MouseButtons.Left Then Return
             mSelected.Clear()
             If c.Display.Button AndAlso e.X >= GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False).Width - 17 Then
+                ' The click on the current cell began its edit: the button's handler writes the cell, the editor's old text does not.
+                If IsCurrentCellInEditMode Then CancelEdit()
                 RaiseEvent ButtonClick(Me, New ColEventArgs(mColumns.List.IndexOf(c), c.Display))
             Else
                 CycleValue(c, e.RowIndex)

@@ -47,6 +47,7 @@ Public Class Dokumenti
         Dim g = f.C1TrueDBGrid1
         Dim k = g.Columns.Cast(Of C1DataColumn).ToList().FindIndex(Function(c) c.DataField = "Sifra")
         Dim r = g.GetCellDisplayRectangle(k, g.Row, False)
+        g.BeginEdit(False) ' a click on the current cell begins its edit before the click event
         Dim klik = GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         klik.Invoke(g, {New DataGridViewCellMouseEventArgs(k, g.Row, r.Width - 5, 5, New MouseEventArgs(MouseButtons.Left, 1, r.Right - 5, r.Top + 5, 0))})
     End Sub
