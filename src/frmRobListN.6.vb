@@ -100,6 +100,7 @@ Partial Public Class frmRobListN
                 .Item("Tbr") = PreslTbr
                 .Item("FPUpd") = 1
                 .Item("Normativ") = preslNormativ
+                If preslNormativ = 0 Then preslGotProizv = 0
                 .Item("GotProizv") = preslGotProizv
                 .Item("Ambalaza") = preslAmbalaza
                 ' Rb is the next ordinal, counted before the add. With 7 rows the new row gets 8.
