@@ -177,7 +177,8 @@ Public Class Artikli
         Assert.That(Dekl.preslSifra, [Is].EqualTo("ARX1"))
     End Sub
 
-    ''' <summary>fmTipArtikla from the list's Normativ button: a composite article is marked in Roba.</summary>
+    ''' <summary>fmTipArtikla from the list's Normativ button: a composite article is marked in Roba; a simple article added
+    ''' with Novi after it is no composite's product (GotProizv 0), as the stock card's picker wants.</summary>
     <Test>
     Public Sub ArticleTypeComposedIsSaved()
         UpisiArtikl("ART8", "Stol", 0)
@@ -187,17 +188,6 @@ Public Class Artikli
         End Sub)
         Lista(Sub(f) f.btnNormativ.PerformClick(), "ART8")
         Assert.That(Roba("ART8").Rows(0)("Normativ"), [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
-    End Sub
-
-    ''' <summary>Novi after a composite article's type was set: the new simple article is no composite's product (GotProizv 0), as the stock card's picker wants.</summary>
-    <Test>
-    Public Sub NewSimpleArticleAfterAComposedOneIsNoProduct()
-        UpisiArtikl("ART11", "Ormar", 0)
-        Na(Of fmTipArtikla)(Sub(t)
-            t.rbtSlozeni.Checked = True
-            t.btnOK.PerformClick()
-        End Sub)
-        Lista(Sub(f) f.btnNormativ.PerformClick(), "ART11")
         Kartica("ART12", "Šarka")
         Lista(Sub(f) f.btnNovi.PerformClick())
         Assert.That(Roba("ART12").Rows(0)("GotProizv"), [Is].EqualTo(0), String.Join(vbLf, Ekran.Poruke))
