@@ -449,7 +449,7 @@ Partial Public Class frmPovratnicaProd
 
             Next rowView
 
-            lblUkNV.Text = Format(UkNV, "Standard")
+            lblUkNV.Text = Format(UkUlIznNV, "Standard")
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)

@@ -225,8 +225,11 @@ Public Class Dokumenti
         Primka("DOK6", "5", "2")
         Izdatnica("DOK6", "4")
         Kad(Of frmNovaPovr)(Sub(f) f.btnOK.PerformClick())
+        Dim ukupno = ""
         Kad(Of frmPovratnicaProd)(Sub(f)
-                                      Stavka(f, "DOK6", "Kolicina", "3")
+                                      Stavka(f, "DOK6", "Kolicina", "2", "Jed_cj", "2.5")
+                                      Stavka(f, "DOK6", "Kolicina", "10", "Jed_cj", "0.1")
+                                      ukupno = f.lblUkNV.Text
                                       f.btnOK.PerformClick()
                                   End Sub)
         Kad(Of frmListaPovratnica)(Sub(f)
@@ -235,7 +238,9 @@ Public Class Dokumenti
                                        f.Close()
                                    End Sub)
         Sesija.Glavna.mnuPovratnice.PerformClick()
-        Assert.That(Stanje("DOK6"), [Is].EqualTo(4))
+        Assert.That(Stanje("DOK6"), [Is].EqualTo(13))
+        ' The total under the grid is the lines' NV: 2 * 2.5 + 10 * 0.1.
+        Assert.That(ukupno, [Is].EqualTo("6.00"))
         Dim idb = Baza("SELECT Idb FROM DokStavke WHERE Sifra='DOK6' AND Tip=6").Rows(0)(0)
         Assert.That(Baza("SELECT UlIznNV FROM TrgKnj WHERE Tip=6 AND Idb=" & idb).Rows(0)(0), [Is].EqualTo(6))
         Assert.That(Ekran.Poruke, [Is].Empty)
