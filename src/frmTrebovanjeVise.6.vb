@@ -216,6 +216,7 @@ Partial Public Class frmTrebovanjeVise
         ImeFajlReport = ImeReporta + Trim(Str(OBLIK)) + ".rpt"
         PunoImeReporta = TekPath + "\MatReporti\" + ImeReporta + Trim(Str(OBLIK)) + ".rpt"
         dsRPT = dsTrebovanje
+        ReportFormula = "{DokStavke.Tip}=" + Str(23) + " AND {DokStavke.Idb}=" & Str(IDB)
         If DEST = 0 Then        'ekran
             Call Funkcije.stampajReportNaEkran(OBLIK)
         Else                    'printer

@@ -119,12 +119,16 @@ Public Class Dokumenti
                                                                           End Sub)
     End Sub
 
-    Private Shared Sub Izdatnica(sifra As String, kolicina As String)
+    ''' <summary>An issue (obična) with a line of the article; then, before it is saved, its printout on screen if ispis.</summary>
+    Private Shared Sub Izdatnica(sifra As String, kolicina As String, Optional ispis As Boolean = False)
         Kad(Of frmTipTrebovanja)(Sub(f)
                                      f.rbtObično.Checked = True
                                      f.btnNastavi.PerformClick()
                                  End Sub)
-        Dokument(Of frmListaTrebovanja, frmTrebovanjeVise)(Sesija.Glavna.mnuIntIzd, Sub(f) Stavka(f, sifra, "Kolicina", kolicina))
+        Dokument(Of frmListaTrebovanja, frmTrebovanjeVise)(Sesija.Glavna.mnuIntIzd, Sub(f)
+                                                                                       Stavka(f, sifra, "Kolicina", kolicina)
+                                                                                       If ispis Then f.btnNaEkran.PerformClick()
+                                                                                   End Sub)
     End Sub
 
     ''' <summary>The article's quantity on the stock list frmRoba.</summary>
@@ -161,7 +165,16 @@ Public Class Dokumenti
         Sesija.Glavna.mnuKartice.PerformClick()
         Assert.That(kartica, [Is].EqualTo({"DOK1", "14", "0", "14", "Od " & Today & " do " & Today, "14"}))
 
-        Izdatnica("DOK1", "6")
+        ' Its printout on screen after the journal's report of the receipts shows its own line.
+        ZDekl.ReportFormula = "{DokStavke.Tip} In [ 1]"
+        Dim ispis As New List(Of String)
+        Kad(Of frmReport)(Sub(f)
+                              Dim dv As DataView = f.CrystalReportViewer1.Controls.OfType(Of DataGridView)().First().DataSource
+                              ispis.AddRange(dv.Cast(Of DataRowView).Select(Function(r) $"{r("Tip")} {r("Sifra")} {r("Kolicina")}"))
+                              f.Button1.PerformClick()
+                          End Sub)
+        Izdatnica("DOK1", "6", True)
+        Assert.That(ispis, [Is].EqualTo({"23 DOK1 6"}))
         Assert.That(Stanje("DOK1"), [Is].EqualTo(8))
         ' The issue is valued at the average purchase price: (10 * 1.5 + 4 * 2) / 14.
         Assert.That(CDbl(Baza("SELECT NV FROM DokStavke WHERE Sifra='DOK1' AND Tip=23").Rows(0)(0)), [Is].EqualTo(6 * 23 / 14).Within(0.0001))
