@@ -926,6 +926,9 @@ Namespace C1.Win.C1TrueDBGrid
         ' The DataGridView takes Enter as a dialog key (to the next row) before any KeyDown or KeyPress:
         ' here it goes to the form's handlers, as the other keys do; one that moves the focus away ends it.
         Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
+            ' Its Esc cancels the edit without OnCellEndEdit and disposes the editor, which had the focus: the
+            ' grid lets the editor go and takes the focus back, so that the next key starts a new edit, as after Enter.
+            If keyData = Keys.Escape AndAlso IsCurrentCellInEditMode AndAlso MyBase.ProcessDialogKey(keyData) Then Unhook() : Focus() : Return True
             If keyData <> Keys.Enter Then Return MyBase.ProcessDialogKey(keyData)
             Dim kd As New KeyEventArgs(keyData)
             RaiseEvent KeyDown(Me, kd)

@@ -178,9 +178,13 @@ Public Class Dokumenti
                                                                               IzListe(f, "DOK8", "DOK9")
                                                                               Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
                                                                               sifre.AddRange(dv.Cast(Of DataRowView).Select(Function(r) CStr(r("Sifra"))))
+                                                                              ' A new line's code typed after an edit begun there was cancelled with Esc.
+                                                                              f.btnDodaj.PerformClick()
+                                                                              Ekran.Pritisni(f, "x" & ChrW(27) & "DOK7")
+                                                                              sifre.Add(f.C1TrueDBGrid1.Columns("Sifra").Text)
                                                                               f.btnOdustani.PerformClick()
                                                                           End Sub)
-        Assert.That(sifre, [Is].EqualTo({"DOK7", "DOK8", "DOK9"}), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(sifre, [Is].EqualTo({"DOK7", "DOK8", "DOK9", "DOK7"}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
     <Test>

@@ -60,6 +60,24 @@ Friend Module Ekran
         Next
     End Sub
 
+    ''' <summary>Presses the keys of tekst in form f as the keyboard does: each goes to the control that has the focus
+    ''' (none: the key is lost), as a key-down message and then its character, each through the control's
+    ''' PreProcessMessage (dialog keys such as Esc) before its window.</summary>
+    Friend Sub Pritisni(f As Form, tekst As String)
+        Dim wp = GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
+        For Each z In tekst
+            Dim c As Control = f
+            Do Until c Is Nothing OrElse c.Focused
+                c = c.Controls.Cast(Of Control).FirstOrDefault(Function(d) d.ContainsFocus)
+            Loop
+            If c Is Nothing Then Continue For
+            For Each m In {Message.Create(c.Handle, &H100, New IntPtr(AscW(Char.ToUpper(z))), IntPtr.Zero), Message.Create(c.Handle, &H102, New IntPtr(AscW(z)), IntPtr.Zero)}
+                If c.PreProcessMessage(m) Then Exit For
+                wp.Invoke(c, {m})
+            Next
+        Next
+    End Sub
+
     ''' <summary>Pumps messages until uvjet holds, at most sekundi seconds.</summary>
     Friend Function Cekaj(uvjet As Func(Of Boolean), Optional sekundi As Integer = 30) As Boolean
         Dim kraj = Now.AddSeconds(sekundi)
