@@ -169,8 +169,7 @@ Public Class Dokumenti
         ZDekl.ReportFormula = "{DokStavke.Tip} In [ 1]"
         Dim ispis As New List(Of String)
         Kad(Of frmReport)(Sub(f)
-                              Dim dv As DataView = f.CrystalReportViewer1.Controls.OfType(Of DataGridView)().First().DataSource
-                              ispis.AddRange(dv.Cast(Of DataRowView).Select(Function(r) $"{r("Tip")} {r("Sifra")} {r("Kolicina")}"))
+                              ispis.AddRange(Ekran.Prikazano(f).Cast(Of DataRowView).Select(Function(r) $"{r("Tip")} {r("Sifra")} {r("Kolicina")}"))
                               f.Button1.PerformClick()
                           End Sub)
         Izdatnica("DOK1", "6", True)

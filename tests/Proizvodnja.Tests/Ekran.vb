@@ -78,6 +78,11 @@ Friend Module Ekran
         Next
     End Sub
 
+    ''' <summary>The rows the report viewer of f (the Crystal Reports stand-in) shows.</summary>
+    Friend Function Prikazano(f As frmReport) As DataView
+        Return f.CrystalReportViewer1.Controls.OfType(Of DataGridView)().First().DataSource
+    End Function
+
     ''' <summary>Pumps messages until uvjet holds, at most sekundi seconds.</summary>
     Friend Function Cekaj(uvjet As Func(Of Boolean), Optional sekundi As Integer = 30) As Boolean
         Dim kraj = Now.AddSeconds(sekundi)

@@ -84,8 +84,7 @@ Public Class Ispis
                               f.Button2.PerformClick()
                           End Sub)
         Na(Of frmReport)(Sub(f)
-                             ' The rows the report viewer (the Crystal Reports stand-in) shows.
-                             For Each r As DataRowView In f.CrystalReportViewer1.Controls.OfType(Of DataGridView)().First().DataSource
+                             For Each r As DataRowView In Ekran.Prikazano(f)
                                  izvjestaj.AddRange({r("Tip"), r("Tekst1"), r("Tekst2")})
                              Next
                              f.Button1.PerformClick()
@@ -109,7 +108,7 @@ Public Class Ispis
         ZDekl.RPTSortTableIme = "Stavke" : ZDekl.RPTSortField1 = "Naziv" : ZDekl.RPTSortDirection = 2
         Dim nazivi As New List(Of Object), prilog = "", izvoz = ""
         Na(Of frmReport)(Sub(f)
-                             For Each r As DataRowView In f.CrystalReportViewer1.Controls.OfType(Of DataGridView)().First().DataSource
+                             For Each r As DataRowView In Ekran.Prikazano(f)
                                  nazivi.Add(r("Naziv"))
                              Next
                              f.btnSalji.PerformClick()
