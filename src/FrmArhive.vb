@@ -385,6 +385,9 @@ Public Class frmArhive
             Dim rowvw As DataRowView
             ' The restore works on the row under the grid cursor. ArhiveCM tracks ArhiveDV, which
             ' is bound to the grid.
+            If ArhiveCM.Position < 0 Then
+                Exit Sub
+            End If
             rowvw = ArhiveCM.Current
 
             ZDekl.ArhiveFirma = rowvw("Firma")          'iz formularne varijable u deklaraciju
@@ -453,7 +456,10 @@ Public Class frmArhive
         ' The grid filter follows the archive chosen in the list dialog through IDARH.
         sqlArh = " AND IDListArh=" & Str(Zdekl.IDARH)
         DnevneArhiveDV = New DataView                                                    'pogled nad tablicom DnevneArhive
+        DnevneArhiveDV.Table = dsArhive.Tables("DnevneArhive")
+        DnevneArhiveDV.Sort = "Red_br"
         DnevneArhiveDV.RowFilter = "IDListArh=" & Str(Zdekl.IDARH)     'naziv je uveden u slučaju kopiranja u postojeću arhivu gdje je u listu arhiva ubačen ručni unos
+        DnevneArhiveCM = Me.BindingContext(DnevneArhiveDV)
         ArhiveDV.RowFilter = sqlID + sqlFirma + sqlModul + sqlGodina + sqlArh
 
     End Sub
