@@ -124,7 +124,7 @@ Public Class frmPrometMaterijala
         ProgressBar1.Maximum = 100
         ProgressBar1.Value = 0
         ProgressBar1.Step = 1
-        On Error Resume Next
+        On Error GoTo Greska
         Dim pp As Integer = 0
 
         Dim drv As DataRowView
@@ -140,7 +140,8 @@ Public Class frmPrometMaterijala
         Me.Height = 188
         ProgressBar1.Visible = True
         C1TrueDBGrid1.Visible = False
-        DokStavkeDV.RowFilter = "RbTK>-945" & sqlGrupa & sqlPeriod
+        ' The group is checked per line below against the article list; document lines keep no SifraGrupe.
+        DokStavkeDV.RowFilter = "RbTK>-945" & sqlPeriod
         SifraGrupe = ""
         ii = 0
         brRedova = DokStavkeDV.Count
@@ -154,6 +155,8 @@ Public Class frmPrometMaterijala
             If RobaFnd > -1 Then
                 If Not IsDBNull(RobaDV.Item(RobaFnd).Item("SifraGrupe")) Then SifraGrupe = RobaDV.Item(RobaFnd).Item("SifraGrupe") Else SifraGrupe = ""
                 prPot = RobaDV.Item(RobaFnd).Item("PC")  'PC po kojoj se vodi količinsko
+            Else
+                SifraGrupe = ""
             End If
             If GRUPA = True Then
                 If SifraGrupe <> Dekl.PreslSifraGrupe.ToString Then Continue For
@@ -201,6 +204,10 @@ Public Class frmPrometMaterijala
         C1TrueDBGrid1.Visible = True
         ProgressBar1.Visible = False
         IzrUk()
+        Exit Sub
+Greska:
+        ProgressBar1.Visible = False
+        MessageBox.Show(Err.Description)
 
     End Sub
 
@@ -232,6 +239,8 @@ Public Class frmPrometMaterijala
             With PrometMaterijalaDV
                 ukDuguje = 0
                 ukPotrazuje = 0
+                lblUkDuguje.Text = Format(ukDuguje, "Standard")
+                lblUkPotrazuje.Text = Format(ukPotrazuje, "Standard")
                 If PrometMaterijalaDV.Count = 0 Then Exit Sub
                 br = 0
                 For Each drv In PrometMaterijalaDV

@@ -304,6 +304,66 @@ Public Class Dokumenti
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 
+    ''' <summary>Document types picked with none ticked and that window then closed leave the journal's selection at all documents.</summary>
+    <Test>
+    Public Sub JournalWithNoDocumentTypeTickedShowsAllDocuments()
+        Artikl("DOK10")
+        Primka("DOK10", "5", "2")
+        Kad(Of frmDokumentiDnevnik)(Sub(f)
+                                        f.btnPreslikaj.PerformClick()
+                                        f.Close()
+                                    End Sub)
+        Kad(Of frmIzdvajanjaDnevnik)(Sub(f)
+                                         f.btnDokumenti.PerformClick()
+                                         f.btnPreslikaj.PerformClick()
+                                     End Sub)
+        Dim dnevnik As New frmDnevnik
+        Try
+            dnevnik.Show()
+            dnevnik.btnIzdvajanja.PerformClick()
+            Dim tipovi = CType(dnevnik.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Where(Function(r) r("Sifra") = "DOK10").Select(Function(r) r("Tip"))
+            Assert.That(tipovi, [Is].EqualTo({1}))
+        Finally
+            dnevnik.Close()
+        End Try
+        Assert.That(Ekran.Poruke, [Is].EqualTo({"Niste označili ni jednu vrstu dokumenata."}))
+    End Sub
+
+    ''' <summary>The material turnover of an article group over a period counts only that period's lines; a period without them totals 0.</summary>
+    <Test>
+    Public Sub MaterialTurnoverOfAGroupKeepsThePeriod()
+        Artikl("DOK10")
+        Liste("UPDATE Roba SET SifraGrupe='GP10' WHERE Sifra='DOK10'")
+        Liste("INSERT INTO ListGrp (Sifra, Naziv, Oznaka) VALUES ('GP10', 'Grupa DOK10', 0)")
+        Primka("DOK10", "5", "2")
+        Dim drugi = If(Today.DayOfYear > 1, Today.AddDays(-1), Today.AddDays(1)), treci = If(Today.DayOfYear > 2, Today.AddDays(-2), Today.AddDays(2))
+        Baza("UPDATE DokStavke SET Datum='" & drugi.ToString("yyyy-MM-dd") & "' WHERE Sifra='DOK10'")
+        Primka("DOK10", "3", "2")
+        Dim ulaz As List(Of Object) = Nothing, ukupno = "", dani As New Queue(Of Date)({Today, treci}), poc = ZDekl.PocDatum, zav = ZDekl.ZavDatum
+        Kad(Of frmGrupe)(Sub(f)
+                             f.C1TrueDBGrid1.Row = CType(f.C1TrueDBGrid1.DataSource, DataView).Find("GP10")
+                             f.btnPreslikaj.PerformClick()
+                         End Sub)
+        Kad(Of frmPeriod)(Sub(f)
+                              f.txtPocDatum.Value = dani.Peek() : f.txtZavDatum.Value = dani.Dequeue()
+                              f.btnOK.PerformClick()
+                          End Sub)
+        Kad(Of frmPrometMaterijala)(Sub(f)
+                                        f.btnGrupa.PerformClick()
+                                        f.btnPeriod.PerformClick()
+                                        f.btnIzracunaj.PerformClick()
+                                        ulaz = CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Where(Function(r) r("Sifra") = "DOK10").Select(Function(r) r("Ulaz")).ToList()
+                                        f.btnPeriod.PerformClick()
+                                        f.btnIzracunaj.PerformClick()
+                                        ukupno = f.lblUkDuguje.Text
+                                        f.Close()
+                                    End Sub)
+        Sesija.Glavna.mnuPrometMaterijala.PerformClick()
+        ZDekl.PocDatum = poc : ZDekl.ZavDatum = zav
+        Assert.That(ulaz, [Is].EqualTo({3}), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(ukupno, [Is].EqualTo(Format(0, "Standard")))
+    End Sub
+
     <Test>
     Public Sub TurnoverCalculationRestoresTheStock()
         Artikl("DOK7")
