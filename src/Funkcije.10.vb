@@ -92,7 +92,11 @@ Partial Module Funkcije
       ' The surplus row is removed only when exactly two rows exist. Three or more are left as
       ' they are.
       If drvjdjelu.Count = 2 Then
-         currencyManagerJedinica.Position = 1
+         If CType(currencyManagerJedinica.List(1), System.Data.DataRowView).Row Is dr Then
+            currencyManagerJedinica.Position = 0
+         Else
+            currencyManagerJedinica.Position = 1
+         End If
          drv = CType(currencyManagerJedinica.Current, System.Data.DataRowView)
          drv.Delete()
          ' This commits every pending change in the data set, so the rows no longer carry Added,
