@@ -49,11 +49,10 @@ Partial Module Funkcije
                     ' The path on the server is fixed, and only the host part comes from
                     ' IP_webservisa. The scheme is always http.
                     .Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                    ' When the result is not "5", the same batch is sent to the service a second
-                    ' time, and the box shows what that second call returns. The IF NOT EXISTS
-                    ' guard keeps the repeat from creating the database twice. Execution then
-                    ' moves on to the next batch either way.
-                    If .obaviSQLkomandu(SQLkredForm, TConnStr) <> "5" Then MsgBox(.obaviSQLkomandu(SQLkredForm, TConnStr))
+                    ' When the result is not "5", the box shows what the call returned. Execution
+                    ' then moves on to the next batch either way.
+                    Dim Odgovor As String = .obaviSQLkomandu(SQLkredForm, TConnStr)
+                    If Odgovor <> "5" Then MsgBox(Odgovor)
                 Else
                     ' The local path compares against the number 5 and shows only a fixed text
                     ' with no detail from the server. The text says the database could not be
@@ -218,8 +217,9 @@ Partial Module Funkcije
                     .Credentials = CrdntLokDB
                     .Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     ' The prefix names the table whose batch failed. As with the database batch, a
-                    ' result other than "5" sends the batch a second time to get the text shown.
-                    If .obaviSQLkomandu(SQLkredForm1, TConnStr) <> "5" Then MsgBox("Dummy " & .obaviSQLkomandu(SQLkredForm1, TConnStr))
+                    ' result other than "5" is shown as the text after the prefix.
+                    Dim Odgovor As String = .obaviSQLkomandu(SQLkredForm1, TConnStr)
+                    If Odgovor <> "5" Then MsgBox("Dummy " & Odgovor)
                 Else
                     If DAcc.obaviSQLkomanduLok(SQLkredForm1, TConnStr) <> 5 Then MsgBox("Dummy Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
@@ -542,7 +542,8 @@ Partial Module Funkcije
                     .Credentials = CrdntLokDB
                     .Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     ' The label UraIra in this box refers to the UraIraZ batch.
-                    If .obaviSQLkomandu(SQLkredForm2, TConnStr) <> "5" Then MsgBox("UraIra " & .obaviSQLkomandu(SQLkredForm2, TConnStr))
+                    Dim Odgovor As String = .obaviSQLkomandu(SQLkredForm2, TConnStr)
+                    If Odgovor <> "5" Then MsgBox("UraIra " & Odgovor)
                 Else
                     If DAcc.obaviSQLkomanduLok(SQLkredForm2, TConnStr) <> 5 Then MsgBox("UraIra Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
@@ -611,7 +612,8 @@ Partial Module Funkcije
                     .PreAuthenticate = True ' ovo su mi vjerojatno credentiali web servisa
                     .Credentials = CrdntLokDB
                     .Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                    If .obaviSQLkomandu(SQLkredForm3, TConnStr) <> "5" Then MsgBox("Postava" & .obaviSQLkomandu(SQLkredForm3, TConnStr))
+                    Dim Odgovor As String = .obaviSQLkomandu(SQLkredForm3, TConnStr)
+                    If Odgovor <> "5" Then MsgBox("Postava" & Odgovor)
                 Else
                     If DAcc.obaviSQLkomanduLok(SQLkredForm3, TConnStr) <> 5 Then MsgBox("PostavaNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
@@ -811,7 +813,8 @@ Partial Module Funkcije
                     .PreAuthenticate = True ' ovo su mi vjerojatno credentiali web servisa
                     .Credentials = CrdntLokDB
                     .Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                    If .obaviSQLkomandu(SQLkredForm4, TConnStr) <> "5" Then MsgBox("UplPor " & .obaviSQLkomandu(SQLkredForm4, TConnStr))
+                    Dim Odgovor As String = .obaviSQLkomandu(SQLkredForm4, TConnStr)
+                    If Odgovor <> "5" Then MsgBox("UplPor " & Odgovor)
                 Else
                     If DAcc.obaviSQLkomanduLok(SQLkredForm4, TConnStr) <> 5 Then MsgBox("UplPor Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
@@ -883,7 +886,8 @@ Partial Module Funkcije
                     .PreAuthenticate = True ' ovo su mi vjerojatno credentiali web servisa
                     .Credentials = CrdntLokDB
                     .Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                    If .obaviSQLkomandu(SQLkredForm5, TConnStr) <> "5" Then MsgBox("PUraIra " & .obaviSQLkomandu(SQLkredForm5, TConnStr))
+                    Dim Odgovor As String = .obaviSQLkomandu(SQLkredForm5, TConnStr)
+                    If Odgovor <> "5" Then MsgBox("PUraIra " & Odgovor)
                 Else
                     If DAcc.obaviSQLkomanduLok(SQLkredForm5, TConnStr) <> 5 Then MsgBox("PUraIra Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
@@ -910,7 +914,8 @@ Partial Module Funkcije
                     .PreAuthenticate = True ' ovo su mi vjerojatno credentiali web servisa
                     .Credentials = CrdntLokDB
                     .Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                    If .obaviSQLkomandu(SQLkredForm6, TConnStr) <> "5" Then MsgBox("ListaIzvoda " & .obaviSQLkomandu(SQLkredForm6, TConnStr))
+                    Dim Odgovor As String = .obaviSQLkomandu(SQLkredForm6, TConnStr)
+                    If Odgovor <> "5" Then MsgBox("ListaIzvoda " & Odgovor)
                 Else
                     If DAcc.obaviSQLkomanduLok(SQLkredForm6, TConnStr) <> 5 Then MsgBox("ListaIzvoda Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
