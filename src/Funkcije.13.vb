@@ -127,6 +127,7 @@ Partial Module Funkcije
             sTekst = txt + "z" + sOstatak
         End If
 
+        If Not String.Equals(CStr(sTekst), CStr(rijec)) Then sTekst = KonvertirajNasaSlova(sTekst)
         KonvertirajNasaSlova = sTekst
 
     End Function
