@@ -159,7 +159,7 @@ Partial Module Funkcije
 
     ' Same split for thousands: 2 to 4 take "tisuće", the other digits take "tisuća".
     If Duljina > 6 Then
-      Hrvatski = " tisuća " & Hrvatski
+      If Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(FBroj, Duljina - 6), 3) <> "000" Then Hrvatski = " tisuća " & Hrvatski
       Tisuce = " tisuće " + pohrani
       lService = Microsoft.VisualBasic.Mid(FBroj, Duljina - 6, 1)
     Else
@@ -246,7 +246,7 @@ Partial Module Funkcije
       slovimaB = Hrvatski
       Exit Function
     End If
-    If lService = "0" Then Hrvatski = pohrani
+    If lService = "0" Then Hrvatski = " miliona " & pohrani
     If lService = "1" Then Hrvatski = "jedan" & Hrvatski
     If lService = "2" Then Hrvatski = "dva" & Hrvatski
     If lService = "3" Then Hrvatski = "tri" & Hrvatski
