@@ -114,6 +114,9 @@ Partial Module Funkcije
             ndRowV = cmb.Current
             ndRowV.Delete()
         Next i
+        Dim greskaBrisanja As Exception = Err.GetException()
+        On Error GoTo 0
+        If greskaBrisanja IsNot Nothing Then Throw greskaBrisanja
         If tds.HasChanges = True Then
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
             If PREKO_WEB_SERVISA = True Then
