@@ -34,8 +34,8 @@ Partial Module Funkcije
         FileClose(1)
         Dim ReturnValue As Object
         ' /S imports the file silently, without a confirmation prompt.
-        ReturnValue = Shell("regedit.exe /S " + strPath + "\" + "rdatum.reg", 2)
-        Dim s As String = "regedit.exe /S " + strPath + "\" + "rdatum.reg"
+        ReturnValue = Shell("regedit.exe /S " + cm + strPath + "\" + "rdatum.reg" + cm, 2)
+        Dim s As String = "regedit.exe /S " + cm + strPath + "\" + "rdatum.reg" + cm
         Dim pid As Object = Shell(s, vbHide)
     End Sub
 
