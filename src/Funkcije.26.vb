@@ -62,6 +62,7 @@ Partial Module Funkcije
         ' Chr(13) breaks the lines. The two in a row leave a blank line between the first message
         ' and the other two.
         Stanje.Show(PorukaStatab + Chr(13) + Chr(13) + PorukaStatab2 + Chr(13) + PorukaStatab3)
+        Try
 
         DodajPolje(ZDekl.IMELISTMDB, "Roba", "TarifOznaka", "NVarChar(20)")
 
@@ -79,7 +80,7 @@ Partial Module Funkcije
         ' constraint names such as BANK_Counter must be unique within the schema, so a new table
         ' needs a new name.
         UpYT = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'Banke' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE Banke (" & "Counter bigint IDENTITY," & "Red_br Int," & "Sifra NVarChar(15)," & "Naziv NVarChar(80)," & "MaticniBroj NVarChar(30)," & "Adresa NVarChar(200)," & "CONSTRAINT [BANK_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
-        If BazaPostoji(IMELISTMDB) = False Then
+        If BazaPostoji(IMELISTMDB) = True Then
             If PREKO_WEB_SERVISA = True Then
                 ' With PreAuthenticate on, once a request has been authenticated, later requests
                 ' send the credentials without waiting for the server to challenge first.
@@ -267,7 +268,7 @@ Partial Module Funkcije
         ' ListaKupDobKonta is created in IMELISTMDB, with its own constraint name
         ' LKPDBKNT_Counter.
         Qupit6666 = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'ListaKupDobKonta' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE ListaKupDobKonta (" & "Counter bigint IDENTITY," & "Idb bigint," & "Broj bigint," & "Konto NVarChar(30)," & "KonStr NVarChar(100)," & "Opis NVarChar(100)," & "Bilj NVarChar(500)," & "CONSTRAINT [LKPDBKNT_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
-        If BazaPostoji(IMELISTMDB) = False Then
+        If BazaPostoji(IMELISTMDB) = True Then
             If PREKO_WEB_SERVISA = True Then
                 ws.PreAuthenticate = True
                 ws.Credentials = QqwQ
@@ -279,7 +280,7 @@ Partial Module Funkcije
         End If
         Dim Qupit999 As String
         Qupit999 = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'Blagajne' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE Blagajne (" & "Counter bigint IDENTITY," & "Broj int," & "Naziv NVarChar(20)," & "Razdoblje NVarChar(30)," & "Konto NVarChar(15)," & "Valuta NVarChar(10)," & "ValutaStr NVarChar(10)," & "PocSt double precision," & "CONSTRAINT [BL_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
-        If BazaPostoji(IMELISTMDB) = False Then
+        If BazaPostoji(IMELISTMDB) = True Then
             If PREKO_WEB_SERVISA = True Then
                 ws.PreAuthenticate = True
                 ws.Credentials = QqwQ
@@ -295,7 +296,7 @@ Partial Module Funkcije
         DodajPolje(ZDekl.IMELISTMDB, "Blagajne", "ValutaStr", "NVarChar(10)")
         Dim Upit666 As String
         Upit666 = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'Etikete' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE Etikete (" & "Counter bigint IDENTITY," & "Red_br int," & "Tip int," & "BrKom int," & "Tekst1 NVarChar(70)," & "Tekst2 NVarChar(70)," & "Tekst3 NVarChar(70)," & "Tekst4 NVarChar(70)," & "Tekst5 NVarChar(70)," & "Tekst6 NVarChar(70)," & "Tekst7 NVarChar(70)," & "Tekst8 NVarChar(70)," & "Tekst9 NVarChar(70)," & "Tekst10 NVarChar(70)," & "Tekst11 NVarChar(70)," & "Tekst12 NVarChar(70)," & "Tekst13 NVarChar(70)," & "Tekst14 NVarChar(70)," & "Tekst15 NVarChar(70)," & "Tekst16 NVarChar(70)," & "Tekst17 NVarChar(70)," & "Tekst18 NVarChar(70)," & "Tekst19 NVarChar(70)," & "Tekst20 NVarChar(70)," & "CONSTRAINT [ETK_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
-        If BazaPostoji(IMELISTMDB) = False Then
+        If BazaPostoji(IMELISTMDB) = True Then
             If PREKO_WEB_SERVISA = True Then
                 ws.PreAuthenticate = True
                 ws.Credentials = QqwQ
@@ -701,8 +702,10 @@ Partial Module Funkcije
     
         DodajPolje(ZDekl.IMELISTMDB, "ListGrp", "Oznaka", "Int")
         ' The window is closed before NadopuniBazuVirmani, so that step runs without this status
-        ' window.
-        Stanje.Close()
+        ' window; it is closed also when a call throws.
+        Finally
+            Stanje.Close()
+        End Try
         ' This runs only when both early checks at the top let the method continue.
         NadopuniBazuVirmani()
     End Sub
