@@ -10,6 +10,7 @@ Partial Module Funkcije
             Dim temp As String = TRijec
             Dim i As Integer = 0
             For i = 0 To TTbl.Rows.Count - 1
+                If IsDBNull(TTbl.Rows(i).Item(TCol)) Then Continue For
                 If TTbl.Rows(i).Item(TCol) = temp Then nasao = True : Exit For
             Next
             ' Exit For leaves i on the matching row; a full loop ends with i equal to Rows.Count,
@@ -19,6 +20,7 @@ Partial Module Funkcije
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Return -1
         End Try
     End Function
 
@@ -32,6 +34,7 @@ Partial Module Funkcije
             For i = 0 To TDv.Count - 1
                 ' UCase on both sides makes the match case-insensitive, unlike the exact table
                 ' comparison.
+                If IsDBNull(TDv(i).Item(TField)) Then Continue For
                 If UCase(TDv(i).Item(TField)) = UCase(temp) Then nasao = True : Exit For
             Next
             Return If(nasao, i, -1)
@@ -39,6 +42,7 @@ Partial Module Funkcije
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Return -1
         End Try
     End Function
 
