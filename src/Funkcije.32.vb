@@ -29,7 +29,7 @@ Partial Module Funkcije
 
             ComandString2 = Chr(34) & ComandString2 & Chr(34) & " " & Chr(34) & PImeReporta & Chr(34)
             MsgBox("To je " & ComandString2)
-            Dim ControlID As Object = Shell(ComandString2, AppWinStyle.Hide, False)
+            Dim ControlID As Object = Shell(ComandString2, AppWinStyle.NormalFocus, False)
             Exit Sub
 
         Catch ex As Exception
@@ -57,8 +57,6 @@ Partial Module Funkcije
             dirReportFull = dirReport & "\" & ImeFajlReport
 
 
-            ' Overwrites any earlier working copy, so unsaved edits left there are lost.
-            File.Copy(PImeReporta, dirReportFull, True)
             ImePom = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)
             Dim ComandString2 = ImePom & "\Crystal Decisions\Crystal Reports 10\crw32.exe"
             If Not File.Exists(ComandString2) Then
@@ -71,9 +69,12 @@ Partial Module Funkcije
                 Exit Sub
             End If
 
+            ' Overwrites any earlier working copy, so unsaved edits left there are lost.
+            File.Copy(PImeReporta, dirReportFull, True)
+
             ' The quotes keep paths with spaces, such as Program Files, as single arguments.
             ComandString2 = Chr(34) & ComandString2 & Chr(34) & " " & Chr(34) & dirReportFull & Chr(34)
-            Dim ControlID As Object = Shell(ComandString2, AppWinStyle.Hide, False)
+            Dim ControlID As Object = Shell(ComandString2, AppWinStyle.NormalFocus, False)
             ' Shell with Wait set to False returns at once, so this question shows while the
             ' designer is still open. Answering Yes copies whatever is saved at that moment, so
             ' the report should be saved before answering.
