@@ -12,6 +12,7 @@ Partial Module Funkcije
         ' The status window stays up while all steps run, including the message boxes of failed
         ' ones.
         frmS.Show("Provjeravam bazu podataka za autoservis ...")
+        Try
 
         ' CREATE TABLE runs only when the table is missing, so a column added to this text reaches
         ' new databases only. Existing databases get it only through a matching DodajPolje or
@@ -776,8 +777,11 @@ Partial Module Funkcije
         End If
 
 
-        ' Reached after every step has run, whether or not any of them reported a failure.
-        frmS.Close()
+        ' Reached after every step has run, whether or not any of them reported a failure, and
+        ' also when a call throws.
+        Finally
+            frmS.Close()
+        End Try
 
     End Sub
 
