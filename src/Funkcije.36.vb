@@ -71,6 +71,8 @@ Partial Module Funkcije
         Mail_AttachPath = DiskOpcije.DiskFileName
         ExpOpcije.ExportDestinationOptions = DiskOpcije
         rpt.Export(ExpOpcije)
+        rpt.Close()
+        rpt.Dispose()
         frmx.Close()
     End Sub
     

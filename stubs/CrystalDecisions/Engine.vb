@@ -137,6 +137,15 @@ Namespace CrystalDecisions.CrystalReports.Engine
             ExportRows(View(""), d.DiskFileName)
         End Sub
 
+        Public Sub Close()
+            mData = Nothing
+            Database.Tables.Clear()
+        End Sub
+
+        Public Sub Dispose()
+            Close()
+        End Sub
+
         ' Rows of the table the selection formula names (else the first table), filtered and sorted.
         Friend Function View(extraFormula As String) As DataView
             If mData Is Nothing OrElse mData.Tables.Count = 0 Then Return New DataView(New DataTable)
