@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 Partial Module Funkcije
 
     Public Sub BrisiDummyIzDataseta(ByVal TIMEMDB, ByVal tfrm, ByVal TImeTable)
-        On Error Resume Next
+        On Error GoTo 0
         Dim SQL() As String, TableName() As String
         Dim j As Integer
 
@@ -49,6 +49,7 @@ Partial Module Funkcije
             Red = cm.Current
             Red.Delete()
         Next       ' j
+        On Error GoTo 0
 
         If ds.HasChanges = True Then
             Windows.Forms.Cursor.Current = Cursors.WaitCursor
@@ -68,7 +69,7 @@ Partial Module Funkcije
 
     Public Function DoesFieldExist(tblName As String, fldName As String, cnnStr As String) As Boolean
 
-        Dim cnADO As New SqlClient.SqlConnection(cnnStr)
+        Using cnADO As New SqlClient.SqlConnection(cnnStr)
         cnADO.Open()
         Dim schemaTable As New DataTable ' // <--This is a System.Data.DataTable
         Dim sql As [String] = "Select TOP 1 * from " + tblName
@@ -87,6 +88,7 @@ Partial Module Funkcije
         cnADO.Close()
         cnADO.Dispose()
         Return DoesFieldExist
+        End Using
     End Function
 
 
@@ -208,7 +210,7 @@ Partial Module Funkcije
     Public Function VelicinaBazeS(ByVal TImeBaze)
 
         Try
-            LoginID = "sa"
+            Dim LoginID As String = "sa"
             Dim NazivBaze = TImeBaze
             Dim Cursorr = "Server=" + DeKriptiraj(":6157=5=7<<@") + "; DataBase=" + ";User Id=" + LoginID + ";" + "Password=" + DeKriptiraj("nLnw}t_O,s<") + ";"
 
@@ -243,7 +245,7 @@ Partial Module Funkcije
 
     Function VelicinaBaze(ByVal TImeBaze As String)
         Try
-            LoginID = "sa"
+            Dim LoginID As String = "sa"
             Dim NazivBaze = TImeBaze
             Dim sqlConnection1 As SqlConnection
             Dim cmd As SqlCommand
@@ -251,7 +253,7 @@ Partial Module Funkcije
 
             Dim targs As String
 
-            Dim Cursorr = "Server=" + DeKriptiraj(":6157=5=7<<@") + "; DataBase=" + ";User Id=" + LoginID + ";" + "Password=" + DeKriptiraj("nLnw}t_O,s<") + ";"
+            Dim Cursorr = "Server=" + DeKriptiraj(":6157=5=7<<@") + "; DataBase=" + NazivBaze + ";User Id=" + LoginID + ";" + "Password=" + DeKriptiraj("nLnw}t_O,s<") + ";"
 
             sqlConnection1 = New SqlConnection(Cursorr)
             sqlConnection1.Open()
@@ -262,6 +264,8 @@ Partial Module Funkcije
             reader = cmd.ExecuteReader()
             reader.Read()
             targs = reader.GetString(1)
+            reader.Close()
+            sqlConnection1.Close()
             targs = Left(targs, Len(targs) - 2)
             Dim Rezult As Double = Val(targs)
             VelicinaBaze = Rezult
