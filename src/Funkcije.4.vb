@@ -43,11 +43,11 @@ Partial Module Funkcije
                 ' The endpoint is built from IP_webservisa over http with a fixed path. The same
                 ' URL is set again before every web call.
                 objAdccS.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                ' The service reports success as the string "5". On any other reply the same
-                ' command is sent a second time, and the message shows that second reply, so a
-                ' failing statement runs twice.
-                If objAdccS.obaviSQLkomandu(ImeBaze, TConnStr) <> "5" Then
-                    MsgBox(objAdccS.obaviSQLkomandu(ImeBaze, TConnStr))
+                ' The service reports success as the string "5". On any other reply the message
+                ' shows that reply, and the command is sent only once.
+                Dim odgovorBaze As String = objAdccS.obaviSQLkomandu(ImeBaze, TConnStr)
+                If odgovorBaze <> "5" Then
+                    MsgBox(odgovorBaze)
                 End If
             Else
                 ' The local path reports success as the number 5. A failure here only shows a
@@ -77,8 +77,9 @@ Partial Module Funkcije
                 objAdccS.PreAuthenticate = True
                 objAdccS.Credentials = mrezniP
                 objAdccS.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If objAdccS.obaviSQLkomandu(ImeTableLP, TConnStr) <> "5" Then
-                    MsgBox("ListPart" + objAdccS.obaviSQLkomandu(ImeTableLP, TConnStr))
+                Dim odgovorLP As String = objAdccS.obaviSQLkomandu(ImeTableLP, TConnStr)
+                If odgovorLP <> "5" Then
+                    MsgBox("ListPart" + odgovorLP)
                 End If
             Else
                 ' No table here declares a foreign key, so the tables can be created in any order,
@@ -103,8 +104,9 @@ Partial Module Funkcije
                 objAdccS.PreAuthenticate = True
                 objAdccS.Credentials = mrezniP
                 objAdccS.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If objAdccS.obaviSQLkomandu(ImeTableJed, TConnStr) <> "5" Then
-                    MsgBox("Jedinice " + objAdccS.obaviSQLkomandu(ImeTableJed, TConnStr))
+                Dim odgovorJed As String = objAdccS.obaviSQLkomandu(ImeTableJed, TConnStr)
+                If odgovorJed <> "5" Then
+                    MsgBox("Jedinice " + odgovorJed)
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(ImeTableJed, TConnStr) <> 5 Then
@@ -125,8 +127,9 @@ Partial Module Funkcije
                 objAdccS.PreAuthenticate = True
                 objAdccS.Credentials = mrezniP
                 objAdccS.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If objAdccS.obaviSQLkomandu(ImeTableOdjeli, TConnStr) <> "5" Then
-                    MsgBox("Odjeli " + objAdccS.obaviSQLkomandu(ImeTableOdjeli, TConnStr))
+                Dim odgovorOdjeli As String = objAdccS.obaviSQLkomandu(ImeTableOdjeli, TConnStr)
+                If odgovorOdjeli <> "5" Then
+                    MsgBox("Odjeli " + odgovorOdjeli)
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(ImeTableOdjeli, TConnStr) <> 5 Then
