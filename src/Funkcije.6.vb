@@ -133,10 +133,10 @@ Partial Module Funkcije
             r = Rijec
 
             For c = 0 To TTbl.Rows.Count - 1
+                If IsDBNull(TTbl.Rows(c).Item(TCol)) Then Continue For
                 DCou = TTbl.Rows(c).Item(TCol)
                 ' This is a case-sensitive prefix match in Rows order, and an empty Rijec matches
-                ' the first row. A DBNull cell fails the conversion to String on the line above
-                ' and ends up in Catch, which returns Nothing instead of -1.
+                ' the first row. DBNull cells are skipped.
                 If Left(DCou, Len(r)) = r Then
                     fand = True
                     Exit For
@@ -148,6 +148,7 @@ Partial Module Funkcije
 
         Catch Err As Exception
             MessageBox.Show(Err.Message)
+            NadjiPozLikeZaBrisati = -1
             Exit Function
         End Try
     End Function
@@ -158,7 +159,7 @@ Partial Module Funkcije
             Dim r As String
             Dim c As Integer
             fand = False
-            ' A missing view gives -1, but any later error gives Nothing from the Catch.
+            ' A missing view gives -1, and so does any later error, through the Catch.
             If TDv Is Nothing Then NadjiPozDVLike = -1 : Exit Function
             r = Rijec
             For c = 0 To TDv.Count - 1
@@ -177,6 +178,7 @@ Partial Module Funkcije
             Exit Function
 
         Catch Err As Exception
+            NadjiPozDVLike = -1
             Exit Function
         End Try
     End Function
@@ -245,10 +247,17 @@ Partial Module Funkcije
             UP = TDV.Find(Kljuc)
         End If
 
-        ' With a single-column sort, the index found under the field sort is returned and the
-        ' cursor is not moved.
+        ' With a single-column sort, the found row's index under the original sort is returned
+        ' and the cursor is not moved.
         If NewD = False Then
+            Dim DRn As DataRow = Nothing
+            If UP > -1 Then DRn = TDV(UP).Row
             TDV.Sort = TempSort
+            If DRn IsNot Nothing Then
+                For UP = 0 To TDV.Count - 1
+                    If TDV(UP).Row Is DRn Then Exit For
+                Next
+            End If
             _findRow_NovZbrst = UP
             Exit Function
         End If
@@ -308,13 +317,20 @@ Partial Module Funkcije
         TDV.Sort = field
         Dim TekPoz As Integer
         TekPoz = TDV.Find(rijec)
+        ' The position returned and set is the found row's under the original sort.
+        Dim DRn As DataRow = Nothing
+        If TekPoz > -1 Then DRn = TDV(TekPoz).Row
+        TDV.Sort = OldSort
+        If DRn IsNot Nothing Then
+            For TekPoz = 0 To TDV.Count - 1
+                If TDV(TekPoz).Row Is DRn Then Exit For
+            Next
+        End If
 
         TCM.Position = TekPoz
         _findRowJedanPoJedan0N = TekPoz
 
         TCM.Position = TekPoz
-
-        TDV.Sort = OldSort
     End Function
 
     Function _findRowJedanPoJedanZaBrisati(ByVal rijec As String, ByVal field As String _
@@ -330,6 +346,7 @@ Partial Module Funkcije
         For Each DRV In TDV
             DR = DRV.Row
             Kvalty = DRV.Item(field)
+            If Not IsDBNull(Kvalty) Then
             ' Numeric text is normalised, so "01" becomes "1". Values ending in "." are left
             ' unchanged. rijec is not normalised, so numeric search text must already be in that
             ' form.
@@ -341,6 +358,7 @@ Partial Module Funkcije
                 ' This returns the position in the view's order and does not move the cursor.
                 _findRowJedanPoJedanZaBrisati = DB
                 Exit For
+            End If
             End If
             DB = DB + 1
         Next
