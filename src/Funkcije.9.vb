@@ -13,10 +13,10 @@ Imports DataAccessLayer
 
 Partial Module Funkcije
     Public Sub RefreshTable(ByVal tds, ByVal imetable, ByVal TConS, ByVal TIMEMDB, ByVal tStrSQL)
-        On Error Resume Next
+        Try
         Dim s(0 To 1) As String
         Dim v(0 To 1) As String
-        tds.Tables(imetable).Clear()
+        Dim noviDs As Object
         s(1) = tStrSQL
         v(1) = imetable
         Dim d As New Proizvodnja.RensaVia.FenmeFen
@@ -26,10 +26,17 @@ Partial Module Funkcije
             d.PreAuthenticate = True
             d.Credentials = Credentials
             d.Url = "http://" & IP_webservisa & "/RensaVia/FenmeFen.asmx"
-            tds.Merge(d.XMLDataSet(1, s, v, TIMEMDB, TConS))
+            noviDs = d.XMLDataSet(1, s, v, TIMEMDB, TConS)
         Else
-            tds.Merge(DAcc.XMLDataSetLok(1, s, v, TIMEMDB, TConS))
+            noviDs = DAcc.XMLDataSetLok(1, s, v, TIMEMDB, TConS)
         End If
+        If tds.Tables.Contains(imetable) Then
+            tds.Tables(imetable).Clear()
+        End If
+        tds.Merge(noviDs)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
     End Sub
 
     Public Sub FormirajBazuListPart(ByVal TIMELIST As String)
@@ -51,8 +58,9 @@ Partial Module Funkcije
                 WebServis.PreAuthenticate = True
                 WebServis.Credentials = Credentials
                 WebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If WebServis.obaviSQLkomandu(T3Str, TConnStr) <> "5" Then
-                    MsgBox(WebServis.obaviSQLkomandu(T3Str, TConnStr))
+                Dim odgovor As String = WebServis.obaviSQLkomandu(T3Str, TConnStr)
+                If odgovor <> "5" Then
+                    MsgBox(odgovor)
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(T3Str, TConnStr) <> 5 Then
@@ -70,8 +78,9 @@ Partial Module Funkcije
                 WebServis.PreAuthenticate = True
                 WebServis.Credentials = Credentials
                 WebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If WebServis.obaviSQLkomandu(T3Str, TConnStr) <> "5" Then
-                    MsgBox("ListPart" & WebServis.obaviSQLkomandu(T3Str, TConnStr))
+                Dim odgovor As String = WebServis.obaviSQLkomandu(T3Str, TConnStr)
+                If odgovor <> "5" Then
+                    MsgBox("ListPart" & odgovor)
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(T3Str, TConnStr) <> 5 Then
@@ -94,8 +103,9 @@ Partial Module Funkcije
                 WebServis.PreAuthenticate = True
                 WebServis.Credentials = Credentials
                 WebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If WebServis.obaviSQLkomandu(T3Str, TConnStr) <> "5" Then
-                    MsgBox("Dummy " & WebServis.obaviSQLkomandu(T3Str, TConnStr))
+                Dim odgovor As String = WebServis.obaviSQLkomandu(T3Str, TConnStr)
+                If odgovor <> "5" Then
+                    MsgBox("Dummy " & odgovor)
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(T3Str, TConnStr) <> 5 Then
@@ -124,8 +134,9 @@ Partial Module Funkcije
                 WebServis.PreAuthenticate = True
                 WebServis.Credentials = Credentials
                 WebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If WebServis.obaviSQLkomandu(T3Str, TConnStr) <> "5" Then
-                    MsgBox(WebServis.obaviSQLkomandu(T3Str, TConnStr))
+                Dim odgovor As String = WebServis.obaviSQLkomandu(T3Str, TConnStr)
+                If odgovor <> "5" Then
+                    MsgBox(odgovor)
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(T3Str, TConnStr) <> 5 Then
@@ -144,8 +155,9 @@ Partial Module Funkcije
                 WebServis.PreAuthenticate = True
                 WebServis.Credentials = Credentials
                 WebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If WebServis.obaviSQLkomandu(T3Str, TConnStr) <> "5" Then
-                    MsgBox("Roba " & WebServis.obaviSQLkomandu(T3Str, TConnStr))
+                Dim odgovor As String = WebServis.obaviSQLkomandu(T3Str, TConnStr)
+                If odgovor <> "5" Then
+                    MsgBox("Roba " & odgovor)
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(T3Str, TConnStr) <> 5 Then
@@ -167,8 +179,9 @@ Partial Module Funkcije
                 WebServis.PreAuthenticate = True
                 WebServis.Credentials = Credentials
                 WebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If WebServis.obaviSQLkomandu(T3Str, TConnStr) <> "5" Then
-                    MsgBox("Dummy " & WebServis.obaviSQLkomandu(T3Str, TConnStr))
+                Dim odgovor As String = WebServis.obaviSQLkomandu(T3Str, TConnStr)
+                If odgovor <> "5" Then
+                    MsgBox("Dummy " & odgovor)
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(T3Str, TConnStr) <> 5 Then
