@@ -53,8 +53,9 @@ Partial Module Funkcije
 
                 ' The service reports success only as the string "5". Any other reply is treated
                 ' as an error and shown.
-                If IP.obaviSQLkomandu(SQL, TConnStr) <> "5" Then
-                    MsgBox("Greska sa SQL serverom " + IP.obaviSQLkomandu(SQL, TConnStr))
+                Dim odgovor As String = IP.obaviSQLkomandu(SQL, TConnStr)
+                If odgovor <> "5" Then
+                    MsgBox("Greska sa SQL serverom " + odgovor)
                 End If
             Else
                 ' The local path returns a number, and 5 is the only value treated as success.
@@ -95,8 +96,9 @@ Partial Module Funkcije
                 IP.Credentials = nc
 
                 IP.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If IP.obaviSQLkomandu(SQL, TConnStr) <> "5" Then
-                    MsgBox(IP.obaviSQLkomandu(SQL, TConnStr))
+                Dim odgovor As String = IP.obaviSQLkomandu(SQL, TConnStr)
+                If odgovor <> "5" Then
+                    MsgBox(odgovor)
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(SQL, TConnStr) <> 5 Then
@@ -146,8 +148,9 @@ Partial Module Funkcije
                 IP.Credentials = nc
 
                 IP.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If IP.obaviSQLkomandu(SQL, TConnStr) <> "5" Then
-                    MsgBox(IP.obaviSQLkomandu(SQL, TConnStr))
+                Dim odgovor As String = IP.obaviSQLkomandu(SQL, TConnStr)
+                If odgovor <> "5" Then
+                    MsgBox(odgovor)
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(SQL, TConnStr) <> 5 Then
@@ -177,7 +180,7 @@ Partial Module Funkcije
                & vbCrLf & "exec('ALTER TABLE [dbo]." + SqlLiteral(SqlIme(TTablica)) + " ADD " _
                & SqlLiteral(SqlIme(TPolje)) + " " _
                + "bigint IDENTITY" + "')" _
-               & "exec('ALTER TABLE [dbo]." + SqlLiteral(SqlIme(TTablica)) + " ADD CONSTRAINT DTXT_COUNTER PRIMARY KEY CLUSTERED (" _
+               & "exec('ALTER TABLE [dbo]." + SqlLiteral(SqlIme(TTablica)) + " ADD CONSTRAINT " + SqlLiteral(SqlIme(TPoljeConstr)) + " PRIMARY KEY CLUSTERED (" _
             + SqlLiteral(SqlIme(TPolje)) + ")" + "')" _
             & " END"
             Dim IP As New RensaVia.FenmeFen
@@ -188,8 +191,9 @@ Partial Module Funkcije
                 IP.Credentials = nc
 
                 IP.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If IP.obaviSQLkomandu(SQL, TConnStr) <> "5" Then
-                    MsgBox(IP.obaviSQLkomandu(SQL, TConnStr))
+                Dim odgovor As String = IP.obaviSQLkomandu(SQL, TConnStr)
+                If odgovor <> "5" Then
+                    MsgBox(odgovor)
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(SQL, TConnStr) <> 5 Then
