@@ -90,8 +90,8 @@ Partial Module SkladisneFunkcije
                 If IsDBNull(tRow.Item("Mjera")) Then tRow.Item("Mjera") = 1
                 If tRow.Item("Mjera") = 0 Then tRow.Item("Mjera") = 1
                 ' Both prices are rounded to two decimals before they are compared.
-                NovoPC = VB.Val(Format(TPC, "Fixed"))
-                StaroPC = VB.Val(Format(ZDekl.PrethPC, "Fixed"))
+                NovoPC = CDbl(Format(TPC, "Fixed"))
+                StaroPC = CDbl(Format(ZDekl.PrethPC, "Fixed"))
                 PrethPSaldo1 = ZDekl.PrethPSaldo
 
                 ' These types are valued at the previous retail price rather than their own. For
@@ -133,7 +133,7 @@ Partial Module SkladisneFunkcije
                             tRow1.Item("StJed_cj") = ZDekl.PrethPC
                             tRow1.Item("NovJed_cj") = tRow.Item("PC")
 
-                            tRow1.Item("NovIznos") = VB.Val((Format(ZDekl.PrethStanje * tRow.Item("PC"), "Fixed")))
+                            tRow1.Item("NovIznos") = CDbl((Format(ZDekl.PrethStanje * tRow.Item("PC"), "Fixed")))
                             tRow1.Item("Datum") = DateValue(tRow.Item("Datum")).ToShortDateString
                             tRow1.Item("StopaPDV") = tRow.Item("StopaPDV")
                             tRow1.Item("Stanje") = ZDekl.PrethStanje
@@ -165,8 +165,8 @@ Partial Module SkladisneFunkcije
                             If ZDekl.PrethStanje <> 0 Then
                                 iznos1 = tRow.Item("PC")
                                 razlikaUVrednostima1 = ZDekl.PrethPC
-                                Stanje1 = VB.Val(Format(ZDekl.PrethStanje * razlikaUVrednostima1, "Fixed"))
-                                razlikaUVrednostima = VB.Val(Format(ZDekl.PrethStanje * iznos1, "Fixed"))
+                                Stanje1 = CDbl(Format(ZDekl.PrethStanje * razlikaUVrednostima1, "Fixed"))
+                                razlikaUVrednostima = CDbl(Format(ZDekl.PrethStanje * iznos1, "Fixed"))
                                 If razlikaUVrednostima - Stanje1 > 0 Then
                                     Snizenje = razlikaUVrednostima - Stanje1
                                     Povisenje = 0
@@ -174,8 +174,8 @@ Partial Module SkladisneFunkcije
                                     Povisenje = Stanje1 - razlikaUVrednostima
                                     Snizenje = 0
                                 End If
-                                tRow1.Item("Snizenje") = VB.Val(Format(Povisenje, "Fixed"))
-                                tRow1.Item("Povisenje") = VB.Val(Format(Snizenje, "Fixed"))
+                                tRow1.Item("Snizenje") = CDbl(Format(Povisenje, "Fixed"))
+                                tRow1.Item("Povisenje") = CDbl(Format(Snizenje, "Fixed"))
 
                             End If
 
@@ -200,6 +200,7 @@ Partial Module SkladisneFunkcije
                     ' the previous stock.
                     If tRow.Item("Tip") = 5 Or tRow.Item("Tip") = 8 Then
                         RbZaZPC = tRow.Item("RbTK")
+                        If IsDBNull(RbZaZPC) Then RbZaZPC = 0
 
                         If IsDBNull(PrethRbTK) Then PrethRbTK = 0
                         If PrethRbTK = Nothing Then PrethRbTK = 0
@@ -219,7 +220,7 @@ Partial Module SkladisneFunkcije
                         tRow2.Item("StIznos") = StanjeZPC * ZDekl.PrethPC
                         tRow2.Item("StJed_cj") = ZDekl.PrethPC
                         tRow2.Item("NovJed_cj") = tRow.Item("PC")
-                        tRow2.Item("NovIznos") = VB.Val((Format(StanjeZPC * tRow.Item("PC"), "Fixed")))
+                        tRow2.Item("NovIznos") = CDbl((Format(StanjeZPC * tRow.Item("PC"), "Fixed")))
                         tRow2.Item("Datum") = DateValue(tRow.Item("Datum")).ToShortDateString
                         tRow2.Item("StopaPDV") = tRow.Item("StopaPDV")
                         tRow2.Item("Stanje") = ZDekl.PrethStanje
@@ -248,8 +249,8 @@ Partial Module SkladisneFunkcije
                         Snizenje2 = 0
                         PrethPCZPC1 = tRow.Item("PC")
                         PrethPCZPC = ZDekl.PrethPC
-                        Stanje4 = VB.Val(Format(StanjeZPC * PrethPCZPC, "Fixed"))
-                        NovaKoli = VB.Val(Format(StanjeZPC * PrethPCZPC1, "Fixed"))
+                        Stanje4 = CDbl(Format(StanjeZPC * PrethPCZPC, "Fixed"))
+                        NovaKoli = CDbl(Format(StanjeZPC * PrethPCZPC1, "Fixed"))
                         If NovaKoli - Stanje4 > 0 Then
                             Snizenje2 = NovaKoli - Stanje4
                             Povisenje2 = 0
@@ -257,8 +258,8 @@ Partial Module SkladisneFunkcije
                             Povisenje2 = Stanje4 - NovaKoli
                             Snizenje2 = 0
                         End If
-                        tRow2.Item("Snizenje") = VB.Val(Format(Povisenje2, "Fixed"))
-                        tRow2.Item("Povisenje") = VB.Val(Format(Snizenje2, "Fixed"))
+                        tRow2.Item("Snizenje") = CDbl(Format(Povisenje2, "Fixed"))
+                        tRow2.Item("Povisenje") = CDbl(Format(Snizenje2, "Fixed"))
                         tRow2.Item("DugujeN") = 0
                         tRow2.Item("PotrazujeN") = 0
                         tRow2.Item("DugujeP") = Snizenje2 - Povisenje2
@@ -298,10 +299,10 @@ Partial Module SkladisneFunkcije
                     ' With TMODUL 6 the price difference counts as VAT-inclusive, so 12 at 20%
                     ' gives a net 10. Otherwise the net difference is grossed up, so 10 gives 12.
                     If ZDekl.TMODUL = 6 Then
-                        RazlikaSaPDV = VB.Val(Format(NovIznosNiv, "Fixed")) - VB.Val(Format(Stiznos, "Fixed"))
+                        RazlikaSaPDV = CDbl(Format(NovIznosNiv, "Fixed")) - CDbl(Format(Stiznos, "Fixed"))
                         razlikaStanje = RazlikaSaPDV / (1 + StPDV / 100)
                     Else
-                        razlikaStanje = VB.Val(Format(NovIznosNiv, "Fixed")) - VB.Val(Format(Stiznos, "Fixed"))
+                        razlikaStanje = CDbl(Format(NovIznosNiv, "Fixed")) - CDbl(Format(Stiznos, "Fixed"))
                         RazlikaSaPDV = razlikaStanje * (1 + StPDV / 100)
                     End If
                     ' With 10 units repriced from 5.00 to 6.00, StIznos is 50, NovIznos is 60 and
@@ -313,16 +314,16 @@ Partial Module SkladisneFunkcije
                         Snizenje1 = Stiznos - NovIznosNiv
                         Povisenje1 = 0
                     End If
-                    tRow.Item("StIznos") = VB.Val(Format(Stiznos, "Fixed"))
-                    tRow.Item("NovIznos") = VB.Val(Format(NovIznosNiv, "Fixed"))
-                    tRow.Item("Razlika") = VB.Val(Format(razlikaStanje, "Fixed"))
-                    tRow.Item("Snizenje") = VB.Val(Format(Snizenje1, "Fixed"))
-                    tRow.Item("Povisenje") = VB.Val(Format(Povisenje1, "Fixed"))
+                    tRow.Item("StIznos") = CDbl(Format(Stiznos, "Fixed"))
+                    tRow.Item("NovIznos") = CDbl(Format(NovIznosNiv, "Fixed"))
+                    tRow.Item("Razlika") = CDbl(Format(razlikaStanje, "Fixed"))
+                    tRow.Item("Snizenje") = CDbl(Format(Snizenje1, "Fixed"))
+                    tRow.Item("Povisenje") = CDbl(Format(Povisenje1, "Fixed"))
                     tRow.Item("PC") = tRow.Item("NovJed_cj")
-                    tRow.Item("PV") = VB.Val(Format(razlikaStanje, "Fixed"))
-                    tRow.Item("DugujeP") = VB.Val(Format(razlikaStanje, "Fixed"))
-                    tRow.Item("PVsaPDV") = VB.Val(Format(RazlikaSaPDV, "Fixed"))
-                    tRow.Item("PDV") = VB.Val(Format(RazlikaSaPDV - razlikaStanje, "Fixed"))
+                    tRow.Item("PV") = CDbl(Format(razlikaStanje, "Fixed"))
+                    tRow.Item("DugujeP") = CDbl(Format(razlikaStanje, "Fixed"))
+                    tRow.Item("PVsaPDV") = CDbl(Format(RazlikaSaPDV, "Fixed"))
+                    tRow.Item("PDV") = CDbl(Format(RazlikaSaPDV - razlikaStanje, "Fixed"))
                 End If
 
 
@@ -384,8 +385,8 @@ Partial Module SkladisneFunkcije
                     Else
                         TJedCj = ZDekl.PrethJedCj
                     End If
-                    tRow.Item("NC") = VB.Val(Format(TJedCj, "FIxed"))
-                    tRow.Item("Jed_cj") = VB.Val(Format(TJedCj, "FIxed"))
+                    tRow.Item("NC") = CDbl(Format(TJedCj, "FIxed"))
+                    tRow.Item("Jed_cj") = CDbl(Format(TJedCj, "FIxed"))
                     tRow.Item("NV") = TJedCj * tRow.Item("Kolicina")
                     If tRow.Item("Tip") = 5 Or tRow.Item("Tip") = 23 Or tRow.Item("Tip") = 18 Or tRow.Item("Tip") = 25 Then
                         tRow.Item("DugujeN") = 0
@@ -425,8 +426,8 @@ Partial Module SkladisneFunkcije
                     Else
                         TJedCj = ZDekl.PrethJedCj
                     End If
-                    tRow.Item("NC") = VB.Val(Format(TJedCj, "FIxed"))
-                    tRow.Item("Jed_cj") = VB.Val(Format(TJedCj, "FIxed"))
+                    tRow.Item("NC") = CDbl(Format(TJedCj, "FIxed"))
+                    tRow.Item("Jed_cj") = CDbl(Format(TJedCj, "FIxed"))
                     tRow.Item("NV") = TJedCj * tRow.Item("Kolicina")
                     tRow.Item("DugujeN") = 0
                     PrethStanje = ZDekl.PrethStanje + tRow.Item("Kolicina")
@@ -462,8 +463,8 @@ Partial Module SkladisneFunkcije
                         Else
                             TJedCj = ZDekl.PrethJedCj
                         End If
-                        tRow.Item("NC") = VB.Val(Format(TJedCj, "FIxed"))
-                        tRow.Item("Jed_cj") = VB.Val(Format(TJedCj, "FIxed"))
+                        tRow.Item("NC") = CDbl(Format(TJedCj, "FIxed"))
+                        tRow.Item("Jed_cj") = CDbl(Format(TJedCj, "FIxed"))
                         tRow.Item("NV") = TJedCj * tRow.Item("Kolicina")
                         tRow.Item("PotrazujeN") = -TJedCj * tRow.Item("Kolicina")
                     Else
@@ -485,9 +486,9 @@ Partial Module SkladisneFunkcije
 
                 ' The running values are rounded to 7 decimals so floating-point residue does not
                 ' pile up from row to row.
-                PrethStanje = VB.Val(Format(PrethStanje, "###############.#######"))
-                TSaldoPVCjen = VB.Val(Format(TSaldoPVCjen, "###############.#######"))
-                TSaldoNVCjen = VB.Val(Format(TSaldoNVCjen, "###############.#######"))
+                PrethStanje = CDbl(Format(PrethStanje, "0.#######"))
+                TSaldoPVCjen = CDbl(Format(TSaldoPVCjen, "0.#######"))
+                TSaldoNVCjen = CDbl(Format(TSaldoNVCjen, "0.#######"))
                 ' The purchase balance is never allowed below zero. The shortfall is folded into
                 ' this row's PotrazujeN and NV.
                 If TSaldoNVCjen < 0 Then

@@ -72,6 +72,16 @@ Public Class Godina
         Assert.That({Vrijednost(iduca, "SELECT UlIznNV FROM TrgKnj WHERE Tip=0"), -Vrijednost(ZDekl.IMEMDB, "SELECT UlIznNV FROM TrgKnj WHERE Tip=20")}, [Is].EqualTo({ukupno, ukupno}).Within(0.001))
     End Sub
 
+    ''' <summary>Closing the year carries the stock and its values into the next year with their decimals (hr-HR writes them with a comma).</summary>
+    <Test>
+    Public Sub ClosingTheYearKeepsTheDecimalsOfTheStock()
+        Primka("GZ4", 90004, 2.5, New Date(ZDekl.GODINA, 3, 4))
+        Ekran.KadSeOtvori(Of frmZakljucak)(Sub(f) f.btnOK.PerformClick())
+        Sesija.Glavna.mnuZakljuci.PerformClick()
+        Dim poc = Sesija.Upit("MatZ1_" & (ZDekl.GODINA + 1), "SELECT Kolicina, NSaldo, PSaldo FROM DokStavke WHERE Tip=0 AND Sifra='GZ4'").Rows.Cast(Of DataRow).Select(Function(r) r.ItemArray)
+        Assert.That(poc, [Is].EqualTo({New Object() {2.5, 5.0, 7.5}}), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     ''' <summary>Closing again after a new receipt replaces the opening stock and the closing entry instead of adding to them.</summary>
     <Test>
     Public Sub ClosingAgainReplacesTheOpeningStock()
