@@ -9,6 +9,7 @@ Partial Module SkladisneFunkcije
     ''' resulting quantity and purchase and sales balances back to the item's row.
     ''' </summary>
     Sub ObračunajPrometDokumenta(ByVal TTip, ByVal TForm, ByVal FTable, ByVal DsDV, ByVal DsCM, ByVal RbDV, ByVal RbCM, ByVal FTableNiv, ByVal TIDB)
+        Dim UiStatus As frmStatus = Nothing
         Try
             Dim TSortDV As Object = DsDV.sort
             Dim TRowFilterDV As Object = DsDV.rowfilter
@@ -34,7 +35,7 @@ Partial Module SkladisneFunkcije
             TCtr = 1
             TBr = UlView.Count
             od = UlView.Count
-            Dim UiStatus As New frmStatus
+            UiStatus = New frmStatus
             For Each Dru As DataRowView In UlView
                 UlRow = Dru.Row
                 pomArtikl = UlRow("Sifra")
@@ -69,9 +70,12 @@ Partial Module SkladisneFunkcije
             ' FTableNiv is then cleared so the next document starts empty.
             PridodajretkeiIzJedneTableUDrugu(FTableNiv, FTable, TIDB, DsDV)
             FTableNiv.clear()
-            UiStatus.Close()
+            DsDV.Sort = TSortDV
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            FTableNiv.clear()
+        Finally
+            If UiStatus IsNot Nothing Then UiStatus.Close()
         End Try
     End Sub
     ''' <summary>
@@ -226,6 +230,10 @@ Partial Module SkladisneFunkcije
                 TTTras.EndEdit()
             End If
         End If
+        TDSDV.Sort = Tsort
+        TDSDV.RowFilter = TSorCm
+        TTKDV.RowFilter = TRfTK
+        TTKDV.Sort = TSortTK
         Exit Sub
 Pogr:
 
