@@ -30,7 +30,7 @@ Partial Module SkladisneFunkcije
             ' Seeds the previous-date check before any row is read.
             TrDat = DateValue("15.11.1399")
 
-            Dim i As Object = 1
+            Dim i As Object = 0
             Dim F As New frmStatus
 
             ' The renumbering loop below relies on this filter to reach only type 3 rows.
@@ -55,7 +55,7 @@ Partial Module SkladisneFunkcije
               ' For type 19 rows in module 6, rows sharing the previous row's date keep the first
               ' IdbZPC; -2 means take it from the current row.
               If row("Tip") = 19 And ZDekl.TMODUL = 6 Then
-                  If row("Datum") <> TrDat Then TTekIDBZPCGl = -2
+                  If d1 <> TrDat Then TTekIDBZPCGl = -2
                   If IsDBNull(TTekIDBZPCGl) Then TTekIDBZPCGl = -2
                 If TTekIDBZPCGl = -2 Then TTekIDBZPCGl = row("IdbZPC")
               Else
