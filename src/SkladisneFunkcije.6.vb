@@ -8,8 +8,8 @@ Partial Module SkladisneFunkcije
     ''' TIP, and also leaves it in Dekl.RbTK and sometimes a ZPC position in ZDekl.RbTKZPC.
     ''' </summary>
     Public Function OdrediRbTKN(ByVal TDatum, ByVal TkDV, ByVal TkCM, ByVal TIDB, ByVal TIP)
+        Dim Filter1, Sort1
         Try
-            Dim Filter1, Sort1
             Dim DtTemp1 As DataRowView, DtPostRbTK As Double, TDatT As Object
             Dim DVraw As DataRowView, TRbTK As Double, Pos As Object, Pret As DataRowView
             Dim DT As DataRowView, NIdb As Object, Niv As Object, DVTek As Object, DRPosl As DataRowView
@@ -62,6 +62,8 @@ Partial Module SkladisneFunkcije
                             Dekl.RbTK = DRP("RbTK")
                             Dekl.RbTK = Dekl.RbTK + 1
                             OdrediRbTKN = Dekl.RbTK
+                            TkDV.RowFilter = Filter1
+                            TkDV.Sort = Sort1
                             Exit Function
                         End If
                     End If
@@ -119,7 +121,7 @@ Partial Module SkladisneFunkcije
                             Find = Funkcije._findRowJedanPoJedan0(CStr(NIdb), "Idb", TkCM, TkDV)
                             TVal = TkDV
                             If Find > -1 Then
-                                If Find = TkCM.Count Then
+                                If Find = TkCM.Count - 1 Then
                                     Dekl.RbTK = DtPostRbTK + 1
                                     ZDekl.RbTKZPC = DtPostRbTK + 0.5
                                 Else
@@ -180,6 +182,10 @@ Partial Module SkladisneFunkcije
 
             OdrediRbTKN = Dekl.RbTK
         Catch ex As Exception
+            If Not IsNothing(Sort1) Then
+                TkDV.RowFilter = Filter1
+                TkDV.Sort = Sort1
+            End If
             MessageBox.Show(ex.Message)
         End Try
     End Function
@@ -202,7 +208,7 @@ Partial Module SkladisneFunkcije
             If (TIP = 3 And IdbZPCDok = TekIdb) Then
                 If Not IsDBNull(DRow("StopaPDV")) Then
                     ' The rate is rounded to two decimals before use; a null rate counts as 0.
-                    TStPDV = Val(Format(DRow("StopaPDV"), "Fixed"))
+                    TStPDV = CDbl(Format(DRow("StopaPDV"), "Fixed"))
                 Else
                     TStPDV = 0
                 End If
