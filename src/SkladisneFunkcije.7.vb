@@ -78,7 +78,7 @@ Partial Module SkladisneFunkcije
 				If BrM = 5 Or BrM = 23 Then
 					odRowV("NV") = U
 					' The "Fixed" format gives two decimals, so the margin is rounded to cents.
-					odRowV("Marza") = Val(Format(odCurMbR("PVBPDV") - U, "Fixed"))
+					odRowV("Marza") = CDbl(Format(odCurMbR("PVBPDV") - U, "Fixed"))
 				End If
 
 				If BrM = 6 Then
@@ -90,7 +90,7 @@ Partial Module SkladisneFunkcije
 					odRowV("UlIznNV") = 0
 					' The two minus signs cancel, so the margin is PVBPDV + U. For example, PVBPDV
 					' 50 and U 30 give 80.
-					odRowV("Marza") = -1 * Val(Format(-1 * odCurMbR("PVBPDV") - U, "Fixed"))
+					odRowV("Marza") = -1 * CDbl(Format(-1 * odCurMbR("PVBPDV") - U, "Fixed"))
 				End If
 				If BrM = 14 Or BrM = 2 Or BrM = 25 Then
 					odRowV("UlIznNV") = -U
