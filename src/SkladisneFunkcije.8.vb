@@ -224,7 +224,7 @@ Partial Module SkladisneFunkcije
                         If Not IsDBNull(rdrStavka.Item("StopaPDV")) Then
 
 
-                            FStopaPDV = Val(Format(rdrStavka.Item("StopaPDV"), "Fixed"))
+                            FStopaPDV = CDbl(Format(rdrStavka.Item("StopaPDV"), "Fixed"))
                         Else
                             FStopaPDV = 0
                         End If
