@@ -12,7 +12,7 @@ Public Sub KalkulirajRed(ByVal drv)
     Dim ZavTroskovi, Rabat, vr As Double
 
     If Not IsDBNull(drv("StopaPDV")) Then
-        StopaPDV = Val(Format(drv("StopaPDV"), "Fixed"))
+        StopaPDV = CDbl(Format(drv("StopaPDV"), "Fixed"))
     Else
         StopaPDV = 0
     End If
@@ -27,17 +27,17 @@ Public Sub KalkulirajRed(ByVal drv)
     Kolicina = drv("KOLICINA")
     JedCj = drv("Jed_cj")
 
-    PV1 = Val(Format(Kolicina * JedCj, "Fixed"))
+    PV1 = CDbl(Format(Kolicina * JedCj, "Fixed"))
 
-    JedCjVal = Val(Format(drv("Jed_cjVal"), "Fixed"))
-    PV1Val = Val(Format(Kolicina * JedCjVal, "Fixed"))
+    JedCjVal = CDbl(Format(drv("Jed_cjVal"), "Fixed"))
+    PV1Val = CDbl(Format(Kolicina * JedCjVal, "Fixed"))
 
-    Rabat = Val(Format((drv("RabatPost") / 100) * PV1, "Fixed"))
-    PVbPDV = Val(Format(PV1 - Rabat, "Fixed"))
-    ZavTroskovi = Val(Format(drv("ZavTrIzn"), "Fixed"))
+    Rabat = CDbl(Format((drv("RabatPost") / 100) * PV1, "Fixed"))
+    PVbPDV = CDbl(Format(PV1 - Rabat, "Fixed"))
+    ZavTroskovi = CDbl(Format(drv("ZavTrIzn"), "Fixed"))
 
-    PC = Val(Format(drv("PC"), "Fixed"))
-    PVsaPDV = Val(Format(PC * Kolicina, "Fixed"))
+    PC = CDbl(Format(drv("PC"), "Fixed"))
+    PVsaPDV = CDbl(Format(PC * Kolicina, "Fixed"))
 
     koefPDV = StopaPDV / 100
     ' PC is taken as a VAT-inclusive unit price, so this strips VAT: PVsaPDV 120 at StopaPDV 20
@@ -46,7 +46,7 @@ Public Sub KalkulirajRed(ByVal drv)
     iznosIznadMarze = marzaPost
     PDVp = koefPDV * iznosIznadMarze
 
-    PDVp = Val(Format(PDVp, "Fixed"))
+    PDVp = CDbl(Format(PDVp, "Fixed"))
 
     ' Net is derived by subtraction so that net plus rounded VAT adds back exactly to PVsaPDV.
     iznosIznadMarze = PVsaPDV - PDVp
@@ -56,26 +56,26 @@ Public Sub KalkulirajRed(ByVal drv)
     ' Input VAT is on the discounted amount: PV1 100, Rabat 10, UlPDVPost 25 gives 22.5 and 112.5.
     ukPDVpost = (drv("UlPDVPost") / 100) * (PV1 - Rabat)
     ukIzn = (1 + drv("UlPDVPost") / 100) * (PV1 - Rabat)
-    ukPDVpost = Val(Format(ukPDVpost, "FIXED"))
-    ukIzn = Val(Format(ukIzn, "FIXED"))
+    ukPDVpost = CDbl(Format(ukPDVpost, "FIXED"))
+    ukIzn = CDbl(Format(ukIzn, "FIXED"))
 
     ' PV1 becomes the discounted value only here; moving this above the VAT lines would subtract
     ' Rabat twice.
     PV1 = PV1 - Rabat
-    PV1 = Val(Format(PV1, "Fixed"))
+    PV1 = CDbl(Format(PV1, "Fixed"))
 
     MarzaF = 0
     ' For a VAT-registered firm the margin is measured against net cost, otherwise against cost
     ' including input VAT.
     If ZDekl.OBVPDVAFIRME = True Then
-        vr = Val(Format(marzaPost - PVbPDV - ZavTroskovi, "Fixed"))
+        vr = CDbl(Format(marzaPost - PVbPDV - ZavTroskovi, "Fixed"))
 
         ' With a zero or negative base the percentage stays 0 instead of dividing by zero.
         If PVbPDV + ZavTroskovi > 0 Then
             MarzaF = 100 * (vr / (PVbPDV + ZavTroskovi))
         End If
     Else
-        vr = Val(Format(marzaPost - ukIzn - ZavTroskovi, "Fixed"))
+        vr = CDbl(Format(marzaPost - ukIzn - ZavTroskovi, "Fixed"))
 
         If ukIzn + ZavTroskovi > 0 Then
             MarzaF = 100 * (vr / (ukIzn + ZavTroskovi))
@@ -91,9 +91,9 @@ Public Sub KalkulirajRed(ByVal drv)
     drv("Rabat") = Rabat
     drv("MarzaIzn") = vr
     drv("MarzaPost") = MarzaF
-    drv("PVbPDV") = Val(Format(iznosIznadMarze, "Fixed"))
-    drv("PVSaPDV") = Val(Format(iznosIznadMarze + PDVp, "Fixed"))
-    drv("PDV") = Val(Format(PDVp, "Fixed"))
+    drv("PVbPDV") = CDbl(Format(iznosIznadMarze, "Fixed"))
+    drv("PVSaPDV") = CDbl(Format(iznosIznadMarze + PDVp, "Fixed"))
+    drv("PDV") = CDbl(Format(PDVp, "Fixed"))
     drv("UlPDV") = ukPDVpost
     drv("UlIznos") = ukIzn
     drv("Jed_cj") = JedCj
@@ -136,6 +136,7 @@ Public Sub ObracunajStanja(ByVal TDV, ByVal TRBDV, ByVal TRBCM, ByVal TdtTbl)
     Next
 
     fs = New frmStatus
+    Try
 
     fs.Show("Upisujem stanja..." & vbCr & vbCr & "Pričekajte... ")
 
@@ -193,6 +194,8 @@ Public Sub ObracunajStanja(ByVal TDV, ByVal TRBDV, ByVal TRBCM, ByVal TdtTbl)
             End With
         End If
     Next
+    Finally
     fs.Close()
+    End Try
 End Sub
 End Module
