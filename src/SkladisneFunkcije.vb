@@ -99,7 +99,14 @@ Partial Module SkladisneFunkcije
                 ZDekl.PrethPC = 0
             End If
         Catch ex As Exception
-            ' Errors are only shown. ZDekl keeps whatever was assigned before the failure.
+            ' Errors are shown, and the previous values are reset to zero as for an entry with no predecessor.
+            ZDekl.PrethNSaldo = 0
+            ZDekl.PrethPSaldo = 0
+            ZDekl.PrethStanje = 0
+            ZDekl.PrethJedCj = 0
+            ZDekl.PrethIDB = 0
+            ZDekl.PrethTip = 0
+            ZDekl.PrethPC = 0
             MessageBox.Show(ex.Message)
         End Try
     End Sub
