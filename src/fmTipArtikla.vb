@@ -19,6 +19,9 @@ Public Class fmTipArtikla
 
     Private Sub fmTipArtikla_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim CRow As DataRowView
+        If NormativDV Is Nothing Then
+            Exit Sub
+        End If
         If NormativDV.Count > 0 Then
             'provjeri da se nije stisnula strelica dolje koja dodaje prazan red
             CRow = NormativDV(NormativDV.Count - 1)
@@ -190,7 +193,7 @@ Public Class fmTipArtikla
     Private Sub rbtSlozeni_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbtSlozeni.CheckedChanged
         Dim i
         i = -1
-        i = RobaDV.Find(Dekl.preslSifra)
+        i = RobaDV.Find(ZDekl.preslSifraNorm)
         If i > -1 Then
             RobaCM.Position = i
             Dim cRow As DataRowView
@@ -212,7 +215,7 @@ Public Class fmTipArtikla
             Else   'lokalno preko TCP
                 DAcc.UpdateDstLok(StrSQLListe(2), ZDekl.IMELISTMDB, "Roba", dsTipArtikla, TConnStr3)
             End If
-            dsTipArtikla.AcceptChanges()
+            dsTipArtikla.Tables("Roba").AcceptChanges()
         End If
 
         Me.Height = 542
@@ -228,7 +231,7 @@ Public Class fmTipArtikla
 
         Dim i
         i = -1
-        i = RobaDV.Find(Dekl.preslSifra)
+        i = RobaDV.Find(ZDekl.preslSifraNorm)
         If i > -1 Then
             RobaCM.Position = i
             Dim cRow As DataRowView
@@ -250,7 +253,7 @@ Public Class fmTipArtikla
             Else   'lokalno preko TCP
                 DAcc.UpdateDstLok(StrSQLListe(2), ZDekl.IMELISTMDB, "Roba", dsTipArtikla, TConnStr3)
             End If
-            dsTipArtikla.AcceptChanges()
+            dsTipArtikla.Tables("Roba").AcceptChanges()
         End If
 
     End Sub
@@ -345,7 +348,7 @@ Public Class fmTipArtikla
         Me.Close()
     End Sub
     Public Sub SpremiDataSet()
-        Me.BindingContext.Item(dsTipArtikla.Tables("Normativ")).EndCurrentEdit()
+        Me.BindingContext.Item(NormativDV).EndCurrentEdit()
         Me.BindingContext.Item(dsTipArtikla.Tables("Postava")).EndCurrentEdit()
         Me.BindingContext.Item(dsTipArtikla.Tables("Dummy")).EndCurrentEdit()
         If dsTipArtikla.HasChanges Then 'Ako ima nešto novo za spremiti
@@ -393,6 +396,9 @@ Public Class fmTipArtikla
             End If
             Dim CRow As DataRowView = NormativCM.Current
             CRow.Delete()
+            If ZDekl.VRZ_AUTOSERVIS = True Then
+                IzrUk()
+            End If
             C1TrueDBGrid1.Focus()
 
 
@@ -898,7 +904,19 @@ Public Class fmTipArtikla
             Dim CRow As DataRowView
             CRow = CM.Current
             CRow.Delete()
-            dsTipArtikla.AcceptChanges()
+            If ZDekl.PREKO_WEB_SERVISA = True Then 'ZA WEB SERVICE
+                Dim ws As New RensaVia.FenmeFen
+                Dim wsCred As System.Net.NetworkCredential
+                wsCred = New Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
+                ws.PreAuthenticate = True
+                ws.Credentials = wsCred
+                ws.Url = "http://" & ZDekl.IP_webservisa & "/RensaVia/FenmeFen.asmx"
+
+                ws.UpdateDst(StrSQLListe(4), ZDekl.IMELISTMDB, "Dummy", dsTipArtikla, TConnStr3)
+            Else   'lokalno preko TCP
+                DAcc.UpdateDstLok(StrSQLListe(4), ZDekl.IMELISTMDB, "Dummy", dsTipArtikla, TConnStr3)
+            End If
+            dsTipArtikla.Tables("Dummy").AcceptChanges()
         End If
     End Sub
 

@@ -193,6 +193,26 @@ Public Class Artikli
         Assert.That(Roba("ART12").Rows(0)("GotProizv"), [Is].EqualTo(0), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    ''' <summary>A material put into the norm of an article made composite stays in its norm when the type is switched to
+    ''' simple and back before the norm is closed.</summary>
+    <Test>
+    Public Sub NormLineStaysWhenTheTypeIsSwitchedBack()
+        UpisiArtikl("ART14", "Polica", 0)
+        UpisiArtikl("ART15", "Vijak", 0)
+        Na(Of fmTipArtikla)(Sub(t)
+            t.rbtSlozeni.Checked = True
+            t.btnDodaj.PerformClick()
+            Dokumenti.Upisi(t.C1TrueDBGrid1, "Sifra", "ART15")
+            Dokumenti.Upisi(t.C1TrueDBGrid1, "Kolicina", "4")
+            t.rbtJednostavni.Checked = True
+            t.rbtSlozeni.Checked = True
+            t.btnOK.PerformClick()
+        End Sub)
+        Lista(Sub(f) f.btnNormativ.PerformClick(), "ART14")
+        Dim norma = Sesija.Upit(ZDekl.IMELISTMDB, "SELECT Sifra, Kolicina FROM Normativ WHERE SifrNorm='ART14'").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1))
+        Assert.That(norma, [Is].EqualTo({"ART15 4"}), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     ''' <summary>The stock-card picker (frmIzbArt) finds the typed code and opens the card for it.</summary>
     <Test>
     Public Sub ArticlePickerOpensTheCardOfTheFoundArticle()
