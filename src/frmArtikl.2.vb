@@ -208,6 +208,8 @@ Partial Public Class frmArtikl
             If Dekl.preslStopaPDV = 0 Then
                 ComboBox1.Text = "Oslobođeno poreza"
             End If
+            txtTbr.Text = Dekl.PreslTbr
+            txtStopaPPotr.Text = ZDekl.preslStopaPPotr
             txtStopaPDV.Focus()
 
             ' Undeclared types make these Object. Example: PC 100 and rate 25 give iznos 25 and a
@@ -219,7 +221,7 @@ Partial Public Class frmArtikl
             iznos = (stopaPDV / 100) * osnovica
 
             iznosPDV = osnovica + iznos
-            txtPCsaPDV.Text = Format(iznosPDV, "Fixed")
+            txtPCsaPDV.Text = CDbl(iznosPDV).ToString("F2", System.Globalization.CultureInfo.InvariantCulture)
         End If
 
     End Sub
@@ -588,7 +590,7 @@ Partial Public Class frmArtikl
         iznos = (stopaPDV / 100) * osnovica
 
         iznosPDV = osnovica + iznos
-        txtPCsaPDV.Text = Format(iznosPDV, "Fixed")
+        txtPCsaPDV.Text = CDbl(iznosPDV).ToString("F2", System.Globalization.CultureInfo.InvariantCulture)
     End Sub
 
     Private Sub txtBarKod_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBarKod.KeyDown
