@@ -174,7 +174,7 @@ Partial Public Class frmArtikl
             z = a - X
             ' At a rate of 0, or with an empty rate box, txtPC is left as it is. "Fixed" writes
             ' two decimals, so 100 is shown as 100 with two decimals.
-            If obrPDV > 0 Then txtPC.Text = Format(X, "Fixed")
+            If obrPDV > 0 Then txtPC.Text = CDbl(X).ToString("F2", System.Globalization.CultureInfo.InvariantCulture)
         End If
     End Sub
 
@@ -357,7 +357,7 @@ Partial Public Class frmArtikl
             ' copying the net price across.
             X = (obrPDV / 100) * a
             Dim C As Object = a + X
-            txtPCsaPDV.Text = Format(C, "Fixed")
+            txtPCsaPDV.Text = CDbl(C).ToString("F2", System.Globalization.CultureInfo.InvariantCulture)
         End If
     End Sub
 
@@ -627,20 +627,20 @@ Partial Public Class frmArtikl
             If ZDekl.tTipTros3 = 1 Then
                 TextBox3.Text = ZDekl.preslStopaPPotr
                 TextBox3.Focus()
-                ZDekl.preslONEN2 = 0
+                ZDekl.preslONEN3 = 0
                 ZDekl.preslUkONEN = ZDekl.preslONEN2 + ZDekl.preslONEN3 + ZDekl.preslONEN4
-                txtONEN.Text = Format(ZDekl.preslUkONEN, "fixed")
+                txtONEN.Text = CDbl(ZDekl.preslUkONEN).ToString("F2", System.Globalization.CultureInfo.InvariantCulture)
                 izrStopuTrosarine()
                 lblP3.Visible = True
             End If
 
             If ZDekl.tTipTros3 = 2 Then
-                TextBox3.Text = Format(ZDekl.preslONEN3, "fixed")
+                TextBox3.Text = CDbl(ZDekl.preslONEN3).ToString("F2", System.Globalization.CultureInfo.InvariantCulture)
                 TextBox3.Focus()
                 ' txtONEN shows the sum of preslONEN2, preslONEN3 and preslONEN4. For example, 10
                 ' + 5 + 0 gives 15 with two decimals.
                 ZDekl.preslUkONEN = ZDekl.preslONEN2 + ZDekl.preslONEN3 + ZDekl.preslONEN4
-                txtONEN.Text = Format(ZDekl.preslUkONEN, "fixed")
+                txtONEN.Text = CDbl(ZDekl.preslUkONEN).ToString("F2", System.Globalization.CultureInfo.InvariantCulture)
                 lblP3.Visible = False
                 izrStopuTrosarine()
             End If
@@ -663,17 +663,17 @@ Partial Public Class frmArtikl
                 ' drops out of the txtONEN total.
                 ZDekl.preslONEN2 = 0
                 ZDekl.preslUkONEN = ZDekl.preslONEN2 + ZDekl.preslONEN3 + ZDekl.preslONEN4
-                txtONEN.Text = Format(ZDekl.preslUkONEN, "fixed")
+                txtONEN.Text = CDbl(ZDekl.preslUkONEN).ToString("F2", System.Globalization.CultureInfo.InvariantCulture)
                 lblP2.Visible = True
                 izrStopuTrosarine()
 
             End If
             If ZDekl.tTipTros2 = 2 Then
                 ' Amount mode shows the amount with two decimals in TextBox2 and hides lblP2.
-                TextBox2.Text = Format(ZDekl.preslONEN2, "fixed")
+                TextBox2.Text = CDbl(ZDekl.preslONEN2).ToString("F2", System.Globalization.CultureInfo.InvariantCulture)
                 TextBox2.Focus()
                 ZDekl.preslUkONEN = ZDekl.preslONEN2 + ZDekl.preslONEN3 + ZDekl.preslONEN4
-                txtONEN.Text = Format(ZDekl.preslUkONEN, "fixed")
+                txtONEN.Text = CDbl(ZDekl.preslUkONEN).ToString("F2", System.Globalization.CultureInfo.InvariantCulture)
                 lblP2.Visible = False
                 izrStopuTrosarine()
             End If
