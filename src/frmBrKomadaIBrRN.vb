@@ -14,7 +14,7 @@ Public Class frmBrKomadaIBrRN
 
     Private Sub txtBrojKomada_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBrojKomada.KeyPress
         ' ChrW(8) is Backspace, let through so digits can be erased.
-        If Not IsNumeric(e.KeyChar) And e.KeyChar <> ChrW(8) Then
+        If Not IsNumeric(e.KeyChar) And e.KeyChar <> ChrW(8) And e.KeyChar <> ChrW(13) Then
             Beep()
             e.Handled = True
         End If
@@ -42,7 +42,7 @@ Public Class frmBrKomadaIBrRN
     End Sub
 
     Private Sub txtBrojRN_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBrojRN.KeyPress
-        If Not IsNumeric(e.KeyChar) And e.KeyChar <> ChrW(8) Then
+        If Not IsNumeric(e.KeyChar) And e.KeyChar <> ChrW(8) And e.KeyChar <> ChrW(13) Then
             Beep()
             e.Handled = True
         End If
