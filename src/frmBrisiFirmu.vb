@@ -494,20 +494,24 @@ Public Class frmBrisiFirmu
 
                 If ws.obaviSQLkomandu(TEKST, TConnStr) <> 5 Then
                     GlobalGRESKA = True
+                    GRESKA = True
                     MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
                 'KRAJ DODATKA ZBOG WEBA
             Else
+                If DAcc Is Nothing Then DAcc = New DataAccessLayer.DataAccess
                 If DAcc.obaviSQLkomanduLok(TEKST, TConnStr) <> 5 Then
                     GlobalGRESKA = True
+                    GRESKA = True
                     MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
 
             End If
             Return GRESKA
         Catch ex As Exception
-            Dim GRESKA = True
+            GlobalGRESKA = True
             MessageBox.Show(ex.Message)
+            Return True
         End Try
     End Function
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -535,6 +539,7 @@ Public Class frmBrisiFirmu
                 End If
                 'KRAJ DODATKA ZBOG WEBA
             Else
+                If DAcc Is Nothing Then DAcc = New DataAccessLayer.DataAccess
                 If DAcc.obaviSQLkomanduLok(TEKST, TConnStr) <> 5 Then
                     GlobalGRESKA = True
                     MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
