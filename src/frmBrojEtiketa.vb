@@ -16,6 +16,7 @@ Public Class frmBrojEtiketa
     Dim TConn2
     Dim TConnStr2
     Dim TConnStr3
+    Dim SpremanjeUspjelo As Boolean
 
 
     Dim ws As New RensaVia.FenmeFen
@@ -319,7 +320,7 @@ Public Class frmBrojEtiketa
                             End If
                         Next
                         If Pripadnost = 1 Then
-                            If s8 > -1 Then
+                            If TR8 > -1 Then
                                 Ime3 = DRowK(TXTip).GetType.Name
                                 If Ime3 = "Double" Then
                                     DRowR(Ulaz) = Format(DRowK(TXTip), "Standard")
@@ -346,6 +347,7 @@ Public Class frmBrojEtiketa
 
     Private Sub btnEtikete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEtikete.Click
         SpremiDataSet()
+        If Not SpremanjeUspjelo Then Exit Sub
         PONISTI = False
         Me.Close()
     End Sub
@@ -355,11 +357,12 @@ Public Class frmBrojEtiketa
         Me.Close()
     End Sub
     Public Sub SpremiDataSet()
-        Dim XXMsgBox As frmStatus
+        Dim XXMsgBox As frmStatus = Nothing
+        SpremanjeUspjelo = False
         Try
             XXMsgBox = New frmStatus
             XXMsgBox.Show("Snimam ..." & Chr(13) & "Pričekajte... ")
-            Me.BindingContext(dsRobList.Tables("Etikete")).EndCurrentEdit()
+            Me.BindingContext(EtiketeDV).EndCurrentEdit()
             If dsRobList.HasChanges Then
                 PROMJENA = True
                 Cursor.Current = Cursors.WaitCursor
@@ -385,9 +388,11 @@ Public Class frmBrojEtiketa
             Else
                 PROMJENA = False
             End If
+            SpremanjeUspjelo = True
             XXMsgBox.Close()
 
         Catch ex As Exception
+            If XXMsgBox IsNot Nothing Then XXMsgBox.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -476,11 +481,11 @@ Public Class frmBrojEtiketa
     Private Sub btnBrisi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrisi.Click
         Dim CRed As DataRowView
         Try
-            CRed = EtiketeCM.Current
             If EtiketeDV.Count = 0 Then
                 C1TrueDBGrid1.Focus()
                 Exit Sub
             End If
+            CRed = EtiketeCM.Current
             If MessageBox.Show("Briši redak?" & Chr(13) & "Jeste li sigurni?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then
                 Exit Sub
             End If
