@@ -39,11 +39,14 @@ Public Class frmDnevnik
 
     Private Sub frmDnevnik_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         SpremiDataSet()
+        If dsDnevnik.HasChanges Then
+            If MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then e.Cancel = True
+        End If
     End Sub
 
     Private Sub Dnevnik_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim fDOK As New frmStatus
         Try
-            Dim fDOK As New frmStatus
             fDOK.Show("Otvaram dnevnik...")
             TekPath = System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase
 
@@ -177,6 +180,7 @@ Public Class frmDnevnik
             fDOK.Close()
 
         Catch ex As Exception
+            fDOK.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -496,11 +500,11 @@ Public Class frmDnevnik
     End Sub
 
     Public Sub SpremiDataSet()
+        Dim fDOK As New frmStatus
         Try
-            Dim fDOK As New frmStatus
             fDOK.Show("Snimam ..." + Chr(13) + "Pričekajte... ")
 
-            Me.BindingContext(dsDnevnik.Tables("DokStavke")).EndCurrentEdit()
+            Me.BindingContext(DokStavkeDV).EndCurrentEdit()
             Me.BindingContext(dsDnevnik.Tables("Postava")).EndCurrentEdit()
             Me.BindingContext(dsDnevnik.Tables("Dummy")).EndCurrentEdit()
 
@@ -535,6 +539,7 @@ Public Class frmDnevnik
             fDOK.Close()
 
         Catch ex As Exception
+            fDOK.Close()
             MessageBox.Show(ex.Message)
         End Try
 
@@ -560,20 +565,24 @@ Public Class frmDnevnik
         sqlRPDatum1 = Year(ZDekl.PocDatum).ToString & "," & Month(ZDekl.PocDatum).ToString & "," & DateAndTime.Day(ZDekl.PocDatum).ToString
         sqlRPDatum2 = Year(ZDekl.ZavDatum).ToString & "," & Month(ZDekl.ZavDatum).ToString & "," & DateAndTime.Day(ZDekl.ZavDatum).ToString
 
+        Dim sqlTip As String = "Tip>=-1"
+        If TIPPRIKAZA = 1 Then sqlTip = "Tip<>" + Str(3)
+
         If ZDekl.PONISTI = False Then
             sqlPeriod = " AND Datum >= #" + sqlPeriod1 + "# AND Datum <= #" + sqlPeriod2 + "#"
             sqlRPPeriod1 = "{DokStavke.Datum}  in date(" + sqlRPDatum1 + ") to date(" + sqlRPDatum2 + ")"
             sqlRPPeriod2 = " AND {DokStavke.Datum}  in date(" + sqlRPDatum1 + ") to date(" + sqlRPDatum2 + ")"
 
-            DokStavkeDV.RowFilter = "Tip>=-1" + ZDekl.SQLDnevnikDok + ZDekl.SQLDnevnikArt + sqlDEMO + sqlPeriod
+            DokStavkeDV.RowFilter = sqlTip + ZDekl.SQLDnevnikDok + ZDekl.SQLDnevnikArt + sqlDEMO + sqlPeriod + ZDekl.strDnevnikKupDob
             lblPeriod.Text = "Od " & ZDekl.PocDatum & " do " & ZDekl.ZavDatum
         Else
             sqlPeriod = ""
             sqlRPPeriod1 = ""
             sqlRPPeriod2 = ""
-            DokStavkeDV.RowFilter = "Tip>=-1" + ZDekl.SQLDnevnikDok + ZDekl.SQLDnevnikArt + sqlDEMO + sqlPeriod
+            DokStavkeDV.RowFilter = sqlTip + ZDekl.SQLDnevnikDok + ZDekl.SQLDnevnikArt + sqlDEMO + sqlPeriod + ZDekl.strDnevnikKupDob
             lblPeriod.Text = "Cijela godina " & Trim(ZDekl.GODINA.ToString)
         End If
+        If SQLRPDnevnikGrupa <> "" Then IzdvojiGrupu(Dekl.PreslSifraGrupe)
         IzrUk()
         GroupBox4.Visible = True
         C1TrueDBGrid1.Focus()
@@ -607,25 +616,25 @@ Public Class frmDnevnik
                     If Not (IsDBNull(dr("DugujeN"))) Then
                         Obrada = dr("DugujeN")
                     End If
-                    Obrada = Val(Format(Obrada, "fixed"))
+                    Obrada = CDbl(Format(Obrada, "fixed"))
                     UkZadNV = UkZadNV + Obrada
 
                     If Not (IsDBNull(dr("PotrazujeN"))) Then
                         Obrada1 = dr("PotrazujeN")
                     End If
-                    Obrada1 = Val(Format(Obrada1, "fixed"))
+                    Obrada1 = CDbl(Format(Obrada1, "fixed"))
                     UkRazdNV = UkRazdNV + Obrada1
 
                     If Not (IsDBNull(dr("DugujeP"))) Then
                         Obrada2 = dr("DugujeP")
                     End If
-                    Obrada2 = Val(Format(Obrada2, "fixed"))
+                    Obrada2 = CDbl(Format(Obrada2, "fixed"))
                     UkZadPV = UkZadPV + Obrada2
 
                     If Not (IsDBNull(dr("PotrazujeP"))) Then
                         Obrada3 = dr("PotrazujeP")
                     End If
-                    Obrada3 = Val(Format(Obrada3, "fixed"))
+                    Obrada3 = CDbl(Format(Obrada3, "fixed"))
                     UkRazdPV = UkRazdPV + Obrada3
 
                 Next
@@ -780,6 +789,7 @@ Public Class frmDnevnik
             Sifra = dr("Sifra")
 
 
+            SifRobeGr = ""
             pNalaziR = RobaDV.Find(Sifra)
 
             If pNalaziR > -1 Then
@@ -888,6 +898,7 @@ Public Class frmDnevnik
                 Dim Odg
                 Odg = MessageBox.Show(poruka, "Nordaza", System.Windows.Forms.MessageBoxButtons.YesNo)
                 If Odg = Windows.Forms.DialogResult.No Then
+                    DokStavkeDV.RowFilter = StariDV
                     fStat.Close()
 
                     Exit Sub
