@@ -137,6 +137,8 @@ Public Class frmDokumentiDnevnik
         ' With nothing ticked, the form stays open and PONISTI keeps its value from Load.
         If ZDekl.strDnevnikDok = "" Then
             MsgBox("Niste označili ni jednu vrstu dokumenata.")
+            ZDekl.SQLDnevnikDok = ""
+            ZDekl.SQLRPDnevnikDok = ""
         Else
             ' This branch runs only after at least one code was appended, so the last character is
             ' always the comma cut here.

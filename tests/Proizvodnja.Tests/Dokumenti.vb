@@ -307,8 +307,8 @@ Public Class Dokumenti
     ''' <summary>Document types picked with none ticked and that window then closed leave the journal's selection at all documents.</summary>
     <Test>
     Public Sub JournalWithNoDocumentTypeTickedShowsAllDocuments()
-        Artikl("DOK10")
-        Primka("DOK10", "5", "2")
+        Artikl("DOK11")
+        Primka("DOK11", "5", "2")
         Kad(Of frmDokumentiDnevnik)(Sub(f)
                                         f.btnPreslikaj.PerformClick()
                                         f.Close()
@@ -321,7 +321,7 @@ Public Class Dokumenti
         Try
             dnevnik.Show()
             dnevnik.btnIzdvajanja.PerformClick()
-            Dim tipovi = CType(dnevnik.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Where(Function(r) r("Sifra") = "DOK10").Select(Function(r) r("Tip"))
+            Dim tipovi = CType(dnevnik.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Where(Function(r) r("Sifra") = "DOK11").Select(Function(r) r("Tip"))
             Assert.That(tipovi, [Is].EqualTo({1}))
         Finally
             dnevnik.Close()
