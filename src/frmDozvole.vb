@@ -37,6 +37,9 @@ Public Class frmDozvole
         End If
 
         SpremiDataSet()
+        If dsDozvole.HasChanges Then
+            If MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then e.Cancel = True
+        End If
 
         If chkZabrIzmjene.Checked = True Then
             PreslZabrIzmjene = True
@@ -221,6 +224,7 @@ Public Class frmDozvole
                 newRow16("Opcija") = "Predatnice"
                 newRow16("Sifra") = "Predatnice"
                 newRow16("Dozvola") = True
+                newRow16("RednBroj") = 15.2
                 dsDozvole.Tables("DozvTemp").Rows.Add(newRow16)
                 newRow16.EndEdit()
 
@@ -516,7 +520,7 @@ Public Class frmDozvole
 
         Try
 
-            Me.BindingContext(dsDozvole.Tables("DozvTemp")).EndCurrentEdit()
+            If DozvTempCM IsNot Nothing Then DozvTempCM.EndCurrentEdit()
             If dsDozvole.HasChanges() Then
                 PROMJENA = True
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
