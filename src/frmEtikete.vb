@@ -276,7 +276,7 @@ Public Class frmEtikete
                 End If
             Else
                 ZadRbr = 1
-                PoslZapis = 1
+                PoslZapis = 0
             End If
             If PoslZapis = 15 Then
                 C1TrueDBGrid1.Focus()
