@@ -44,6 +44,10 @@ Public Class frmFormirajSchemu
 
             StrupNazivTabele = Trim(dr.Item("Table_name").ToString)
             If StrupNazivTabele <> "sysconstraints" And StrupNazivTabele <> "syssegments" Then
+                If brDod > UBound(StrSQLP) Then
+                    ReDim Preserve StrSQLP(brDod)
+                    ReDim Preserve ImenaTablica(brDod)
+                End If
                 StrSQLP(brDod) = "SELECT * FROM [" + Replace(StrupNazivTabele, "]", "]]") + "]"
                 ImenaTablica(brDod) = StrupNazivTabele
                 brDod = brDod + 1
