@@ -253,7 +253,7 @@ Partial Public Class frmGlavna
     End Sub
     Private Sub tlbFirme_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlbFirme.Click
 
-        mnuFirme_Click(sender, e)
+        mnuFirme_Click_1(sender, e)
     End Sub
 
     Private Sub mnuSkladista_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSkladista.Click
