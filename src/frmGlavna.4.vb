@@ -294,6 +294,7 @@ Partial Public Class frmGlavna
                 PictureBox2.ImageLocation = ZDekl.LokacijaSlike
                 Dim image As Image = Image.FromFile(ZDekl.LokacijaSlike)
                 Dim visina As Object = image.Height
+                image.Dispose()
                 PictureBox2.SizeMode = PictureBoxSizeMode.AutoSize
             End If
         Else
@@ -304,7 +305,9 @@ Partial Public Class frmGlavna
         If ZDekl.LokacijaPozadine <> "0" Then
             If System.IO.File.Exists(ZDekl.LokacijaPozadine) Then
                 Dim image As Image = Image.FromFile(ZDekl.LokacijaPozadine)
+                Dim staraPozadina As Image = BackgroundImage
                 BackgroundImage = image
+                If staraPozadina IsNot Nothing Then staraPozadina.Dispose()
             End If
         Else
             BackgroundImage = Nothing
