@@ -29,6 +29,9 @@ Public Class frmGrupe
             Me.dsListGrp.Tables(0).Clear()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            If Me.dsListGrp.HasChanges Then
+                If MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then e.Cancel = True
+            End If
         End Try
     End Sub
 
@@ -195,7 +198,7 @@ Public Class frmGrupe
     End Sub
 
     Public Sub SpremiDataSet()
-        Me.BindingContext(dsListGrp.Tables("ListGrp")).EndCurrentEdit()
+        If ListGrpCM IsNot Nothing Then ListGrpCM.EndCurrentEdit()
         If Me.dsListGrp.HasChanges Then
             Cursor.Current = Cursors.WaitCursor
             'trenutacha jedina tabela za update base
@@ -234,9 +237,9 @@ Public Class frmGrupe
         Dim greska As Boolean = False
         Dim sifra, naziv
         Dim i
-        For i = 0 To (ListGrpDV.Count - 1) Step 1
+        For i = (ListGrpDV.Count - 1) To 0 Step -1
             Dim rv As DataRowView
-            rv = ListGrpCM.Current
+            rv = ListGrpDV.Item(i)
             sifra = rv.Item("Sifra") : naziv = rv.Item("Naziv")
             If Trim(sifra) = "" And Trim(naziv) = "" Then
                 rv.Delete()
@@ -296,7 +299,7 @@ Public Class frmGrupe
                 Next
             End If
             If PreslSelectSifraGrupe <> "" Then
-                PreslSelectSifraGrupe = Microsoft.VisualBasic.Left(PreslSelectSifraGrupe, (Len(PreslSelectSifraGrupe) - 1))
+                PreslSelectSifraGrupe = Microsoft.VisualBasic.Left(PreslSelectSifraGrupe, (Len(PreslSelectSifraGrupe) - 2))
             End If
         Else
             Dim pomSifra = ""
@@ -514,7 +517,7 @@ Public Class frmGrupe
             Dim rv As DataRowView
             rv = CMBr.Current
             rv.Delete()
-            dsListGrp.AcceptChanges()
+            dsListGrp.Tables("Dummy").AcceptChanges()
         End If
     End Sub
 End Class
