@@ -209,7 +209,6 @@ Public Class frmInvRazlike
             cmDummy.Position = 1
             DRV = cmDummy.Current
             DRV.Delete()
-            dsInvRazlike.AcceptChanges()
         End If
     End Sub
 
