@@ -47,6 +47,10 @@ Public Class frmInventura
                 Call IzrUk()
                 Call Spremi()
                 Call SpremiDataSet()
+                If dsInventura.HasChanges Or dsListe.HasChanges Then
+                    e.Cancel = True
+                    Exit Sub
+                End If
                 IzracunajIUpisiNV(TrgKnjDV, DokStavkeDV)
                 PONISTI = False
             End If
@@ -59,6 +63,7 @@ Public Class frmInventura
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -191,7 +196,7 @@ Public Class frmInventura
         Try
             Me.BindingContext(dsInventura.Tables("TrgKnj")).EndCurrentEdit()
             Me.BindingContext(dsInventura.Tables("DokStavke")).EndCurrentEdit()
-            Me.BindingContext(dsInventura.Tables("InvListe")).EndCurrentEdit()
+            If InvListeCM IsNot Nothing Then InvListeCM.EndCurrentEdit()
             If dsInventura.HasChanges = True Then
                 PROMJENA = True
                 Cursor.Current = Cursors.WaitCursor
@@ -568,7 +573,10 @@ Public Class frmInventura
             UkPVBPDVizl = 0
             UkPDVIzl = 0
             UkIzlIznNV = 0
-            If DokStavkeDV.Count = 0 Then Exit Sub
+            If DokStavkeDV.Count = 0 Then
+                DokStavkeDV.RowFilter = FilterString
+                Exit Sub
+            End If
             For Each r As DataRowView In dw
                 row = r.Row
                 If row.Item("Tip") = 17 Then
@@ -738,7 +746,7 @@ Public Class frmInventura
             cmDummy.Position = 1
             rwDummy = cmDummy.Current
             rwDummy.Delete()
-            dsInventura.AcceptChanges()
+            dsInventura.Tables("Dummy").AcceptChanges()
         End If
     End Sub
 

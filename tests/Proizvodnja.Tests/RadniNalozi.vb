@@ -160,6 +160,29 @@ Public Class RadniNalozi
         Assert.That(Redovi(ZDekl.IMELISTMDB, stanje)(0), Does.StartWith("7 "))
     End Sub
 
+    ''' <summary>An inventory shown on screen before OK, while the Dummy table holds two rows, still saves its count.</summary>
+    <Test>
+    Public Sub InventoryPrintedBeforeOKIsSaved()
+        Artikl("RN-M7", "Matica", 0, 6, 2)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "DELETE FROM Dummy")
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO Dummy (Text1) VALUES ('')")
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO Dummy (Text1) VALUES ('')")
+        Ekran.KadSeOtvori(Of frmReport)(Sub(f) f.Button1.PerformClick())
+        Ekran.KadSeOtvori(Of frmInventura)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Sifra", "RN-M7")
+            Upisi(f.C1TrueDBGrid1, "InvStanje", "4")
+            f.btnNaEkran.PerformClick()
+            f.btnOK.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListaInventura)(Sub(f)
+            f.btnNova.PerformClick()
+            f.Close()
+        End Sub)
+        Sesija.Glavna.mnuInvent.PerformClick()
+        Sesija.Izvrsi(ZDekl.IMEMDB, "DELETE FROM Dummy")
+        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT InvStanje FROM InvListe WHERE Sifra='RN-M7'"), [Is].EqualTo({"4"}), Poruke)
+    End Sub
+
     ''' <summary>A material's code is refused as a work order's product, and the order given up on entry leaves nothing.</summary>
     <Test>
     Public Sub WorkOrderRefusesAMaterialAsProductAndLeavesNothingWhenGivenUp()
