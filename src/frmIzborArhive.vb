@@ -33,7 +33,7 @@ Greska:
             If System.IO.File.Exists(strArhiviranje) Then
                 ' The first argument is 1 here for saving and 2 in btnUzmiArhivu_Click for
                 ' restoring. Window style 1 shows the tool with focus.
-                ArhID = Shell(strArhiviranje & " 1 Maloprodaja " & RbFirme.ToString & " " & GODINA.ToString & " " & ime_firme, 1) 'aktiviranje baze preko modula
+                ArhID = Shell(Chr(34) & strArhiviranje & Chr(34) & " 1 Maloprodaja " & RbFirme.ToString & " " & GODINA.ToString & " " & ime_firme, 1) 'aktiviranje baze preko modula
             Else
                 MsgBox(prc("Ne postoji modul za arhiviranje."))
             End If
@@ -55,7 +55,7 @@ Greska:
 Greska:
         If Err.Number = 5 Then
             If System.IO.File.Exists(strArhiviranje) Then
-                ArhID = Shell(strArhiviranje & " 2 Maloprodaja " & RbFirme & " " & GODINA.ToString & " " & ime_firme, 1) 'aktiviranje baze preko modula
+                ArhID = Shell(Chr(34) & strArhiviranje & Chr(34) & " 2 Maloprodaja " & RbFirme & " " & GODINA.ToString & " " & ime_firme, 1) 'aktiviranje baze preko modula
             Else
                 MsgBox(prc("Ne postoji modul za arhiviranje."))
             End If
