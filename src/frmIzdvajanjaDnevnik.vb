@@ -31,6 +31,7 @@ Public Class frmIzdvajanjaDnevnik
         SQLRPDnevnikArt = ""
         PreslSifraGrupe = ""
         strDnevnikKupDob = ""
+        strRPDnevnikKupDob = ""
         ImePartnera = ""
         PONISTI = True
         Me.Close()
@@ -60,6 +61,7 @@ Public Class frmIzdvajanjaDnevnik
             lblArtikli.Text = ""
         End If
         PreslSifraGrupe = privremena
+        PONISTI = True
     End Sub
 
     Private Sub btnDokumenti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDokumenti.Click
@@ -75,6 +77,7 @@ Public Class frmIzdvajanjaDnevnik
         Else
             lblDokumenti.Text = "Svi"
         End If
+        PONISTI = True
     End Sub
 
     Private Sub btnGrupa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGrupa.Click
@@ -91,6 +94,7 @@ Public Class frmIzdvajanjaDnevnik
             lblGrupa.Text = ""
             PreslSifraGrupe = ""
         End If
+        PONISTI = True
     End Sub
 
     Private Sub btnKupDob_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKupDob.Click
@@ -120,6 +124,7 @@ Public Class frmIzdvajanjaDnevnik
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
+        PONISTI = True
 
     End Sub
 
