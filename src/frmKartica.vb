@@ -19,6 +19,7 @@ Public Class frmKartica
     Dim ind As Object
 
     Dim TIPPRIKAZA, sqlPeriod, sqlRPPeriod1, sqlRPPeriod2, sqlPeriodPreth As Object
+    Dim spremljeno As Boolean = True
 
     Sub New()
         MyBase.New()
@@ -34,6 +35,9 @@ Public Class frmKartica
 
     Private Sub frmKartica_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         SpremiDataSet()
+        If Not spremljeno Then
+            If MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then e.Cancel = True
+        End If
     End Sub
 
     Private Sub frmKartica_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -280,11 +284,12 @@ Public Class frmKartica
     End Sub
 
     Sub SpremiDataSet()
-        Dim frmS As frmStatus
+        Dim frmS As frmStatus = Nothing
+        spremljeno = True
         Try
             frmS = New frmStatus
             frmS.Show("Snimam ..." & Chr(13) & "Pričekajte... ")
-            Me.BindingContext(dsKartica.Tables("DokStavke")).EndCurrentEdit()
+            DokStavkeCM.EndCurrentEdit()
             Me.BindingContext(dsKartica.Tables("Postava")).EndCurrentEdit()
             Me.BindingContext(dsKartica.Tables("Dummy")).EndCurrentEdit()
             Me.BindingContext(dsKartica.Tables("DokStavkeZpc")).EndCurrentEdit()
@@ -321,6 +326,8 @@ Public Class frmKartica
             End If
             frmS.Close()
         Catch ex As Exception
+            spremljeno = False
+            If frmS IsNot Nothing Then frmS.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -329,7 +336,7 @@ Public Class frmKartica
         SkladisneFunkcije.ObračunajKarticu(DokStavkeDV, DokStavkeCM, Dekl.preslSifra, dsKartica.Tables("DokStavkeZpc"), Me)
         Dekl.GTIP = 1
         SpremiDataSet()
-        Funkcije.RefreshTable(dsKartica, "DokStavke", TConnStr2, ZDekl.IMEMDB, StrSQLP(1))
+        If spremljeno Then Funkcije.RefreshTable(dsKartica, "DokStavke", TConnStr2, ZDekl.IMEMDB, StrSQLP(1))
     End Sub
 
     Private Sub btnNaEkran_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNaEkran.Click
@@ -517,7 +524,7 @@ Public Class frmKartica
             Dim drv As DataRowView
             drv = DirectCast(DVCMd.Current, DataRowView)
             drv.Delete()
-            dsKartica.AcceptChanges()
+            SpremiDataSet()
         End If
     End Sub
 
