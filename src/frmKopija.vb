@@ -5,6 +5,7 @@ Public Class frmKopija
     Dim Ime_backupaUI, ImePrivr_backupaUI, Ime_originala_u_backupuUI As Object
     Dim Ime_backupaLI, ImePrivr_backupaLI, Ime_originala_u_backupuLI As Object
     Dim frmStatusMessage2 As New frmStatus
+    Dim KopijaNeuspjela As Boolean
     Public glForm As frmGlavna
     Private Sub frmKopija_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         DAcc = New DataAccessLayer.DataAccess
@@ -75,15 +76,18 @@ Public Class frmKopija
                 ws.Credentials = crd
                 ws.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If ws.obaviSQLkomandu(strsql, TConnStr) <> 5 Then
+                    KopijaNeuspjela = True
                     MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(strsql, TConnStr) <> 5 Then
+                    KopijaNeuspjela = True
                     MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
             End If
 
         Catch ex As Exception
+            KopijaNeuspjela = True
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -109,13 +113,20 @@ Public Class frmKopija
                 KOPIJA = False
             Else
                 frmStatusMessage2.Show("Formiram privremenu kopiju od originala")
+                KopijaNeuspjela = False
                 Kopiraj(IMEMDB, Ime_originala_u_backupuGL)
                 Kopiraj(IMEUIMDB, Ime_originala_u_backupuUI)
                 Kopiraj(IMELISTMDB, Ime_originala_u_backupuLI)
+                If KopijaNeuspjela Then
+                    frmStatusMessage2.Close()
+                    Me.Close()
+                    Exit Sub
+                End If
                 frmStatusMessage2.Show("Preuzimam postojeću kopiju")
                 Restauriraj(IMEMDB, Ime_backupaGL)
                 Restauriraj(IMEUIMDB, Ime_backupaUI)
                 Restauriraj(IMELISTMDB, Ime_backupaLI)
+                frmStatusMessage2.Close()
                 KOPIJA = True
             End If
         End If
@@ -127,6 +138,7 @@ Public Class frmKopija
             'Ja sam u ORIGINALU
             Label1.Text = "Pričekajte...."
             frmStatusMessage2.Show("Formiram privremenu kopiju od originala")
+            KopijaNeuspjela = False
             Kopiraj(IMEMDB, Ime_originala_u_backupuGL)
             Kopiraj(IMEUIMDB, Ime_originala_u_backupuUI)
             Kopiraj(IMELISTMDB, Ime_originala_u_backupuLI)
@@ -136,14 +148,24 @@ Public Class frmKopija
             Kopiraj(IMEUIMDB, Ime_backupaUI)
             Kopiraj(IMELISTMDB, Ime_backupaLI)
             frmStatusMessage2.Close()
+            If KopijaNeuspjela Then
+                Me.Close()
+                Exit Sub
+            End If
             KOPIJA = True
             Me.Close()
         End If
         If Button2.Text = "Prijelaz u original" Then
             frmStatusMessage2.Show("Formiram kopiju za poslije")
+            KopijaNeuspjela = False
             Kopiraj(IMEMDB, Ime_backupaGL)
             Kopiraj(IMEUIMDB, Ime_backupaUI)
             Kopiraj(IMELISTMDB, Ime_backupaLI)
+            If KopijaNeuspjela Then
+                frmStatusMessage2.Close()
+                Me.Close()
+                Exit Sub
+            End If
             frmStatusMessage2.Show("Restauriram original")
             Restauriraj(IMEMDB, Ime_originala_u_backupuGL)
             Restauriraj(IMEUIMDB, Ime_originala_u_backupuUI)
