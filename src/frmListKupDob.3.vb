@@ -20,7 +20,7 @@ Partial Public Class frmListKupDob
     Handles Me.FormClosing
         Dim TRN As DataRowView
         Try
-            If ListPartDV.Count = 0 Then
+            If ListPartDV Is Nothing OrElse ListPartDV.Count = 0 Then
                 ZDekl.PONISTI = True
                 Exit Sub
             Else
@@ -30,6 +30,12 @@ Partial Public Class frmListKupDob
             rdbKup.Checked = False
             rdbDob.Checked = False
             SpremiDataSet()
+            If dsPartneri.HasChanges Then
+                If MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then
+                    e.Cancel = True
+                    Exit Sub
+                End If
+            End If
 
             If DUGME = 1 Then
                 ZDekl.PONISTI = False
@@ -113,15 +119,16 @@ Partial Public Class frmListKupDob
     Private Sub frmListKupDob_Load(ByVal sender As Object, _
                                    ByVal e As System.EventArgs) _
                                    Handles MyBase.Load
+        Dim fStatus As frmStatus = Nothing
+        Dim uRadu As Boolean = False
         Try
 
             TekPath = System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase
 
             Timer2.Interval = 2000
 
-            Dim fStatus As New frmStatus
+            fStatus = New frmStatus
             OMOGIZM = False
-            Dim uRadu As Boolean = False
             If ZDekl.SQLSPOJEN = False Then
                 fStatus.Show("Spajam se na SQL Server")
                 uRadu = True
@@ -271,7 +278,9 @@ Partial Public Class frmListKupDob
             Me.C1TrueDBGrid1.Splits(0).DisplayColumns("DatumReg").Visible = False
             Me.C1TrueDBGrid1.Splits(0).DisplayColumns("BrojVrata").Visible = False
         Catch ex As Exception
+            If uRadu = True AndAlso fStatus IsNot Nothing AndAlso Not fStatus.IsDisposed Then fStatus.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message)
+            Me.Close()
         End Try
     End Sub
 
