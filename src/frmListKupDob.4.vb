@@ -107,7 +107,7 @@ Partial Public Class frmListKupDob
                             ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
                             C1TrueDBGrid1.Col = ind
                             Return
-                        ElseIf drDrv.IsNull("OIB") Then
+                        ElseIf drDrv.IsNull("OIB") OrElse dvDrv("OIB") = "" Then
                             MsgBox("Niste upisali OIB.")
                             C1TrueDBGrid1.Row = e.LastRow
                             dc = C1TrueDBGrid1.Splits(0).DisplayColumns("OIB")
@@ -505,7 +505,7 @@ Partial Public Class frmListKupDob
             e.Handled = True
 
             ' When c1keykod is 8 or 46, the key is swallowed without extending the search.
-            If ZDekl.c1keykod = 8 Or ZDekl.c1keykod = 46 Then
+            If ZDekl.c1keykod = 8 Or ZDekl.c1keykod = 46 Or e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Enter) Then
                 Exit Sub
             End If
 
@@ -551,6 +551,7 @@ Partial Public Class frmListKupDob
             C1TrueDBGrid1.Row = startRow
 
             '"Type search" in c1truedbgrid1 timer
+            Timer2.Enabled = False
             Timer2.Enabled = True
 
         End If
@@ -571,7 +572,7 @@ Partial Public Class frmListKupDob
                 End If
 
 
-                If ZDekl.c1keykod = 8 Or ZDekl.c1keykod = 46 Then
+                If ZDekl.c1keykod = 8 Or ZDekl.c1keykod = 46 Or e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Enter) Then
                     Exit Sub
                 End If
 
@@ -615,6 +616,7 @@ Partial Public Class frmListKupDob
                 C1TrueDBGrid1.Row = startRow
 
                 '"Type search" in c1truedbgrid1 timer
+                Timer2.Enabled = False
                 Timer2.Enabled = True
 
             End If
