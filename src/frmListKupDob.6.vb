@@ -13,6 +13,7 @@ Partial Public Class frmListKupDob
         Dim ImePolja As Object
         On Error Resume Next
 
+        TBR = -1
         Col = C1TrueDBGrid1.Col
         TBR2 = TextBox1.Text
 
@@ -208,18 +209,18 @@ Partial Public Class frmListKupDob
             CM.Position = 1
             DRV = CM.Current()
             DRV.Delete()
-            dsPartneri.AcceptChanges()
+            dsPartneri.Tables("Dummy").AcceptChanges()
         End If
 
     End Sub
 
     Private Sub SpremiDataSet()
-        Dim F_STAT As frmStatus
+        Dim F_STAT As frmStatus = Nothing
         Try
 
             F_STAT = New frmStatus
             F_STAT.Show(prc("Snimam ...") + Chr(13) + prc("Pričekajte... "))
-            BindingContext(dsPartneri.Tables("ListPart")).EndCurrentEdit()
+            If ListPartCM IsNot Nothing Then ListPartCM.EndCurrentEdit()
             BindingContext(dsPartneri.Tables("Dummy")).EndCurrentEdit()
             If ListPartDV.Count > 0 Then ListPartCM.Position = 0
 
@@ -255,6 +256,7 @@ Partial Public Class frmListKupDob
             End If
             F_STAT.Close()
         Catch ex As Exception
+            If F_STAT IsNot Nothing Then F_STAT.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
