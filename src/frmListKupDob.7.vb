@@ -60,6 +60,7 @@ Partial Public Class frmListKupDob
             'prvenstveno gleda rijec koja sadrzava jedan razmak
 
             redoukojemstring = IPropertyDescriptor.GetValue(browlist(i))
+            If IsDBNull(redoukojemstring) OrElse redoukojemstring Is Nothing Then redoukojemstring = ""
             trimiranarijec = redoukojemstring
             a = InStr(redoukojemstring, " ")
             b = redoukojemstring
@@ -197,6 +198,7 @@ exitloop:
             C1TrueDBGrid1.Splits.Item(0).DisplayColumns.Item("Marka").Visible = True
             C1TrueDBGrid1.Splits.Item(0).DisplayColumns.Item("TipAuta").Visible = True
             C1TrueDBGrid1.Splits.Item(0).DisplayColumns.Item("Model").Visible = True
+            C1TrueDBGrid1.Splits.Item(0).DisplayColumns.Item("BojaG").Visible = True
             C1TrueDBGrid1.Splits.Item(0).DisplayColumns.Item("GodinaProizvodnje").Visible = True
             C1TrueDBGrid1.Splits.Item(0).DisplayColumns.Item("Masa").Visible = True
             C1TrueDBGrid1.Splits.Item(0).DisplayColumns.Item("Snaga").Visible = True
@@ -274,6 +276,7 @@ exitloop:
         Dim buk, nova, i, broj, LenUKUPNO
         Dim PROBrijec As String
         If IsDBNull(rijec) = True Then rijec = ""
+        rijec = CStr(rijec)
         LenUKUPNO = Len(rijec)
         broj = 1
         ' Mode 1 swaps each Croatian letter for one ASCII character, one for one, so the length
