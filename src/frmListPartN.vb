@@ -152,11 +152,11 @@ Public Class frmListPartN
 
     End Sub
     Private Sub frmListPart_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim glavframe As New frmStatus
         Try
             TekPath = System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase
             Timer2.Interval() = 2000
 
-            Dim glavframe As New frmStatus
             OMOGIZM = False
 
 
@@ -262,6 +262,7 @@ Public Class frmListPartN
             PodesiVerzijuUProzoru()
             SrediDugmadImages(Me)
         Catch ex As Exception
+            glavframe.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -491,7 +492,7 @@ Public Class frmListPartN
                     ElseIf lrdbp("Sjediste") = "" Then
                         MsgBox("Niste upisali sjedište")
                         C1TrueDBGrid1.Row = e.LastRow
-                        dc = C1TrueDBGrid1.Splits(0).DisplayColumns("Sediste")
+                        dc = C1TrueDBGrid1.Splits(0).DisplayColumns("Sjediste")
                         ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
                         C1TrueDBGrid1.Col = ind
                     ElseIf drp.IsNull("OIB") Then
@@ -684,7 +685,7 @@ Public Class frmListPartN
             TRed_br = 0
             Broj_let = 0
             For Broj_let_postava = 1 To 2
-                For Each drowv In ListPartDV
+                For Each drowv In New DataView(dsPartneri.Tables("ListPart"))
                     dr = drowv.Row
                     If dr.IsNull("Tip") Then
                         StrTIP = 0
@@ -1167,7 +1168,7 @@ PFL3:
         Next
         Dim Polje_tablice As Object
 
-        Polje_tablice = Me.Location.X + C1TrueDBGrid1.Left + sir - C1TrueDBGrid1.Splits(0).HorizontalOffset - 5
+        Polje_tablice = C1TrueDBGrid1.Left + sir - C1TrueDBGrid1.Splits(0).HorizontalOffset - 5
         Me.TextBox1.Left = Polje_tablice
         Me.TextBox1.Width = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(ic).Width
 
@@ -1397,10 +1398,10 @@ PFL3:
     End Sub
 
     Private Sub SpremiDataSet()
+        Dim glavframe As New frmStatus
         Try
-            Dim glavframe As New frmStatus
             glavframe.Show("Spremam ..." & Chr(13) & "Pričekajte... ")
-            Me.BindingContext(dsPartneri.Tables("ListPart")).EndCurrentEdit()
+            Me.BindingContext(ListPartDV).EndCurrentEdit()
             Me.BindingContext(dsPartneri.Tables("Dummy")).EndCurrentEdit()
             If ListPartDV.Count > 0 Then ListPartCM.Position = 0
             If dsPartneri.HasChanges Then
@@ -1422,9 +1423,10 @@ PFL3:
                 End If
                 dsPartneri.AcceptChanges()
             End If
-            glavframe.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            glavframe.Close()
         End Try
     End Sub
 
