@@ -353,16 +353,17 @@ Public Class frmListPolj
 
     Private Sub btnListEt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListEt.Click
         SpremiDataSet()
+        If dsKnjig.HasChanges Then Exit Sub
 
         PONISTI = False
         Me.Close()
     End Sub
 
     Public Sub SpremiDataSet()
+        Dim oForm As New frmStatus
         Try
-            Dim oForm As New frmStatus
             oForm.Show("Snimam ..." & Chr(13) & "Pričekajte... ")
-            Me.BindingContext(dsKnjig.Tables("UredTab")).EndCurrentEdit()
+            Me.BindingContext(UredTabDV).EndCurrentEdit()
 
             If dsKnjig.HasChanges Then
                 Dim ImeBaza
@@ -393,6 +394,7 @@ Public Class frmListPolj
             End If
             oForm.Close()
         Catch ex As Exception
+            oForm.Close()
             MessageBox.Show(ex.Message)
         End Try
 
