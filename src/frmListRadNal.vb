@@ -417,9 +417,10 @@ Public Class frmListRadNal
     End Sub
 
     Private Sub lblBriši_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBriši.Click
+        Dim frmStat As New frmStatus
+        If ZDekl.STATDOZV = 3 Then Exit Sub
         Try
 
-            Dim frmStat As New frmStatus
             Dim RedNo As Long
 
             If ListRadNalDV.Count = 0 Then C1TrueDBGrid1.Focus() : Exit Sub
@@ -583,6 +584,7 @@ Public Class frmListRadNal
             frmStat.Close()
 
         Catch ex As Exception
+            frmStat.Close()
             MessageBox.Show(ex.Message())
         End Try
     End Sub
@@ -614,6 +616,7 @@ Public Class frmListRadNal
 
             ListRadNalDV.Sort = "RbSort"
             ListRadNalDV.RowFilter = ""
+            ListRadNalCM.Position = _findRowJedanPoJedan0(Idb.ToString, "Idb", ListRadNalCM, ListRadNalDV)
 
             Dim PRbSort
             If ListRadNalCM.Position > 0 Then
@@ -799,6 +802,7 @@ Public Class frmListRadNal
         TextBox1.Text = _searchString
 
         Dim count As Int32 = C1TrueDBGrid1.Splits(0).Rows.Count
+        If count = 0 Then Exit Sub
         Dim startPos As Int32 = C1TrueDBGrid1.Row
         Dim pos As Int32 = (startPos + 1) Mod count
 
@@ -894,6 +898,7 @@ Public Class frmListRadNal
         If ZDekl.Authent = 1 Then TConnStr4 = "Server=" + ImeServera + "; DataBase=" + BazaPretrage + ";Integrated Security=SSPI" Else TConnStr4 = "Server=" + ImeServera + "; DataBase=" + BazaPretrage + ";User Id=" + LoginID + ";" + "Password=" + Password + ";"
 
 
+        dsListRadNal.Tables("RadniNalozi").Clear()
         dsListRadNal.Tables("ListRadNal").Clear()
 
         If ZDekl.PREKO_WEB_SERVISA = True Then
