@@ -32,6 +32,7 @@ Public Class frmListTBR
             dsListTbr.Tables(0).Clear()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            e.Cancel = dsListTbr.HasChanges AndAlso MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No
         End Try
 
     End Sub
@@ -258,7 +259,7 @@ Public Class frmListTBR
     End Sub
     Public Sub SpremiDataSet()
 
-        Me.BindingContext(dsListTbr.Tables("ListTbr")).EndCurrentEdit()
+        ListTbrCM.EndCurrentEdit()
         If dsListTbr.HasChanges Then
             Cursor.Current = Cursors.WaitCursor
 
@@ -281,12 +282,12 @@ Public Class frmListTBR
 
             Dim MrRow As DataRowView
 
-            MrRow = ListTbrCM.Current
-
             If ListTbrDV.Count = 0 Then
                 C1TrueDBGrid1.Focus()
                 Exit Sub
             End If
+
+            MrRow = ListTbrCM.Current
 
             If MessageBox.Show("Brišete tarifni broj?" + vbCr + "Jeste li sigurni?", "Nordaza", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then Exit Sub
 
@@ -308,9 +309,9 @@ Public Class frmListTBR
         Dim TB
         Dim Rez = False
 
-        For Row = 0 To ListTbrDV.Count - 1
+        For Row = ListTbrDV.Count - 1 To 0 Step -1
             Dim MriR As DataRowView
-            MriR = ListTbrCM.Current
+            MriR = ListTbrDV(Row)
             ST = MriR("StopaPDV")
             TB = MriR("Tbr")
             If Trim(ST) = 0 And Trim(TB) = "" Then MriR.Delete()
@@ -344,6 +345,8 @@ Public Class frmListTBR
         Me.Close()
     End Sub
     Private Sub btnPreslikaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreslikaj.Click
+
+        If ListTbrDV.Count = 0 Then Exit Sub
 
         ZDekl.PONISTI = False
 
