@@ -15,11 +15,13 @@ Public Class frmListaArhiva
     Private Sub frmListaArhiva_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim drwLstArh As DataRowView
 
-        drwLstArh = ListaArhivaCM.Current
-        RBARH = drwLstArh("RbArh")
-        IDARH = drwLstArh("ID")
-        ArhivaPath = drwLstArh("Staza")
-        ArhivaNaziv = drwLstArh("Naziv")
+        If ListaArhivaCM IsNot Nothing AndAlso ListaArhivaCM.Position >= 0 Then
+            drwLstArh = ListaArhivaCM.Current
+            RBARH = drwLstArh("RbArh")
+            IDARH = drwLstArh("ID")
+            ArhivaPath = drwLstArh("Staza")
+            ArhivaNaziv = drwLstArh("Naziv")
+        End If
 
         Dim frmPost As New frmPostava
         frmPost.Show()
@@ -185,7 +187,7 @@ Public Class frmListaArhiva
             StrSQLP(3) = "SELECT * FROM Arhive"
             ImenaTablica(3) = "Arhive"
 
-            Me.BindingContext(dsListaArhiva.Tables("ListaArhiva")).EndCurrentEdit()
+            Me.BindingContext(ListaArhivaDV).EndCurrentEdit()
             Me.BindingContext(dsListaArhiva.Tables("DnevneArhive")).EndCurrentEdit()
             Me.BindingContext(dsListaArhiva.Tables("Arhive")).EndCurrentEdit()
 
@@ -210,6 +212,8 @@ Public Class frmListaArhiva
             frmStat.Close()
 
         Catch ex As Exception
+            frmStat.Close()
+            Cursor.Current = Cursors.Default
             MessageBox.Show(ex.Message)
         End Try
     End Sub
