@@ -28,6 +28,7 @@ Public Class frmListaFirmi
     Private Sub frmListaFirmi_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         SpremiDataSet()
+        If dsFirme.HasChanges AndAlso MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then e.Cancel = True
 
     End Sub
     Private Sub ListaFirmi_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -127,6 +128,9 @@ Public Class frmListaFirmi
             SrediDugmadImages(Me)
 
         Catch ex As Exception
+            If TSpojen = True AndAlso TUpozorenje IsNot Nothing Then
+                TUpozorenje.Close()
+            End If
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -181,6 +185,10 @@ Public Class frmListaFirmi
 
 
         Rijeci = C1TrueDBGrid2.Splits(0).Rows.Count
+        If Rijeci = 0 Then
+            Timer2.Enabled = True
+            Exit Sub
+        End If
         startRow = C1TrueDBGrid2.Row
         i = (startRow + 1) Mod Rijeci
         While (i <> startRow)
@@ -286,10 +294,10 @@ Public Class frmListaFirmi
                 '
                 If TImeKrsnk <> "Jalnedor" Then
                     BrisiIMELISTMDB = PrefiksBaza + "ListeZ" + BrisiRBFirmme.ToString()
-                    BrisiIMEUIMDB = PrefiksBaza + "UraIraZ" + RbFirme.ToString() + "_" + GODINA.ToString()
+                    BrisiIMEUIMDB = PrefiksBaza + "UraIraZ" + BrisiRBFirmme.ToString() + "_" + GODINA.ToString()
                 Else
                     BrisiIMELISTMDB = PrefiksBaza + "EXT_ListeZ" + BrisiRBFirmme.ToString()
-                    BrisiIMEUIMDB = PrefiksBaza + "EXT_UraIraZ" + RbFirme.ToString() + "_" + GODINA.ToString()
+                    BrisiIMEUIMDB = PrefiksBaza + "EXT_UraIraZ" + BrisiRBFirmme.ToString() + "_" + GODINA.ToString()
                 End If
 
                 TUpozorenje = ("Ne možete obrisati firmu na kojoj trenutno radite." & Chr(13) & _
@@ -598,6 +606,9 @@ Public Class frmListaFirmi
             End If
             Upoz.Close()
         Catch ex As Exception
+            If Upoz IsNot Nothing Then
+                Upoz.Close()
+            End If
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -730,6 +741,13 @@ Public Class frmListaFirmi
     Private Sub C1TrueDBGrid2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles C1TrueDBGrid2.KeyDown
         Dim CurrRowFirme As DataRowView
         If e.KeyCode = Keys.F3 Then
+            If btnBrisi.Enabled = False Then
+                Exit Sub
+            End If
+            CurrRowFirme = CType(FirmeCM.Current, DataRowView)
+            If CurrRowFirme Is Nothing OrElse CurrRowFirme("Rbr") = RbFirme OrElse CurrRowFirme("Rbr") = 1 Then
+                Exit Sub
+            End If
             If MessageBox.Show("Jeste li sigurni da želite obrisati firmu ?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then
                 Exit Sub
             End If

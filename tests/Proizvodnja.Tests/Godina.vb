@@ -155,6 +155,8 @@ Public Class Godina
         Ekran.KadSeOtvori(Of frmListaFirmi)(Sub(f)
                                                 Dim firme = CType(f.C1TrueDBGrid2.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CInt(r("Rbr"))).ToList()
                                                 f.BindingContext(f.C1TrueDBGrid2.DataSource).Position = firme.IndexOf(CInt(ZDekl.RbFirme)) : f.btnBrisi.PerformClick()
+                                                ' F3 in the grid refuses it too.
+                                                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.C1TrueDBGrid2, {New KeyEventArgs(Keys.F3)})
                                                 f.BindingContext(f.C1TrueDBGrid2.DataSource).Position = firme.IndexOf(7) : f.btnBrisi.PerformClick() : f.Close()
                                             End Sub)
         Sesija.Glavna.mnuFirme.PerformClick()
