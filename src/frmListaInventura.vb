@@ -364,8 +364,9 @@ Public Class frmListaInventura
     Private Sub lblBriši_Click(ByVal sender As Object, ByVal e As EventArgs) Handles lblBriši.Click
         Dim Drv1 As DataRowView
         Dim TKonacno As Object
+        Dim pStatus As New frmStatus
+        If ZDekl.STATDOZV = 3 Then Exit Sub
         Try
-            Dim pStatus As New frmStatus
             Dim U, NPOS, PRukovodilac, NOMERTE, IDB1, IDB, Drv2 As Object
             Dim PPRbr, PPRbr2, PPRbr3, IdbZPC As Object
             Dim i, Rbr As Long
@@ -582,8 +583,8 @@ Public Class frmListaInventura
                 Reset2("Red_br") = PPRbr
                 Reset2("Opis") = "Nivelacija br." + Str(PPRbr)
                 Reset2.EndEdit()
-                DokStavkeZpcDV.RowFilter = "Idb = " + Str(Idb1) + " And Tip=" + Str(3)
-                For Each Drv12 As DataRowView In DokStavkeZpcDV
+                DokStavkeDV.RowFilter = "Idb = " + Str(Idb1) + " And Tip=" + Str(3)
+                For Each Drv12 As DataRowView In DokStavkeDV
                     Dim Drv3 As DataRowView, Reset As DataRow
                     Reset = Drv12.Row
                     Reset("Red_br") = PPRbr
@@ -592,6 +593,7 @@ Public Class frmListaInventura
                 Next
                 PPRbr = PPRbr + 1
             Next
+            DokStavkeDV.RowFilter = PPRbr3
             TrgKnjDV.RowFilter = "Tip=" + Str(16)
             TrgKnjDV.Sort = PPRbr2
             C1TrueDBGrid1.SelectedRows.Clear()
@@ -608,6 +610,8 @@ Public Class frmListaInventura
             pStatus.Close()
         Catch em As Exception
             MessageBox.Show(em.Message)
+        Finally
+            pStatus.Dispose()
         End Try
     End Sub
     Private Sub lblBriši_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblBriši.MouseLeave
@@ -637,6 +641,7 @@ Public Class frmListaInventura
             NOMER = TrgKnjCM.Position
             TrgKnjDV.Sort = "RbSort"
             TrgKnjDV.RowFilter = ""
+            TrgKnjCM.Position = _findRowJedanPoJedan0(PPRbr.ToString, "Idb", TrgKnjCM, TrgKnjDV)
             If TrgKnjCM.Position > 0 Then
                 TrgKnjCM.Position -= 1
                 Drvv = TrgKnjCM.Current
@@ -873,6 +878,10 @@ Public Class frmListaInventura
 
         ' at this point we have a string to search on
         Dim totalRows As Integer = C1TrueDBGrid1.Splits(0).Rows.Count
+        If totalRows = 0 Then
+            Timer2.Enabled = True
+            Exit Sub
+        End If
         Dim initialRow As Integer = C1TrueDBGrid1.Row
         Dim row As Integer = (initialRow + 1) Mod totalRows
 
