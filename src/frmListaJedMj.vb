@@ -23,6 +23,7 @@ Public Class frmListaJedMj
             dsListJedMj.Tables(0).Clear()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            e.Cancel = dsListJedMj.HasChanges AndAlso MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No
         End Try
     End Sub
 
@@ -148,7 +149,7 @@ Public Class frmListaJedMj
     End Sub
 
     Public Sub SpremiDataSet()
-        BindingContext.Item(dsListJedMj.Tables("ListJedMj")).EndCurrentEdit()
+        BindingContext.Item(ListJedMjDV).EndCurrentEdit()
         If dsListJedMj.HasChanges = True Then
             Cursor.Current = Cursors.WaitCursor
             If ZDekl.PREKO_WEB_SERVISA = True Then
@@ -166,11 +167,11 @@ Public Class frmListaJedMj
 
     Private Sub btnBrisi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrisi.Click
         Try
-            Dim DRCM As DataRowView = ListJedMjCM.Current
             If ListJedMjDV.Count = 0 Then
                 C1TrueDBGrid1.Focus()
                 Exit Sub
             End If
+            Dim DRCM As DataRowView = ListJedMjCM.Current
             If MessageBox.Show("Briši redak?" & Chr(13) & "Jeste li sigurni?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then
                 Exit Sub
             End If
@@ -185,8 +186,8 @@ Public Class frmListaJedMj
     Private Function Kontrola()
         Dim i, TRed_br, NazIme2
         Dim Greska = False
-        For i = 0 To ListJedMjDV.Count - 1
-            Dim DRCM As DataRowView = ListJedMjCM.Current
+        For i = ListJedMjDV.Count - 1 To 0 Step -1
+            Dim DRCM As DataRowView = ListJedMjDV(i)
             TRed_br = DRCM("Broj")
             NazIme2 = DRCM("Jed_mj")
             If Trim(TRed_br) = 0 And Trim(NazIme2) = "" Then DRCM.Delete()
@@ -213,6 +214,10 @@ Public Class frmListaJedMj
     End Sub
 
     Private Sub btnPreslikaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreslikaj.Click
+        If ListJedMjDV.Count = 0 Then
+            C1TrueDBGrid1.Focus()
+            Exit Sub
+        End If
         ZDekl.PONISTI = False
         Dim DRCM As DataRowView = ListJedMjCM.Current
         Dekl.PreslBroj = DRCM("Broj")
