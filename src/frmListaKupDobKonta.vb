@@ -23,6 +23,7 @@ Public Class frmListaKupDobKonta
             End If
         Catch s As Exception
             MessageBox.Show(s.Message)
+            e.Cancel = dsListaKupDobKonta.HasChanges AndAlso MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No
 
         End Try
     End Sub
@@ -164,12 +165,12 @@ Public Class frmListaKupDobKonta
     Private Sub btnBrisi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrisi.Click
         Try
 
-            Dim red As DataRowView = ListaKupDobKontaCM.Current
-
             If ListaKupDobKontaDV.Count = 0 Then
                 C1TrueDBGrid1.Focus()
                 Exit Sub
             End If
+
+            Dim red As DataRowView = ListaKupDobKontaCM.Current
 
             If MessageBox.Show("Briši redakak?" & Chr(13) + "Jeste li sigurni?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then
                 Exit Sub
@@ -267,6 +268,7 @@ Public Class frmListaKupDobKonta
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Return True
         End Try
     End Function
 
@@ -280,11 +282,12 @@ Public Class frmListaKupDobKonta
     Public Sub SpremiDataSet()
         Dim mess As New frmStatus
         mess.Show(prc("Snimam ...") + Chr(13) + prc("Pričekajte... "))
+        Try
 
 
         Dim wsCrd As System.Net.NetworkCredential
 
-        BindingContext(dsListaKupDobKonta.Tables("ListaKupDobKonta")).EndCurrentEdit()
+        BindingContext(ListaKupDobKontaDV).EndCurrentEdit()
         If dsListaKupDobKonta.HasChanges Then
 
             Cursor.Current = Cursors.WaitCursor
@@ -307,7 +310,9 @@ Public Class frmListaKupDobKonta
             End If
 
         End If
-        mess.Close()
+        Finally
+            mess.Close()
+        End Try
 
     End Sub
 
@@ -343,12 +348,16 @@ Public Class frmListaKupDobKonta
     End Sub
 
     Private Sub btnPreslikaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreslikaj.Click
-        Dim red As DataRowView = ListaKupDobKontaCM.Current
-        RBTIP = red("Broj")
-        preslOpis = red("Opis")
-        PreslKonto = red("Konto")
-        PONISTI = False
-        Me.Close()
+        Try
+            Dim red As DataRowView = ListaKupDobKontaCM.Current
+            RBTIP = red("Broj")
+            preslOpis = red("Opis")
+            PreslKonto = red("Konto")
+            PONISTI = False
+            Me.Close()
+        Catch s As Exception
+            MessageBox.Show(s.Message)
+        End Try
 
     End Sub
 
