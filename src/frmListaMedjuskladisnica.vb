@@ -363,6 +363,7 @@ Public Class frmListaMedjuskladisnica
         Dim RedBrNiv As Object
         Dim frm As frmStatus
 
+        If ZDekl.STATDOZV = 3 Then Exit Sub
         Try
             frm = New frmStatus()
             If TrgKnjDV.Count = 0 Then C1TrueDBGrid1.Focus() : Exit Sub
@@ -572,8 +573,8 @@ Public Class frmListaMedjuskladisnica
                 dRow("Red_br") = RedBrNiv
                 dRow("Opis") = "Nivelacija br." + Str(RedBrNiv)
                 dRow.EndEdit()
-                DokStavkeZpcDV.RowFilter = "Idb = " + Str(PomociID) + " And Tip=" + Str(3)
-                For Each DokStavkeZpcDVR As DataRowView In DokStavkeZpcDV
+                DokStavkeDV.RowFilter = "Idb = " + Str(PomociID) + " And Tip=" + Str(3)
+                For Each DokStavkeZpcDVR As DataRowView In DokStavkeDV
                     Dim dRow2 As DataRow = DokStavkeZpcDVR.Row
                     dRow2("Red_br") = RedBrNiv
                     dRow2("Sadrzaj") = "Niv br." + RedBrNiv.ToString
@@ -581,6 +582,7 @@ Public Class frmListaMedjuskladisnica
                 Next
                 RedBrNiv = RedBrNiv + 1
             Next
+            DokStavkeDV.RowFilter = TRowFilter
             TrgKnjDV.RowFilter = "Tip=" + Str(2)
             TrgKnjDV.Sort = TSort2
             C1TrueDBGrid1.SelectedRows.Clear()
@@ -596,9 +598,10 @@ Public Class frmListaMedjuskladisnica
             IzracunajIUpisiNV(TrgKnjDV, DokStavkeDV)
             TrgKnjCM.Position = TPoz - 1
 
-            frm.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            If frm IsNot Nothing Then frm.Close()
         End Try
     End Sub
 
@@ -629,6 +632,8 @@ Public Class frmListaMedjuskladisnica
             TSort = TrgKnjCM.Position
             TrgKnjDV.Sort = "RbSort"
             TrgKnjDV.RowFilter = ""
+            pom1 = _findRowJedanPoJedan0(PomociID.ToString(), "Idb", TrgKnjCM, TrgKnjDV)
+            If pom1 > -1 Then TrgKnjCM.Position = pom1
             If TrgKnjCM.Position > 0 Then
                 TrgKnjCM.Position = TrgKnjCM.Position - 1
                 TrgKnjDVR = CType(TrgKnjCM.Current, DataRowView)
@@ -862,6 +867,7 @@ Public Class frmListaMedjuskladisnica
         _searchString += e.KeyChar
         TextBox1.Text = _searchString
         Dim gridList As Int32 = C1TrueDBGrid1.Splits(0).Rows.Count
+        If gridList = 0 Then Exit Sub
         Dim i As Int32 = (C1TrueDBGrid1.Row + 1) Mod gridList
         Dim pom As Int32 = C1TrueDBGrid1.Row
         Dim val As String
@@ -985,6 +991,7 @@ Public Class frmListaMedjuskladisnica
         End If
 
         DAcc = New DataAccess
+        dsListaPrimki.Clear()
 
         If ZDekl.PREKO_WEB_SERVISA = True Then
             Dim myCredentials As New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
@@ -1057,7 +1064,7 @@ Public Class frmListaMedjuskladisnica
             TrgKnjDVP.RowFilter = "Tip=" + Str(3)
             pom1 = _findRowJedanPoJedan0(IDBZPKAV.ToString(), "Idb", TrgKnjCMP, TrgKnjDVP)
             If pom1 > -1 Then
-                TrgKnjDVP.RowFilter = "NivIdbRacuna = " + Str(Dekl.IDBPRIM) + " And Tip=" + Str(3)
+                TrgKnjDVP.RowFilter = "NivIdbRacuna = " + Str(TIDBPRIM) + " And Tip=" + Str(3)
                 For i = 0 To TrgKnjDVP.Count - 1
                     Dim TrgKnjDVP2R As DataRowView
                     TrgKnjDVP2R = CType(TrgKnjCMP.Current, DataRowView)
