@@ -393,12 +393,13 @@ Public Class frmListaOtpisa
     End Sub
 
     Private Sub lblBriši_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblBriši.Click
+        Dim frm As New frmStatus
+        If STATDOZV = 3 Then Exit Sub
         Try
             Dim dvr As DataRowView
             Dim dvrT As DataRowView
             Dim DvrTKR As DataRowView
             Dim RbRP
-            Dim frm As New frmStatus
             If TrgKnjDV.Count = 0 Then
                 C1TrueDBGrid1.Focus()
                 Exit Sub
@@ -635,8 +636,8 @@ Public Class frmListaOtpisa
                 dr("Opis") = "Nivelacija br." & Str(br)
                 dr.EndEdit()
 
-                DokStavkeZpcDV.RowFilter = "Idb = " & Str(IDBNiv) & " And Tip=" & Str(3)
-                For Each DvrZPC As DataRowView In DokStavkeZpcDV
+                DokStavkeDV.RowFilter = "Idb = " & Str(IDBNiv) & " And Tip=" & Str(3)
+                For Each DvrZPC As DataRowView In DokStavkeDV
                     Dim DrZC As DataRow
                     DrZC = DvrZPC.Row
 
@@ -647,6 +648,7 @@ Public Class frmListaOtpisa
 
                 br = br + 1
             Next
+            DokStavkeDV.RowFilter = dnd
             TrgKnjDV.RowFilter = "Tip=" & Str(14)
             TrgKnjDV.Sort = PreviousSort
             C1TrueDBGrid1.SelectedRows.Clear()
@@ -661,6 +663,7 @@ Public Class frmListaOtpisa
 
             frm.Close()
         Catch ex As Exception
+            frm.Close()
             MessageBox.Show(ex.Message)
         End Try
 
@@ -698,6 +701,8 @@ Public Class frmListaOtpisa
 
             TrgKnjDV.Sort = "RbSort"
             TrgKnjDV.RowFilter = ""
+            Dim TPozS = _findRowJedanPoJedan0(IDBD.ToString, "Idb", TrgKnjCM, TrgKnjDV)
+            If TPozS > -1 Then TrgKnjCM.Position = TPozS
 
             If TrgKnjCM.Position > 0 Then
                 TrgKnjCM.Position -= 1
@@ -986,6 +991,7 @@ Public Class frmListaOtpisa
         End If
 
         n = C1TrueDBGrid1.Splits(0).Rows.Count
+        If n = 0 Then Exit Sub
         j = C1TrueDBGrid1.Row
         i = (j + 1) Mod n
 
