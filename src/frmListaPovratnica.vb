@@ -415,8 +415,9 @@ Public Class frmListaPovratnica
     End Sub
 
     Private Sub lblBriši_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblBriši.Click
+        Dim frm As New frmStatus
+        If ZDekl.STATDOZV = 3 Then Exit Sub
         Try
-            Dim frm As New frmStatus
             Dim ZDr As DataRowView
             Dim TekIDB As Object
             Dim d, drt As DataRow
@@ -670,8 +671,8 @@ Public Class frmListaPovratnica
                 drt("Red_br") = redb
                 drt("Opis") = "Nivelacija br." & Str(redb)
                 drt.EndEdit()
-                DokStavkeZpcDV.RowFilter = "Idb = " & Str(Idb) & " And Tip=" & Str(3)
-                For Each dr2 As DataRowView In DokStavkeZpcDV
+                DokStavkeDV.RowFilter = "Idb = " & Str(Idb) & " And Tip=" & Str(3)
+                For Each dr2 As DataRowView In DokStavkeDV
                     Dim d3 As DataRow = dr2.Row
                     d3("Red_br") = redb
                     d3("Sadrzaj") = "Niv br." & redb.ToString
@@ -679,6 +680,7 @@ Public Class frmListaPovratnica
                 Next dr2
                 redb = redb + 1
             Next dr1
+            DokStavkeDV.RowFilter = DokStavkeRowFilter
 
             TrgKnjDV.RowFilter = "Tip=" & Str(TIPPOV)
             TrgKnjDV.Sort = TrgKnjSort
@@ -697,6 +699,7 @@ Public Class frmListaPovratnica
             frm.Close()
 
         Catch ex As Exception
+            frm.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -731,6 +734,7 @@ Public Class frmListaPovratnica
 
             TrgKnjDV.Sort = "RbSort"
             TrgKnjDV.RowFilter = ""
+            TrgKnjCM.Position = _findRowJedanPoJedan0(_id.ToString, "Idb", TrgKnjCM, TrgKnjDV)
 
             If TrgKnjCM.Position > 0 Then
                 TrgKnjCM.Position = TrgKnjCM.Position - 1
@@ -781,7 +785,11 @@ Public Class frmListaPovratnica
                 MojIdb = d2("Idb")
                 TRbr = d2("Red_br") + 1
                 d2("Red_br") = tmp
-                d2("Opis") = "Otpis br." & Str(tmp)
+                If TIPPOV = 8 Then
+                    d2("Opis") = "Povrat.nab.robe br." & Str(tmp)
+                Else
+                    d2("Opis") = "Povrat.prod.robe br." & Str(tmp)
+                End If
                 TRbr = tmp
                 d2.EndEdit()
 
@@ -1011,6 +1019,7 @@ Public Class frmListaPovratnica
         TextBox1.Text = _searchString
 
         Dim gLen As Integer = C1TrueDBGrid1.Splits(0).Rows.Count
+        If gLen = 0 Then Exit Sub
         Dim startRow As Integer = C1TrueDBGrid1.Row
         Dim currentRow As Integer = (startRow + 1) Mod gLen
         While currentRow <> startRow

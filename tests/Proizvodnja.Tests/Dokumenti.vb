@@ -210,6 +210,13 @@ Public Class Dokumenti
                                                                                          Stavka(f, "DOK2", "Kolicina", "2")
                                                                                      End Sub)
         Assert.That(Stanje("DOK2"), [Is].EqualTo(3))
+        ' A return inserted before it renumbers the returns under the returns' own name.
+        Kad(Of frmListaPovratnica)(Sub(f)
+                                       f.mnuUbaci.PerformClick()
+                                       f.Close()
+                                   End Sub)
+        Sesija.Glavna.mnuPovratnice.PerformClick()
+        Assert.That(Baza("SELECT Opis FROM TrgKnj WHERE Tip=8").Rows.Cast(Of DataRow).Select(Function(r) r(0)), Has.All.StartWith("Povrat.nab.robe br."))
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 
