@@ -367,8 +367,8 @@ Public Class frmListaPredatnica
 
 
     Private Sub lblBriši_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBriši.Click
+        Dim TBrisiRow As New frmStatus
         Try
-            Dim TBrisiRow As New frmStatus
 
             If ListaPredatnicaDV.Count = 0 Then
                 C1TrueDBGrid1.Focus()
@@ -609,6 +609,7 @@ Public Class frmListaPredatnica
             TBrisiRow.Close()
 
         Catch ex As Exception
+            TBrisiRow.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -768,6 +769,7 @@ Public Class frmListaPredatnica
                     ws.Credentials = userCredentials
                     ws.Url = "http://" & ZDekl.IP_webservisa & "/RensaVia/FenmeFen.asmx"
                     ws.UpdateDst(StrSQLP(1), ZDekl.IMEMDB, "ListaPredatnica", dsListaPredatnica, TConnStr2)
+                    dsListaPredatnica.Tables("ListaPredatnica").AcceptChanges()
                     ws.UpdateDst(StrSQLP(2), ZDekl.IMEMDB, "Predatnice", dsListaPredatnica, TConnStr2)
                 Else
 
@@ -865,6 +867,7 @@ Public Class frmListaPredatnica
         TextBox1.Text = _searchString
 
         Dim iRows As Integer = C1TrueDBGrid1.Splits(0).Rows.Count
+        If iRows = 0 Then Exit Sub
         Dim iStartRow As Integer = C1TrueDBGrid1.Row
 
         Dim iCurrentRow As Integer = (iStartRow + 1) Mod iRows
@@ -1108,7 +1111,7 @@ Public Class frmListaPredatnica
             TIDBZaBrisatiPrim = _findRowJedanPoJedan0(IdbZPC.ToString, "Idb", TrgKnjCM_Prim, TrgKnjDV2)
 
             If TIDBZaBrisatiPrim > -1 Then
-                TrgKnjDV2.RowFilter = "NivIdbRacuna = " & Str(IDBPRIM) & " And Tip=" & Str(3)
+                TrgKnjDV2.RowFilter = "NivIdbRacuna = " & Str(TIDBPRIM) & " And Tip=" & Str(3)
                 '-----
                 For ttti = 0 To TrgKnjDV2.Count - 1
                     Dim row As DataRowView
@@ -1244,6 +1247,7 @@ Public Class frmListaPredatnica
                     ws.Credentials = userCredentials
                     ws.Url = "http://" & ZDekl.IP_webservisa & "/RensaVia/FenmeFen.asmx"
                     ws.UpdateDst(StrSQLPPrim(1), IMEMDBODR, "TrgKnj", dsListaPrimki, TConnStrPrim)
+                    dsListaPrimki.Tables("TrgKnj").AcceptChanges()
                     ws.UpdateDst(StrSQLPPrim(2), IMEMDBODR, "DokStavke", dsListaPrimki, TConnStrPrim)
                 Else
 
