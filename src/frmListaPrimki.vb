@@ -427,8 +427,8 @@ Public Class frmListaPrimki
     End Sub
 
     Private Sub lblBriši_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBriši.Click
+        Dim WaitSta As New frmStatus 'prikaz statusa...
         Try
-            Dim WaitSta As New frmStatus 'prikaz statusa...
 
             If TrgKnjDV.Count = 0 Then
                 C1TrueDBGrid1.Focus()
@@ -718,8 +718,8 @@ Public Class frmListaPrimki
                 tRowO2.EndEdit()
 
                 'Seteti odgovarajuće podatke i u Dokstavze ovog Niv-a...
-                DokStavkeZpcDV.RowFilter = "Idb = " & Str(tIDB2) & " And Tip=" & Str(3)
-                For Each objTrgKnjDRV3 As DataRowView In DokStavkeZpcDV
+                DokStavkeDV.RowFilter = "Idb = " & Str(tIDB2) & " And Tip=" & Str(3)
+                For Each objTrgKnjDRV3 As DataRowView In DokStavkeDV
                     Dim tRowO3 As DataRow = objTrgKnjDRV3.Row
                     tRowO3("Red_br") = RedBrNiv
                     tRowO3("Sadrzaj") = "Niv br." & RedBrNiv.ToString
@@ -729,6 +729,7 @@ Public Class frmListaPrimki
                 RedBrNiv = RedBrNiv + 1
 
             Next
+            DokStavkeDV.RowFilter = pomTK2
 
             TrgKnjDV.RowFilter = pom2TK
             TrgKnjDV.Sort = POmSortTK
@@ -745,6 +746,7 @@ Public Class frmListaPrimki
             TrgKnjCM.Position = TPoz - 1
             WaitSta.Close()
         Catch ex As Exception
+            WaitSta.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -899,7 +901,9 @@ Public Class frmListaPrimki
                     ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                     ws.UpdateDst(StrSQLP(1), IMEMDB, "TrgKnj", dsListaPrimki, TConnStr2)
+                    dsListaPrimki.Tables("TrgKnj").AcceptChanges()
                     ws.UpdateDst(StrSQLP(2), IMEMDB, "DokStavke", dsListaPrimki, TConnStr2)
+                    dsListaPrimki.Tables("DokStavke").AcceptChanges()
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "TrgKnj", dsListaPrimki, TConnStr2)
                     DAcc.UpdateDstLok(StrSQLP(2), IMEMDB, "DokStavke", dsListaPrimki, TConnStr2)
@@ -1042,6 +1046,7 @@ Public Class frmListaPrimki
         Dim part As String
 
         counter = C1TrueDBGrid1.Splits(0).Rows.Count
+        If counter = 0 Then Exit Sub
         Poc = C1TrueDBGrid1.Row
         PPoc = (Poc + 1) Mod counter
         Do While PPoc <> Poc

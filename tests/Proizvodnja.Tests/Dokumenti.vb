@@ -407,6 +407,26 @@ Public Class Dokumenti
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 
+    ''' <summary>A receipt deleted from the list renumbers the price adjustments (Tip 3), their lines with them.</summary>
+    <Test>
+    Public Sub DeletedReceiptRenumbersThePriceAdjustmentsWithTheirLines()
+        Artikl("DOK12")
+        Primka("DOK12", "5", "2")
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO TrgKnj (Idb,Tip,BrSkl,Red_br,Datum,RbTK,RbTrgKnj,Opis) VALUES (9931,3,@p0,7,@p1,9931,0,'Nivelacija br. 7')", Dekl.SklBroj, Date.Today)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO DokStavke (Idb,Tip,BrSkl,Red_br,Sifra,Sadrzaj,Datum) VALUES (9931,3,@p0,7,'DOK12N','Niv br.7',@p1)", Dekl.SklBroj, Date.Today)
+        Dim idb = Baza("SELECT Idb FROM DokStavke WHERE Sifra='DOK12'").Rows(0)(0)
+        Kad(Of frmListaPrimki)(Sub(f)
+                                   Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                   f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) dv(i)("Idb").Equals(idb))
+                                   f.mnuBrisi.PerformClick()
+                                   f.Close()
+                               End Sub)
+        Sesija.Glavna.mnuPrimke.PerformClick()
+        Dim niv = Baza("SELECT Red_br FROM TrgKnj WHERE Tip=3 AND Idb=9931").Rows(0)(0)
+        Assert.That(niv, [Is].Not.EqualTo(7))
+        Assert.That(Baza("SELECT Red_br FROM DokStavke WHERE Tip=3 AND Idb=9931").Rows(0)(0), [Is].EqualTo(niv), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     <Test>
     Public Sub ReceiptWithAnEmptyLineIsSavedOnlyOnceTheLineIsDeleted()
         Artikl("DOK9")
