@@ -350,7 +350,9 @@ Public Class frmListaPrizvodaZaNormativ
                         NTekKol = 0
                         For i = 1 To 50
                             TekKol = "TekKol" & i.ToString
-                            NTekKol = NTekKol + wCurrent2.Item(TekKol)
+                            If Not IsDBNull(wCurrent2.Item(TekKol)) Then
+                                NTekKol = NTekKol + wCurrent2.Item(TekKol)
+                            End If
                         Next
                         wCurrent2.Item("TekKolUk") = NTekKol
                         wCurrent2.EndEdit()
@@ -359,7 +361,7 @@ Public Class frmListaPrizvodaZaNormativ
                         Else
                             TekKolUk = 0
                         End If
-                        If TekKolUk > 0 Then
+                        If TekKolUk <> 0 Then
                             Sifra = wCurrent2.Item("Sifra")
                             Naziv = wCurrent2.Item("Naziv")
                             MsgBox("Ne možete izbaciti sa popisa" + Chr(13) + "artikal čije stanje nije na nuli." + Chr(13) + Chr(13) + "Artikal: " + Sifra + "- " + Naziv, , "Nordaza")
@@ -396,7 +398,7 @@ Public Class frmListaPrizvodaZaNormativ
 
     Sub SpremiDataSet()
 
-        BindingContext.Item(dsRobList.Tables("Roba")).EndCurrentEdit()
+        BindingContext.Item(RobaDV).EndCurrentEdit()
         If dsRobList.HasChanges() Then
             ZDekl.PROMJENA = True
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
@@ -410,7 +412,9 @@ Public Class frmListaPrizvodaZaNormativ
                 ws.Credentials = nc
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 ws.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", dsRobList, TConnStr3)
+                dsRobList.Tables("Roba").AcceptChanges()
                 ws.UpdateDst(StrSQLListe(2), IMELISTMDB, "Normativ", dsRobList, TConnStr3)
+                dsRobList.Tables("Normativ").AcceptChanges()
                 ws.UpdateDst(StrSQLListe(3), IMELISTMDB, "ListTbr", dsRobList, TConnStr3)
             Else
                 DAcc.UpdateDstLok(StrSQLListe(1), IMELISTMDB, "Roba", dsRobList, TConnStr3)
@@ -445,6 +449,7 @@ Public Class frmListaPrizvodaZaNormativ
         Select Case i
             Case "Sifra", "Artikl", "Naziv"
                 preslSifra = wCurrent.Item("Sifra")
+                If wCurrent.Row.RowState = DataRowState.Added Then
 
 
                 wCurrent.Item("Mjera") = 1
@@ -473,6 +478,7 @@ Public Class frmListaPrizvodaZaNormativ
                     oDRw = oDRV.Row
                     tb = oDRw.Item("Tbr")
                     wCurrent.Item("Tbr") = tb
+                End If
                 End If
 
             Case "Pc", "PC"
@@ -518,7 +524,7 @@ Public Class frmListaPrizvodaZaNormativ
                 End If
 
             Case "PCsaPDV"
-                NewPC = PCsaPDV / (1 + (ZDekl.StopaPDV / 100))
+                NewPC = PCsaPDV / (1 + (StopaPDV / 100))
                 wCurrent.Item("PC") = NewPC
 
             Case "StopaPDV"
@@ -597,15 +603,15 @@ Public Class frmListaPrizvodaZaNormativ
                     preslStopaPDV = oDRw.Item("StopaPDV")
 
                     If preslStopaPDV = ZDekl.StopaPDV Then
-                        preslTipPoreza = "Po opštoj stopi"
+                        preslTipPoreza = "0"
                     End If
 
                     If preslStopaPDV = ZDekl.StopaPDVP Then
-                        preslTipPoreza = "Po posebnoj stopi"
+                        preslTipPoreza = "1"
                     End If
 
                     If preslStopaPDV = 0 Then
-                        preslTipPoreza = "Oslobođeno poreza"
+                        preslTipPoreza = "3"
                     End If
 
                 End If
@@ -636,18 +642,18 @@ Public Class frmListaPrizvodaZaNormativ
                 Funkcije.RefreshTable(dsRobList, "ListTbr", TConnStr3, IMELISTMDB, StrSQLListe(3))
 
 
-                preslTipPoreza = "Po opštoj stopi"
+                preslTipPoreza = "0"
 
                 If preslStopaPDV = ZDekl.StopaPDV Then
-                    preslTipPoreza = "Po opštoj stopi"
+                    preslTipPoreza = "0"
                 End If
 
                 If preslStopaPDV = ZDekl.StopaPDVP Then
-                    preslTipPoreza = "Po posebnoj stopi"
+                    preslTipPoreza = "1"
                 End If
 
                 If preslStopaPDV = 0 Then
-                    preslTipPoreza = "Oslobođeno poreza"
+                    preslTipPoreza = "3"
                 End If
 
                 Dim wCurrent As DataRowView
