@@ -29,6 +29,7 @@ Public Class frmListaProizvoda
 
             SpremiDataSet()
         Catch ex As Exception
+            e.Cancel = True
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -153,7 +154,7 @@ Public Class frmListaProizvoda
                 Dod = Dod + C1TrueDBGrid1.Splits(0).DisplayColumns(i).Width + 1
             End If
         Next
-        Lijevo = Me.Location.X + C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + Dod - C1TrueDBGrid1.Splits(0).HorizontalOffset - 45
+        Lijevo = C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + Dod - C1TrueDBGrid1.Splits(0).HorizontalOffset
         TextBox1.Left = Lijevo
         TextBox1.Width = C1TrueDBGrid1.Splits(0).DisplayColumns(Pomak).Width
 
@@ -347,7 +348,7 @@ Public Class frmListaProizvoda
                 End If
                 RobaDRV.Delete()
 
-                NormativDV.RowFilter = "SifrNorm='" + Sifra + "'"
+                NormativDV.RowFilter = "SifrNorm='" + Replace(Sifra, "'", "''") + "'"
                 For rd = 0 To NormativDV.Count - 1
                     NormDrv = NormativCM.Current
                     NormDrv.Delete()
@@ -388,7 +389,9 @@ Public Class frmListaProizvoda
                         For k = 1 To 50
                             Dim ime
                             ime = "TekKol" & k.ToString
-                            Uk = Uk + RobaDRV.Item(ime)
+                            If Not IsDBNull(RobaDRV.Item(ime)) Then
+                                Uk = Uk + RobaDRV.Item(ime)
+                            End If
                         Next
                         RobaDRV("TekKolUk") = Uk
                         RobaDRV.EndEdit()
@@ -399,7 +402,7 @@ Public Class frmListaProizvoda
                             Stanje = 0
                         End If
 
-                        If Stanje > 0 Then
+                        If Stanje <> 0 Then
                             Sifra = RobaDRV("Sifra")
                             Nmz = RobaDRV("Naziv")
                             MsgBox(("Ne možete izbaciti sa popisa" & Chr(13) & "artikl čije stanje nije na nuli." & Chr(13) & Chr(13) & "Artikal: ") + Sifra + "- " + Nmz, , "Nordaza")
@@ -411,7 +414,7 @@ Public Class frmListaProizvoda
 
                 For i = 0 To RobaDV.Count - 1
                     If Funkcije._findRowJedanPoJedan0(marked(i).ToString, "Sifra", RobaCM, RobaDV) > -1 Then
-                        NormativDV.RowFilter = "SifrNorm='" & marked(i).ToString & "'"
+                        NormativDV.RowFilter = "SifrNorm='" & Replace(marked(i).ToString, "'", "''") & "'"
                         For k = 0 To NormativDV.Count - 1
                             NormDrv = NormativCM.Current
                             NormDrv.Delete()
@@ -436,7 +439,7 @@ Public Class frmListaProizvoda
     End Sub
 
     Public Sub SpremiDataSet()
-        Me.BindingContext(dsRobList.Tables("Roba")).EndCurrentEdit()
+        Me.BindingContext(RobaDV).EndCurrentEdit()
 
         If dsRobList.HasChanges Then
             PROMJENA = True
@@ -452,7 +455,9 @@ Public Class frmListaProizvoda
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                 ws.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", dsRobList, TConnStr3)
+                dsRobList.Tables("Roba").AcceptChanges()
                 ws.UpdateDst(StrSQLListe(2), IMELISTMDB, "Normativ", dsRobList, TConnStr3)
+                dsRobList.Tables("Normativ").AcceptChanges()
                 ws.UpdateDst(StrSQLListe(3), IMELISTMDB, "ListTbr", dsRobList, TConnStr3)
             Else
                 DAcc.UpdateDstLok(StrSQLListe(1), IMELISTMDB, "Roba", dsRobList, TConnStr3)
@@ -486,7 +491,7 @@ Public Class frmListaProizvoda
         TekPCSaPDV = NoviZap("PCsaPDV")
         TekPC = NoviZap("PC")
         Select Case Stupac
-            Case "Sifra", "Artikl", "Naziv"
+            Case "Sifra"
                 Dekl.preslSifra = NoviZap("Sifra")
                 NoviZap("Mjera") = 1
                 NoviZap("TipPoreza") = "0"
@@ -550,7 +555,7 @@ Public Class frmListaProizvoda
                 End If
 
             Case "PCsaPDV"
-                TekPC = TekPCSaPDV / (1 + ZDekl.StopaPDV / 100)
+                TekPC = TekPCSaPDV / (1 + TekStopaPDV / 100)
                 NoviZap("PC") = TekPC
 
             Case "StopaPDV"
@@ -624,9 +629,9 @@ Public Class frmListaProizvoda
                     drR = dvR.Row
                     Tbr = drR.Item("Tbr")
                     Dekl.preslStopaPDV = drR.Item("StopaPDV")
-                    If Dekl.preslStopaPDV = ZDekl.StopaPDV Then Dekl.preslTipPoreza = "Po stopi 1"
-                    If Dekl.preslStopaPDV = ZDekl.StopaPDVP Then Dekl.preslTipPoreza = "Po stopi 2"
-                    If Dekl.preslStopaPDV = 0 Then Dekl.preslTipPoreza = "Oslobođeno poreza"
+                    If Dekl.preslStopaPDV = ZDekl.StopaPDV Then Dekl.preslTipPoreza = "0"
+                    If Dekl.preslStopaPDV = ZDekl.StopaPDVP Then Dekl.preslTipPoreza = "1"
+                    If Dekl.preslStopaPDV = 0 Then Dekl.preslTipPoreza = "3"
                 End If
             End If
 
@@ -654,10 +659,10 @@ Public Class frmListaProizvoda
 
                 RefreshTable(dsRobList, "ListTbr", TConnStr3, IMELISTMDB, StrSQLListe(3))
 
-                Dekl.preslTipPoreza = "Po stopi 1"
-                If Dekl.preslStopaPDV = ZDekl.StopaPDV Then Dekl.preslTipPoreza = "Po stopi 1"
-                If Dekl.preslStopaPDV = ZDekl.StopaPDVP Then Dekl.preslTipPoreza = "Po stopi 2"
-                If Dekl.preslStopaPDV = 0 Then Dekl.preslTipPoreza = "Oslobođeno poreza"
+                Dekl.preslTipPoreza = "0"
+                If Dekl.preslStopaPDV = ZDekl.StopaPDV Then Dekl.preslTipPoreza = "0"
+                If Dekl.preslStopaPDV = ZDekl.StopaPDVP Then Dekl.preslTipPoreza = "1"
+                If Dekl.preslStopaPDV = 0 Then Dekl.preslTipPoreza = "3"
 
                 Dim dvR As DataRowView
                 dvR = RobaCM.Current

@@ -218,6 +218,19 @@ Public Class RadniNalozi
         Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT Naziv FROM Roba WHERE Sifra='RN-P5'"), [Is].EqualTo({"Polica"}))
     End Sub
 
+    ''' <summary>A product renamed in the products list keeps its stock.</summary>
+    <Test>
+    Public Sub RenamedProductKeepsItsStock()
+        Artikl("RN-P8", "Regal", 1, 5, 10)
+        Ekran.KadSeOtvori(Of frmListaProizvoda)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Sifra", "RN-P8")
+            Upisi(f.C1TrueDBGrid1, "Naziv", "Regal bijeli")
+            f.btnIzlaz.PerformClick()
+        End Sub)
+        Sesija.Glavna.mnuListaProizvoda.PerformClick()
+        Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT Naziv, TekKol" & Skl & " FROM Roba WHERE Sifra='RN-P8'"), [Is].EqualTo({"Regal bijeli 5"}), Poruke)
+    End Sub
+
     ''' <summary>Copying another product's norm (chosen in frmListaPrizvodaZaNormativ) adds its quantities to the materials
     ''' already in the norm and adds the others.</summary>
     <Test>
