@@ -449,8 +449,9 @@ Public Class frmListaTrebovanja
     End Sub
 
     Private Sub lblBriši_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBriši.Click
+        Dim win As frmStatus : win = New frmStatus
         Try
-            Dim rwv, rwv1 As DataRowView : Dim win As frmStatus : win = New frmStatus
+            Dim rwv, rwv1 As DataRowView
             Dim Pok1, Tmp, Tmps, Tmpd3, Tmpd, Tmpd1
             Dim rwv3, rvTC, rvNC As DataRowView
             Dim N, i, k As Long
@@ -527,7 +528,7 @@ Public Class frmListaTrebovanja
                     End With
                 End If
 
-                DokStavkeDV.RowFilter = Tmpd3
+                DokStavkeDV.RowFilter = Tmpd
 
                 Tmps = TrgKnjDV.RowFilter : Tmp = TrgKnjDV.Sort
                 Tmpd = DokStavkeDV.RowFilter : Tmpd1 = DokStavkeDV.Sort
@@ -685,8 +686,8 @@ Public Class frmListaTrebovanja
                     .Item("Red_br") = Tmpd
                     .Item("Opis") = "Nivelacija br." + Str(Tmpd)
                     .EndEdit()
-                    DokStavkeZpcDV.RowFilter = "Idb = " + Str(tmpIdb) + " And Tip=" + Str(3)
-                    For Each rwv1 In DokStavkeZpcDV
+                    DokStavkeDV.RowFilter = "Idb = " + Str(tmpIdb) + " And Tip=" + Str(3)
+                    For Each rwv1 In DokStavkeDV
                         With rwv1.Row
                             .Item("Red_br") = Tmpd
                             .Item("Sadrzaj") = "Niv br." + Tmpd.ToString
@@ -696,6 +697,7 @@ Public Class frmListaTrebovanja
                     Tmpd = Tmpd + 1
                 End With
             Next
+            DokStavkeDV.RowFilter = Tmp
             TrgKnjDV.RowFilter = Tmps : TrgKnjDV.Sort = Tmpd1
             C1TrueDBGrid1.Focus()
 
@@ -710,6 +712,8 @@ Public Class frmListaTrebovanja
             win.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            win.Dispose()
         End Try
     End Sub
 
@@ -748,6 +752,7 @@ Public Class frmListaTrebovanja
             'staviti prethodni ispod trenutnog reda
             TrgKnjDV.Sort = "RbSort"
             TrgKnjDV.RowFilter = ""
+            TrgKnjCM.Position = _findRowJedanPoJedan0(TekIdB.ToString, "Idb", TrgKnjCM, TrgKnjDV)
             If TrgKnjCM.Position > 0 Then
                 TrgKnjCM.Position = TrgKnjCM.Position - 1
                 rvTC = TrgKnjCM.Current
@@ -845,7 +850,9 @@ Public Class frmListaTrebovanja
                     objws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                     objws.UpdateDst(StrSQLP(1), IMEMDB, "TrgKnj", dsListIntIzd, TConnStr2)
+                    dsListIntIzd.Tables("TrgKnj").AcceptChanges()
                     objws.UpdateDst(StrSQLP(2), IMEMDB, "DokStavke", dsListIntIzd, TConnStr2)
+                    dsListIntIzd.Tables("DokStavke").AcceptChanges()
                     objws.UpdateDst(StrSQLP(4), IMEMDB, "TrebProizv", dsListIntIzd, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "TrgKnj", dsListIntIzd, TConnStr2)
@@ -1017,6 +1024,7 @@ Public Class frmListaTrebovanja
         TextBox1.Text = _searchString
 
         Dim MaxBrojRedova As Integer = C1TrueDBGrid1.Splits(0).Rows.Count
+        If MaxBrojRedova = 0 Then Timer2.Enabled = True : Return
         Dim CurrentRow As Integer = C1TrueDBGrid1.Row
         Dim lookForHere As Integer = (CurrentRow + 1) Mod MaxBrojRedova
         Dim tekString As String
