@@ -83,6 +83,7 @@ Public Class frmListaZaposlenih
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             SQLSPOJEN = False
+            Me.Close()
         End Try
     End Sub
 
@@ -368,6 +369,7 @@ Public Class frmListaZaposlenih
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Kontrola = True
             GoTo ExitKon
         End Try
 ExitKon:
@@ -383,8 +385,9 @@ ExitKon:
     Sub SpremiDataSet()
         Dim MSG As New frmStatus
         MSG.Show(prc("Snimam ...") + Chr(13) + prc("Pričekajte... "))
+        Try
 
-        Me.BindingContext(dsZaposleni.Tables("Zaposleni")).EndCurrentEdit()
+        Me.BindingContext(ZaposleniDV).EndCurrentEdit()
 
         'Snima se ds samo ako je doslo do promjene
         If dsZaposleni.HasChanges Then
@@ -400,7 +403,9 @@ ExitKon:
                 DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "Zaposleni", Me.dsZaposleni, TConnStr2)
             End If
         End If
-        MSG.Close()
+        Finally
+            MSG.Close()
+        End Try
 
     End Sub
 
