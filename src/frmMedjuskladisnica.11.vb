@@ -9,6 +9,7 @@ Partial Public Class frmMedjuskladisnica
 
     Private Sub ObracunajOdredisnoSkladiste()
 
+        Dim FrmSC As frmStatus = Nothing
         Try
             Dim PrimCm As CurrencyManager
             Dim DokStavkeZPCCm As CurrencyManager
@@ -18,7 +19,6 @@ Partial Public Class frmMedjuskladisnica
             Dim DokStavkeRowView As DataRowView
             Dim PrimkeRowView As DataRowView
             Dim PrimRDR As DataRow
-            Dim FrmSC As frmStatus
             Dim PrimkeCM As CurrencyManager
             Dim PrimkeDV As DataView
             Dim DokStavkeZPCCount As Object
@@ -375,11 +375,14 @@ Partial Public Class frmMedjuskladisnica
             ZDekl.GTekSaldN = GTekSaldN2
             ZDekl.GTekSaldP = GTekSaldP2
 
-            Call SkladisneFunkcije.ObračunajPrometDokumenta(1, Me, dsPrimka.Tables("DokStavke"), DokStavkeZPCDV, DokStavkeZPCCm, RobaDV, RobaCM, dsPrimka.Tables("DokStavkeZpc"), Dekl.IDBPRIM)
-            Dekl.SklBroj = LDekl
-            ZDekl.GTekKol = GTS
-            ZDekl.GTekSaldN = GTSaldN
-            ZDekl.GTekSaldP = GTSaldP
+            Try
+                Call SkladisneFunkcije.ObračunajPrometDokumenta(1, Me, dsPrimka.Tables("DokStavke"), DokStavkeZPCDV, DokStavkeZPCCm, RobaDV, RobaCM, dsPrimka.Tables("DokStavkeZpc"), Dekl.IDBPRIM)
+            Finally
+                Dekl.SklBroj = LDekl
+                ZDekl.GTekKol = GTS
+                ZDekl.GTekSaldN = GTSaldN
+                ZDekl.GTekSaldP = GTSaldP
+            End Try
 
             Dim A0
             A0 = PrimDV.RowFilter
@@ -439,9 +442,12 @@ Partial Public Class frmMedjuskladisnica
             SkladisneFunkcije.SrediNivelacije(DokStavkeZPCDV, PrimDV, DokStavkeZPCCm, PrimCm, dsPrimka, TDatum, dsPrimka.Tables("TrgKnj"))
             SpremiDataSetPrim()
 
-            FrmSC.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            If FrmSC IsNot Nothing Then
+                FrmSC.Close()
+            End If
         End Try
     End Sub
 
