@@ -83,6 +83,7 @@ Partial Public Class frmMedjuskladisnica
             End If
         Catch errVar As Exception
             MessageBox.Show(errVar.Message)
+            e.Cancel = True
         End Try
     End Sub
 
