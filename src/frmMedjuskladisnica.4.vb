@@ -36,8 +36,11 @@ Partial Public Class frmMedjuskladisnica
                     ' Both branches save the same four tables in the same order, with StrSQLP(1)
                     ' to StrSQLP(4) matched to each table.
                     adcserv.UpdateDst(StrSQLP(1), IMEMDB, "TrgKnj", dsMedjuskladisnice, TConnStr2)
+                    dsMedjuskladisnice.Tables("TrgKnj").AcceptChanges()
                     adcserv.UpdateDst(StrSQLP(2), IMEMDB, "DokStavke", dsMedjuskladisnice, TConnStr2)
+                    dsMedjuskladisnice.Tables("DokStavke").AcceptChanges()
                     adcserv.UpdateDst(StrSQLP(3), IMEMDB, "Postava", dsMedjuskladisnice, TConnStr2)
+                    dsMedjuskladisnice.Tables("Postava").AcceptChanges()
                     adcserv.UpdateDst(StrSQLP(4), IMEMDB, "Dummy", dsMedjuskladisnice, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "TrgKnj", dsMedjuskladisnice, TConnStr2)
@@ -46,7 +49,7 @@ Partial Public Class frmMedjuskladisnica
                     DAcc.UpdateDstLok(StrSQLP(4), IMEMDB, "Dummy", dsMedjuskladisnice, TConnStr2)
                 End If
                 ' This is reached only when every update succeeded. After an exception the changes
-                ' stay pending and the next save sends them again.
+                ' not yet saved stay pending and the next save sends them again.
                 dsMedjuskladisnice.AcceptChanges()
             Else
                 PROMJENA = False
@@ -63,6 +66,7 @@ Partial Public Class frmMedjuskladisnica
                     adcserv1.Credentials = myCredentials
                     adcserv1.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     adcserv1.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)
+                    dsListe.Tables("Roba").AcceptChanges()
                     adcserv1.UpdateDst(StrSQLListe(2), IMELISTMDB, "ListPart", dsListe, TConnStr3)
                 Else
                     DAcc.UpdateDstLok(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)
@@ -105,7 +109,7 @@ Partial Public Class frmMedjuskladisnica
             End If
             'SVE NA JEDINICU
             If IsDBNull(red("StopaPDV")) = False Then
-                spdv = Val(Format(red("StopaPDV"), "Fixed"))
+                spdv = CDbl(Format(red("StopaPDV"), "Fixed"))
             Else
                 ' A missing VAT rate counts as 0%.
                 spdv = 0
@@ -140,10 +144,10 @@ Partial Public Class frmMedjuskladisnica
             If polje = "Kolicina" Then
                 ' PrevKol is captured in BeforeColEdit, so this is only the change made by this
                 ' edit.
-                PromjenaStanja = red("Kolicina") - PrevKol
                 If IsDBNull(red("Kolicina")) = True Then
                     red("Kolicina") = 0
                 End If
+                PromjenaStanja = red("Kolicina") - PrevKol
                 ' Example: Jed_cj 20, RabatPost 10, Kolicina 5, Mjera 1 gives 20 * 0.9 * 5 = 90.
                 ' With PC 30 and a 25% rate, PV = 150, PDV = 37.5 and PVSaPDV = 187.5.
                 red("Vrednost") = red("Jed_cj") * rab * red("Kolicina") / mj
@@ -221,6 +225,14 @@ Partial Public Class frmMedjuskladisnica
         Me.Table3.Location = New System.Drawing.Point(pozx, pozy)
     End Sub
 
+    Private Function IdsPostoji(ByVal ids As String) As Boolean
+        For Each r As DataRow In dsMedjuskladisnice.Tables("DokStavke").Rows
+            Dim v As DataRowVersion = If(r.RowState = DataRowState.Deleted, DataRowVersion.Original, DataRowVersion.Current)
+            If r("Ids", v).ToString() = ids Then Return True
+        Next
+        Return False
+    End Function
+
     Private Sub DodajPrazanRed()
         ' Rows can't be added when STATDOZV is 3. btnDodaj checks the same thing.
         If STATDOZV = 3 Then Exit Sub
@@ -229,6 +241,10 @@ Partial Public Class frmMedjuskladisnica
         rbd = DokStavkeDV.Count + 1
         ' Ids is built by joining text, e.g. IDB 15 and rbd 3 give "2153".
         tmpidb = 2.ToString + IDB.ToString + rbd.ToString
+        Do While IdsPostoji(tmpidb)
+            rbd = rbd + 1
+            tmpidb = 2.ToString + IDB.ToString + rbd.ToString
+        Loop
         dsRow = dsMedjuskladisnice.Tables("DokStavke").NewRow
         dsRow.Item("Sifra") = ""
         dsRow.Item("Tip") = 2
