@@ -260,21 +260,26 @@ Partial Public Class frmMedjuskladisnica
                         If oznaka = 1 Then
                             Dim maxids, NovIDS
                             maxids = DokStavkeDV.Count + 1
+                            If pb2 > 1 Then maxids += 1
 
                             ' Ids is built by joining text, not by adding: "2", then IDB, then the
                             ' row count plus one. With IDB 15 and 3 rows in the view, the result
-                            ' is "2154". Count grows only when a row is added, so the reused first
-                            ' row and the first new row get the same count.
+                            ' is "2154". Count grows only when a row is added, so new rows take
+                            ' one more than that, to stay apart from the reused first row.
                             NovIDS = 2.ToString + ZDekl.IDB.ToString + maxids.ToString
+                            Do While IdsPostoji(NovIDS)
+                                maxids += 1
+                                NovIDS = 2.ToString + ZDekl.IDB.ToString + maxids.ToString
+                            Loop
 
                             Dim row As DataRow
                             If pb2 > 1 Then
                                 row = dsMedjuskladisnice.Tables("DokStavke").NewRow
                             Else
-                                ' The first marked article (pb2 = 1) is written into the row at
-                                ' position 1 of the currency manager. Each later article gets a
+                                ' The first marked article (pb2 = 1) is written into the current
+                                ' row of the currency manager. Each later article gets a
                                 ' new DokStavke row.
-                                DokStavkeCM.Position = pb2
+                                DokStavkeCM.Position = DokPos
                                 Dim drRow As DataRowView = DokStavkeCM.Current
                                 row = drRow.Row
                             End If
@@ -367,6 +372,10 @@ Partial Public Class frmMedjuskladisnica
         ' "2155".
         Dim maxids = DokStavkeDV.Count + 1
         Dim newids = 2.ToString + ZDekl.IDB.ToString + maxids.ToString
+        Do While IdsPostoji(newids)
+            maxids += 1
+            newids = 2.ToString + ZDekl.IDB.ToString + maxids.ToString
+        Loop
         Dim dv As DataRowView = DokStavkeCM.Current
         dv("Sifra") = ""
         dv("Tip") = 2

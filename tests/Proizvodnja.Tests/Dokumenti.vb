@@ -36,15 +36,15 @@ Public Class Dokumenti
     End Function
 
     ''' <summary>Dodaj redak, then a click on the button of the new line's Šifra cell; in the article list that opens, the articles sifre are picked (one as the current row, more marked) and Preslikaj hands them over.</summary>
-    Private Shared Sub IzListe(f As frmPrimka, ParamArray sifre() As String)
+    Private Shared Sub IzListe(f As Form, ParamArray sifre() As String)
         Kad(Of frmRobListN)(Sub(l)
                                 Dim dv = CType(l.C1TrueDBGrid1.DataSource, DataView)
                                 Dim redovi = Enumerable.Range(0, dv.Count).Where(Function(i) sifre.Contains(CStr(dv(i)("Sifra")))).ToList()
                                 If redovi.Count = 1 Then l.C1TrueDBGrid1.Row = redovi(0) Else redovi.ForEach(Sub(i) l.C1TrueDBGrid1.SelectedRows.Add(i))
                                 l.btnPreslikaj.PerformClick()
                             End Sub)
-        f.btnDodaj.PerformClick()
-        Dim g = f.C1TrueDBGrid1
+        Dokumenti.K(f, "btnDodaj").PerformClick()
+        Dim g As C1TrueDBGrid = Dokumenti.K(f, "C1TrueDBGrid1")
         Dim k = g.Columns.Cast(Of C1DataColumn).ToList().FindIndex(Function(c) c.DataField = "Sifra")
         Dim r = g.GetCellDisplayRectangle(k, g.Row, False)
         g.BeginEdit(False) ' a click on the current cell begins its edit before the click event
@@ -87,7 +87,7 @@ Public Class Dokumenti
 
     ''' <summary>Adds a line to document f: the code picked from the list that opens under it (Enter), then the other cells.</summary>
     Private Shared Sub Stavka(f As Form, sifra As String, ParamArray polja() As String)
-        K(f, "btnDodaj").PerformClick()
+        Dokumenti.K(f, "btnDodaj").PerformClick()
         Upisi(K(f, "C1TrueDBGrid1"), "Sifra", sifra)
         Assert.That(K(f, "Table3").Visible, "the list of codes")
         Ekran.Tipkaj(K(f, "Table3"), vbCr)
@@ -239,6 +239,27 @@ Public Class Dokumenti
         ' The other warehouse receives the goods on a receipt.
         Assert.That(Baza("SELECT Kolicina FROM DokStavke WHERE Sifra='DOK3' AND BrSkl=9 AND Tip=1").Rows(0)(0), [Is].EqualTo(3))
         Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
+    ''' <summary>Articles picked together from the list behind a new line's code fill that line and new ones after it; the transfer's lines already there stay.</summary>
+    <Test>
+    Public Sub ArticlesPickedIntoATransferKeepItsLines()
+        For Each s In {"DOMS1", "DOMS2", "DOMS3", "DOMS4"} : Artikl(s) : Next
+        Liste("INSERT INTO Skladista (Red_br,ImeSkl,Tip,ImeTipa) VALUES (10,'Skladiste Dok 10',2,'Materijalno')")
+        Kad(Of frmSkladista)(Sub(f)
+                                 Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                 f.C1TrueDBGrid1.Row = dv.Find(10)
+                                 f.btnPreslikaj.PerformClick()
+                             End Sub)
+        Dokument(Of frmListaMedjuskladisnica, frmMedjuskladisnica)(Sesija.Glavna.mnuMedjuskl, Sub(f)
+                                                                                                  f.Button1.PerformClick()
+                                                                                                  Stavka(f, "DOMS1", "Kolicina", "1")
+                                                                                                  Stavka(f, "DOMS2", "Kolicina", "1")
+                                                                                                  IzListe(f, "DOMS3", "DOMS4")
+                                                                                                  f.btnOK.PerformClick()
+                                                                                                  If f.Visible Then f.btnOdustani.PerformClick()
+                                                                                              End Sub)
+        Assert.That(Baza("SELECT Sifra FROM DokStavke WHERE Tip=2 AND Sifra LIKE 'DOMS%' ORDER BY Sifra").Rows.Cast(Of DataRow).Select(Function(r) r(0)), [Is].EqualTo({"DOMS1", "DOMS2", "DOMS3", "DOMS4"}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
     ''' <summary>A return from production (Tip 6) raises the stock; its header carries the value of its lines.</summary>
