@@ -99,8 +99,10 @@ Partial Public Class frmMedjuskladisnica
             End If
 
             ' This last check sets the marquee the grid keeps, whatever the earlier checks in this
-            ' handler chose.
-            If C1TrueDBGrid1.Splits(0, 0).DisplayColumns(trKol).locked = True Then
+            ' handler chose; with no document lines no marquee is shown.
+            If jelNoviRed = 0 Then
+                C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.NoMarquee
+            ElseIf C1TrueDBGrid1.Splits(0, 0).DisplayColumns(trKol).locked = True Then
                 C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.HighlightCell
             Else
                 C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.SolidCellBorder
@@ -206,12 +208,12 @@ Partial Public Class frmMedjuskladisnica
                 If e.KeyCode = Keys.Down Then
                     Table3.Focus()
                     ZDekl.PONISTI = 5
-                    RobaCM.Position = RobaCM.Position + 1
+                    RobaCM3.Position = RobaCM3.Position + 1
                 End If
                 If e.KeyCode = Keys.Up Then
                     Table3.Focus()
                     ZDekl.PONISTI = 5
-                    RobaCM.Position = RobaCM.Position - 1
+                    RobaCM3.Position = RobaCM3.Position - 1
                 End If
                 e.Handled = True
             End If
