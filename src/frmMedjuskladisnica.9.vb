@@ -126,7 +126,7 @@ Partial Public Class frmMedjuskladisnica
                     rTrgKnjPrim = rwTrgKnjPrim.Row
                     IdbZPCNovi = -1
                     If rTrgKnjPrim.IsNull("IdbZPC") = False Then IdbZPCNovi = rTrgKnjPrim("IdbZPC")
-                    Red_brPrim = rTrgKnjPrim("Red_brPrim")
+                    Red_brPrim = rTrgKnjPrim("Red_br")
                     rwTrgKnjPrim.Delete()
                     Bvr = 0
                     GRPom = DVDokStavkePomocniPrim.RowFilter
