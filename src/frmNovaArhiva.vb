@@ -343,7 +343,7 @@ Public Class frmNovaArhiva
                     Naziv_ZadnjeArhive = ""
                 End If
                 Dim ps = IndexOfSecond(Naziv_ZadnjeArhive, "_")
-                If ps <> -1 Then
+                If ps <> -1 AndAlso Microsoft.VisualBasic.Left(Naziv_ZadnjeArhive, ps) = "Arh_" + Format(Today, "dd.MM.yyyy") Then
                     Dim broj = Microsoft.VisualBasic.Right(Naziv_ZadnjeArhive, Len(Naziv_ZadnjeArhive) - ps - 1)
                     Dim cntbrp
                     If IsNumeric(broj) Then
@@ -419,9 +419,9 @@ Public Class frmNovaArhiva
 
 #Region "Ostale procedure i funkcije"
     Sub SpremiDataSet()
+        Dim FRM As New frmStatus
         Try
 
-            Dim FRM As New frmStatus
             FRM.Show(prc("Snimam ...") + Chr(13) + prc("Pričekajte... "))
 
             BindingContext(dsNovaArhiva.Tables("ListaArhiva")).EndCurrentEdit()
@@ -440,7 +440,9 @@ Public Class frmNovaArhiva
                     ws.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                     ws.UpdateDst(StrSQLP(1), ZDekl.PrefiksBaza + "Arhiva", "ListaArhiva", dsNovaArhiva, TConnStr2)
+                    dsNovaArhiva.Tables("ListaArhiva").AcceptChanges()
                     ws.UpdateDst(StrSQLP(2), ZDekl.PrefiksBaza + "Arhiva", "DnevneArhive", dsNovaArhiva, TConnStr2)
+                    dsNovaArhiva.Tables("DnevneArhive").AcceptChanges()
                     ws.UpdateDst(StrSQLP(3), ZDekl.PrefiksBaza + "Arhiva", "Arhive", dsNovaArhiva, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), ZDekl.PrefiksBaza + "Arhiva", "ListaArhiva", dsNovaArhiva, TConnStr2)
@@ -454,6 +456,7 @@ Public Class frmNovaArhiva
             FRM.Close()
 
         Catch ex As Exception
+            FRM.Close()
             MessageBox.Show(ex.Message)
             MsgBox("Nastavljamo ...")
         End Try
@@ -898,7 +901,7 @@ Public Class frmNovaArhiva
                     End If
 
                     TImeBaze = ZDekl.PrefiksBaza + "SzrZ" + Convert.ToString(TRBFirme) + "_" + godinaBaze.ToString
-                    TBrModula = 1
+                    TBrModula = 8
                     TNModul = "Obrtničko knjigovodstvo"
                     TGodina = godinaBaze
 
@@ -941,7 +944,7 @@ Public Class frmNovaArhiva
                     End If
 
                     TImeBaze = ZDekl.PrefiksBaza + "BlagZ" + Convert.ToString(TRBFirme) + "_" + godinaBaze.ToString
-                    TBrModula = 1
+                    TBrModula = 9
                     TNModul = "Blagajničko poslovanje"
                     TGodina = godinaBaze
 
@@ -982,7 +985,7 @@ Public Class frmNovaArhiva
                     End If
 
                     TImeBaze = ZDekl.PrefiksBaza + "PutnZ" + Convert.ToString(TRBFirme) + "_" + godinaBaze.ToString
-                    TBrModula = 1
+                    TBrModula = 10
                     TNModul = "Putni nalozi"
                     TGodina = godinaBaze
 
@@ -1023,7 +1026,7 @@ Public Class frmNovaArhiva
                     End If
 
                     TImeBaze = ZDekl.PrefiksBaza + "KamateZ" + Convert.ToString(TRBFirme) + "_" + godinaBaze.ToString
-                    TBrModula = 1
+                    TBrModula = 11
                     TNModul = "Obračun kamata"
                     TGodina = godinaBaze
 
@@ -1063,7 +1066,7 @@ Public Class frmNovaArhiva
                     End If
 
                     TImeBaze = ZDekl.PrefiksBaza + "UgostZ" + Convert.ToString(TRBFirme) + "_" + godinaBaze.ToString
-                    TBrModula = 1
+                    TBrModula = 12
                     TNModul = "Ugostiteljtvo"
                     TGodina = godinaBaze
 
@@ -1206,10 +1209,10 @@ Public Class frmNovaArhiva
         Dim kxt = ".kompres"
 
 
-        Dim sIn As System.IO.FileStream = New System.IO.FileStream(pFileName, System.IO.FileMode.Open)
+        Using sIn As System.IO.FileStream = New System.IO.FileStream(pFileName, System.IO.FileMode.Open)
 
-        Dim fs As System.IO.FileStream = New System.IO.FileStream(pFileName + kxt, System.IO.FileMode.Create)
-        Dim sOut As System.IO.Stream = New System.IO.Compression.DeflateStream(fs, System.IO.Compression.CompressionMode.Compress)
+        Using fs As System.IO.FileStream = New System.IO.FileStream(pFileName + kxt, System.IO.FileMode.Create)
+        Using sOut As System.IO.Stream = New System.IO.Compression.DeflateStream(fs, System.IO.Compression.CompressionMode.Compress)
 
         Dim buffer(4095) As Byte
 
@@ -1230,6 +1233,10 @@ Public Class frmNovaArhiva
         sIn.Close()
 
         fs.Close()
+
+        End Using
+        End Using
+        End Using
 
     End Sub
 #End Region
@@ -1352,6 +1359,10 @@ Public Class frmNovaArhiva
             TImeTebele = Trim(dr.Item("Table_name").ToString)
 
             If (TImeTebele <> "sysconstraints" And TImeTebele <> "syssegments") Then
+                If Red_br > UBound(StrSQLT) Then
+                    ReDim Preserve StrSQLT(Red_br)
+                    ReDim Preserve ImenaTablicaT(Red_br)
+                End If
                 StrSQLT(Red_br) = "SELECT * FROM [" & Replace(TImeTebele, "]", "]]") & "]"
                 ImenaTablicaT(Red_br) = TImeTebele
                 Red_br = Red_br + 1
