@@ -61,6 +61,8 @@ Public Class frmNovaPovr
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            ZDekl.PONISTI = True
+            Me.Close()
         End Try
     End Sub
 
