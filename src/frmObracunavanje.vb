@@ -234,7 +234,7 @@ Public Class frmObracunavanje
             Dim tfilter As Object = TrgKnj0DV.RowFilter
             ImeTblTrgKnj = "TrgKnj0"
             btnBrisiNivelacije_Click(sender, e)
-            Dim drvv As DataRowView = DirectCast(TrgKnjCM.Current, DataRowView)
+            Dim drvv As DataRowView = DirectCast(TrgKnj0CM.Current, DataRowView)
             Dim TIP = drvv.Item("Tip")
             GTIP = TIP
             Label1.Text = "Prvi put..."
@@ -260,8 +260,9 @@ Public Class frmObracunavanje
     End Sub
 
     Public Sub SpremiDataSet()
+        Dim m As frmStatus = Nothing
         Try
-            Dim m As New frmStatus
+            m = New frmStatus
             m.Show("Snimam..." & vbCr & vbCr & "Pričekajte...")
             Me.BindingContext(dsObracunavanje.Tables("TrgKnj")).EndCurrentEdit()
             Me.BindingContext(dsObracunavanje.Tables("DokStavke")).EndCurrentEdit()
@@ -308,6 +309,7 @@ Public Class frmObracunavanje
 
             m.Close()
         Catch ex As Exception
+            If m IsNot Nothing Then m.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -338,7 +340,7 @@ Public Class frmObracunavanje
             TrgKnjDV.RowFilter = "Tip=" & Str(TipBK) & " AND RbTrgKnj>-1"  'Za ispravnu sumu Pproditi pri obračunu u TrgKnj dokumenata koji ne ulaze u trgovaèku knjigu
             If TipBK = 3 Then
                 Dim rucniNiv = drbk.Item("RucnaNiv")
-                If rucniNiv = 1 Then
+                If IsDBNull(rucniNiv) OrElse rucniNiv = 1 Then
                     DokStavkeDV.RowFilter = "Tip=" & Str(21) & " AND Idb=" & Str(IDBKLJUC)
                 Else
                     DokStavkeDV.RowFilter = "Tip=" & Str(TipBK) & " AND Idb=" & Str(IDBKLJUC)
@@ -384,7 +386,7 @@ Public Class frmObracunavanje
         Dim tfilterIzvTK, tfilterIzvDS As Object
         tfilterIzvTK = TrgKnj0DV.RowFilter
         tfilterIzvDS = DokStavkeDV.RowFilter
-        Dim sortTK As Object = TrgKnjDV.Sort
+        Dim sortTK As Object = TrgKnj0DV.Sort
         TrgKnj0DV.Sort = "Datum, Idb, Counter"
         TrgKnj0DV.RowFilter = ""
         ProgressBar1.Visible = True
@@ -399,7 +401,7 @@ Public Class frmObracunavanje
             End If
             Dim prebaciURBTK = False
             If TipBK = 3 Then
-                If drbK("RucnaNiv") <> 1 Then
+                If Not IsDBNull(drbK("RucnaNiv")) AndAlso drbK("RucnaNiv") <> 1 Then
                     prebaciURBTK = False
                 Else
                     prebaciURBTK = True
@@ -473,7 +475,7 @@ Public Class frmObracunavanje
         ProgressBar1.Visible = False
         SpremiDataSetZpc()
         TrgKnjDV.RowFilter = tfilterIzvTK
-        TrgKnjDV.Sort = sortTK
+        TrgKnj0DV.Sort = sortTK
         SpremiDataSet()
         RefreshTable(dsObracunavanje, "DokStavke", TConnStr2, IMEMDB, StrSQLP(2))
         RefreshTable(dsObracunavanje, "TrgKnj0", TConnStr2, IMEMDB, StrSQLP(7))
@@ -509,6 +511,7 @@ Public Class frmObracunavanje
     End Sub
 
     Public Sub RenumNivelacije(ByVal TTKDV As Object)
+        Dim tSortNiv As Object = TTKDV.Sort
         With TTKDV
             .RowFilter = "Tip=" & Str(3)
             .Sort = "RbTK"
@@ -528,15 +531,18 @@ Public Class frmObracunavanje
                 drr.Item("Sadrzaj") = "Niv br." & Str(BrNiv)
                 drr.EndEdit()
             Next
-            DokStavkeZpcDV.RowFilter = "Tip=" & Str(21) & " AND IDB=" & Str(Idb)
-            For Each dvv As DataRowView In DokStavkeZpcDV
+            Dim tfDokSt As Object = DokStavkeDV.RowFilter
+            DokStavkeDV.RowFilter = "Tip=" & Str(21) & " AND IDB=" & Str(Idb)
+            For Each dvv As DataRowView In DokStavkeDV
                 Dim drr As DataRow = dvv.Row
                 drr.Item("Red_br") = BrNiv
                 drr.Item("Sadrzaj") = "Niv br." & Str(BrNiv)
                 drr.EndEdit()
             Next
+            DokStavkeDV.RowFilter = tfDokSt
             BrNiv += 1
         Next
+        TTKDV.Sort = tSortNiv
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
@@ -552,7 +558,7 @@ Public Class frmObracunavanje
         SpremiDataSet()
         For i As Integer = TrgKnjZpcDV.Count - 1 To 0 Step -1
             Dim drv As DataRowView = TrgKnjZpcDV(i)
-            If drv.Item("RucnaNiv") <> 1 Then drv.Delete()
+            If Not IsDBNull(drv.Item("RucnaNiv")) AndAlso drv.Item("RucnaNiv") <> 1 Then drv.Delete()
         Next
         Dim drvv As DataRowView = DirectCast(TrgKnjCM.Current, DataRowView)
         Dim TIP = drvv.Item("Tip")
@@ -572,7 +578,7 @@ Public Class frmObracunavanje
         m.Close()
         SpremiDataSetZpc()
         SpremiDataSet()
-        RefreshTable(dsObracunavanje, "DokStavke", TConnStr2, IMEMDB, StrSQLP(5))
+        RefreshTable(dsObracunavanje, "DokStavke", TConnStr2, IMEMDB, StrSQLP(2))
         RefreshTable(dsObracunavanje, "TrgKnj0", TConnStr2, IMEMDB, StrSQLP(7))
         RefreshTable(dsObracunavanje, "TrgKnj", TConnStr2, IMEMDB, StrSQLP(1))
     End Sub
@@ -587,8 +593,9 @@ Public Class frmObracunavanje
     End Sub
 
     Public Sub UpisiPonovoTrgKnj(ByVal GTIDB)
+        Dim m As frmStatus = Nothing
         Try
-            Dim m As New frmStatus 'dugo traje
+            m = New frmStatus 'dugo traje
             m.Show("Upisujem u trgovačku knjigu ..." & vbCr & vbCr & "Pričekajte...")
             ProgressBar1.Visible = False
             ProgressBar1.Maximum = 100
@@ -771,6 +778,7 @@ DDDSSS:
             RefreshTable(dsObracunavanje, "TrgKnjZpc", TConnStr2, IMEMDB, StrSQLP(6))
             RefreshTable(dsObracunavanje, "DokStavkeZpc", TConnStr2, IMEMDB, StrSQLP(5))
         Catch ex As Exception
+            If m IsNot Nothing Then m.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -820,7 +828,7 @@ DDDSSS:
                             Dim IPDV = .Item("PV") / (1 + (.Item("StopaPDV") / 100))
                             If IPDV > 0 Then
                                 UKPDVPovNab += .Item("PV") - IPDV
-                                MPVSPDV -= UKPDVPovNab
+                                MPVSPDV -= (.Item("PV") - IPDV)
                                 UkPVBPDV -= MPVSPDV
                             End If
                         Else
@@ -841,7 +849,7 @@ DDDSSS:
                         If TMODUL = 6 Then
                             Dim IPDV = .Item("PV") / (1 + (.Item("StopaPDV") / 100))
                             UKPDVPovNab += (.Item("PV") - IPDV)
-                            PVizl -= UKPDVPovNab
+                            PVizl -= (.Item("PV") - IPDV)
                             UkPVBPDV += PVizl
                         Else
                             UkPVBPDV += PVizl
@@ -890,6 +898,7 @@ DDDSSS:
             Next
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Throw
         End Try
     End Sub
 

@@ -406,6 +406,20 @@ Public Class Dokumenti
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 
+    ''' <summary>A price adjustment (Tip 3) saved without the manual flag RucnaNiv: the calculation and the RBTK numbering read it as manual and mark it so.</summary>
+    <Test>
+    Public Sub TurnoverCalculationTakesAnAdjustmentWithoutItsManualFlag()
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO TrgKnj (Idb,Tip,BrSkl,Red_br,Datum,RbTK,RbTrgKnj,Opis) VALUES (9903,3,@p0,1,@p1,1,0,'Niv')", Dekl.SklBroj, Date.Today)
+        Kad(Of frmObracunavanje)(Sub(f)
+                                     f.btnObracunajSve.PerformClick()
+                                     f.btnObracunaRBTK.PerformClick()
+                                     f.Close()
+                                 End Sub)
+        Sesija.Glavna.mnuObracunavanje.PerformClick()
+        Assert.That(Baza("SELECT RucnaNiv FROM TrgKnj WHERE Tip=3 AND Idb=9903").Rows(0)(0), [Is].EqualTo(1))
+        Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
     <Test>
     Public Sub SavedReceiptIsChangedOnlyWithChangesAllowed()
         Artikl("DOK8")
