@@ -195,7 +195,7 @@ Public Class frmOpcije
    Private Sub lblBoja_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBoja.Click
       ColorDialog1.AllowFullOpen = False
       ColorDialog1.ShowHelp = True
-      ColorDialog1.Color = lblBoja.ForeColor
+      ColorDialog1.Color = lblBoja.BackColor
 
       If ColorDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
          lblBoja.BackColor = ColorDialog1.Color
