@@ -8,7 +8,7 @@ Partial Public Class frmOtpis
 
     ''' <summary>
     ''' DUGME selects the path: True saves the document, False asks before discarding. If any step
-    ''' throws, the message is shown but e.Cancel stays unset, so the form still closes and
+    ''' throws, the message is shown and e.Cancel is set, so the form stays open and
     ''' ZDekl.PONISTI keeps its previous value.
     ''' </summary>
     Private Sub frmOtpis_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -58,6 +58,7 @@ Partial Public Class frmOtpis
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            e.Cancel = True
         End Try
 
     End Sub
