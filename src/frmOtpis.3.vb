@@ -243,7 +243,7 @@ Partial Public Class frmOtpis
             If IsDBNull(Row.Item("StopaPDV")) = False Then
 
 
-                stopapdv = Val(Format(Row.Item("StopaPDV"), "Fixed"))
+                stopapdv = CDbl(Format(Row.Item("StopaPDV"), "Fixed"))
 
             Else
 
@@ -284,9 +284,9 @@ Partial Public Class frmOtpis
             End If
 
             If fld = "Kolicina" Then
-                PromjenaStanja = (Row.Item("Kolicina") - PrevKol)
-
                 If IsDBNull(Row.Item("Kolicina")) Then Row.Item("Kolicina") = 0
+
+                PromjenaStanja = (Row.Item("Kolicina") - PrevKol)
 
                 Row.Item("Vrednost") = (Row.Item("Jed_cj") * cijena * Row.Item("Kolicina")) / Mjera
                 Row("PV") = (Row.Item("Kolicina") * Row.Item("PC")) / Mjera
