@@ -234,6 +234,9 @@ Partial Public Class frmOtpis
 
         Dim idst
         Dim idss As Object = DokStavkeDV.Count + 1
+        Do While IdsZauzet("14" & IDB.ToString & idss.ToString)
+            idss = idss + 1
+        Loop
         ' Ids is a concatenated string, not a sum: with IDB 25 and three rows it is "14254". The
         ' "14" prefix matches Tip.
         idst = "14" & IDB.ToString & idss.ToString
@@ -278,6 +281,20 @@ Partial Public Class frmOtpis
         RowDT.EndEdit()
 
     End Sub
+
+    Private Function IdsZauzet(ByVal ids As String, Optional ByVal osim As DataRow = Nothing) As Boolean
+        For Each r As DataRow In dsOtpis.Tables("DokStavke").Rows
+            If r Is osim Then Continue For
+            Dim v As Object
+            If r.RowState = DataRowState.Deleted Then
+                v = r.Item("Ids", DataRowVersion.Original)
+            Else
+                v = r.Item("Ids")
+            End If
+            If Not IsDBNull(v) AndAlso v.ToString = ids Then Return True
+        Next
+        Return False
+    End Function
 
 
 End Class
