@@ -156,6 +156,10 @@ Partial Public Class frmOtpis
                         End If
                     End If
                 Catch ex As Exception
+                    For Each r As DataRow In dsListe.Tables("Roba").Select("", "", DataViewRowState.Added)
+                        r.RejectChanges()
+                        PONISTI = True
+                    Next
                     MessageBox.Show(ex.Message)
                 End Try
             Else
@@ -338,8 +342,12 @@ Partial Public Class frmOtpis
             ROWV = DokStavkeCM.Current
             ' Rows without a code are deleted without being recorded, since they have no stock
             ' card to recalculate.
-            If Trim(ROWV("Sifra")) <> "" Then
+            If Not IsDBNull(ROWV("Sifra")) AndAlso Trim(ROWV("Sifra")) <> "" Then
                 '---
+                If UkBrojObrisanih >= UBound(ObrisaneStavke, 1) Then
+                    MsgBox("Nije moguće obrisati sve retke odjednom.")
+                    Exit For
+                End If
                 UkBrojObrisanih = UkBrojObrisanih + 1
                 '---
                 ObrisaneStavke(UkBrojObrisanih, 1) = ROWV("Idb")
