@@ -207,17 +207,21 @@ Partial Public Class frmOtpis
                                 Dim IdsSt
                                 Dim Pvrstadok As Integer = 14
                                 Dim PRedDS As DataRowView, PRedDSp As DataRow
-                                NoviRedBr = DokStavkeDV.Count + 1
+                                If Pmn > 1 Then NoviRedBr = DokStavkeDV.Count + 1 Else NoviRedBr = PregledPosition + 1
                                 IdsSt = Pvrstadok.ToString & IDB.ToString & NoviRedBr.ToString
                                 ' Only the first marked article goes into an existing row, the one
-                                ' at position Pmn; every later one gets a new DokStavke row.
+                                ' at position PregledPosition; every later one gets a new DokStavke row.
                                 If Pmn > 1 Then
                                     PRedDSp = dsOtpis.Tables("DokStavke").NewRow
                                 Else
-                                    DokStavkeCM.Position = Pmn
+                                    DokStavkeCM.Position = PregledPosition
                                     PRedDS = DokStavkeCM.Current
                                     PRedDSp = PRedDS.Row
                                 End If
+                                Do While IdsZauzet(IdsSt, PRedDSp)
+                                    NoviRedBr = NoviRedBr + 1
+                                    IdsSt = Pvrstadok.ToString & IDB.ToString & NoviRedBr.ToString
+                                Loop
                                 ' Zero defaults are set before the article fields so that columns
                                 ' the article does not supply never stay DBNull, which IzrUk would
                                 ' fail to add.
@@ -290,6 +294,9 @@ Partial Public Class frmOtpis
         Dim IdsSt
         Dim Pvrstadok As Integer = 14
         NoviRedBr = DokStavkeDV.Count + 1
+        Do While IdsZauzet(Pvrstadok.ToString & IDB.ToString & NoviRedBr.ToString)
+            NoviRedBr = NoviRedBr + 1
+        Loop
         IdsSt = Pvrstadok.ToString & IDB.ToString & NoviRedBr.ToString
         ' The sums in IzrUk read NV, PV, PVSaPDV and PDV, so these start at 0 instead of DBNull.
         Dim RedDSv As DataRowView = DokStavkeCM.Current

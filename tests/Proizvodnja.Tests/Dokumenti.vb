@@ -300,6 +300,21 @@ Public Class Dokumenti
     End Sub
 
     <Test>
+    Public Sub ArticlesFromTheListGoIntoTheNewLineOfAWriteOff()
+        Artikl("DOT1") : Artikl("DOT2") : Artikl("DOT3") : Artikl("DOT4")
+        Dim sifre As New List(Of String)
+        Dokument(Of frmListaOtpisa, frmOtpis)(Sesija.Glavna.mnuOtpis, Sub(f)
+                                                                           Stavka(f, "DOT1")
+                                                                           Stavka(f, "DOT2")
+                                                                           IzListe(f, "DOT3", "DOT4")
+                                                                           Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                                                           sifre.AddRange(dv.Cast(Of DataRowView).Select(Function(r) CStr(r("Sifra"))))
+                                                                           f.btnOdustani.PerformClick()
+                                                                       End Sub)
+        Assert.That(sifre, [Is].EqualTo({"DOT1", "DOT2", "DOT3", "DOT4"}), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
+    <Test>
     Public Sub MaterialTurnoverAndJournalShowTheDocuments()
         Artikl("DOK5")
         Primka("DOK5", "7", "3")
