@@ -93,12 +93,12 @@ Partial Public Class frmOtpis
                 If e.KeyCode = Keys.Down Then
                     Table3.Focus()
                     PONISTI = 5
-                    RobaCM.Position += 1
+                    RobaCM3.Position += 1
                 End If
                 If e.KeyCode = Keys.Up Then
                     Table3.Focus()
                     PONISTI = 5
-                    RobaCM.Position -= 1
+                    RobaCM3.Position -= 1
 
                 End If
                 ' While the list is shown, every key pressed in Sifra or Naziv is marked handled,
