@@ -46,7 +46,6 @@ Public Class frmPeriod
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        PONISTI = False
 
         If IsDate(txtPocDatum.Text) = False Then
             MsgBox("Pogrešno upisan početni datum.")
@@ -60,15 +59,15 @@ Public Class frmPeriod
             Exit Sub
         End If
 
-        PocDatum = CDate(txtPocDatum.Text)
-        ZavDatum = CDate(txtZavDatum.Text)
-
         ' A start date equal to the end date is allowed as a one-day period.
-        If PocDatum > ZavDatum Then
+        If CDate(txtPocDatum.Text) > CDate(txtZavDatum.Text) Then
             MsgBox("Pogrešno upisan period." & vbCr & "Početni datum je veći od završnog.")
             txtZavDatum.Focus()
             Exit Sub
         End If
+
+        PocDatum = CDate(txtPocDatum.Text)
+        ZavDatum = CDate(txtZavDatum.Text)
 
         If chkSamoGodina.Checked = True Then
             preslSamoGodina = True
@@ -76,6 +75,7 @@ Public Class frmPeriod
             preslSamoGodina = False
         End If
 
+        PONISTI = False
         Me.Close()
     End Sub
 
