@@ -37,9 +37,10 @@ Partial Public Class frmPocStanje
                 End If
             End If
         Catch ex As Exception
-            ' e.Cancel is not set here, so after the message the close goes ahead even if saving
+            ' e.Cancel is set here, so after the message the form stays open if saving
             ' stopped partway.
             MessageBox.Show(ex.Message)
+            e.Cancel = True
         End Try
     End Sub
 End Class
