@@ -19,10 +19,12 @@ Partial Public Class frmPocStanje
                 Rab = (DVr("RabatPost"))
                 Rab = Rab / 100
                 Rab = 1 - Rab
+            Else
+                Rab = 1
             End If
 
             If Not IsDBNull((DVr("StopaPDV"))) = True Then
-                PorezStopa = Val(Format(DVr("StopaPDV"), "Fixed"))
+                PorezStopa = CDbl(Format(DVr("StopaPDV"), "Fixed"))
             Else
                 PorezStopa = 0
             End If
@@ -111,7 +113,7 @@ Partial Public Class frmPocStanje
                 ' Example: Kolicina 5, PC 30 and Vrednost 90 give PV 150, MarzaIzn 60 and
                 ' MarzaPost 66.67.
                 Kol = DVr("Kolicina") * DVr("PC") 'ovo vraca prodajnu vrijednost bez PDV-a
-                NC = Val(Format(DVr("Vrednost"), "Fixed")) 'koliko mi je nabavna 
+                NC = CDbl(Format(DVr("Vrednost"), "Fixed")) 'koliko mi je nabavna 
                 MarzaRealizirana = Kol - NC ' vraca iznos marze izrazen u KM  
                 ' The margin percentage is computed only when both the purchase value and Jed_cj
                 ' are positive. Otherwise it stays 0.
@@ -132,10 +134,10 @@ Partial Public Class frmPocStanje
                 ' MarzaIzn and MarzaPost are written only for rows with a positive unit price.
                 ' Otherwise they keep their previous values.
                 If DVr("Jed_cj") > 0 Then
-                    DVr("MarzaIzn") = Val(Format((MarzaRealizirana), "Fixed")) 'marza u kunama
+                    DVr("MarzaIzn") = CDbl(Format((MarzaRealizirana), "Fixed")) 'marza u kunama
                 End If
                 If DVr("Jed_cj") > 0 Then
-                    DVr("MarzaPost") = Val(Format((MarzaPostokPro), "Fixed")) 'marza u postoku
+                    DVr("MarzaPost") = CDbl(Format((MarzaPostokPro), "Fixed")) 'marza u postoku
                 End If
                 DVr.EndEdit()
             End If
@@ -145,8 +147,12 @@ Partial Public Class frmPocStanje
                 MarzaPosto = 0 'izracun marze u postoku
                 PVSaPDV = DVr("PV")
                 ' The unit sale price is taken back from the entered sale value and the quantity.
-                PC = DVr("PV") / DVr("Kolicina")
-                NC = Val(Format(DVr("Vrednost"), "Fixed")) 'koliko mi je nabavna 
+                If DVr("Kolicina") <> 0 Then
+                    PC = DVr("PV") / DVr("Kolicina")
+                Else
+                    PC = DVr("PC")
+                End If
+                NC = CDbl(Format(DVr("Vrednost"), "Fixed")) 'koliko mi je nabavna 
                 MarzaIzn = (PVSaPDV - NC) 'samo razlika vrijednosti
                 If NC > 0 Then   ' ako je nabavna 0.00, nema marze, pa ne idem dalje u postoke 
                     If (DVr("Jed_cj")) > 0 Then
@@ -158,8 +164,8 @@ Partial Public Class frmPocStanje
                 Else
                     MarzaIznosPro = 0
                 End If
-                If DVr("Jed_cj") > 0 Then DVr("MarzaIzn") = Val(Format((MarzaIzn), "Fixed"))
-                If DVr("Jed_cj") > 0 Then DVr("MarzaPost") = Val(Format((MarzaPosto), "Fixed"))
+                If DVr("Jed_cj") > 0 Then DVr("MarzaIzn") = CDbl(Format((MarzaIzn), "Fixed"))
+                If DVr("Jed_cj") > 0 Then DVr("MarzaPost") = CDbl(Format((MarzaPosto), "Fixed"))
                 DVr("PC") = PC
                 DVr("PVSaPDV") = (PVSaPDV) * (1 + (PorezStopa / 100))
                 DVr("PDV") = (PVSaPDV) * (PorezStopa / 100)
@@ -238,7 +244,7 @@ Partial Public Class frmPocStanje
                     ' view, which need not be the current one.
                     CMRow = DokStavkeDV(DokStavkeDV.Count - 1)
                     Pozicija = DokStavkeDV.Count - 1
-                    tmpSifra = CMRow("Sifra")
+                    tmpSifra = CMRow("Sifra").ToString()
                 End If
             End If
         End If
