@@ -94,7 +94,7 @@ Partial Public Class frmPocStanje
                         If Not IsDBNull(rrk("Oznaka")) Then OznPocStanja = rrk("Oznaka")
 
                         If OznPocStanja = 1 Then
-                            TekRedBr = DokStavkeDV.Count + 1
+                            If J > 1 Then TekRedBr = DokStavkeDV.Count + 1 Else TekRedBr = TRPOS + 1
 
                             Dim redbroj As Integer
                             redbroj = 0
@@ -107,12 +107,16 @@ Partial Public Class frmPocStanje
                             If J > 1 Then
                                 red = dsPocStanje.Tables("DokStavke").NewRow
                             Else
-                                DokStavkeCM.Position = J
+                                DokStavkeCM.Position = TRPOS
 
                                 Dim rdv As DataRowView
                                 rdv = DokStavkeCM.Current
                                 red = rdv.Row
                             End If
+                            Do While IdsZauzet(vrBroj, red)
+                                TekRedBr = TekRedBr + 1
+                                vrBroj = redbroj.ToString & IDB.ToString & TekRedBr.ToString
+                            Loop
 
                             red("Sifra") = ""
                             red("Tip") = 0
@@ -434,6 +438,9 @@ Partial Public Class frmPocStanje
         End If
 
         TekRedBr = DokStavkeDV.Count
+        Do While IdsZauzet("0" & IDB.ToString & TekRedBr.ToString)
+            TekRedBr = TekRedBr + 1
+        Loop
 
         Dim redd As Integer
         redd = 0
@@ -465,6 +472,20 @@ Partial Public Class frmPocStanje
 
         CurrRow.EndEdit()
     End Sub
+
+    Private Function IdsZauzet(ByVal ids As String, Optional ByVal osim As DataRow = Nothing) As Boolean
+        For Each r As DataRow In dsPocStanje.Tables("DokStavke").Rows
+            If r Is osim Then Continue For
+            Dim v As Object
+            If r.RowState = DataRowState.Deleted Then
+                v = r.Item("Ids", DataRowVersion.Original)
+            Else
+                v = r.Item("Ids")
+            End If
+            If Not IsDBNull(v) AndAlso v.ToString = ids Then Return True
+        Next
+        Return False
+    End Function
 
 #End Region
 
