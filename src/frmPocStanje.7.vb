@@ -68,7 +68,7 @@ Partial Public Class frmPocStanje
                         Dim RowR As DataRowView = RobaCM.Current
                         Dim RbR As DataRow = RowR.Row
                         RbR("PC") = RcDV("PC")
-                        Dim StopaR As Object = Val(Format(RbR("StopaPDV"), "Fixed"))
+                        Dim StopaR As Object = CDbl(Format(RbR("StopaPDV"), "Fixed"))
                         ' Example: PC 100 with StopaPDV 25 gives PCsaPDV 125. The rate is first
                         ' rounded to two decimals by the Fixed format.
                         RbR("PCsaPDV") = RcDV("PC") * (1 + StopaR / 100)
@@ -479,9 +479,9 @@ Partial Public Class frmPocStanje
             RedCM.Position = 1
             Dim RowV As DataRowView = RedCM.Current
             RowV.Delete()
-            ' AcceptChanges runs on the whole dsPocStanje, so pending changes in every table are
-            ' marked unchanged, not only the Dummy row.
-            dsPocStanje.AcceptChanges()
+            ' AcceptChanges runs only on the Dummy table, so pending changes in other tables are
+            ' kept.
+            dsPocStanje.Tables("Dummy").AcceptChanges()
         End If
 
     End Sub
@@ -516,7 +516,7 @@ Partial Public Class frmPocStanje
         ' kolone u lijevo i stavljane na realnu vel.
 
         H = Me.Location
-        TextBox1.Left = H.X + C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + ColWidth _
+        TextBox1.Left = C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + ColWidth _
         - C1TrueDBGrid1.Splits.Item(0).HorizontalOffset - 23
         TextBox1.Width = C1TrueDBGrid1.Splits.Item(0).DisplayColumns.Item(Kol).Width
 
