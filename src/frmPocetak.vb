@@ -125,6 +125,7 @@ Public Class frmPocetak
                     glForm.PictureBox2.ImageLocation = LokacijaSlike
                     Dim img As System.Drawing.Image = System.Drawing.Image.FromFile(LokacijaSlike)
                     Dim PreslHightSlike = img.Height
+                    img.Dispose()
                     glForm.PictureBox2.SizeMode = PictureBoxSizeMode.AutoSize
                 End If
             Else
@@ -593,9 +594,9 @@ Public Class frmPocetak
     End Sub
 
     Private Sub button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button1.Click
+        Dim fSTATUS As New frmStatus
         Try
 
-            Dim fSTATUS As New frmStatus
 
 
             Dim prekoSansa
@@ -967,6 +968,7 @@ Public Class frmPocetak
             SkiniEnableLUA()
             Me.Close()
         Catch ex As System.Exception
+            If Not fSTATUS.IsDisposed Then fSTATUS.Close()
             MessageBox.Show(ex.Message)
 
         End Try
@@ -1056,6 +1058,16 @@ Public Class frmPocetak
             UPOZDEMO = False
         End If
 
+        If e.KeyCode = Keys.Delete Then
+            Dim poc As Integer = Math.Min(txtSifra.SelectionStart, Len(strSifra))
+            Dim duz As Integer = Math.Min(txtSifra.SelectionLength, Len(strSifra) - poc)
+            If duz > 0 Then
+                strSifra = strSifra.Remove(poc, duz)
+            ElseIf poc < Len(strSifra) Then
+                strSifra = strSifra.Remove(poc, 1)
+            End If
+        End If
+
         If e.KeyCode = Keys.F5 Then
             Dim BlokK As New frmBlokada
             BlokK.StartPosition = FormStartPosition.CenterScreen
@@ -1066,14 +1078,18 @@ Public Class frmPocetak
     End Sub
     Dim strSifra As String = ""
     Private Sub txtSifra_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSifra.KeyPress
+        Dim poc As Integer = Math.Min(txtSifra.SelectionStart, Len(strSifra))
+        Dim duz As Integer = Math.Min(txtSifra.SelectionLength, Len(strSifra) - poc)
         If Not e.KeyChar = Chr(8) Then
             If Not e.KeyChar = Chr(13) Then
-                strSifra += e.KeyChar
+                strSifra = strSifra.Remove(poc, duz).Insert(poc, e.KeyChar.ToString)
                 e.KeyChar = "*"
             End If
         Else
-            If Len(strSifra) >= 1 Then
-                strSifra = Strings.Left(strSifra, Len(strSifra) - 1)
+            If duz > 0 Then
+                strSifra = strSifra.Remove(poc, duz)
+            ElseIf poc >= 1 Then
+                strSifra = strSifra.Remove(poc - 1, 1)
             End If
         End If
     End Sub
