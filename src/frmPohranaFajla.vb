@@ -36,6 +36,7 @@ Public Class frmPohranaFajla
             Rezultat = SaveFileDialog1.ShowDialog
             If Rezultat <> Windows.Forms.DialogResult.OK Then
                 MsgBox("Onda ništa ...", MsgBoxStyle.OkOnly, "Open")
+                DUGME = 0
                 PONISTI = True
             Else
                 Rezultat = SaveFileDialog1.FileName
@@ -46,6 +47,8 @@ Public Class frmPohranaFajla
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            DUGME = 0
+            PONISTI = True
 
         End Try
     End Sub
