@@ -246,6 +246,7 @@ Public Class frmPojKonto
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            e.Cancel = True
         End Try
     End Sub
 
