@@ -132,7 +132,7 @@ Partial Class frmPomoc
         TreeNode47.Name = "ndVasPrviPla"
         TreeNode47.Text = "Vaš prvi obračun zarada"
         TreeNode46.Name = "ndPla"
-        TreeNode46.Text = "Obračun platć"
+        TreeNode46.Text = "Obračun plaća"
         Me.TreeView1.Nodes.AddRange(New System.Windows.Forms.TreeNode() {TreeNode28, TreeNode34, TreeNode39, TreeNode42, TreeNode44, TreeNode46})
         Me.TreeView1.Size = New System.Drawing.Size(190, 685)
         Me.TreeView1.TabIndex = 6
