@@ -119,10 +119,12 @@ Public Class frmPomoc
             Next
 
             ' Setting SelectedNode raises AfterSelect, which loads the page.
-            TreeView1.SelectedNode = TreeView1.Nodes.Item(SelectedNodeIndex1).Nodes(SelectedNodeIndex2)
+            If SelectedNodeIndex1 >= 0 AndAlso SelectedNodeIndex2 >= 0 Then
+                TreeView1.SelectedNode = TreeView1.Nodes.Item(SelectedNodeIndex1).Nodes(SelectedNodeIndex2)
+            End If
             TreeView1.Focus()
-            Prevedi(Me, 0, JEZIK)
         End If
+        Prevedi(Me, 0, JEZIK)
     End Sub
 
     Private Sub WebBrowser1_DocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted
@@ -145,7 +147,7 @@ Public Class frmPomoc
                 MsgBox(d)
 
                 If d = ZDekl.SelectedNodeName2 Then
-                    SelectedNodeIndex1 = j
+                    SelectedNodeIndex2 = j
                 End If
             Next
         Next
