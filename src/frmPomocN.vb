@@ -138,7 +138,7 @@ Public Class frmPomocN
             Tmprow = TmpDRV.Row
             ' ParentChild 0 starts a new top-level node and resets the child counter to -1.
             If Tmprow("ParentChild") = 0 Then ' parent
-                TreeView1.Nodes.Add(Tmprow("Tekst"))
+                TreeView1.Nodes.Add(Tmprow("Tekst").ToString())
                 i += 1
                 TreeView1.Nodes(i).Name = Tmprow("Ime")
                 TreeView1.Nodes(i).tag = Tmprow("AdresaHTML")
@@ -147,7 +147,7 @@ Public Class frmPomocN
             ' ParentChild 1 is added under the most recent parent; a child row seen before any
             ' parent points at Nodes(-1) and is skipped by the error handler.
             If Tmprow("ParentChild") = 1 Then ' Parents children
-                TreeView1.Nodes(i).Nodes.Add(Tmprow("Tekst"))
+                TreeView1.Nodes(i).Nodes.Add(Tmprow("Tekst").ToString())
                 TmpReset += 1
                 TreeView1.Nodes(i).Nodes(TmpReset).Name = Tmprow("Ime")
                 TreeView1.Nodes(i).Nodes(TmpReset).tag = Tmprow("AdresaHTML")
