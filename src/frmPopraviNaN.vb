@@ -14,8 +14,8 @@ Public Class frmPopraviNaN
     Dim ImeBazeG = ""
     Dim UkBr
     ''' <summary>
-    ''' Slots 1 to 100 are used and index 0 stays empty. UcitajTabliceIzBaze fills one slot per
-    ''' table.
+    ''' Slots from 1 up are used and index 0 stays empty. UcitajTabliceIzBaze fills one slot per
+    ''' table and grows the arrays when needed.
     ''' </summary>
     Dim StrSQLP(100) As String
     Dim ImenaTablica(100) As String
@@ -149,29 +149,36 @@ Public Class frmPopraviNaN
 
         SqLConnection1 = New SqlConnection(TConnStr)
         command1 = New SqlCommand(Read_str1, SqLConnection1)
+        Dim reader1 As SqlDataReader = Nothing
 
-        SqLConnection1.Open()
-        Dim reader1 As SqlDataReader = command1.ExecuteReader()
+        Try
+            SqLConnection1.Open()
+            reader1 = command1.ExecuteReader()
 
-        i = 1
-        Dim imeTablice1 As String
+            i = 1
+            Dim imeTablice1 As String
 
-        While reader1.Read()
-            imeTablice1 = Trim(reader1("Table_name").ToString)
-            ' These two names are left out of the table list.
-            If imeTablice1 <> "sysconstraints" And imeTablice1 <> "syssegments" Then
-                StrSQLP(CInt(i)) = "SELECT * FROM " + ImeUZagradama(imeTablice1)
-                ImenaTablica(CInt(i)) = imeTablice1
-                i = i + 1
-            End If
+            While reader1.Read()
+                imeTablice1 = Trim(reader1("Table_name").ToString)
+                ' These two names are left out of the table list.
+                If imeTablice1 <> "sysconstraints" And imeTablice1 <> "syssegments" Then
+                    If CInt(i) > UBound(StrSQLP) Then
+                        ReDim Preserve StrSQLP(CInt(i) * 2)
+                        ReDim Preserve ImenaTablica(CInt(i) * 2)
+                    End If
+                    StrSQLP(CInt(i)) = "SELECT * FROM " + ImeUZagradama(imeTablice1)
+                    ImenaTablica(CInt(i)) = imeTablice1
+                    i = i + 1
+                End If
 
-        End While
-        ' i always points at the next free slot, so the count is i - 1. For example, 3 tables
-        ' leave i at 4 and UkBr at 3. With no tables UkBr is 0 and the caller's loop does not run.
-        UkBr = i - 1
-
-        reader1.Close()
-        SqLConnection1.Close()
+            End While
+            ' i always points at the next free slot, so the count is i - 1. For example, 3 tables
+            ' leave i at 4 and UkBr at 3. With no tables UkBr is 0 and the caller's loop does not run.
+            UkBr = i - 1
+        Finally
+            If reader1 IsNot Nothing Then reader1.Close()
+            SqLConnection1.Close()
+        End Try
     End Sub
 
     Private Sub btnIspitajPopravi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIspitajPopravi.Click
