@@ -68,7 +68,8 @@ Partial Public Class frmPovratnicaNab
             End If
 
         Catch ex As Exception
-            ' Errors only show a message. e.Cancel stays as it was, so the form may still close.
+            ' Errors show a message and keep the form open.
+            e.Cancel = True
             MessageBox.Show(ex.Message)
         End Try
     End Sub
