@@ -201,6 +201,7 @@ Partial Public Class frmPovratnicaNab
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Me.Close()
         End Try
     End Sub
 
