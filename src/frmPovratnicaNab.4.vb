@@ -27,7 +27,7 @@ Partial Public Class frmPovratnicaNab
             If Mj = 0 Then Mj = 1
 
             ' Turns the supplier discount percent into a multiplier, e.g. RabatPost 10 gives 0.9.
-            Dim RabatP As Object
+            Dim RabatP As Object = 1
             If IsDBNull(dr("RabatPost")) = False Then
                 RabatP = dr("RabatPost")
                 RabatP = RabatP / 100
@@ -37,7 +37,7 @@ Partial Public Class frmPovratnicaNab
             Dim StopaPDV As Object
             If IsDBNull(dr("StopaPDV")) = False Then
                 ' The VAT rate is rounded to two decimals before use.
-                StopaPDV = Val(Format(dr("StopaPDV"), "Fixed"))
+                StopaPDV = Math.Round(CDbl(dr("StopaPDV")), 2, MidpointRounding.AwayFromZero)
             Else
                 StopaPDV = 0
             End If
@@ -113,7 +113,7 @@ Partial Public Class frmPovratnicaNab
                 If IsDBNull(dr("PV")) Then dr("PV") = 0
                 ' PC is derived back from PV only when there is a quantity to divide by.
                 If dr("Kolicina") <> 0 Then
-                    dr("PC") = dr("PV") / dr("Kolicina")
+                    dr("PC") = dr("PV") * Mj / dr("Kolicina")
                     dr("PVSaPDV") = dr("PV") * (1 + StopaPDV / 100)
                     dr("PDV") = dr("PV") * (StopaPDV / 100)
                 End If
@@ -225,7 +225,7 @@ Partial Public Class frmPovratnicaNab
                 Else
                     dr = DokStavkeDV.Item(DokStavkeDV.Count - 1)
                     Rednidok = DokStavkeDV.Count - 1
-                    Sifra = dr("Sifra")
+                    If IsDBNull(dr("Sifra")) Then Sifra = "" Else Sifra = dr("Sifra")
                 End If
             End If
 
