@@ -87,6 +87,7 @@ Partial Public Class frmPovratnicaNab
                             Dim BrojProd As Integer = 8
                             Dim BrojR
                             BrojR = DokStavkeDV.Count + 1
+                            If Proso = 1 Then BrojR = DodajRed + 1
                             IDSnovan = BrojProd.ToString + IDB.ToString + BrojR.ToString
 
                             Dim dr3 As DataRow
@@ -94,7 +95,7 @@ Partial Public Class frmPovratnicaNab
                             If Proso > 1 Then
                                 dr3 = dsPovratnicaNab.Tables("DokStavke").NewRow()
                             Else
-                                Me.DokStavkeCM.Position = Proso
+                                Me.DokStavkeCM.Position = DodajRed
                                 Dim drv3 As DataRowView = DokStavkeCM.Current
                                 dr3 = drv3.Row
                             End If
