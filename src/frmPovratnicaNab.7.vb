@@ -145,9 +145,9 @@ Partial Public Class frmPovratnicaNab
         If Pozicija = -1 Then
             'DODAVANJE NOVOG PARTNERA---------------------------------------------------------------------------
             If MessageBox.Show("Toga dobavljača (" & Naz & ") nema u listi. Želite li ga pridodati?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.Yes Then
-                ' The new Idb is the Idb of the row with the highest Broj, plus 1. With no
+                ' The new Idb is the highest Idb, plus 1. With no
                 ' partners at all it starts at 1.
-                ListPartDV.Sort = "Broj"
+                ListPartDV.Sort = "Idb"
                 ListPartDV.RowFilter = ""
                 If ListPartDV.Count > 0 Then
                     drv = ListPartDV.Item(ListPartDV.Count - 1)
@@ -158,6 +158,7 @@ Partial Public Class frmPovratnicaNab
                 End If
                 ' The next number is counted only among Tip 2 partners. If the last one is 57, the
                 ' new one gets 58. The view stays filtered to Tip 2 afterwards.
+                ListPartDV.Sort = "Broj"
                 ListPartDV.RowFilter = "Tip=2"
                 If ListPartDV.Count > 0 Then
                     drv = ListPartDV.Item(ListPartDV.Count - 1)
@@ -285,7 +286,7 @@ Partial Public Class frmPovratnicaNab
             DRUS = DokStavkeCM.Current
             ' Only rows with a code are recorded, so SrediObrisaneStavke can put them back on the
             ' stock cards. Column 1 holds Idb, column 2 holds the code, and counting starts at 1.
-            If Trim(DRUS("Sifra")) <> "" Then
+            If Not IsDBNull(DRUS("Sifra")) AndAlso Trim(DRUS("Sifra")) <> "" Then
                 Dekl.UkBrojObrisanih = Dekl.UkBrojObrisanih + 1
                 Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 1) = DRUS("Idb")
                 Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 2) = DRUS("Sifra")
