@@ -61,8 +61,9 @@ Partial Public Class frmPovratnicaProd
                 End If
             End If
         Catch ex As Exception
-            ' An exception is only shown, and the form still closes unless e.Cancel was already
-            ' set, so a failed save can leave the steps after it undone.
+            ' An exception is shown and the form stays open, so the edits are not lost when a save
+            ' step fails.
+            e.Cancel = True
             MessageBox.Show(ex.Message)
         End Try
     End Sub
