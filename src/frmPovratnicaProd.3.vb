@@ -183,6 +183,7 @@ Partial Public Class frmPovratnicaProd
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Me.Close()
         End Try
     End Sub
 
