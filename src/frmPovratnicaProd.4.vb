@@ -26,17 +26,18 @@ Partial Public Class frmPovratnicaProd
             DRV = DokStavkeCM.Current
             Kol0 = DRV.Item("Mjera")
             ' Mjera divides every value below, so zero is treated as 1 to avoid dividing by zero.
-            If Kol0 = 0 Then Kol0 = 1
             If IsDBNull(Kol0) Then Kol0 = 1
+            If Kol0 = 0 Then Kol0 = 1
             If Not IsDBNull(DRV.Item("RabatPost")) Then
                 Kol1 = DRV.Item("RabatPost")
                 ' Kol1 is the share left after the supplier discount, so 20 gives 0.8.
                 Kol1 = Kol1 / 100
                 Kol1 = 1 - Kol1
+            Else : Kol1 = 1
             End If
             If Not IsDBNull(DRV.Item("StopaPDV")) Then
                 ' Kol25 holds the tax rate as a percentage, and 0 when the line has none.
-                Kol25 = Val(Format(DRV.Item("StopaPDV"), "Fixed"))
+                Kol25 = Round(CDbl(DRV.Item("StopaPDV")), 2, MidpointRounding.AwayFromZero)
             Else : Kol25 = 0
             End If
             If Kolona = "Sifra" Then
@@ -104,7 +105,7 @@ Partial Public Class frmPovratnicaProd
                     ' Reverses the value formula. Vrednost 40, Kolicina 5, Mjera 1 and Kol1 0.8
                     ' give NC 8 and Jed_cj 10. With zero quantity the unit prices keep their old
                     ' values.
-                    DRV.Item("Jed_cj") = (DRV.Item("Vrednost") * Kol0 / DRV.Item("Kolicina")) / Kol1
+                    If Kol1 <> 0 Then DRV.Item("Jed_cj") = (DRV.Item("Vrednost") * Kol0 / DRV.Item("Kolicina")) / Kol1
                     DRV.Item("NC") = (DRV.Item("Vrednost") * Kol0 / DRV.Item("Kolicina"))
                 End If
                 DRV.Item("PV") = DRV.Item("Kolicina") * DRV.Item("PC") / Kol0
@@ -131,7 +132,7 @@ Partial Public Class frmPovratnicaProd
                 ' Nothing is recalculated when the quantity is zero, so PC, PDV and PVSaPDV keep
                 ' their old values.
                 If DRV.Item("Kolicina") <> 0 Then
-                    DRV.Item("PC") = DRV.Item("PV") / DRV.Item("Kolicina")
+                    DRV.Item("PC") = DRV.Item("PV") * Kol0 / DRV.Item("Kolicina")
                     DRV.Item("PVSaPDV") = DRV.Item("PV") * (1 + (Kol25 / 100))
                     DRV.Item("PDV") = DRV.Item("PV") * (Kol25 / 100)
                     DRV.EndEdit()
@@ -223,6 +224,7 @@ Partial Public Class frmPovratnicaProd
                     drv = DokStavkeDV.Item(DokStavkeDV.Count - 1)
                     pozicija = DokStavkeDV.Count - 1
                     zastitna = drv.Item("Sifra")
+                    If IsDBNull(zastitna) Then zastitna = ""
                 End If
             End If
         End If
