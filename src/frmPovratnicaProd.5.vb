@@ -98,12 +98,13 @@ Partial Public Class frmPovratnicaProd
                             ' without padding; for example IDB 25 with 3 lines gives rbtk 4 and
                             ' Ids "6254".
                             Dim rbtk = DokStavkeDV.Count + 1
+                            If k2 = 1 Then rbtk = k + 1
                             IDs = (6).ToString + ZDekl.IDB.ToString + rbtk.ToString
                             Dim row As DataRow
                             If k2 > 1 Then
                                 row = dsPovratnicaProd.Tables("DokStavke").NewRow() ' znaci da se doda novi polje 
                             Else
-                                DokStavkeCM.Position = k2
+                                DokStavkeCM.Position = k
                                 Dim rrow As DataRowView
                                 rrow = DokStavkeCM.Current
                                 row = rrow.Row
