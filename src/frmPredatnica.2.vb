@@ -1,11 +1,18 @@
 Partial Public Class frmPredatnica
     Inherits System.Windows.Forms.Form
 
+    Private UcitavanjeNeuspjelo As Boolean = False
+
 #Region "****** FORM CLOSING ******"
 
     Private Sub frmPredatnica_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         Try
+
+            If UcitavanjeNeuspjelo Then
+                If NOVIDOK Then PONISTI = True
+                Exit Sub
+            End If
 
             If DUGME = True Then
 
@@ -96,6 +103,7 @@ Partial Public Class frmPredatnica
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            e.Cancel = True
         End Try
     End Sub
 
@@ -303,6 +311,8 @@ Partial Public Class frmPredatnica
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            UcitavanjeNeuspjelo = True
+            Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf Me.Close))
 
         End Try
     End Sub
