@@ -40,8 +40,8 @@ Partial Public Class frmPredatnica
                 Dim Razlika
                 ' PrevKol was captured in BeforeColEdit before the edit began, so this is the
                 ' change in quantity made by this edit.
-                PromjenaStanja = drv("Kolicina") - PrevKol
                 If IsDBNull(drv("Kolicina")) Then drv("Kolicina") = 0
+                PromjenaStanja = drv("Kolicina") - PrevKol
                 ' The amount follows quantity times unit price, for example 4 × 2.5 = 10.
                 drv("Iznos") = drv("Jed_cj") * drv("Kolicina")
                 drv.EndEdit()
