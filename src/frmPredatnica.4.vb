@@ -272,20 +272,23 @@ Partial Public Class frmPredatnica
             End If
         End If
 
-        On Error Resume Next
-        Dim CurRow As DataRowView
-        For i = 0 To PredatniceDV.Count - 1
-            CurRow = PredatniceCM.Current
+        Try
+            Dim CurRow As DataRowView
+            For i = 0 To PredatniceDV.Count - 1
+                CurRow = PredatniceCM.Current
 
-            If Trim(CurRow.Item("Sifra")) <> "" Then
-                Dekl.UkBrojObrisanih = Dekl.UkBrojObrisanih + 1
-                Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 1) = CurRow.Item("Idb")
-                Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 2) = CurRow.Item("Sifra")
-            End If
+                If Not IsDBNull(CurRow.Item("Sifra")) AndAlso Trim(CurRow.Item("Sifra")) <> "" Then
+                    Dekl.UkBrojObrisanih = Dekl.UkBrojObrisanih + 1
+                    Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 1) = CurRow.Item("Idb")
+                    Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 2) = CurRow.Item("Sifra")
+                End If
 
-            CurRow.Delete()
+                CurRow.Delete()
 
-        Next
+            Next
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
         C1TrueDBGrid1.Focus()
     End Sub
 
