@@ -236,14 +236,14 @@ Partial Public Class frmPredatnica
                     Table3.Focus()
                     PONISTI = 5
                     'prosto stavljam da se ne pozove metoda gotfocus
-                    RobaCM.Position += 1
+                    RobaCM3.Position += 1
                 End If
 
                 If e.KeyCode = Keys.Up Then
                     Table3.Focus()
                     PONISTI = 5
                     'prosto stavljam da se ne pozove metoda gotfocus
-                    RobaCM.Position -= 1
+                    RobaCM3.Position -= 1
                 End If
 
                 e.Handled = True
@@ -385,8 +385,8 @@ Partial Public Class frmPredatnica
 
         dc = C1TrueDBGrid1.Splits(0).DisplayColumns("Sifra")
         ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
-        ' Focus goes to the column just before Sifra.
-        C1TrueDBGrid1.Col = ind - 1
+        ' Focus goes to Sifra.
+        C1TrueDBGrid1.Col = ind
 
     End Sub
 
