@@ -304,13 +304,16 @@ Partial Public Class frmPredatnica
             ZDekl.GTekSaldN = GTekSaldN2
             ZDekl.GTekSaldP = GTekSaldP2
 
-            ObračunajPrometDokumenta(1, Me, dsPrimka.Tables("DokStavke"), TD2, TCM2, _
-                            RobaDV, RobaCM, _
-                            dsPrimka.Tables("DokStavkeZpc"), Dekl.IDBPRIM)
-            Dekl.SklBroj = SklBroj
-            ZDekl.GTekKol = GTekKOl
-            ZDekl.GTekSaldN = GTekSaldN
-            ZDekl.GTekSaldP = GTekSaldP
+            Try
+                ObračunajPrometDokumenta(1, Me, dsPrimka.Tables("DokStavke"), TD2, TCM2, _
+                                RobaDV, RobaCM, _
+                                dsPrimka.Tables("DokStavkeZpc"), Dekl.IDBPRIM)
+            Finally
+                Dekl.SklBroj = SklBroj
+                ZDekl.GTekKol = GTekKOl
+                ZDekl.GTekSaldN = GTekSaldN
+                ZDekl.GTekSaldP = GTekSaldP
+            End Try
 
             ' Numbers the rows in RbSORT order as 1, 2, 3 and so on, within the current Tip=1
             ' filter.
