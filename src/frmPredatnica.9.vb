@@ -137,6 +137,25 @@ Partial Public Class frmPredatnica
                         Dekl.IDBPRIM = 1
                     End If
 
+                    DVTrgKnj2.Sort = "Red_br"
+                    If DVTrgKnj2.Count > 0 Then
+                        Dim dRowC As DataRowView
+                        dRowC = DVTrgKnj2(DVTrgKnj2.Count - 1)
+                        RED_BR_PRIM = dRowC("Red_br")
+                        RED_BR_PRIM += 1
+                    Else
+                        RED_BR_PRIM = 1
+                    End If
+                    DVTrgKnj2.Sort = "RbSort"
+                    If DVTrgKnj2.Count > 0 Then
+                        Dim dRowC As DataRowView
+                        dRowC = DVTrgKnj2(DVTrgKnj2.Count - 1)
+                        RbSort = dRowC("RbSort")
+                        RbSort += 1
+                    Else
+                        RbSort = 1
+                    End If
+
                     DVTrgKnj2.RowFilter = RowFiltertrgknj
                     DVTrgKnj2.Sort = Sorttrgknj
                 Else
@@ -369,11 +388,14 @@ Partial Public Class frmPredatnica
             ZDekl.GTekKOl = GTekKOl2
             ZDekl.GTekSaldN = GTekSaldN2
             ZDekl.GTekSaldP = GTekSaldP2
-            SkladisneFunkcije.ObračunajPrometDokumenta(1, Me, dsPrimka.Tables("DokStavke"), DVStavke, Cm, RobaDV, RobaCM, dsPrimka.Tables("DokStavkeZpc"), Dekl.IDBPRIM)
-            Dekl.SklBroj = TSkl
-            ZDekl.GTekKOl = TTDLGTEKKOl
-            ZDekl.GTekSaldN = TTDLGTEKSaldN
-            ZDekl.GTekSaldP = TTDLGTEKSaldP
+            Try
+                SkladisneFunkcije.ObračunajPrometDokumenta(1, Me, dsPrimka.Tables("DokStavke"), DVStavke, Cm, RobaDV, RobaCM, dsPrimka.Tables("DokStavkeZpc"), Dekl.IDBPRIM)
+            Finally
+                Dekl.SklBroj = TSkl
+                ZDekl.GTekKOl = TTDLGTEKKOl
+                ZDekl.GTekSaldN = TTDLGTEKSaldN
+                ZDekl.GTekSaldP = TTDLGTEKSaldP
+            End Try
 
             Dim FILTER As Object
             FILTER = DVTrgKnj2.RowFilter
