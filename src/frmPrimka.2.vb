@@ -96,7 +96,8 @@ Partial Public Class frmPrimka
 
             Exit Sub
         Catch Ex As Exception
-            ' e.Cancel is not set here, so after an error the window still closes.
+            ' e.Cancel is set here, so after an error the window stays open.
+            e.Cancel = True
             MessageBox.Show(Ex.Message)
         End Try
     End Sub
