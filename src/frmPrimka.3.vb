@@ -176,6 +176,7 @@ Partial Public Class frmPrimka
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Me.Close()
 
         End Try
 
