@@ -24,18 +24,20 @@ Partial Public Class frmPrimka
             red = DokStavkeCM.Current
             mjera = red("Mjera")
             ' Every value below is divided by mjera, so a zero unit is treated as 1.
-            If mjera = 0 Then mjera = 1
             If IsDBNull(mjera) Then mjera = 1
+            If mjera = 0 Then mjera = 1
             ' The discount percent becomes a factor, e.g. RabatPost 10 gives rabat 0.9.
             If Not IsDBNull(red("RabatPost")) Then
                 rabat = red("RabatPost")
                 rabat = rabat / 100
                 rabat = 1 - rabat
+            Else
+                rabat = 1
             End If
             If Not IsDBNull(red("StopaPDV")) Then
                 ' The VAT rate stays a percentage, e.g. 25 gives PVSaPDV = PV * 1.25 and PDV = PV
                 ' * 0.25.
-                pdv = Val(Format(red("StopaPDV"), "Fixed"))
+                pdv = Math.Round(CDbl(red("StopaPDV")), 2, MidpointRounding.AwayFromZero)
             Else
                 pdv = 0
             End If
@@ -107,8 +109,10 @@ Partial Public Class frmPrimka
                 ' Vrednost 180, Kolicina 4, rabat 0.9 gives NabJcj 50 and NC 45; a zero quantity
                 ' leaves the prices as they were.
                 If red("Kolicina") <> 0 Then
-                    red("Jed_cj") = red("Vrednost") * mjera / red("Kolicina") / rabat
-                    red("NabJcj") = red("Vrednost") * mjera / red("Kolicina") / rabat
+                    If rabat <> 0 Then
+                        red("Jed_cj") = red("Vrednost") * mjera / red("Kolicina") / rabat
+                        red("NabJcj") = red("Vrednost") * mjera / red("Kolicina") / rabat
+                    End If
                     red("NC") = red("Vrednost") * mjera / red("Kolicina")
                 End If
                 red("PV") = red("Kolicina") * red("PC") / mjera
@@ -156,7 +160,11 @@ Partial Public Class frmPrimka
                 If IsDBNull(red("PV")) Then red("PV") = 0
                 marzaPost2 = 0
                 prodVrijednost2 = red("PV")
-                prodCijena2 = red("PV") / red("Kolicina")
+                If red("Kolicina") <> 0 Then
+                    prodCijena2 = red("PV") / red("Kolicina")
+                Else
+                    prodCijena2 = red("PC")
+                End If
                 nabVrijednost2 = Val(Format(red("Vrednost"), "Fixed"))
                 marzaIzn2 = prodVrijednost2 - nabVrijednost2
                 If nabVrijednost2 > 0 Then
