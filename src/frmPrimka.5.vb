@@ -32,6 +32,7 @@ Partial Public Class frmPrimka
                     dr3 = DokStavkeDV(DokStavkeDV.Count - 1)
                     pnaz = DokStavkeDV.Count - 1
                     n = dr3("Sifra")
+                    If IsDBNull(n) Then n = ""
                 End If
             End If
         End If
@@ -125,13 +126,13 @@ Partial Public Class frmPrimka
                                 'pojedinacno se cita iz dokStavkeDS
                                 If RedR("Oznaka") = 1 Then
                                     Dim rbrM As Integer = 1
-                                    str3 = rbrM.ToString + ZDekl.IDB.ToString + (DokStavkeDV.Count + 1).ToString
+                                    str3 = rbrM.ToString + ZDekl.IDB.ToString + (IIf(x > 1, DokStavkeDV.Count, pc) + 1).ToString
                                     'NEW ROW
                                     Dim NoviRed As DataRow
                                     If x > 1 Then
                                         NoviRed = dsPrimka.Tables("DokStavke").NewRow
                                     Else
-                                        Me.DokStavkeCM.Position = x
+                                        Me.DokStavkeCM.Position = pc
                                         dr3 = DokStavkeCM.Current
                                         NoviRed = dr3.Row
                                     End If

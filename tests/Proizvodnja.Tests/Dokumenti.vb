@@ -199,6 +199,26 @@ Public Class Dokumenti
         Assert.That(sifre, [Is].EqualTo({"DOK7", "DOK8", "DOK9", "DOK7"}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    ''' <summary>Articles marked in the list go below the lines already there, each line with its own Ids, also the next line added.</summary>
+    <Test>
+    Public Sub MarkedArticlesFromTheListGoBelowTheLinesAlreadyThere()
+        Artikl("DOKM1") : Artikl("DOKM2") : Artikl("DOKM3") : Artikl("DOKM4")
+        Dim sifre As New List(Of String), ids As New List(Of String)
+        Dokument(Of frmListaPrimki, frmPrimka)(Sesija.Glavna.mnuPrimke, Sub(f)
+                                                                              f.txtDobavljac.Text = "Dobavljac Dok"
+                                                                              IzListe(f, "DOKM1")
+                                                                              IzListe(f, "DOKM2")
+                                                                              IzListe(f, "DOKM3", "DOKM4")
+                                                                              Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                                                              sifre.AddRange(dv.Cast(Of DataRowView).Select(Function(r) CStr(r("Sifra"))))
+                                                                              f.btnDodaj.PerformClick()
+                                                                              ids.AddRange(dv.Cast(Of DataRowView).Select(Function(r) CStr(r("Ids"))))
+                                                                              f.btnOdustani.PerformClick()
+                                                                          End Sub)
+        Assert.That(sifre, [Is].EqualTo({"DOKM1", "DOKM2", "DOKM3", "DOKM4"}), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(ids, Has.Count.EqualTo(5).And.Unique)
+    End Sub
+
     <Test>
     Public Sub ReturnToTheSupplierLowersTheStock()
         Artikl("DOK2")
