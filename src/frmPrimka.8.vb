@@ -118,7 +118,7 @@ Partial Public Class frmPrimka
             DRV = DokStavkeCM.Current
             ' Only lines with an article code are recorded for stock recalculation; blank lines
             ' are simply removed.
-            If Trim(DRV("Sifra")) <> "" Then
+            If Not IsDBNull(DRV("Sifra")) AndAlso Trim(DRV("Sifra")) <> "" Then
                 ' The counter keeps growing across calls, so earlier deletions stay recorded.
                 UkBrojObrisanih = UkBrojObrisanih + 1
                 ObrisaneStavke(UkBrojObrisanih, 1) = DRV("Idb")
@@ -346,7 +346,7 @@ Partial Public Class frmPrimka
         C1TrueDBGrid1.Focus()
         dc = C1TrueDBGrid1.Splits(0).DisplayColumns("Sifra")
         ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
-        C1TrueDBGrid1.Col = ind - 1
+        C1TrueDBGrid1.Col = ind
     End Sub
 
     Private Sub btnNaEkran_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNaEkran.Click
