@@ -307,19 +307,19 @@ Partial Public Class frmRadniNalog
                                 If L > 1 Then
                                     drB = Me.dsRadniNalog.Tables("RadniNalozi").NewRow
                                 Else
-                                    RadniNaloziCM.Position = L
+                                    RadniNaloziCM.Position = RadniNaloziDV.Count - 1
                                     Dim drv1 As DataRowView = RadniNaloziCM.Current
                                     drB = drv1.Row
                                 End If
 
-                                drB("Sifra") = ""
+                                drB("Sifra") = R1("Sifra")
                                 drB("Naziv") = ""
                                 drB("Tip") = 1
                                 drB("Idb") = ZDekl.IDB
                                 drB("Ids") = IdStreta
                                 drB("BrSkl") = Dekl.SklBroj
                                 'ovo je preslikavanje naziva -- promjena
-                                drB("Naziv") = " "
+                                drB("Naziv") = R1("Naziv")
                                 ' Rows are numbered from the last Rb onward. With a last Rb of 5,
                                 ' the first copied item gets 5 and the second gets 6.
                                 drB("Rb") = ZadRedBr + L - 1
@@ -386,8 +386,8 @@ Partial Public Class frmRadniNalog
     End Sub
 
     Private Sub C1TrueDBGrid1_OnAddNew(ByVal sender As Object, ByVal e As System.EventArgs) Handles C1TrueDBGrid1.OnAddNew
-        ' If the view holds only the row the grid just appended, it keeps its defaults.
-        If RadniNaloziDV.Count <= 1 Then Exit Sub
+        ' The row the grid just appended already counts, so a count of 1 is the first row.
+        If RadniNaloziDV.Count < 1 Then Exit Sub
         Dim ZadnjaSifra = "xxyy"
         Dim NovaSifra
         ZadRedBr = 0
