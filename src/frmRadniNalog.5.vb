@@ -25,12 +25,12 @@ Partial Public Class frmRadniNalog
                 If e.KeyCode = Keys.Down Then
                     Table3.Focus()
                     PONISTI = 5
-                    RobaCM.Position += 1
+                    RobaCM3.Position += 1
                 End If
                 If e.KeyCode = Keys.Up Then
                     Table3.Focus()
                     PONISTI = 5
-                    RobaCM.Position -= 1
+                    RobaCM3.Position -= 1
                 End If
                 ' While the lookup is visible, the grid never handles keys in these columns
                 ' itself, so Up and Down move the lookup row and not the grid row.
@@ -140,8 +140,8 @@ Partial Public Class frmRadniNalog
         C1TrueDBGrid1.Focus()
         dc = C1TrueDBGrid1.Splits(0).DisplayColumns.Item("Sifra")
         ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
-        ' The cursor lands one column left of Sifra.
-        C1TrueDBGrid1.Col = ind - 1
+        ' The cursor lands on Sifra.
+        C1TrueDBGrid1.Col = ind
 
     End Sub
 
@@ -397,6 +397,9 @@ Partial Public Class frmRadniNalog
                     NarKol = PreslK * dataRow("Kolicina")
 
                     Dim searchIndex As Object = -1
+                    ZadnjaCijena = 0
+                    CijPot = 0
+                    preslJed_mj = ""
                     searchIndex = Me.RobaDV.Find(preslSifra)
                     If searchIndex > -1 Then
 
