@@ -12,10 +12,16 @@ Partial Public Class frmRadniNalogVise
     Inherits System.Windows.Forms.Form
 
     Private WithEvents DAcc As DataAccessLayer.DataAccess
+    Private UcitavanjeNeuspjelo As Boolean = False
 
     Private Sub frmRadniNalogVise_FormClosing(ByVal sender As System.Object, _
                 ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
+            ' A form whose load failed closes without checks or saving; a new order is given up.
+            If UcitavanjeNeuspjelo Then
+                If NOVIDOK Then PONISTI = True
+                Exit Sub
+            End If
             ' Kontrola() returning more than zero means validation failed, so the close is
             ' cancelled and the form stays open for correction.
             If DUGME = True Then
@@ -49,6 +55,7 @@ Partial Public Class frmRadniNalogVise
                 End If
             End If
         Catch ex As Exception
+            e.Cancel = True
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -140,7 +147,7 @@ Partial Public Class frmRadniNalogVise
             RobaDV4.Table = dsListe.Tables("Roba")
             RobaDV4.Sort = "Sifra"
             RobaDV4.RowFilter = "RobUsl=1 AND Normativ=1"
-            RobaCM4 = BindingContext(RobaDV3)
+            RobaCM4 = BindingContext(RobaDV4)
 
             ListRadNalDV = New DataView
             With ListRadNalDV
@@ -246,6 +253,8 @@ Partial Public Class frmRadniNalogVise
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            UcitavanjeNeuspjelo = True
+            Me.Close()
         End Try
     End Sub
 
