@@ -76,22 +76,22 @@ Partial Public Class frmRadniNalogVise
                                     Dim MaxId As Object = RadniNaloziDV.Count + 1
                                     Dim ss As Object = ""
                                     Dim pomocna As DataRow
-                                    ' The first copied item overwrites the row at position 1;
+                                    ' The first copied item overwrites the blank last row;
                                     ' every later item gets a new row.
                                     If RedniBroj > 1 Then
                                         pomocna = dsRadniNalog.Tables("RadniNalozi").NewRow
                                     Else
-                                        RadniNaloziCM.Position = RedniBroj
+                                        RadniNaloziCM.Position = RadniNaloziDV.Count - 1
                                         Dim drv As DataRowView = RadniNaloziCM.Current
                                         pomocna = drv.Row
                                     End If
-                                    pomocna.Item("Sifra") = ""
-                                    pomocna.Item("Naziv") = ""
+                                    pomocna.Item("Sifra") = oznakroba.Item("Sifra")
+                                    pomocna.Item("Naziv") = oznakroba.Item("Naziv")
                                     pomocna.Item("Tip") = 1
                                     pomocna.Item("Idb") = IDB
                                     pomocna.Item("Ids") = ss
                                     pomocna.Item("BrSkl") = SklBroj
-                                    pomocna.Item("Naziv") = " "
+                                    pomocna.Item("Naziv") = oznakroba.Item("Naziv")
                                     ' Numbering continues from the last line: with Zadnji 4 the
                                     ' copied items get Rb 4, 5, 6.
                                     pomocna.Item("Rb") = (Zadnji + RedniBroj) - 1
@@ -153,8 +153,8 @@ Partial Public Class frmRadniNalogVise
     End Sub
 
     Private Sub C1TrueDBGrid1_OnAddNew(ByVal sender As Object, ByVal e As EventArgs) Handles C1TrueDBGrid1.OnAddNew
-        ' With no rows or one row nothing is numbered.
-        If RadniNaloziDV.Count <= 1 Then Exit Sub
+        ' The row the grid just appended already counts, so a count of 1 is the first row.
+        If RadniNaloziDV.Count < 1 Then Exit Sub
         Dim TSifra As Object = "xxyy"
         ZadRedBr = 0
         If RadniNaloziDV.Count > 1 Then
@@ -341,6 +341,7 @@ Partial Public Class frmRadniNalogVise
                     End If
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
+                    PONISTI = True
                 End Try
             Else
                 PONISTI = False
