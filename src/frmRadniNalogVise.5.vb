@@ -298,13 +298,13 @@ Partial Public Class frmRadniNalogVise
                 If e.KeyCode = Keys.Down Then
                     Table3.Focus()
                     ZDekl.PONISTI = 5
-                    ' This moves RobaCM, not RobaCM3, which the Change handler positions.
-                    RobaCM.Position += 1
+                    ' This moves RobaCM3, which the Change handler positions.
+                    RobaCM3.Position += 1
                 End If
                 If e.KeyCode = Keys.Up Then
                     Table3.Focus()
                     ZDekl.PONISTI = 5
-                    RobaCM.Position -= 1
+                    RobaCM3.Position -= 1
 
                 End If
                 ' The key is consumed while the lookup is open, so Up and Down move the lookup and
@@ -381,7 +381,7 @@ Partial Public Class frmRadniNalogVise
 
         dc = C1TrueDBGrid1.Splits(0).DisplayColumns("Sifra")
         ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
-        C1TrueDBGrid1.Col = ind - 1
+        C1TrueDBGrid1.Col = ind
 
     End Sub
 
