@@ -82,7 +82,7 @@ Partial Public Class frmRadniNalogVise
                 dc = C1TrueDBGrid2.Splits(0).DisplayColumns("SifProiz")
                 ind = C1TrueDBGrid2.Splits(0).DisplayColumns.IndexOf(dc)
                 C1TrueDBGrid2.Col = ind - 1
-                e.Cancel = False
+                e.Cancel = True
                 ' Cleared so AfterColUpdate does not fill in the name or add materials for this
                 ' code.
                 PRONADJENASIFRA = False
@@ -328,6 +328,7 @@ Partial Public Class frmRadniNalogVise
                     End If
                 Catch oException As Exception
                     MessageBox.Show(oException.Message)
+                    PONISTI = True
                 End Try
             Else
                 'ako je polje prazno onda znaci da se zeli ponistiti odabir sifre
