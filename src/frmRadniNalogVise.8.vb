@@ -28,11 +28,13 @@ Partial Public Class frmRadniNalogVise
             NormKol = RedNorm("Kolicina")
             NarKol = Mnozitelj * RedNorm("Kolicina")
             Pozicija = -1
+            ZadnjaCijena = 0
+            Usluga = False
+            Dekl.preslJed_mj = ""
             ' DataView.Find searches the view's sort key, so RobaDV must be sorted by the material
             ' code for this lookup to match.
             Pozicija = RobaDV.Find(Dekl.preslSifra)
-            ' When the code is not found, unit, price and service flag keep the values from the
-            ' previous material of this loop.
+            ' When the code is not found, the line gets no unit and a price of 0.
             If Pozicija > -1 Then
                 Dekl.preslNaziv = RobaDV(Pozicija)("Naziv")
                 Dekl.preslArtikl = RobaDV(Pozicija)("Artikl")
@@ -134,8 +136,8 @@ Partial Public Class frmRadniNalogVise
 
     Private Sub C1TrueDBGrid2_OnAddNew(ByVal sender As Object, ByVal e As System.EventArgs) Handles C1TrueDBGrid2.OnAddNew
         ' The row being added already counts in the view, so a count of 1 means there is no
-        ' earlier row to continue numbering from. ZadRedBr then keeps its last value.
-        If RadNalProizvDV.Count <= 1 Then
+        ' earlier row to continue numbering from. ZadRedBr then stays 0.
+        If RadNalProizvDV.Count < 1 Then
             Exit Sub
         End If
         Dim hh2, zn
