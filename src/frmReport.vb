@@ -115,6 +115,15 @@ Public Class frmReport
         RPTSortDirection = 1
     End Sub
 
+    Private Sub frmReport_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        CrystalReportViewer1.ReportSource = Nothing
+        If oRpt IsNot Nothing Then
+            oRpt.Close()
+            oRpt.Dispose()
+            oRpt = Nothing
+        End If
+    End Sub
+
     Public Sub DoCRLogin(ByRef oRpt As ReportDocument)
         Dim apply As New ApplyCRLogin
         apply._dbName = IMELISTMDB
