@@ -65,7 +65,8 @@ Partial Public Class frmRobListN
         ' Blank or whitespace-only text does not move the grid. This also covers the clearing done
         ' on LostFocus.
         If Trim(ser_string) = "" Then Exit Sub
-        Dim varPos = Funkcije._findRowLike(ser_string, fld, RobaCM)
+        Dim varPos As Object = -1
+        varPos = Funkcije._findRowLike(ser_string, fld, RobaCM)
         ' A result of -1 means no match, and the position is left unchanged.
         If varPos > -1 Then
             RobaCM.Position = varPos
@@ -400,7 +401,7 @@ Partial Public Class frmRobListN
 
         Try
             ' Deleting is refused while the grid is adding a new row.
-            If Me.C1TrueDBGrid1.AddNewMode = AddNewModeEnum.AddNewCurrent Then
+            If Me.C1TrueDBGrid2.AddNewMode = AddNewModeEnum.AddNewCurrent Then
                 Me.C1TrueDBGrid1.Focus()
                 Exit Sub
             End If
