@@ -251,9 +251,8 @@ Partial Public Class frmRobListN
 
         dsRPT = dsRobList
         ReportFormula = sqlRobUslRP + sqlNormativRP + sqlGrupaRP + sqlDEMO_RP
-        ReportFormula = "{Roba.RobUsl}>-5" + RPFilterStr
-        ' An empty RPFilterStr prints without any record selection formula.
-        If RPFilterStr = "" Then ReportFormula = ""
+        ' The printout takes the grid's filters and the column filters, without the DEMO fragment.
+        ReportFormula = sqlRobUslRP + sqlNormativRP + sqlGrupaRP + RPFilterStr
 
         If DEST = 0 Then stampajReportNaEkran(OBLIK) Else stampajReportNaPapir(OBLIK)
 
