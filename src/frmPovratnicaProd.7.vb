@@ -172,9 +172,9 @@ Partial Public Class frmPovratnicaProd
                 If odgovor = DialogResult.Yes Then
 
                     Dim RedPartD As DataRowView
-                    ListPartDV.Sort = "Broj"
+                    ListPartDV.Sort = "Idb"
                     ' The filter is cleared so partners of every type count. The new Idb is one
-                    ' above the Idb of the row with the highest Broj.
+                    ' above the highest Idb.
                     ListPartDV.RowFilter = ""
                     If ListPartDV.Count > 0 Then
                         RedPartD = ListPartDV.Item(ListPartDV.Count - 1)
@@ -186,6 +186,7 @@ Partial Public Class frmPovratnicaProd
 
                     ' The number counts only Tip 1 partners. For example, a highest Broj of 41
                     ' gives 42, and an empty list gives 1.
+                    ListPartDV.Sort = "Broj"
                     ListPartDV.RowFilter = "Tip=1"
 
                     If ListPartDV.Count > 0 Then

@@ -286,9 +286,9 @@ Partial Public Class frmPrimka
         i = ListPartDV.Find(Sif)
         If i = -1 Then
             If MessageBox.Show("Toga dobavljača (" & Sif & ") nema u listi. Želite li ga pridodati?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.Yes Then
-                ' The new Idb is the Idb of the last row in Broj order across all types, plus one.
-                ' If that row has Idb 40, the new one gets 41; an empty list gives 1.
-                ListPartDV.Sort = "Broj"
+                ' The new Idb is the highest Idb across all types, plus one.
+                ' If that is 40, the new one gets 41; an empty list gives 1.
+                ListPartDV.Sort = "Idb"
                 ListPartDV.RowFilter = ""
                 If ListPartDV.Count > 0 Then
                     Dim datarowview As DataRowView = ListPartDV.Item(ListPartDV.Count - 1)
@@ -299,6 +299,7 @@ Partial Public Class frmPrimka
                 End If
                 ' RBPartnera counts only Tip=2 partners: the last Broj among them plus one. The
                 ' Tip=2 filter stays on the view afterwards.
+                ListPartDV.Sort = "Broj"
                 ListPartDV.RowFilter = "Tip=2"
                 If ListPartDV.Count > 0 Then
                     Dim datarowview As DataRowView = ListPartDV.Item(ListPartDV.Count - 1)

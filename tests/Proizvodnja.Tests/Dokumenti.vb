@@ -517,6 +517,20 @@ Public Class Dokumenti
         Assert.That(Stanje("DOK9"), [Is].EqualTo(5))
     End Sub
 
+    ''' <summary>A supplier not yet in the list, added from the receipt, gets the next Idb over all partners, also where the partner with the highest Broj has a lower Idb.</summary>
+    <Test>
+    Public Sub NewSupplierAddedFromAReceiptGetsTheNextIdb()
+        Artikl("DOKP")
+        Dim idb = CLng(Liste("SELECT MAX(Idb) FROM ListPart").Rows(0)(0)) + 50
+        Liste("INSERT INTO ListPart (Idb,Broj,StrBroj,Tip,Ime_partnera) VALUES (" & idb & ",1,'001',1,'Kupac Dok')")
+        Kad(Of frmKupDob)(Sub(k) k.btnSpremi.PerformClick())
+        Dokument(Of frmListaPrimki, frmPrimka)(Sesija.Glavna.mnuPrimke, Sub(f)
+                                                                              f.txtDobavljac.Text = "Novi dobavljac Dok"
+                                                                              Stavka(f, "DOKP", "Kolicina", "1", "NabJcj", "2")
+                                                                          End Sub)
+        Assert.That(Liste("SELECT Idb FROM ListPart WHERE Ime_partnera='Novi dobavljac Dok'").Rows.Cast(Of DataRow).Select(Function(r) CLng(r(0))), [Is].EqualTo({idb + 1}), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     <Test>
     Public Sub ServiceIsRefusedAndTheCancelledReceiptLeavesNoDocument()
         Artikl("DOKU", 0)
