@@ -335,7 +335,7 @@ Partial Public Class frmMedjuskladisnica
             Dim TRow As DataRow = TRowV.Row
             ' Only rows with a code are recorded for SrediObrisaneStavke. Rows with a blank code
             ' are deleted without a record.
-            If Trim(TRowV("Sifra")) = "" = False Then
+            If Not IsDBNull(TRowV("Sifra")) AndAlso Trim(TRowV("Sifra")) = "" = False Then
                 Dekl.UkBrojObrisanih = Dekl.UkBrojObrisanih + 1
                 Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 1) = TRowV("Idb")
                 Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 2) = TRowV("Sifra")

@@ -127,7 +127,7 @@ Partial Public Class frmPocStanje
             RedDV = DokStavkeCM.Current
             ' Rows without a code are deleted but not recorded, so no item card is recalculated
             ' for them.
-            If "" & Trim(RedDV("Sifra")) & "" <> "" Then
+            If Not IsDBNull(RedDV("Sifra")) AndAlso "" & Trim(RedDV("Sifra")) & "" <> "" Then
                 UkBrojObrisanih += 1
                 Dekl.ObrisaneStavke(UkBrojObrisanih, 1) = RedDV("Idb")
                 Dekl.ObrisaneStavke(UkBrojObrisanih, 2) = RedDV("Sifra")

@@ -343,7 +343,7 @@ Partial Public Class frmPovratnicaProd
 
             ' Only lines with a code are listed, since a blank line has no card to recompute. Slot
             ' 1 holds the Idb and slot 2 the code.
-            If Trim(Drv.Item("Sifra")) <> "" Then
+            If Not IsDBNull(Drv.Item("Sifra")) AndAlso Trim(Drv.Item("Sifra")) <> "" Then
                 Dekl.UkBrojObrisanih = Dekl.UkBrojObrisanih + 1
                 Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 1) = Drv.Item("Idb")
                 Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 2) = Drv.Item("Sifra")

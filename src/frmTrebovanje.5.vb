@@ -407,7 +407,7 @@ afterlt:
             TekDV = DokStavkeCM.Current
             ' Only rows with a code are recorded for SrediObrisaneStavke to restore stock
             ' balances; rows without a code are deleted without being recorded.
-            If Trim(TekDV("Sifra")) <> "" Then
+            If Not IsDBNull(TekDV("Sifra")) AndAlso Trim(TekDV("Sifra")) <> "" Then
                 UkBrojObrisanih = UkBrojObrisanih + 1
                 ObrisaneStavke(UkBrojObrisanih, 1) = TekDV("Idb")
                 ObrisaneStavke(UkBrojObrisanih, 2) = TekDV("Sifra")

@@ -326,7 +326,7 @@ Partial Public Class frmTrebovanjeVise
         ' Sifra in column 2.
         For RedniBroj = 0 To DokStavkeDV.Count - 1
             rowView = DokStavkeCM.Current
-            If Trim(rowView.Item("Sifra")) <> "" Then
+            If Not IsDBNull(rowView.Item("Sifra")) AndAlso Trim(rowView.Item("Sifra")) <> "" Then
                 UkBrojObrisanih += 1
                 ObrisaneStavke(UkBrojObrisanih, 1) = rowView.Item("Idb")
                 ObrisaneStavke(UkBrojObrisanih, 2) = rowView.Item("Sifra")
