@@ -20,13 +20,13 @@ Partial Public Class frmPovratnicaProd
                 If e.KeyCode = Keys.Down Then
                     Table3.Focus()
                     ZDekl.PONISTI = 5
-                    RobaCM.Position = RobaCM.Position + 1
+                    RobaCM3.Position = RobaCM3.Position + 1
                 End If
 
                 If e.KeyCode = Keys.Up Then
                     Table3.Focus()
                     ZDekl.PONISTI = 5
-                    RobaCM.Position = RobaCM.Position - 1
+                    RobaCM3.Position = RobaCM3.Position - 1
                 End If
                 e.Handled = True
             End If

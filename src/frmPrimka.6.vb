@@ -140,12 +140,12 @@ Partial Public Class frmPrimka
                     PONISTI = 5
                     ' Moving past either end is harmless because CurrencyManager clamps Position
                     ' to the valid range.
-                    Me.RobaCM.Position = Me.RobaCM.Position + 1
+                    Me.RobaCM3.Position = Me.RobaCM3.Position + 1
                 End If
                 If e.KeyCode = System.Windows.Forms.Keys.Up Then
                     Me.Table3.Focus()
                     PONISTI = 5
-                    Me.RobaCM.Position = Me.RobaCM.Position - 1
+                    Me.RobaCM3.Position = Me.RobaCM3.Position - 1
                 End If
                 e.Handled = True
             End If

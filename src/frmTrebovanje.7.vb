@@ -202,13 +202,13 @@ Partial Public Class frmTrebovanje
                 If e.KeyCode = Keys.Down Then
                     Table3.Focus()
                     PONISTI = 5
-                    RobaCM.Position = RobaCM.Position + 1
+                    RobaCM3.Position = RobaCM3.Position + 1
                 End If
 
                 If e.KeyCode = Keys.Up Then
                     Table3.Focus()
                     PONISTI = 5
-                    RobaCM.Position = RobaCM.Position - 1
+                    RobaCM3.Position = RobaCM3.Position - 1
                 End If
                 e.Handled = True
 

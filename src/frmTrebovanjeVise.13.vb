@@ -253,12 +253,12 @@ Partial Public Class frmTrebovanjeVise
                 If e.KeyCode = Keys.Down Then
                     Table3.Focus()
                     ZDekl.PONISTI = 5
-                    RobaCM.Position = RobaCM.Position + 1
+                    RobaCM3.Position = RobaCM3.Position + 1
                 End If
                 If e.KeyCode = Keys.Up Then
                     Table3.Focus()
                     ZDekl.PONISTI = 5
-                    RobaCM.Position = RobaCM.Position - 1
+                    RobaCM3.Position = RobaCM3.Position - 1
                 End If
                 ' While the list is shown, every key is marked handled, so the grid does not also
                 ' move its own row or cell.
