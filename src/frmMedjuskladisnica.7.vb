@@ -370,7 +370,7 @@ Partial Public Class frmMedjuskladisnica
         C1TrueDBGrid1.Focus()
         dc = C1TrueDBGrid1.Splits(0).DisplayColumns("Sifra")
         ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
-        C1TrueDBGrid1.Col = ind - 1
+        C1TrueDBGrid1.Col = ind
 
     End Sub
 

@@ -242,8 +242,8 @@ Partial Public Class frmOtpis
 
         dc = C1TrueDBGrid1.Splits(0).DisplayColumns.Item("Sifra")
         ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
-        ' The cursor lands on the column just left of Sifra.
-        C1TrueDBGrid1.Col = ind - 1
+        ' The cursor lands on Sifra.
+        C1TrueDBGrid1.Col = ind
 
     End Sub
 

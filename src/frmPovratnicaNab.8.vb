@@ -90,8 +90,8 @@ Partial Public Class frmPovratnicaNab
         dc = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(C1TrueDBGrid1.Splits(0).DisplayColumns("Sifra"))
         ind = dc
 
-        ' The cursor goes to the column just before Sifra.
-        C1TrueDBGrid1.Col = ind - 1
+        ' The cursor goes to Sifra.
+        C1TrueDBGrid1.Col = ind
     End Sub
     ''' <summary>
     ''' DEST 0 shows the report on screen, and any other value sends it to the printer.

@@ -98,8 +98,8 @@ Partial Public Class frmPovratnicaProd
 
         dc = C1TrueDBGrid1.Splits(0).DisplayColumns("Sifra")
         ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
-        ' This places the cursor one column left of Sifra.
-        C1TrueDBGrid1.Col = ind - 1
+        ' This places the cursor on Sifra.
+        C1TrueDBGrid1.Col = ind
 
     End Sub
 

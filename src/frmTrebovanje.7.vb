@@ -349,8 +349,8 @@ Partial Public Class frmTrebovanje
 
         dc = C1TrueDBGrid1.Splits(0).DisplayColumns("Sifra")
         ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
-        ' Puts the cursor one column left of Sifra.
-        C1TrueDBGrid1.Col = (ind - 1)
+        ' Puts the cursor on Sifra.
+        C1TrueDBGrid1.Col = ind
 
     End Sub
 

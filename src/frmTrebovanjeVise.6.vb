@@ -182,8 +182,8 @@ Partial Public Class frmTrebovanjeVise
 
         Me.ind = Me.C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(Me.dc)  'vraca poziciju(index) trazene kolone
 
-        ' The cursor lands one column to the left of Sifra.
-        Me.C1TrueDBGrid1.Col = Me.ind - 1
+        ' The cursor lands on Sifra.
+        Me.C1TrueDBGrid1.Col = Me.ind
     End Sub
     Private Sub btnNaEkran_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNaEkran.Click
         Stampaj(0)
