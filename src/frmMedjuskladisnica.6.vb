@@ -140,6 +140,7 @@ Partial Public Class frmMedjuskladisnica
                     dv = DokStavkeDV.Item(DokStavkeDV.Count - 1)
                     pos = DokStavkeDV.Count - 1
                     filtSif = dv("Sifra")
+                    If IsDBNull(filtSif) Then filtSif = ""
                 End If
             End If
         End If

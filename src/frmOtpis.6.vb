@@ -101,7 +101,7 @@ Partial Public Class frmOtpis
                     ' so that row is checked too.
                     RedDS = DokStavkeDV(DokStavkeDV.Count - 1)
                     X = DokStavkeDV.Count - 1
-                    Z = RedDS.Item("Sifra")
+                    If IsDBNull(RedDS.Item("Sifra")) Then Z = "" Else Z = RedDS.Item("Sifra")
                 End If
             End If
         End If

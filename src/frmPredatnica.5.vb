@@ -75,6 +75,7 @@ Partial Public Class frmPredatnica
                     red = PredatniceDV.Item(PredatniceDV.Count - 1)
                     zad_red_br = PredatniceDV.Count - 1
                     sprijecine = red.Item("Sifra")
+                    If IsDBNull(sprijecine) Then sprijecine = ""
                 End If
             End If
         End If

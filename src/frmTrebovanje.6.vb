@@ -164,6 +164,7 @@ Partial Public Class frmTrebovanje
                     drv = DokStavkeDV.Item(DokStavkeDV.Count - 1)
                     BrStav = DokStavkeDV.Count - 1
                     mes = drv.Item("Sifra")
+                    If IsDBNull(mes) Then mes = ""
                 End If
 
             End If

@@ -220,6 +220,7 @@ Partial Public Class frmTrebovanjeVise
                     tempDRV = DokStavkeDV(DokStavkeDV.Count - 1)
                     prpoz = DokStavkeDV.Count - 1
                     prsif = tempDRV("Sifra")
+                    If IsDBNull(prsif) Then prsif = ""
                 End If
             End If
         End If
