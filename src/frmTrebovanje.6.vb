@@ -292,13 +292,14 @@ Partial Public Class frmTrebovanje
                         End If
                         If Owner = 1 Then
                             rNum = DokStavkeDV.Count + 1
+                            If RowN = 1 Then rNum = poz1 + 1
                             ' Ids is "23", then IDB, then the next line number. For example, IDB 7
                             ' with 4 lines gives "2375".
                             red_br = 23.ToString + IDB.ToString + rNum.ToString
                             If RowN > 1 Then
                                 rowGlava = dsTrebovanje.Tables("DokStavke").NewRow
                             Else
-                                DokStavkeCM.Position = RowN
+                                DokStavkeCM.Position = poz1
                                 drv = DokStavkeCM.Current
                                 rowGlava = drv.Row
                             End If

@@ -88,7 +88,7 @@ Partial Public Class frmTrebovanjeVise
                         Dim IDS
                         ' Each product in RobaDV with Oznaka = 1 becomes one requisition line, and
                         ' a null Oznaka counts as unmarked. The first marked product overwrites
-                        ' the row at DokStavkeCM position 1. Every later one gets a fresh DataRow.
+                        ' the current row. Every later one gets a fresh DataRow.
                         For Each row In RobaDV
                             pomRow = row.Row
                             oznaka = 0
@@ -96,6 +96,7 @@ Partial Public Class frmTrebovanjeVise
                             If oznaka = 1 Then
                                 Dim pozMax
                                 pozMax = DokStavkeDV.Count + 1
+                                If TBrojac = 1 Then pozMax = TPozDokStavke + 1
                                 ' IDS is built by joining text, not by adding numbers. With IDB 57
                                 ' and 4 lines, it is "23" & "57" & "5" = "23575". OnAddNew builds
                                 ' new rows the same way.
@@ -104,7 +105,7 @@ Partial Public Class frmTrebovanjeVise
                                 If TBrojac > 1 Then
                                     DVrow = dsTrebovanje.Tables("DokStavke").NewRow
                                 Else 'prva stavka u listi
-                                    DokStavkeCM.Position = TBrojac
+                                    DokStavkeCM.Position = TPozDokStavke
                                     Dim DMC As DataRowView
                                     DMC = CType(DokStavkeCM.Current, DataRowView)
                                     DVrow = DMC.Row
