@@ -99,6 +99,10 @@ Partial Public Class frmPovratnicaNab
                                 Dim drv3 As DataRowView = DokStavkeCM.Current
                                 dr3 = drv3.Row
                             End If
+                            Do While IdsZauzet(IDSnovan, dr3)
+                                BrojR = BrojR + 1
+                                IDSnovan = BrojProd.ToString + IDB.ToString + BrojR.ToString
+                            Loop
 
                             dr3.Item("Sifra") = ""
                             dr3.Item("Tip") = 8

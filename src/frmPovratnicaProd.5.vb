@@ -109,6 +109,10 @@ Partial Public Class frmPovratnicaProd
                                 rrow = DokStavkeCM.Current
                                 row = rrow.Row
                             End If
+                            Do While IdsZauzet(IDs, row)
+                                rbtk = rbtk + 1
+                                IDs = (6).ToString + ZDekl.IDB.ToString + rbtk.ToString
+                            Loop
                             ' Every field gets a default first, so columns the catalogue does not
                             ' supply stay zero or blank instead of DBNull.
                             row.Item("Sifra") = ""

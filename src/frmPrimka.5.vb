@@ -126,7 +126,8 @@ Partial Public Class frmPrimka
                                 'pojedinacno se cita iz dokStavkeDS
                                 If RedR("Oznaka") = 1 Then
                                     Dim rbrM As Integer = 1
-                                    str3 = rbrM.ToString + ZDekl.IDB.ToString + (IIf(x > 1, DokStavkeDV.Count, pc) + 1).ToString
+                                    Dim rbrS As Integer = IIf(x > 1, DokStavkeDV.Count, pc) + 1
+                                    str3 = rbrM.ToString + ZDekl.IDB.ToString + rbrS.ToString
                                     'NEW ROW
                                     Dim NoviRed As DataRow
                                     If x > 1 Then
@@ -136,6 +137,10 @@ Partial Public Class frmPrimka
                                         dr3 = DokStavkeCM.Current
                                         NoviRed = dr3.Row
                                     End If
+                                    Do While IdsZauzet(str3, NoviRed)
+                                        rbrS = rbrS + 1
+                                        str3 = rbrM.ToString + ZDekl.IDB.ToString + rbrS.ToString
+                                    Loop
                                     NoviRed("Sifra") = ""
                                     NoviRed("Tip") = 1
                                     NoviRed("Idb") = IDB

@@ -303,6 +303,10 @@ Partial Public Class frmTrebovanje
                                 drv = DokStavkeCM.Current
                                 rowGlava = drv.Row
                             End If
+                            Do While IdsZauzet(red_br, rowGlava)
+                                rNum = rNum + 1
+                                red_br = 23.ToString + IDB.ToString + rNum.ToString
+                            Loop
                             ' Defaults are set first and the item fields are written over them
                             ' below. Quantity, prices and amounts keep 0.
                             rowGlava("Sifra") = ""
@@ -388,6 +392,9 @@ Partial Public Class frmTrebovanje
         ' it stays last in the view.
         DokStavkeDV.Sort = ""
         rowNum = DokStavkeDV.Count + 1
+        Do While IdsZauzet(23.ToString + IDB.ToString + rowNum.ToString)
+            rowNum = rowNum + 1
+        Loop
         ' Same Ids rule as in ButtonClick: "23" + IDB + line number. For example, IDB 12 with 3
         ' lines gives "23124".
         mes = 23.ToString + IDB.ToString + rowNum.ToString

@@ -110,6 +110,10 @@ Partial Public Class frmTrebovanjeVise
                                     DMC = CType(DokStavkeCM.Current, DataRowView)
                                     DVrow = DMC.Row
                                 End If
+                                Do While IdsZauzet(IDS, DVrow)
+                                    pozMax = pozMax + 1
+                                    IDS = CStr(23) & CStr(ZDekl.IDB) & CStr(pozMax)
+                                Loop
                                 DVrow.Item("Sifra") = ""
                                 DVrow.Item("Tip") = 23
                                 DVrow.Item("Idb") = ZDekl.IDB
@@ -303,6 +307,9 @@ Partial Public Class frmTrebovanjeVise
         DokStavkeDV.Sort = ""
         Dim Pozicija, NoviIDS
         Pozicija = DokStavkeDV.Count + 1
+        Do While IdsZauzet(CStr(23) & CStr(ZDekl.IDB) & CStr(Pozicija))
+            Pozicija = Pozicija + 1
+        Loop
         NoviIDS = CStr(23) & CStr(ZDekl.IDB) & CStr(Pozicija)
         Dim DVrow As DataRowView
         DVrow = CType(DokStavkeCM.Current, DataRowView)

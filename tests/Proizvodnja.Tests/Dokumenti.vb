@@ -334,6 +334,31 @@ Public Class Dokumenti
         Assert.That(sifre, [Is].EqualTo({"DOT1", "DOT2", "DOT3", "DOT4"}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    ''' <summary>Articles marked in the list go into an issue's new line and one after it, below the lines left after one was deleted; every line has its own Ids.</summary>
+    <Test>
+    Public Sub ArticlesFromTheListGoIntoTheNewLineOfAnIssue()
+        For Each s In {"DOI1", "DOI2", "DOI3", "DOI4", "DOI5"} : Artikl(s) : Next
+        Dim sifre As New List(Of String), ids As New List(Of String)
+        Kad(Of frmTipTrebovanja)(Sub(f)
+                                     f.rbtObično.Checked = True
+                                     f.btnNastavi.PerformClick()
+                                 End Sub)
+        Dokument(Of frmListaTrebovanja, frmTrebovanjeVise)(Sesija.Glavna.mnuIntIzd, Sub(f)
+                                                                                       Stavka(f, "DOI1")
+                                                                                       Stavka(f, "DOI2")
+                                                                                       Stavka(f, "DOI3")
+                                                                                       f.C1TrueDBGrid1.Row = 1
+                                                                                       f.btnBrisi.PerformClick()
+                                                                                       IzListe(f, "DOI4", "DOI5")
+                                                                                       Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                                                                       sifre.AddRange(dv.Cast(Of DataRowView).Select(Function(r) CStr(r("Sifra"))))
+                                                                                       ids.AddRange(dv.Cast(Of DataRowView).Select(Function(r) CStr(r("Ids"))))
+                                                                                       f.btnOdustani.PerformClick()
+                                                                                   End Sub)
+        Assert.That(sifre, [Is].EqualTo({"DOI1", "DOI3", "DOI4", "DOI5"}), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(ids, [Is].Unique)
+    End Sub
+
     <Test>
     Public Sub MaterialTurnoverAndJournalShowTheDocuments()
         Artikl("DOK5")
