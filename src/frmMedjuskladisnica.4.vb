@@ -191,7 +191,7 @@ Partial Public Class frmMedjuskladisnica
                 ' PC is derived from PV only when there is a quantity. Otherwise PV is kept and PC
                 ' and VAT stay as they were.
                 If red("Kolicina") <> 0 Then
-                    red("PC") = red("PV") / red("Kolicina")
+                    red("PC") = red("PV") * mj / red("Kolicina")
                     red("PVSaPDV") = red("PV") * (1 + (spdv / 100))
                     red("PDV") = red("PV") * (spdv / 100)
                 End If

@@ -335,7 +335,7 @@ Partial Public Class frmOtpis
 
                 If Row.Item("Kolicina") <> 0 Then
 
-                    Row("PC") = (Row.Item("PV")) / Row.Item("Kolicina")
+                    Row("PC") = (Row.Item("PV")) * Mjera / Row.Item("Kolicina")
                     Row("PVSaPDV") = (Row.Item("PV")) * (1 + (stopapdv / 100))
                     Row("PDV") = (Row.Item("PV")) * (stopapdv / 100)
 

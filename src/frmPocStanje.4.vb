@@ -112,7 +112,7 @@ Partial Public Class frmPocStanje
                 PC = DVr("PC") 'samo da se zna koja je ovo procijenjena cijena
                 ' Example: Kolicina 5, PC 30 and Vrednost 90 give PV 150, MarzaIzn 60 and
                 ' MarzaPost 66.67.
-                Kol = DVr("Kolicina") * DVr("PC") 'ovo vraca prodajnu vrijednost bez PDV-a
+                Kol = DVr("Kolicina") * DVr("PC") / Mjera 'ovo vraca prodajnu vrijednost bez PDV-a
                 NC = CDbl(Format(DVr("Vrednost"), "Fixed")) 'koliko mi je nabavna 
                 MarzaRealizirana = Kol - NC ' vraca iznos marze izrazen u KM  
                 ' The margin percentage is computed only when both the purchase value and Jed_cj
@@ -148,7 +148,7 @@ Partial Public Class frmPocStanje
                 PVSaPDV = DVr("PV")
                 ' The unit sale price is taken back from the entered sale value and the quantity.
                 If DVr("Kolicina") <> 0 Then
-                    PC = DVr("PV") / DVr("Kolicina")
+                    PC = DVr("PV") * Mjera / DVr("Kolicina")
                 Else
                     PC = DVr("PC")
                 End If

@@ -132,7 +132,7 @@ Partial Public Class frmPrimka
                 If IsDBNull(red("PC")) Then red("PC") = 0
                 marzaPost = 0
                 prodCijena = red("PC")
-                prodVrijednost = red("Kolicina") * red("PC")
+                prodVrijednost = red("Kolicina") * red("PC") / mjera
                 nabVrijednost = Val(Format(red("Vrednost"), "Fixed"))
                 ' Margin from sale against purchase value, e.g. PV 240 and Vrednost 180 give
                 ' MarzaIzn 60 and MarzaPost 33.33.
@@ -161,7 +161,7 @@ Partial Public Class frmPrimka
                 marzaPost2 = 0
                 prodVrijednost2 = red("PV")
                 If red("Kolicina") <> 0 Then
-                    prodCijena2 = red("PV") / red("Kolicina")
+                    prodCijena2 = red("PV") * mjera / red("Kolicina")
                 Else
                     prodCijena2 = red("PC")
                 End If

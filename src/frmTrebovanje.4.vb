@@ -91,7 +91,7 @@ Partial Public Class frmTrebovanje
                 If IsDBNull(DV.Item("PV")) Then DV.Item("PV") = 0
                 If DV.Item("Kolicina") <> 0 Then
 
-                    DV("PC") = DV.Item("PV") / DV.Item("Kolicina")
+                    DV("PC") = DV.Item("PV") * Jed_mj / DV.Item("Kolicina")
                     DV("PVSaPDV") = DV.Item("PV") * (1 + (PDVSt / 100))
                     DV("PDV") = (DV.Item("PV")) * (PDVSt / 100)
                 End If

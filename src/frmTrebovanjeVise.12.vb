@@ -108,7 +108,7 @@ Partial Public Class frmTrebovanjeVise
                 ' PC is worked back from PV only when Kolicina is not zero. Otherwise PC and VAT
                 ' stay as they were.
                 If drv("Kolicina") <> 0 Then
-                    drv("PC") = (drv("PV") / drv("Kolicina"))
+                    drv("PC") = (drv("PV") * Mjera / drv("Kolicina"))
                     drv("PVSaPDV") = drv("PV") * (1 + (PDV / 100))
                     drv("PDV") = drv("PV") * (PDV / 100)
                 End If
