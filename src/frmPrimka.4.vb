@@ -133,7 +133,7 @@ Partial Public Class frmPrimka
                 marzaPost = 0
                 prodCijena = red("PC")
                 prodVrijednost = red("Kolicina") * red("PC") / mjera
-                nabVrijednost = Val(Format(red("Vrednost"), "Fixed"))
+                nabVrijednost = CDbl(Format(red("Vrednost"), "Fixed"))
                 ' Margin from sale against purchase value, e.g. PV 240 and Vrednost 180 give
                 ' MarzaIzn 60 and MarzaPost 33.33.
                 marzaIzn = prodVrijednost - nabVrijednost
@@ -151,8 +151,8 @@ Partial Public Class frmPrimka
                 red("PDV") = prodVrijednost * (pdv / 100)
                 ' When NabJcj is not positive, the stored margin fields keep their previous
                 ' values.
-                If red("NabJcj") > 0 Then red("MarzaIzn") = Val(Format(marzaIzn, "Fixed"))
-                If red("NabJcj") > 0 Then red("MarzaPost") = Val(Format(marzaPost, "Fixed"))
+                If red("NabJcj") > 0 Then red("MarzaIzn") = CDbl(Format(marzaIzn, "Fixed"))
+                If red("NabJcj") > 0 Then red("MarzaPost") = CDbl(Format(marzaPost, "Fixed"))
                 red.EndEdit()
             End If
 
@@ -165,7 +165,7 @@ Partial Public Class frmPrimka
                 Else
                     prodCijena2 = red("PC")
                 End If
-                nabVrijednost2 = Val(Format(red("Vrednost"), "Fixed"))
+                nabVrijednost2 = CDbl(Format(red("Vrednost"), "Fixed"))
                 marzaIzn2 = prodVrijednost2 - nabVrijednost2
                 If nabVrijednost2 > 0 Then
                     If red("NabJcj") > 0 Then marzaPost2 = marzaIzn2 / nabVrijednost2 * 100
@@ -175,8 +175,8 @@ Partial Public Class frmPrimka
                 Else
                     nabCijena2 = 0
                 End If
-                If red("NabJcj") > 0 Then red("MarzaIzn") = Val(Format(marzaIzn2, "Fixed"))
-                If red("NabJcj") > 0 Then red("MarzaPost") = Val(Format(marzaPost2, "Fixed"))
+                If red("NabJcj") > 0 Then red("MarzaIzn") = CDbl(Format(marzaIzn2, "Fixed"))
+                If red("NabJcj") > 0 Then red("MarzaPost") = CDbl(Format(marzaPost2, "Fixed"))
                 red("PC") = prodCijena2
                 red("PVSaPDV") = prodVrijednost2 * (1 + pdv / 100)
                 red("PDV") = prodVrijednost2 * (pdv / 100)

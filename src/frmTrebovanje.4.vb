@@ -25,7 +25,7 @@ Partial Public Class frmTrebovanje
             End If
 
             If Not IsDBNull(DV.Item("StopaPDV")) Then
-                PDVSt = Val(Format(DV.Item("StopaPDV"), "Fixed"))
+                PDVSt = CDbl(Format(DV.Item("StopaPDV"), "Fixed"))
             Else
                 PDVSt = 0
             End If

@@ -32,7 +32,7 @@ Partial Public Class frmTrebovanjeVise
                 RabatPost = 1 - RabatPost
             End If
             If IsDBNull(drv("StopaPDV")) = False Then
-                PDV = Val(Format(drv("StopaPDV"), "Fixed"))
+                PDV = CDbl(Format(drv("StopaPDV"), "Fixed"))
             Else
                 PDV = 0
             End If

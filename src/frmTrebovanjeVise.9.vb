@@ -285,7 +285,7 @@ Partial Public Class frmTrebovanjeVise
                     Dim StopaPDV As Object
                     ' A null VAT rate is taken as 0%.
                     If IsDBNull(dokStavke("StopaPDV")) = False Then
-                        StopaPDV = Val(Format(dokStavke("StopaPDV"), "Fixed"))
+                        StopaPDV = CDbl(Format(dokStavke("StopaPDV"), "Fixed"))
                     Else
                         StopaPDV = 0
                     End If
