@@ -368,6 +368,7 @@ Public Class frmListaPredatnica
 
     Private Sub lblBriši_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBriši.Click
         Dim TBrisiRow As New frmStatus
+        If ZDekl.STATDOZV = 3 Then Exit Sub
         Try
 
             If ListaPredatnicaDV.Count = 0 Then

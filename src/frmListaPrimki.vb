@@ -428,6 +428,7 @@ Public Class frmListaPrimki
 
     Private Sub lblBriši_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBriši.Click
         Dim WaitSta As New frmStatus 'prikaz statusa...
+        If STATDOZV = 3 Then Exit Sub
         Try
 
             If TrgKnjDV.Count = 0 Then

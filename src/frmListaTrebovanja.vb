@@ -450,6 +450,7 @@ Public Class frmListaTrebovanja
 
     Private Sub lblBriši_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBriši.Click
         Dim win As frmStatus : win = New frmStatus
+        If ZDekl.STATDOZV = 3 Then Exit Sub
         Try
             Dim rwv, rwv1 As DataRowView
             Dim Pok1, Tmp, Tmps, Tmpd3, Tmpd, Tmpd1

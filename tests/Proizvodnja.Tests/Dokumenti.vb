@@ -522,6 +522,29 @@ Public Class Dokumenti
         Assert.That(Baza("SELECT Red_br FROM DokStavke WHERE Tip=3 AND Idb=9931").Rows(0)(0), [Is].EqualTo(niv), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    ''' <summary>A view-only login (permission 3) deletes no receipt through the list's context menu.</summary>
+    <Test>
+    Public Sub ViewOnlyLoginDeletesNoReceiptFromTheList()
+        Artikl("DOK13")
+        Primka("DOK13", "5", "2")
+        Dim idb = Baza("SELECT Idb FROM DokStavke WHERE Sifra='DOK13'").Rows(0)(0)
+        Dim dozvola = ZDekl.STATDOZV, zabrana = ZDekl.TZabrIzmjene
+        Kad(Of frmListaPrimki)(Sub(f)
+                                   Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                   f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) dv(i)("Idb").Equals(idb))
+                                   f.mnuBrisi.PerformClick()
+                                   f.Close()
+                               End Sub)
+        Try
+            ZDekl.STATDOZV = 3
+            Sesija.Glavna.mnuPrimke.PerformClick()
+        Finally
+            ZDekl.STATDOZV = dozvola : ZDekl.TZabrIzmjene = zabrana
+        End Try
+        Assert.That(Baza("SELECT Idb FROM TrgKnj WHERE Tip=1 AND Idb=" & idb).Rows, Has.Count.EqualTo(1))
+        Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
     <Test>
     Public Sub ReceiptWithAnEmptyLineIsSavedOnlyOnceTheLineIsDeleted()
         Artikl("DOK9")
