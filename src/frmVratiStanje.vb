@@ -364,8 +364,8 @@ Public Class frmVratiStanje
                         nivRow("Opis") = "Nivelacija br." + Str(RB)
                         nivRow.EndEdit()
 
-                        DokStavkeZpcDV.RowFilter = "Idb = " + Str(RIDb) + " And Tip=" + Str(3)
-                        For Each drvzpc As DataRowView In DokStavkeZpcDV
+                        DokStavkeDV.RowFilter = "Idb = " + Str(RIDb) + " And Tip=" + Str(3)
+                        For Each drvzpc As DataRowView In DokStavkeDV
                             Dim tmpRowzpc As DataRow = drvzpc.Row
                             tmpRowzpc("Red_br") = RB
                             tmpRowzpc("Sadrzaj") = "Niv br." + RB.ToString
@@ -374,6 +374,7 @@ Public Class frmVratiStanje
 
                         RB = RB + 1
                     Next
+                    DokStavkeDV.RowFilter = DokStDVFiltWas
                     TrgKnjDV.RowFilter = xFilter
                     TrgKnjDV.Sort = TrgKnjDVSort
 
