@@ -228,6 +228,7 @@ Public Class frmInvRazlike
                     pRensaVia.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                     pRensaVia.UpdateDst(StrSQLP(3), ZDekl.IMEMDB, "Postava", dsInvRazlike, TConnStr2)
+                    dsInvRazlike.Tables("Postava").AcceptChanges()
                     pRensaVia.UpdateDst(StrSQLP(4), ZDekl.IMEMDB, "Dummy", dsInvRazlike, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(3), ZDekl.IMEMDB, "Postava", dsInvRazlike, TConnStr2)

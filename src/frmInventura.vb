@@ -207,9 +207,13 @@ Public Class frmInventura
                     ir.Credentials = objNetCredential
                     ir.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     ir.UpdateDst(StrSQLP(1), IMEMDB, "TrgKnj", dsInventura, TConnStr2)
+                    dsInventura.Tables("TrgKnj").AcceptChanges()
                     ir.UpdateDst(StrSQLP(2), IMEMDB, "DokStavke", dsInventura, TConnStr2)
+                    dsInventura.Tables("DokStavke").AcceptChanges()
                     ir.UpdateDst(StrSQLP(4), IMEMDB, "InvListe", dsInventura, TConnStr2)
+                    dsInventura.Tables("InvListe").AcceptChanges()
                     ir.UpdateDst(StrSQLP(6), IMEMDB, "Postava", dsInventura, TConnStr2)
+                    dsInventura.Tables("Postava").AcceptChanges()
                     ir.UpdateDst(StrSQLP(7), IMEMDB, "Dummy", dsInventura, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "TrgKnj", dsInventura, TConnStr2)

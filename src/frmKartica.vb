@@ -307,10 +307,14 @@ Public Class frmKartica
 
                     proxy.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     proxy.UpdateDst(StrSQLP(1), ZDekl.IMEMDB, "DokStavke", dsKartica, TConnStr2)
+                    dsKartica.Tables("DokStavke").AcceptChanges()
                     proxy.UpdateDst(StrSQLP(2), ZDekl.IMEMDB, "Postava", dsKartica, TConnStr2)
+                    dsKartica.Tables("Postava").AcceptChanges()
                     proxy.UpdateDst(StrSQLP(3), ZDekl.IMEMDB, "Dummy", dsKartica, TConnStr2)
+                    dsKartica.Tables("Dummy").AcceptChanges()
 
                     proxy.UpdateDst(StrSQLP(4), ZDekl.IMEMDB, "DokStavkezpc", dsKartica, TConnStr2)
+                    dsKartica.Tables("DokStavkeZpc").AcceptChanges()
                     proxy.UpdateDst(StrSQLP(5), ZDekl.IMEMDB, "TrgKnj", dsKartica, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), ZDekl.IMEMDB, "DokStavke", dsKartica, TConnStr2)

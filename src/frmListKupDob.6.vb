@@ -236,9 +236,13 @@ Partial Public Class frmListKupDob
                     ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                     ws.UpdateDst(StrSQLP(1), IMELISTMDB, "ListPart", dsPartneri, TConnStr2)
+                    dsPartneri.Tables("ListPart").AcceptChanges()
                     ws.UpdateDst(StrSQLP(2), IMELISTMDB, "KonPlan", dsPartneri, TConnStr2)
+                    dsPartneri.Tables("KonPlan").AcceptChanges()
                     ws.UpdateDst(StrSQLP(3), IMELISTMDB, "ListaKupDobKonta", dsPartneri, TConnStr2)
+                    dsPartneri.Tables("ListaKupDobKonta").AcceptChanges()
                     ws.UpdateDst(StrSQLP(4), IMELISTMDB, "Postava", dsPartneri, TConnStr2)
+                    dsPartneri.Tables("Postava").AcceptChanges()
                     ws.UpdateDst(StrSQLP(5), IMELISTMDB, "Dummy", dsPartneri, TConnStr2)
 
                 Else

@@ -1412,8 +1412,11 @@ PFL3:
                     ws.Credentials = crdntls
                     ws.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     ws.UpdateDst(StrSQLP(1), ZDekl.IMELISTMDB, "ListPart", dsPartneri, TConnStr2)
+                    dsPartneri.Tables("ListPart").AcceptChanges()
                     ws.UpdateDst(StrSQLP(2), ZDekl.IMELISTMDB, "KonPlan", dsPartneri, TConnStr2)
+                    dsPartneri.Tables("KonPlan").AcceptChanges()
                     ws.UpdateDst(StrSQLP(3), ZDekl.IMELISTMDB, "Postava", dsPartneri, TConnStr2)
+                    dsPartneri.Tables("Postava").AcceptChanges()
                     ws.UpdateDst(StrSQLP(4), ZDekl.IMELISTMDB, "Dummy", dsPartneri, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), ZDekl.IMELISTMDB, "ListPart", dsPartneri, TConnStr2)

@@ -712,7 +712,9 @@ Public Class frmListRadNal
                     ws.Credentials = objCrdnt1
                     ws.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     ws.UpdateDst(StrSQLP(1), IMEMDB, "ListRadNal", dsListRadNal, TConnStr4)
+                    dsListRadNal.Tables("ListRadNal").AcceptChanges()
                     ws.UpdateDst(StrSQLP(2), IMEMDB, "RadniNalozi", dsListRadNal, TConnStr4)
+                    dsListRadNal.Tables("RadniNalozi").AcceptChanges()
                     ws.UpdateDst(StrSQLP(3), IMEMDB, "RadNalProizv", dsListRadNal, TConnStr4)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), ZDekl.IMEMDB, "ListRadNal", dsListRadNal, TConnStr4)

@@ -200,7 +200,9 @@ Public Class frmListaArhiva
                     ws.Credentials = MyCredntl
                     ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     ws.UpdateDst(StrSQLP(1), PrefiksBaza + "Arhiva", "ListaArhiva", dsListaArhiva, TConnStr2)
+                    dsListaArhiva.Tables("ListaArhiva").AcceptChanges()
                     ws.UpdateDst(StrSQLP(2), PrefiksBaza + "Arhiva", "DnevneArhive", dsListaArhiva, TConnStr2)
+                    dsListaArhiva.Tables("DnevneArhive").AcceptChanges()
                     ws.UpdateDst(StrSQLP(3), PrefiksBaza + "Arhiva", "Arhive", dsListaArhiva, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), PrefiksBaza + "Arhiva", "ListaArhiva", dsListaArhiva, TConnStr2)

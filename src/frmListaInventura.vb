@@ -738,7 +738,9 @@ Public Class frmListaInventura
                     RensaVia.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                     RensaVia.UpdateDst(StrSQLP(1), ZDekl.IMEMDB, "TrgKnj", dsListaInventura, TConnStr2)
+                    dsListaInventura.Tables("TrgKnj").AcceptChanges()
                     RensaVia.UpdateDst(StrSQLP(2), ZDekl.IMEMDB, "DokStavke", dsListaInventura, TConnStr2)
+                    dsListaInventura.Tables("DokStavke").AcceptChanges()
                     RensaVia.UpdateDst(StrSQLP(4), ZDekl.IMEMDB, "InvListe", dsListaInventura, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), ZDekl.IMEMDB, "TrgKnj", dsListaInventura, TConnStr2)

@@ -728,6 +728,7 @@ Public Class frmListaMedjuskladisnica
                     ws1.Credentials = myCredentials
                     ws1.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     ws1.UpdateDst(StrSQLP(1), ZDekl.IMEMDB, "TrgKnj", dsListaMedjuskladisnica, TConnStr2)
+                    dsListaMedjuskladisnica.Tables("TrgKnj").AcceptChanges()
                     ws1.UpdateDst(StrSQLP(2), ZDekl.IMEMDB, "DokStavke", dsListaMedjuskladisnica, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), ZDekl.IMEMDB, "TrgKnj", dsListaMedjuskladisnica, TConnStr2)
@@ -1153,6 +1154,7 @@ Public Class frmListaMedjuskladisnica
                     ws1.Credentials = myCredentials
                     ws1.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     ws1.UpdateDst(StrSQLPPrim(1), IMEMDBODR, "TrgKnj", dsListaPrimki, TConnStrPrim)
+                    dsListaPrimki.Tables("TrgKnj").AcceptChanges()
                     ws1.UpdateDst(StrSQLPPrim(2), IMEMDBODR, "DokStavke", dsListaPrimki, TConnStrPrim)
                 Else
                     DAcc.UpdateDstLok(StrSQLPPrim(1), IMEMDBODR, "TrgKnj", dsListaPrimki, TConnStrPrim)

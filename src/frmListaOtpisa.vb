@@ -819,6 +819,7 @@ Public Class frmListaOtpisa
                     ws.Credentials = Mrezni_Podatci
                     ws.Url = "http://" & ZDekl.IP_webservisa & "/RensaVia/FenmeFen.asmx"
                     ws.UpdateDst(StrSQLP(1), ZDekl.IMEMDB, "TrgKnj", dsListaOtpisa, TConnStr2)
+                    dsListaOtpisa.Tables("TrgKnj").AcceptChanges()
                     ws.UpdateDst(StrSQLP(2), ZDekl.IMEMDB, "DokStavke", dsListaOtpisa, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), ZDekl.IMEMDB, "TrgKnj", dsListaOtpisa, TConnStr2)

@@ -854,6 +854,7 @@ Public Class frmListaPovratnica
                     WebServis1.Credentials = crdnt
                     WebServis1.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     WebServis1.UpdateDst(StrSQLP(1), ZDekl.IMEMDB, "TrgKnj", dsListaPovratnica, TConnStr2)
+                    dsListaPovratnica.Tables("TrgKnj").AcceptChanges()
                     WebServis1.UpdateDst(StrSQLP(2), ZDekl.IMEMDB, "DokStavke", dsListaPovratnica, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), ZDekl.IMEMDB, "TrgKnj", dsListaPovratnica, TConnStr2)

@@ -32,6 +32,7 @@ Partial Public Class frmMedjuskladisnica
                     ' TrgKnj is sent before DokStavke on both paths, using the commands at
                     ' StrSQLPPrim(1) and StrSQLPPrim(2).
                     serv.UpdateDst(StrSQLPPrim(1), IMEMDBODR, "TrgKnj", Me.dsPrimka, TConnStrPrim)
+                    Me.dsPrimka.Tables("TrgKnj").AcceptChanges()
                     serv.UpdateDst(StrSQLPPrim(2), IMEMDBODR, "DokStavke", Me.dsPrimka, TConnStrPrim)
                 Else
                     DAcc.UpdateDstLok(StrSQLPPrim(1), IMEMDBODR, "TrgKnj", Me.dsPrimka, TConnStrPrim)

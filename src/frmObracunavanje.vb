@@ -278,8 +278,11 @@ Public Class frmObracunavanje
                     ws.Url = "http://" & IP_webservisa & "/RensaVia/FenmeFen.asmx"
 
                     ws.UpdateDst(StrSQLP(1), IMEMDB, "TrgKnj", dsObracunavanje, TConnStr2)
+                    dsObracunavanje.Tables("TrgKnj").AcceptChanges()
                     ws.UpdateDst(StrSQLP(2), IMEMDB, "DokStavke", dsObracunavanje, TConnStr2)
+                    dsObracunavanje.Tables("DokStavke").AcceptChanges()
                     ws.UpdateDst(StrSQLP(5), IMEMDB, "DokStavkeZpc", dsObracunavanje, TConnStr2)
+                    dsObracunavanje.Tables("DokStavkeZpc").AcceptChanges()
                     ws.UpdateDst(StrSQLP(7), IMEMDB, "TrgKnj0", dsObracunavanje, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "TrgKnj", dsObracunavanje, TConnStr2)
@@ -496,6 +499,7 @@ Public Class frmObracunavanje
                     ws.Credentials = cc
                     ws.Url = "http://" & IP_webservisa & "/RensaVia/FenmeFen.asmx"
                     ws.UpdateDst(StrSQLP(5), IMEMDB, "DokStavkeZpc", dsObracunavanje, TConnStr2)
+                    dsObracunavanje.Tables("DokStavkeZpc").AcceptChanges()
                     ws.UpdateDst(StrSQLP(6), IMEMDB, "TrgKnjZpc", dsObracunavanje, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(5), IMEMDB, "DokStavkeZpc", dsObracunavanje, TConnStr2)

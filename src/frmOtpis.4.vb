@@ -55,8 +55,11 @@ Partial Public Class frmOtpis
                     ' Both branches send the same four tables in the same order; StrSQLP(n) holds
                     ' the command for the nth table.
                     AdWS.UpdateDst(StrSQLP(1), IMEMDB, "TrgKnj", dsOtpis, TConnStr2)
+                    dsOtpis.Tables("TrgKnj").AcceptChanges()
                     AdWS.UpdateDst(StrSQLP(2), IMEMDB, "DokStavke", dsOtpis, TConnStr2)
+                    dsOtpis.Tables("DokStavke").AcceptChanges()
                     AdWS.UpdateDst(StrSQLP(3), IMEMDB, "Postava", dsOtpis, TConnStr2)
+                    dsOtpis.Tables("Postava").AcceptChanges()
                     AdWS.UpdateDst(StrSQLP(4), IMEMDB, "Dummy", dsOtpis, TConnStr2)
 
                 Else
@@ -89,6 +92,7 @@ Partial Public Class frmOtpis
                     AdWS.Url = "http://" & IP_webservisa & "/RensaVia/FenmeFen.asmx"
 
                     AdWS.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)
+                    dsListe.Tables("Roba").AcceptChanges()
                     AdWS.UpdateDst(StrSQLListe(2), IMELISTMDB, "ListPart", dsListe, TConnStr3)
 
                 Else

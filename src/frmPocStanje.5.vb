@@ -217,8 +217,11 @@ Partial Public Class frmPocStanje
                     AdcSws.Credentials = NetworkCredential
                     AdcSws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     AdcSws.UpdateDst(StrSQLP(1), IMEMDB, "TrgKnj", dsPocStanje, CStr(TConnStr2))
+                    dsPocStanje.Tables("TrgKnj").AcceptChanges()
                     AdcSws.UpdateDst(StrSQLP(2), IMEMDB, "DokStavke", dsPocStanje, CStr(TConnStr2))
+                    dsPocStanje.Tables("DokStavke").AcceptChanges()
                     AdcSws.UpdateDst(StrSQLP(3), IMEMDB, "Postava", dsPocStanje, CStr(TConnStr2))
+                    dsPocStanje.Tables("Postava").AcceptChanges()
                     AdcSws.UpdateDst(StrSQLP(4), IMEMDB, "Dummy", dsPocStanje, CStr(TConnStr2))
 
                 Else
@@ -248,6 +251,7 @@ Partial Public Class frmPocStanje
                     AdcSws.Credentials = NetworkCredential
                     AdcSws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     AdcSws.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, CStr(TConnStr3))
+                    dsListe.Tables("Roba").AcceptChanges()
                     AdcSws.UpdateDst(StrSQLListe(2), IMELISTMDB, "ListPart", dsListe, CStr(TConnStr3))
                 Else
                     DAcc.UpdateDstLok(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, CStr(TConnStr3))

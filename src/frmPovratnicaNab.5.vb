@@ -241,10 +241,15 @@ Partial Public Class frmPovratnicaNab
                     WbService.Credentials = myCredential
                     WbService.Url = ("http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx")
                     WbService.UpdateDst(StrSQLP(1), IMEMDB, "TrgKnj", Me.dsPovratnicaNab, TConnStr2)
+                    Me.dsPovratnicaNab.Tables("TrgKnj").AcceptChanges()
                     WbService.UpdateDst(StrSQLP(2), IMEMDB, "DokStavke", Me.dsPovratnicaNab, TConnStr2)
+                    Me.dsPovratnicaNab.Tables("DokStavke").AcceptChanges()
                     WbService.UpdateDst(StrSQLP(3), IMEMDB, "Postava", Me.dsPovratnicaNab, TConnStr2)
+                    Me.dsPovratnicaNab.Tables("Postava").AcceptChanges()
                     WbService.UpdateDst(StrSQLP(4), IMEMDB, "Dummy", Me.dsPovratnicaNab, TConnStr2)
+                    Me.dsPovratnicaNab.Tables("Dummy").AcceptChanges()
                     WbService.UpdateDst(StrSQLP(6), IMEMDB, "TrgKnjPrim", Me.dsPovratnicaNab, TConnStr2)
+                    Me.dsPovratnicaNab.Tables("TrgKnjPrim").AcceptChanges()
                     WbService.UpdateDst(StrSQLP(7), IMEMDB, "DokStavkePrim", Me.dsPovratnicaNab, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "TrgKnj", Me.dsPovratnicaNab, TConnStr2)
@@ -269,6 +274,7 @@ Partial Public Class frmPovratnicaNab
                     WbServListe.Credentials = myCredentialListe
                     WbServListe.Url = ("http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx")
                     WbServListe.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", Me.dsListe, TConnStr3)
+                    Me.dsListe.Tables("Roba").AcceptChanges()
                     WbServListe.UpdateDst(StrSQLListe(2), IMELISTMDB, "ListPart", Me.dsListe, TConnStr3)
                 Else
                     DAcc.UpdateDstLok(StrSQLListe(1), IMELISTMDB, "Roba", Me.dsListe, TConnStr3)

@@ -261,10 +261,15 @@ Partial Public Class frmPovratnicaProd
                     ' The web and local branches write the same tables in the same order, header
                     ' TrgKnj before its DokStavke lines.
                     WS.UpdateDst(StrSQLP(1), IMEMDB, "TrgKnj", dsPovratnicaProd, TConnStr2)
+                    dsPovratnicaProd.Tables("TrgKnj").AcceptChanges()
                     WS.UpdateDst(StrSQLP(2), IMEMDB, "DokStavke", dsPovratnicaProd, TConnStr2)
+                    dsPovratnicaProd.Tables("DokStavke").AcceptChanges()
                     WS.UpdateDst(StrSQLP(3), IMEMDB, "Postava", dsPovratnicaProd, TConnStr2)
+                    dsPovratnicaProd.Tables("Postava").AcceptChanges()
                     WS.UpdateDst(StrSQLP(4), IMEMDB, "Dummy", dsPovratnicaProd, TConnStr2)
+                    dsPovratnicaProd.Tables("Dummy").AcceptChanges()
                     WS.UpdateDst(StrSQLP(6), IMEMDB, "TrgKnjOtpr", dsPovratnicaProd, TConnStr2)
+                    dsPovratnicaProd.Tables("TrgKnjOtpr").AcceptChanges()
                     WS.UpdateDst(StrSQLP(7), IMEMDB, "DokStavkeOtpr", dsPovratnicaProd, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "TrgKnj", dsPovratnicaProd, TConnStr2)
@@ -291,6 +296,7 @@ Partial Public Class frmPovratnicaProd
                     WS.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                     WS.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)
+                    dsListe.Tables("Roba").AcceptChanges()
                     WS.UpdateDst(StrSQLListe(2), IMELISTMDB, "ListPart", dsListe, TConnStr3)
                 Else
                     DAcc.UpdateDstLok(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)

@@ -23,6 +23,7 @@ Partial Public Class frmPredatnica
                     servis.Credentials = Cr
                     servis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     servis.UpdateDst(StrSQLPPrim(1), IMEMDB, "TrgKnj", dsPrimka, TConnStrPrim)
+                    dsPrimka.Tables("TrgKnj").AcceptChanges()
                     servis.UpdateDst(StrSQLPPrim(2), IMEMDB, "DokStavke", dsPrimka, TConnStrPrim)
                 Else
                     DAcc.UpdateDstLok(StrSQLPPrim(1), IMEMDB, "TrgKnj", dsPrimka, TConnStrPrim)

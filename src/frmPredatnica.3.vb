@@ -109,10 +109,15 @@ Partial Public Class frmPredatnica
                     ' Tables are sent in this fixed order, each with its own query from StrSQLP(1)
                     ' to StrSQLP(6); index 0 is not used here.
                     MojSer.UpdateDst(StrSQLP(1), IMEMDB, "ListaPredatnica", dsPredatnice, TConnStr2)
+                    dsPredatnice.Tables("ListaPredatnica").AcceptChanges()
                     MojSer.UpdateDst(StrSQLP(2), IMEMDB, "Predatnice", dsPredatnice, TConnStr2)
+                    dsPredatnice.Tables("Predatnice").AcceptChanges()
                     MojSer.UpdateDst(StrSQLP(3), IMEMDB, "Postava", dsPredatnice, TConnStr2)
+                    dsPredatnice.Tables("Postava").AcceptChanges()
                     MojSer.UpdateDst(StrSQLP(4), IMEMDB, "Dummy", dsPredatnice, TConnStr2)
+                    dsPredatnice.Tables("Dummy").AcceptChanges()
                     MojSer.UpdateDst(StrSQLP(5), IMEMDB, "ListRadNal", dsPredatnice, TConnStr2)
+                    dsPredatnice.Tables("ListRadNal").AcceptChanges()
                     MojSer.UpdateDst(StrSQLP(6), IMEMDB, "RadNalProizv", dsPredatnice, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "ListaPredatnica", dsPredatnice, TConnStr2)
@@ -139,6 +144,7 @@ Partial Public Class frmPredatnica
                     MojSer.Credentials = wc
                     MojSer.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     MojSer.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)
+                    dsListe.Tables("Roba").AcceptChanges()
                     MojSer.UpdateDst(StrSQLListe(2), IMELISTMDB, "ListPart", dsListe, TConnStr3)
                 Else
                     DAcc.UpdateDstLok(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)

@@ -274,8 +274,11 @@ Partial Public Class frmPrimka
 
 
                     MyService.UpdateDst(StrSQLP(1), IMEMDB, "TrgKnj", dsPrimka, TConnStr2)
+                    dsPrimka.Tables("TrgKnj").AcceptChanges()
                     MyService.UpdateDst(StrSQLP(2), IMEMDB, "DokStavke", dsPrimka, TConnStr2)
+                    dsPrimka.Tables("DokStavke").AcceptChanges()
                     MyService.UpdateDst(StrSQLP(3), IMEMDB, "Postava", dsPrimka, TConnStr2)
+                    dsPrimka.Tables("Postava").AcceptChanges()
                     MyService.UpdateDst(StrSQLP(4), IMEMDB, "Dummy", dsPrimka, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "TrgKnj", dsPrimka, TConnStr2)
@@ -307,6 +310,7 @@ Partial Public Class frmPrimka
                     MyService.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                     MyService.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)
+                    dsListe.Tables("Roba").AcceptChanges()
                     MyService.UpdateDst(StrSQLListe(2), IMELISTMDB, "ListPart", dsListe, TConnStr3)
                 Else
 

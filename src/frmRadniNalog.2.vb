@@ -294,6 +294,7 @@ Partial Public Class frmRadniNalog
                         NNA.Credentials = cred
                         NNA.Url = "http://" & IP_webservisa & "/RensaVia/FenmeFen.asmx"
                         NNA.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)
+                        dsListe.Tables("Roba").AcceptChanges()
                         NNA.UpdateDst(StrSQLListe(2), IMELISTMDB, "Normativ", dsListe, TConnStr3)
                     Else
                         DAcc.UpdateDstLok(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)
@@ -319,8 +320,11 @@ Partial Public Class frmRadniNalog
                     NNA.Credentials = cred
                     NNA.Url = "http://" & IP_webservisa & "/RensaVia/FenmeFen.asmx"
                     NNA.UpdateDst(StrSQLP(1), IMEMDB, "ListRadNal", dsRadniNalog, TConnStr2)
+                    dsRadniNalog.Tables("ListRadNal").AcceptChanges()
                     NNA.UpdateDst(StrSQLP(2), IMEMDB, "RadniNalozi", dsRadniNalog, TConnStr2)
+                    dsRadniNalog.Tables("RadniNalozi").AcceptChanges()
                     NNA.UpdateDst(StrSQLP(4), IMEMDB, "Postava", dsRadniNalog, TConnStr2)
+                    dsRadniNalog.Tables("Postava").AcceptChanges()
                     NNA.UpdateDst(StrSQLP(5), IMEMDB, "Dummy", dsRadniNalog, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "ListRadNal", dsRadniNalog, TConnStr2)

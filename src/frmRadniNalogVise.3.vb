@@ -95,6 +95,7 @@ Partial Public Class frmRadniNalogVise
                         ' the web service when PREKO_WEB_SERVISA is set, the local database
                         ' otherwise.
                         WebProxy.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)
+                        dsListe.Tables("Roba").AcceptChanges()
                         WebProxy.UpdateDst(StrSQLListe(2), IMELISTMDB, "Normativ", dsListe, TConnStr3)
                     Else
                         DAcc.UpdateDstLok(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)
@@ -123,9 +124,13 @@ Partial Public Class frmRadniNalogVise
                     WebProxy.Credentials = nc
                     WebProxy.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     WebProxy.UpdateDst(StrSQLP(1), IMEMDB, "ListRadNal", dsRadniNalog, TConnStr2)
+                    dsRadniNalog.Tables("ListRadNal").AcceptChanges()
                     WebProxy.UpdateDst(StrSQLP(2), IMEMDB, "RadniNalozi", dsRadniNalog, TConnStr2)
+                    dsRadniNalog.Tables("RadniNalozi").AcceptChanges()
                     WebProxy.UpdateDst(StrSQLP(3), IMEMDB, "RadNalProizv", dsRadniNalog, TConnStr2)
+                    dsRadniNalog.Tables("RadNalProizv").AcceptChanges()
                     WebProxy.UpdateDst(StrSQLP(5), IMEMDB, "Postava", dsRadniNalog, TConnStr2)
+                    dsRadniNalog.Tables("Postava").AcceptChanges()
                     WebProxy.UpdateDst(StrSQLP(6), IMEMDB, "Dummy", dsRadniNalog, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "ListRadNal", dsRadniNalog, TConnStr2)

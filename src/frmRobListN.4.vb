@@ -46,11 +46,17 @@ Partial Public Class frmRobListN
                     mWebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                     mWebServis.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", dsRobList, TConnStr3)
+                    dsRobList.Tables("Roba").AcceptChanges()
                     mWebServis.UpdateDst(StrSQLListe(2), IMELISTMDB, "Postava", dsRobList, TConnStr3)
+                    dsRobList.Tables("Postava").AcceptChanges()
                     mWebServis.UpdateDst(StrSQLListe(3), IMELISTMDB, "Dummy", dsRobList, TConnStr3)
+                    dsRobList.Tables("Dummy").AcceptChanges()
                     mWebServis.UpdateDst(StrSQLListe(4), IMELISTMDB, "ListGrp", dsRobList, TConnStr3)
+                    dsRobList.Tables("ListGrp").AcceptChanges()
                     mWebServis.UpdateDst(StrSQLListe(5), IMELISTMDB, "ListUsl", dsRobList, TConnStr3)
+                    dsRobList.Tables("ListUsl").AcceptChanges()
                     mWebServis.UpdateDst(StrSQLListe(6), IMELISTMDB, "ListTbr", dsRobList, TConnStr3)
+                    dsRobList.Tables("ListTbr").AcceptChanges()
                     mWebServis.UpdateDst(StrSQLListe(7), IMELISTMDB, "Normativ", dsRobList, TConnStr3)
 
                 Else

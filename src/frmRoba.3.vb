@@ -183,7 +183,9 @@ Partial Public Class frmRoba
                 RensaVia.Credentials = netCredential
                 RensaVia.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 RensaVia.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", dsRoba, TConnStr3)
+                dsRoba.Tables("Roba").AcceptChanges()
                 RensaVia.UpdateDst(StrSQLListe(2), IMELISTMDB, "Postava", dsRoba, TConnStr3)
+                dsRoba.Tables("Postava").AcceptChanges()
                 RensaVia.UpdateDst(StrSQLListe(3), IMELISTMDB, "Dummy", dsRoba, TConnStr3)
             Else
                 'ažuriram tablice na lokalnoj mašini

@@ -944,6 +944,7 @@ Public Class frmSpremiSaljiBaze
                         rNetTest.Credentials = rNetcr
                         rNetTest.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                         rNetTest.UpdateDst(StrSQLP(i), CType(ImeBazeG, String), ImenaTablica(i), dsDataset, CType(TekConnStr, String))
+                        dsDataset.Tables(ImenaTablica(i)).AcceptChanges()
                     Else
                         DAcc.UpdateDstLok(StrSQLP(i), CType(ImeBazeG, String), ImenaTablica(i), dsDataset, CType(TekConnStr, String))
                     End If

@@ -124,7 +124,9 @@ Public Class frmSrediViseProizv
                     ws.Credentials = MyCrdntls
                     ws.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     ws.UpdateDst(StrSQLP(1), ZDekl.IMEMDB, "ListRadNal", dsSrediProizvode, TConnStr2)
+                    dsSrediProizvode.Tables("ListRadNal").AcceptChanges()
                     ws.UpdateDst(StrSQLP(2), ZDekl.IMEMDB, "RadniNalozi", dsSrediProizvode, TConnStr2)
+                    dsSrediProizvode.Tables("RadniNalozi").AcceptChanges()
                     ws.UpdateDst(StrSQLP(3), ZDekl.IMEMDB, "RadNalProizv", dsSrediProizvode, TConnStr2)
 
 

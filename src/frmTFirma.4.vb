@@ -233,6 +233,7 @@ Partial Public Class frmTFirma
         ws.Credentials = nc
         ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
         ws.UpdateDst(StrSQLListe(3), IMELISTMDB, "ListTbr", dsListe, TConnStr3)
+        dsListe.Tables("ListTbr").AcceptChanges()
         ws.UpdateDst(StrSQLListe(4), IMELISTMDB, "Roba", dsListe, TConnStr3)
 
       Else

@@ -147,10 +147,15 @@ Partial Public Class frmTrebovanje
                     a.Url = "http://" & ZDekl.IP_webservisa & "/RensaVia/FenmeFen.asmx"
 
                     a.UpdateDst(StrSQLP(1), ZDekl.IMEMDB, "TrgKnj", dsTrebovanje, TConnStr2)
+                    dsTrebovanje.Tables("TrgKnj").AcceptChanges()
                     a.UpdateDst(StrSQLP(2), ZDekl.IMEMDB, "DokStavke", dsTrebovanje, TConnStr2)
+                    dsTrebovanje.Tables("DokStavke").AcceptChanges()
                     a.UpdateDst(StrSQLP(3), ZDekl.IMEMDB, "Postava", dsTrebovanje, TConnStr2)
+                    dsTrebovanje.Tables("Postava").AcceptChanges()
                     a.UpdateDst(StrSQLP(4), ZDekl.IMEMDB, "Dummy", dsTrebovanje, TConnStr2)
+                    dsTrebovanje.Tables("Dummy").AcceptChanges()
                     a.UpdateDst(StrSQLP(6), ZDekl.IMEMDB, "RadniNalozi", dsTrebovanje, TConnStr2)
+                    dsTrebovanje.Tables("RadniNalozi").AcceptChanges()
                     a.UpdateDst(StrSQLP(7), ZDekl.IMEMDB, "ListRadNal", dsTrebovanje, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), ZDekl.IMEMDB, "TrgKnj", dsTrebovanje, TConnStr2)
@@ -175,6 +180,7 @@ Partial Public Class frmTrebovanje
                     b.Url = "http://" & ZDekl.IP_webservisa & "/RensaVia/FenmeFen.asmx"
 
                     b.UpdateDst(StrSQLListe(1), ZDekl.IMELISTMDB, "Roba", dsListe, TConnStr3)
+                    dsListe.Tables("Roba").AcceptChanges()
                     b.UpdateDst(StrSQLListe(2), ZDekl.IMELISTMDB, "Normativ", dsListe, TConnStr3)
                 Else
                     DAcc.UpdateDstLok(StrSQLListe(1), ZDekl.IMELISTMDB, "Roba", dsListe, TConnStr3)

@@ -21,12 +21,19 @@ Partial Public Class frmTrebovanjeVise
                     ADCWebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                     ADCWebServis.UpdateDst(StrSQLP(1), IMEMDB, "TrgKnj", dsTrebovanje, TConnStr2)
+                    dsTrebovanje.Tables("TrgKnj").AcceptChanges()
                     ADCWebServis.UpdateDst(StrSQLP(2), IMEMDB, "DokStavke", dsTrebovanje, TConnStr2)
+                    dsTrebovanje.Tables("DokStavke").AcceptChanges()
                     ADCWebServis.UpdateDst(StrSQLP(3), IMEMDB, "TrebProizv", dsTrebovanje, TConnStr2)
+                    dsTrebovanje.Tables("TrebProizv").AcceptChanges()
                     ADCWebServis.UpdateDst(StrSQLP(4), IMEMDB, "Postava", dsTrebovanje, TConnStr2)
+                    dsTrebovanje.Tables("Postava").AcceptChanges()
                     ADCWebServis.UpdateDst(StrSQLP(5), IMEMDB, "Dummy", dsTrebovanje, TConnStr2)
+                    dsTrebovanje.Tables("Dummy").AcceptChanges()
                     ADCWebServis.UpdateDst(StrSQLP(7), IMEMDB, "RadniNalozi", dsTrebovanje, TConnStr)
+                    dsTrebovanje.Tables("RadniNalozi").AcceptChanges()
                     ADCWebServis.UpdateDst(StrSQLP(8), IMEMDB, "ListRadNal", dsTrebovanje, TConnStr2)
+                    dsTrebovanje.Tables("ListRadNal").AcceptChanges()
                     ADCWebServis.UpdateDst(StrSQLP(9), IMEMDB, "RadNalProizv", dsTrebovanje, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "TrgKnj", dsTrebovanje, TConnStr2)
@@ -52,6 +59,7 @@ Partial Public Class frmTrebovanjeVise
                     ADCWebServis.Credentials = Credentials
                     ADCWebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     ADCWebServis.UpdateDst(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)
+                    dsListe.Tables("Roba").AcceptChanges()
                     ADCWebServis.UpdateDst(StrSQLListe(2), IMELISTMDB, "Normativ", dsListe, TConnStr3)
                 Else
                     DAcc.UpdateDstLok(StrSQLListe(1), IMELISTMDB, "Roba", dsListe, TConnStr3)

@@ -219,6 +219,7 @@ Public Class frmUcitListArt
 
                 'treba paziti redoslijed prvo master pa detail...obratiti paznu kod liste vrsta polja (tu se ubacuju polja koja imaju decimalne)
                 ws.UpdateDst(StrSQLListeTemp(1), ImeTempBazeRob, "Roba", dsRobListTemp, TConnStr2)
+                dsRobListTemp.Tables("Roba").AcceptChanges()
                 ws.UpdateDst(StrSQLListeTemp(2), ImeTempBazeRob, "Dummy", dsRobListTemp, TConnStr2)
             Else
                 DAcc.UpdateDstLok(StrSQLListeTemp(1), ImeTempBazeRob, "Roba", dsRobListTemp, TConnStr2)
@@ -310,6 +311,7 @@ Public Class frmUcitListArt
 
                 'treba paziti redoslijed prvo master pa detail...obratiti paznu kod liste vrsta polja (tu se ubacuju polja koja imaju decimalne)
                 ws.UpdateDst(StrSQLListe(1), ZDekl.IMELISTMDB, "Roba", dsRobList, TConnStr3)
+                dsRobList.Tables("Roba").AcceptChanges()
                 ws.UpdateDst(StrSQLListe(2), ZDekl.IMELISTMDB, "Dummy", dsRobList, TConnStr3)
             Else
                 DAcc.UpdateDstLok(StrSQLListe(1), ZDekl.IMELISTMDB, "Roba", dsRobList, TConnStr3)

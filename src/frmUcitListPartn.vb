@@ -325,6 +325,7 @@ Public Class frmUcitListPartn
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                 ws.UpdateDst(StrSQLPTemp(1), ImeTempBazePartn, "ListPart", dsPartneriTemp, TConnStr2)
+                dsPartneriTemp.Tables("ListPart").AcceptChanges()
                 ws.UpdateDst(StrSQLPTemp(2), ImeTempBazePartn, "Dummy", dsPartneriTemp, TConnStr2)
 
             Else
@@ -538,6 +539,7 @@ Public Class frmUcitListPartn
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                 ws.UpdateDst(StrSQLP(1), IMELISTMDB, "ListPart", dsPartneri, TConnStr3)
+                dsPartneri.Tables("ListPart").AcceptChanges()
                 ws.UpdateDst(StrSQLP(2), IMELISTMDB, "Dummy", dsPartneri, TConnStr3)
 
             Else

@@ -177,7 +177,9 @@ Public Class frmVratiStanje
                     ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"    'web server
 
                     ws.UpdateDst(StrSQLP(1), IMEMDB, "TrgKnj", dsVratiStanje, TConnStr2)
+                    dsVratiStanje.Tables("TrgKnj").AcceptChanges()
                     ws.UpdateDst(StrSQLP(2), IMEMDB, "DokStavke", dsVratiStanje, TConnStr2)
+                    dsVratiStanje.Tables("DokStavke").AcceptChanges()
                     ws.UpdateDst(StrSQLP(5), IMEMDB, "InvListe", dsVratiStanje, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(1), IMEMDB, "TrgKnj", dsVratiStanje, TConnStr2)

@@ -618,6 +618,7 @@ Public Class frmZakljucak
                     ws.Credentials = cc
                     ws.Url = "http://" & ZDekl.IP_webservisa & "/RensaVia/FenmeFen.asmx"
                     ws.UpdateDst(StrSQLPS(1), ZDekl.IMEMDB, "TrgKnj", dsZakljS, TConnStr2)
+                    dsZakljS.Tables("TrgKnj").AcceptChanges()
                     ws.UpdateDst(StrSQLPS(2), ZDekl.IMEMDB, "DokStavke", dsZakljS, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLPS(1), ZDekl.IMEMDB, "TrgKnj", dsZakljS, TConnStr2)
@@ -654,6 +655,7 @@ Public Class frmZakljucak
                     ws.Credentials = cc
                     ws.Url = "http://" & ZDekl.IP_webservisa & "/RensaVia/FenmeFen.asmx"
                     ws.UpdateDst(StrSQLPN(1), ZDekl.IMEMDB, "TrgKnj", dsZakljN, TConnStr3)
+                    dsZakljN.Tables("TrgKnj").AcceptChanges()
                     ws.UpdateDst(StrSQLPN(2), ZDekl.IMEMDB, "DokStavke", dsZakljN, TConnStr3)
                 Else
                     DAcc.UpdateDstLok(StrSQLPN(1), ZDekl.IMEMDB, "TrgKnj", dsZakljN, TConnStr3)
