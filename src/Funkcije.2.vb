@@ -34,8 +34,9 @@ Partial Module Funkcije
                 WS.PreAuthenticate = True
                 WS.Credentials = CredentialCache
                 WS.Url = "http://" & IP_webservisa & "/RensaVia/FenmeFen.asmx"
-                If WS.obaviSQLkomandu(Cmd, TConnStr) <> "5" Then
-                    MsgBox(WS.obaviSQLkomandu(Cmd, TConnStr))
+                Dim Odgovor As String = WS.obaviSQLkomandu(Cmd, TConnStr)
+                If Odgovor <> "5" Then
+                    MsgBox(Odgovor)
                 End If
             Else
                 If (DAcc.obaviSQLkomanduLok(Cmd, TConnStr)) <> 5 Then
@@ -366,8 +367,9 @@ Partial Module Funkcije
                 WS.PreAuthenticate = True
                 WS.Credentials = CredentialCache
                 WS.Url = "http://" & IP_webservisa & "/RensaVia/FenmeFen.asmx"
-                If WS.obaviSQLkomandu(Cmd, TConnStr) <> "5" Then
-                    MsgBox("KamStope " & WS.obaviSQLkomandu(Cmd, TConnStr))
+                Dim Odgovor As String = WS.obaviSQLkomandu(Cmd, TConnStr)
+                If Odgovor <> "5" Then
+                    MsgBox("KamStope " & Odgovor)
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(Cmd, TConnStr) <> 5 Then
@@ -396,8 +398,9 @@ Partial Module Funkcije
                 WS.PreAuthenticate = True
                 WS.Credentials = CredentialCache
                 WS.Url = "http://" & IP_webservisa & "/RensaVia/FenmeFen.asmx"
-                If WS.obaviSQLkomandu(Cmd, TConnStr) <> "5" Then
-                    MsgBox("MailPodaci " & WS.obaviSQLkomandu(Cmd, TConnStr))
+                Dim Odgovor As String = WS.obaviSQLkomandu(Cmd, TConnStr)
+                If Odgovor <> "5" Then
+                    MsgBox("MailPodaci " & Odgovor)
                 End If
             Else
                 If DAcc.obaviSQLkomanduLok(Cmd, TConnStr) <> 5 Then

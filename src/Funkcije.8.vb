@@ -1227,8 +1227,9 @@ Partial Module Funkcije
 
                 ws.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
-                If Not ws.obaviSQLkomandu(Upit15, ZDekl.TConnStr) = "5" Then
-                    MsgBox("IzlNar " & ws.obaviSQLkomandu(Upit15, ZDekl.TConnStr))
+                Dim Odgovor As String = ws.obaviSQLkomandu(Upit15, ZDekl.TConnStr)
+                If Not Odgovor = "5" Then
+                    MsgBox("IzlNar " & Odgovor)
                 End If
             Else
 
