@@ -153,6 +153,8 @@ Partial Module Funkcije
             rpt.SetDataSource(dsRPT)
             rpt.RecordSelectionFormula = ReportFormula
             rpt.PrintToPrinter(1, True, 0, 0)
+            rpt.Close()
+            rpt.Dispose()
             frstatus.Close()
         End If
     End Sub
