@@ -19,6 +19,7 @@ Partial Module Funkcije
         Status.TopMost = True
         Status.Show("Nadopunjujem bazu podataka virmani...")
         Status.TopMost = True
+        Try
 
         DodajPolje(TBaza, "Virmani", "Oznaka", "Int")
         DodajPolje(TBaza, "Virmani", "BrStr", "Int")
@@ -154,7 +155,9 @@ Partial Module Funkcije
         DodajPolje(TBaza, "Grupe", "S301OIBPLAT", "NVarChar(11)")
         'Grupe S301
 
-        Status.Close()
+        Finally
+            Status.Close()
+        End Try
     End Sub
     Public Sub TUpdateRetke(ByVal TDataTable As DataTable)
         For Each Redak As DataRow In TDataTable.Rows
