@@ -349,7 +349,7 @@ Public Class frmArhive
             Case "Obrtničko knjigovodstvo"
                 BModula = 8
             Case "Ugostiteljstvo"
-                BModula = 9
+                BModula = 12
         End Select
 
 
