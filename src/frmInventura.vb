@@ -480,7 +480,7 @@ Public Class frmInventura
 
                 Jcj0 = vPc * Row1.Item("Razlika")
                 PW = Jcj0 * (1 + (StP / 100)) - (Jcj0)
-                Repro = CDbl(Val(Format(PW, "FIXED")))
+                Repro = CDbl(Format(PW, "FIXED"))
                 Row.Item("PDV") = Repro
 
                 Row.Item("Ulaz") = 0
@@ -532,7 +532,7 @@ Public Class frmInventura
 
                 Jcj0 = (-1) * vPc * Row1.Item("Razlika")
                 PW = Jcj0 * (1 + (StP / 100)) - (Jcj0)
-                Repro = CDbl(Val(Format(PW, "FIXED")))
+                Repro = CDbl(Format(PW, "FIXED"))
                 Row.Item("PDV") = Repro
 
                 Row.Item("Ulaz") = 0

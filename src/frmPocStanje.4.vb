@@ -123,7 +123,7 @@ Partial Public Class frmPocStanje
                     End If
                 End If
                 If DVr("Kolicina") > 0 Then
-                    MarzaIznosPro = Val(Format((NC / DVr("Kolicina")), "Fixed"))
+                    MarzaIznosPro = CDbl(Format((NC / DVr("Kolicina")), "Fixed"))
                 Else
                     MarzaIznosPro = 0
                 End If
@@ -160,7 +160,7 @@ Partial Public Class frmPocStanje
                     End If
                 End If
                 If DVr("Kolicina") > 0 Then
-                    MarzaIznosPro = Val(Format((NC / DVr("Kolicina")), "Fixed"))
+                    MarzaIznosPro = CDbl(Format((NC / DVr("Kolicina")), "Fixed"))
                 Else
                     MarzaIznosPro = 0
                 End If

@@ -148,7 +148,7 @@ Partial Public Class frmPovratnicaProd
             ' NV is stored negated while the margin uses the positive sum. With UkNV 100 and
             ' PVBPDV 150, NV is -100 and Marza is 50.
             TrgKnjDR.Item("NV") = -UkNV
-            TrgKnjDR.Item("Marza") = Val(Format(TrgKnjDR.Item("PVBPDV") - UkNV, "Fixed"))
+            TrgKnjDR.Item("Marza") = CDbl(Format(TrgKnjDR.Item("PVBPDV") - UkNV, "Fixed"))
 
             ' EndEdit commits the edit to the ledger row.
             TrgKnjDR.EndEdit()

@@ -50,10 +50,10 @@ Partial Public Class frmRobListN
                         sgr = dr.Item("SifraGrupe")
                         ' VLPCENE chooses whether PC or MPC is paired with PCVal.
                         If VLPCENE = True Then
-                            Dim NVal = Val(Format(dr.Item("PC") * (1 / TTecaj), "fixed"))
+                            Dim NVal = CDbl(Format(dr.Item("PC") * (1 / TTecaj), "fixed"))
                             dr.Item("PCVal") = NVal
                         Else
-                            Dim MPVal = Val(Format(dr.Item("MPC") * (1 / TTecaj), "fixed"))
+                            Dim MPVal = CDbl(Format(dr.Item("MPC") * (1 / TTecaj), "fixed"))
                             dr.Item("PCVal") = MPVal
                         End If
                         dr.EndEdit()
@@ -64,10 +64,10 @@ Partial Public Class frmRobListN
                         sgr = dr.Item("SifraGrupe")
                         If PreslSifraGrupeCene = sgr Then
                             If VLPCENE = True Then
-                                Dim NVal = Val(Format(dr.Item("PC") * (1 / TTecaj), "fixed"))
+                                Dim NVal = CDbl(Format(dr.Item("PC") * (1 / TTecaj), "fixed"))
                                 dr.Item("PCVal") = NVal
                             Else
-                                Dim MPVal = Val(Format(dr.Item("MPC") * (1 / TTecaj), "fixed"))
+                                Dim MPVal = CDbl(Format(dr.Item("MPC") * (1 / TTecaj), "fixed"))
                                 dr.Item("PCVal") = MPVal
                             End If
                             dr.EndEdit()
@@ -82,12 +82,12 @@ Partial Public Class frmRobListN
                     For Each drv As DataRowView In RobaDV
                         Dim dr As DataRow = drv.Row
                         If VLPCENE = True Then
-                            Dim NVal = Val(Format(dr.Item("PCVal") / (1 / TTecaj), "fixed"))
+                            Dim NVal = CDbl(Format(dr.Item("PCVal") / (1 / TTecaj), "fixed"))
                             dr.Item("PC") = NVal
                             dr.Item("PCsaPDV") = NVal * (1 + dr.Item("StopaPDV") / 100)
                         Else
                             ' The MPC branch leaves PCsaPDV as it was.
-                            Dim MPVal = Val(Format(dr.Item("PCVal") / (1 / TTecaj), "fixed"))
+                            Dim MPVal = CDbl(Format(dr.Item("PCVal") / (1 / TTecaj), "fixed"))
                             dr.Item("MPC") = MPVal
                         End If
                         dr.EndEdit()
@@ -98,11 +98,11 @@ Partial Public Class frmRobListN
                         sgr = dr.Item("SifraGrupe")
                         If PreslSifraGrupeCene = sgr Then
                             If VLPCENE = True Then
-                                Dim NVal = Val(Format(dr.Item("PCVal") / (1 / TTecaj), "fixed"))
+                                Dim NVal = CDbl(Format(dr.Item("PCVal") / (1 / TTecaj), "fixed"))
                                 dr.Item("PC") = NVal
                                 dr.Item("PCsaPDV") = NVal * (1 + dr.Item("StopaPDV") / 100)
                             Else
-                                Dim MPVal = Val(Format(dr.Item("PCVal") / (1 / TTecaj), "fixed"))
+                                Dim MPVal = CDbl(Format(dr.Item("PCVal") / (1 / TTecaj), "fixed"))
                                 dr.Item("MPC") = MPVal
                             End If
                             dr.EndEdit()
