@@ -376,6 +376,7 @@ Partial Module Funkcije
                 ws.Credentials = ovaKorisIme
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 ws.UpdateDst(MtrString(1), IMELISTMDB, "PorDopr", tDs, STRINGGG)
+                tDs.Tables("PorDopr").AcceptChanges()
                 ws.UpdateDst(MtrString(2), IMELISTMDB, "PlaKonstante", tDs, STRINGGG)
             Else
                 DAcc.UpdateDstLok(MtrString(1), IMELISTMDB, "PorDopr", tDs, STRINGGG)

@@ -363,7 +363,9 @@ Public Class fmTipArtikla
                 ws.Url = "http://" & ZDekl.IP_webservisa & "/RensaVia/FenmeFen.asmx"
 
                 ws.UpdateDst(StrSQLListe(1), ZDekl.IMELISTMDB, "Normativ", dsTipArtikla, TConnStr3)
+                dsTipArtikla.Tables("Normativ").AcceptChanges()
                 ws.UpdateDst(StrSQLListe(3), ZDekl.IMELISTMDB, "Postava", dsTipArtikla, TConnStr3)
+                dsTipArtikla.Tables("Postava").AcceptChanges()
                 ws.UpdateDst(StrSQLListe(4), ZDekl.IMELISTMDB, "Dummy", dsTipArtikla, TConnStr3)
 
             Else   'lokalno preko TCP

@@ -522,8 +522,10 @@ Public Class frmDnevnik
                     ws.Credentials = crdntls
                     ws.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                     ws.UpdateDst(StrSQLP(1), ZDekl.IMEMDB, "DokStavke", dsDnevnik, TConnStr2)
+                    dsDnevnik.Tables("DokStavke").AcceptChanges()
 
                     ws.UpdateDst(StrSQLP(2), ZDekl.IMEMDB, "Postava", dsDnevnik, TConnStr2)
+                    dsDnevnik.Tables("Postava").AcceptChanges()
                     ws.UpdateDst(StrSQLP(3), ZDekl.IMEMDB, "Dummy", dsDnevnik, TConnStr2)
 
                 Else
