@@ -1005,6 +1005,7 @@ Public Class frmListaPredatnica
 
 
         DAcc = New DataAccessLayer.DataAccess
+        dsListaPrimki.Clear()
 
         If ZDekl.PREKO_WEB_SERVISA = True Then
             Dim userCredentials As NetworkCredential = New NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
