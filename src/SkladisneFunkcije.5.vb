@@ -144,6 +144,10 @@ If PozTK > -1 Then
         RowTK.EndEdit()
     End If
 End If
+TDSDV.Sort = TSort
+TDSDV.RowFilter = TFilter
+TTKDV.RowFilter = TKTFilter
+TTKDV.Sort = TKTSort
 Exit Sub
 L0:
 MsgBox("Greska: " & Chr(13) & Err.Description & Chr(13) & "Nastavljamo ...")
