@@ -15,6 +15,7 @@ Friend Module Ekran
     Private ReadOnly Obradjeni As New HashSet(Of Form)
     Private ReadOnly Aktivirani As New HashSet(Of Form)
     Private WithEvents Sat As System.Windows.Forms.Timer
+    Private ReadOnly Ucitana As FieldInfo = GetType(Form).GetField("is_loaded", BindingFlags.Instance Or BindingFlags.NonPublic)
 
     ''' <summary>Runs akcija once on each form of type T that opens from now on.</summary>
     Friend Sub KadSeOtvori(Of T As Form)(akcija As Action(Of T))
@@ -39,6 +40,8 @@ Friend Module Ekran
                 Dim gumb = If(gumbi.FirstOrDefault(Function(b) b.DialogResult = Odgovor), gumbi.FirstOrDefault())
                 f.BeginInvoke(Sub() If gumb IsNot Nothing Then gumb.PerformClick() Else f.Close())
             ElseIf Akcije.ContainsKey(f.GetType()) Then
+                ' Mono shows a form before its Load ends; a Load that pumps messages (a status window) must end first.
+                If Not CBool(Ucitana.GetValue(f)) Then Continue For
                 Obradjeni.Add(f)
                 Dim akcija = Akcije(f.GetType())
                 f.BeginInvoke(Sub() akcija(f))
