@@ -94,7 +94,8 @@ Partial Public Class frmTrebovanje
             End If
 
         Catch ex As Exception
-            ' The error is only shown. e.Cancel is not set here, so the form still closes.
+            ' The error is shown and e.Cancel is set, so the form stays open.
+            e.Cancel = True
             MessageBox.Show(ex.Message)
         End Try
     End Sub

@@ -69,6 +69,7 @@ Partial Public Class frmTrebovanjeVise
                 End If
             End If
         Catch ex As Exception
+            e.Cancel = True
             MessageBox.Show(ex.Message)
         End Try
     End Sub
