@@ -16,9 +16,14 @@ Public Class frmInventura
     Dim TekPath, DUGME, TPoz, TekPoz, TekPozTrgKnj, PocetniDatum, TPozDS As Object
     Dim marked() As Long
     Private _searchString As String = String.Empty
+    Private UcitavanjeNeuspjelo As Boolean = False
     Dim UkPVSaPDV, UkPVBPDVUl, UkPDVUl, UkPVSaPDVUl, UkPVSaPDVIzl, UkPVBPDVizl, UkPDVIzl, UkIzlIznNV As Object
     Private Sub frmInventura_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
+            If UcitavanjeNeuspjelo Then
+                If NOVIDOK Then PONISTI = True
+                Exit Sub
+            End If
             If DUGME = True Then
                 If NOVIDOK = False Then
                     If chkOmogIzm.Checked = False Then Exit Sub
@@ -189,6 +194,8 @@ Public Class frmInventura
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            UcitavanjeNeuspjelo = True
+            Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf Me.Close))
         End Try
     End Sub
 

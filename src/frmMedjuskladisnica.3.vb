@@ -1,8 +1,14 @@
 Partial Public Class frmMedjuskladisnica
     Inherits System.Windows.Forms.Form
 
+    Private UcitavanjeNeuspjelo As Boolean = False
+
     Private Sub frmMedjuskladisnica_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         Try
+            If UcitavanjeNeuspjelo Then
+                If Dekl.NOVIDOK Then ZDekl.PONISTI = True
+                Exit Sub
+            End If
             If DUGME = True Then
                 If Dekl.NOVIDOK = False Then
                     If chkOmogIzm.Checked = False Then Exit Sub
@@ -226,6 +232,8 @@ Partial Public Class frmMedjuskladisnica
 
         Catch errVar As Exception
             MessageBox.Show(errVar.Message)
+            UcitavanjeNeuspjelo = True
+            Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf Me.Close))
         End Try
     End Sub
 

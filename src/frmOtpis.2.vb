@@ -4,6 +4,7 @@ Partial Public Class frmOtpis
     Inherits System.Windows.Forms.Form
 
     Private WithEvents DAcc As DataAccessLayer.DataAccess
+    Private UcitavanjeNeuspjelo As Boolean = False
 
 
     ''' <summary>
@@ -14,6 +15,10 @@ Partial Public Class frmOtpis
     Private Sub frmOtpis_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim Rezultat As Object
         Try
+            If UcitavanjeNeuspjelo Then
+                If NOVIDOK Then PONISTI = True
+                Exit Sub
+            End If
             If DUGME = True Then                '******* OK *****
                 ' An existing document closes without saving unless editing was enabled with
                 ' chkOmogIzm.

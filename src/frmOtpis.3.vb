@@ -153,6 +153,8 @@ Partial Public Class frmOtpis
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            UcitavanjeNeuspjelo = True
+            Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf Me.Close))
         End Try
 
 

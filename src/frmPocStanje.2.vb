@@ -2,9 +2,11 @@ Partial Public Class frmPocStanje
     Inherits System.Windows.Forms.Form
 
     Private WithEvents DAcc As DataAccessLayer.DataAccess
+    Private UcitavanjeNeuspjelo As Boolean = False
 
     Private Sub frmPocStanje_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
+            If UcitavanjeNeuspjelo Then Exit Sub
 
             ' Saving runs only when DUGME is True. An existing entry (NOVOPOCST False) is saved
             ' only when chkOmogIzm is checked; otherwise the form closes without saving.

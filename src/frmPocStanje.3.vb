@@ -188,6 +188,8 @@ Partial Public Class frmPocStanje
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            UcitavanjeNeuspjelo = True
+            Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf Me.Close))
         End Try
     End Sub
 

@@ -18,11 +18,16 @@ Partial Public Class frmRadniNalog
     'nove promenljive
     Dim WithEvents DAcc As DataAccessLayer.DataAccess
     Dim TekPath As Object
+    Private UcitavanjeNeuspjelo As Boolean = False
 #End Region
 
 #Region " Subs and Functions "
     Private Sub frmRadniNalog_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
+            If UcitavanjeNeuspjelo Then
+                If NOVIDOK Then ponisti = True
+                Exit Sub
+            End If
             If DUGME = True Then
                 If Kontrola() > 0 Then
                     e.Cancel = True
@@ -207,6 +212,8 @@ Partial Public Class frmRadniNalog
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            UcitavanjeNeuspjelo = True
+            Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf Me.Close))
         End Try
 
     End Sub

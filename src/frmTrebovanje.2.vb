@@ -28,6 +28,10 @@ Partial Public Class frmTrebovanje
     ''' </summary>
     Private Sub IntIzdatnica_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         Try
+            If UcitavanjeNeuspjelo Then
+                If Dekl.NOVIDOK Then ZDekl.PONISTI = True
+                Exit Sub
+            End If
 
             If DUGME = True Then
                 ' An existing document is saved only when chkOmogIzm is ticked. Otherwise OTVOBRCN

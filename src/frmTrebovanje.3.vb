@@ -7,11 +7,12 @@ Partial Public Class frmTrebovanje
 
 
     Dim TConnStr2, TConnStr3 As Object
+    Private UcitavanjeNeuspjelo As Boolean = False
 
     ''' <summary>
     ''' Loads header, lines and lists, binds them to the controls, then locks the form according to
     ''' whether the document is new and what the user may do. Any exception is shown as a message
-    ''' box, and the form stays open with whatever was bound before the failure.
+    ''' box, and the form closes.
     ''' </summary>
     Private Sub IntIzdatnica_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
@@ -243,6 +244,8 @@ Partial Public Class frmTrebovanje
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            UcitavanjeNeuspjelo = True
+            Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf Me.Close))
         End Try
     End Sub
     ''' <summary>

@@ -14,9 +14,14 @@ Partial Public Class frmTrebovanjeVise
     Inherits System.Windows.Forms.Form
 
     Private WithEvents DAcc As DataAccess
+    Private UcitavanjeNeuspjelo As Boolean = False
 
     Private Sub frmTrebovanjeVise_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
+            If UcitavanjeNeuspjelo Then
+                If NOVIDOK Then PONISTI = True
+                Exit Sub
+            End If
             If DUGME = True Then
                 If NOVIDOK = False Then
                     OTVOBRCN = True
@@ -333,6 +338,8 @@ Partial Public Class frmTrebovanjeVise
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            UcitavanjeNeuspjelo = True
+            Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf Me.Close))
         End Try
     End Sub
 
