@@ -54,6 +54,8 @@ Partial Public Class frmRadniNalogVise
                     NarKol = BrojKomada * RedakN("Kolicina")
 
                     BrRedova = -1
+                    ZadnjaCij = 0
+                    Dekl.preslJed_mj = ""
                     BrRedova = RobaDV.Find(Dekl.preslSifra)
 
                     If BrRedova > -1 Then

@@ -42,10 +42,11 @@ Partial Public Class frmTrebovanje
                         Dim NormKol = drNorm.Item("Kolicina")
                         Dim PotrebnaKolicina = BrKom * drNorm.Item("Kolicina")
                         Dim i = -1
+                        Dekl.preslJed_mj = ""
                         ' Find searches RobaDV's sort key and returns -1 when the code is absent.
-                        ' In that case only Sifra and Naziv come from the bill of materials.
-                        ' Artikl, Spec, Jed_mj, PreslStanje and preslRobUsl keep the values they
-                        ' held before.
+                        ' In that case only Sifra and Naziv come from the bill of materials and
+                        ' Jed_mj stays empty. Artikl, Spec, PreslStanje and preslRobUsl keep the
+                        ' values they held before.
                         i = RobaDV.Find(Dekl.preslSifra)
                         If i > -1 Then
                             Dekl.preslNaziv = RobaDV.Item(i).Item("Naziv")
@@ -213,6 +214,7 @@ Partial Public Class frmTrebovanje
                                     Dim NormKol = drNorm.Item("Kolicina")
                                     Dim PotrebnaKolicina = BrKom * drNorm.Item("Kolicina")
                                     Dim i = -1
+                                    Dekl.preslJed_mj = ""
                                     i = RobaDV.Find(Dekl.preslSifra)
                                     If i > -1 Then
                                         Dekl.preslNaziv = RobaDV.Item(i).Item("Naziv")

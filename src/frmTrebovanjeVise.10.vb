@@ -160,6 +160,7 @@ Partial Public Class frmTrebovanjeVise
             sal = tkol * drNorm("Kolicina")
             ZDekl.PreslStanje = 0 '  0 -  1
             Dim ind3 As Object = -1
+            Dekl.preslJed_mj = ""
             ' Find matches against RobaDV's sort key, so the material code must match that key
             ' column.
             ind3 = RobaDV.Find(Dekl.preslSifra)

@@ -51,10 +51,11 @@ Partial Public Class frmTrebovanjeVise
                         Dim pomjed5Kol = BrKom * dr.Item("Kolicina")
 
                         Dim ind As Integer = -1
+                        Dekl.preslJed_mj = ""
                         ' Find searches on RobaDV's sort key, so that sort must match the
                         ' component codes. If the code is not found, the name from the bill line
-                        ' is kept, and Artikl, Spec, Jed_mj, stock and RobUsl keep the values last
-                        ' stored in Dekl and ZDekl.
+                        ' is kept, Jed_mj stays empty, and Artikl, Spec, stock and RobUsl keep the
+                        ' values last stored in Dekl and ZDekl.
                         ind = RobaDV.Find(Dekl.preslSifra)
                         If ind > -1 Then
                             Dekl.preslNaziv = RobaDV.Item(ind).Item("Naziv")
@@ -263,6 +264,7 @@ Partial Public Class frmTrebovanjeVise
                                     Dim pomjed5Kol = BrKom * dr.Item("Kolicina")
 
                                     Dim ind As Integer = -1
+                                    Dekl.preslJed_mj = ""
                                     ind = RobaDV.Find(Dekl.preslSifra)
                                     If ind > -1 Then
                                         Dekl.preslNaziv = RobaDV.Item(ind).Item("Naziv")
