@@ -319,7 +319,7 @@ Public Class frmIzbArt
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         On Error Resume Next
         Dim iColIndex As Object
-        Dim cellPosition As Object
+        Dim cellPosition As Object = -1
         iColIndex = C1TrueDBGrid1.Col
         Dim DataField As Object
 

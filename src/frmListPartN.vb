@@ -1191,7 +1191,7 @@ PFL3:
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         On Error Resume Next
         Dim ColNo As Object
-        Dim pozRed As Object
+        Dim pozRed As Object = -1
         Dim TekCol As Object
         TekCol = Me.C1TrueDBGrid1.Col
 

@@ -854,7 +854,7 @@ Public Class frmListRadNal
 
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         On Error Resume Next
-        Dim pos
+        Dim pos As Object = -1
         Dim kol As Object = C1TrueDBGrid1.Col
         Dim value As Object = TextBox1.Text
         Dim colname As Object = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(kol).DataColumn.DataField

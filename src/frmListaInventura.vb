@@ -943,7 +943,8 @@ Public Class frmListaInventura
         PPRbr2 = TextBox1.Text
         NOMER1 = C1TrueDBGrid1.Splits(0).DisplayColumns(PPCurColumn).DataColumn.DataField
         If Trim(PPRbr2) = "" Then Exit Sub
-        Dim NOMER = _findRowLike(PPRbr2, NOMER1, TrgKnjCM)
+        Dim NOMER As Object = -1
+        NOMER = _findRowLike(PPRbr2, NOMER1, TrgKnjCM)
         If NOMER > -1 Then
             TrgKnjCM.Position = NOMER
             C1TrueDBGrid1.Row = NOMER

@@ -920,7 +920,7 @@ Public Class frmListaMedjuskladisnica
         Dim index_kol = C1TrueDBGrid1.Col
         Dim vr = TextBox1.Text
         Dim naz_kol = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(index_kol).DataColumn.DataField
-        Dim pRow
+        Dim pRow As Object = -1
         If Trim(vr) = "" Then
             Exit Sub
         End If

@@ -1052,7 +1052,8 @@ Public Class frmListaOtpisa
         Dim tekst As Object = TextBox1.Text
         field = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(col).DataColumn.DataField
         If Trim(tekst) = "" Then Exit Sub
-        Dim rowindex = _findRowLike(tekst, field, TrgKnjCM)
+        Dim rowindex As Object = -1
+        rowindex = _findRowLike(tekst, field, TrgKnjCM)
 
         If rowindex > -1 Then
             TrgKnjCM.Position = rowindex

@@ -1078,7 +1078,8 @@ Public Class frmListaPovratnica
         If Trim(tSearchS) = "" Then
             Exit Sub
         End If
-        Dim FindRow = _findRowLike(tSearchS, naziv_SearchC, Me.TrgKnjCM)
+        Dim FindRow As Object = -1
+        FindRow = _findRowLike(tSearchS, naziv_SearchC, Me.TrgKnjCM)
         If FindRow > -1 Then
             TrgKnjCM.Position = FindRow
             C1TrueDBGrid1.Row = FindRow

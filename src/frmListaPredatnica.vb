@@ -933,7 +933,8 @@ Public Class frmListaPredatnica
         KolonaIme = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(index).DataColumn.DataField
 
         If Trim(TrazeniTekst) = "" Then Exit Sub
-        Dim TB = _findRowLike(TrazeniTekst, KolonaIme, ListaPredatnicaCM)
+        Dim TB As Object = -1
+        TB = _findRowLike(TrazeniTekst, KolonaIme, ListaPredatnicaCM)
         If TB > -1 Then
             ListaPredatnicaCM.Position = TB
             C1TrueDBGrid1.Row = TB

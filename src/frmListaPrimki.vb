@@ -1116,7 +1116,8 @@ Public Class frmListaPrimki
         If (Trim(myText) = "") Then
             Exit Sub
         End If
-        Dim pi As Object = _findRowLike(myText, ColNm, TrgKnjCM)
+        Dim pi As Object = -1
+        pi = _findRowLike(myText, ColNm, TrgKnjCM)
         If pi > -1 Then
             TrgKnjCM.Position = pi
             C1TrueDBGrid1.Row = pi

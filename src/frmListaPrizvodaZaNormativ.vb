@@ -830,6 +830,7 @@ Public Class frmListaPrizvodaZaNormativ
         pos = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(xc).DataColumn.DataField
 
         If Trim(SearchStr) <> "" Then
+            nPos = -1
             nPos = _findRowLike(SearchStr, pos, RobaCM)
 
             If nPos > -1 Then

@@ -826,7 +826,7 @@ Public Class frmListaProizvoda
         Dim TekTxt = TextBox1.Text
         Dim Stupac = C1TrueDBGrid1.Splits(0).DisplayColumns(Pomak).DataColumn.DataField
 
-        Dim Zap
+        Dim Zap As Object = -1
 
 
         If Trim(TekTxt) = "" Then Exit Sub

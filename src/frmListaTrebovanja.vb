@@ -1087,6 +1087,7 @@ Public Class frmListaTrebovanja
         If Trim(val) = "" Then Exit Sub
         'treba naci prvi || sifra , bc || naziv , OznSJ || Oznaka srpsko hrv
 
+        vrati = -1
         vrati = _findRowLike(val, Kol, TrgKnjCM)
         If vrati > -1 Then
             TrgKnjCM.Position = vrati

@@ -552,7 +552,7 @@ Partial Public Class frmPocStanje
 
         Dim KolStr As Object
         Dim Tekst As Object
-        Dim Rez As Object
+        Dim Rez As Object = -1
 
         ' određivanje tekstualne vrijednosti, retka i kolone
         KolStr = C1TrueDBGrid1.Col

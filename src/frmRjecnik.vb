@@ -172,7 +172,8 @@ Public Class frmRjecnik
         ' Blank text also ends here, including the clear done when the column changes.
         If Trim(TxtToFind) = "" Then Exit Sub
 
-        Dim Found As Object = _findRowLike(TxtToFind,
+        Dim Found As Object = -1
+        Found = _findRowLike(TxtToFind,
                                                        Column, RjecnikCM)
         If Found > -1 Then
             RjecnikCM.Position = Found

@@ -264,7 +264,8 @@ Partial Public Class frmRoba
         ' Blank or all-space text leaves the current row unchanged.
         If Trim(searchString) = "" Then Return
 
-        Dim rb = _findRowLike(searchString, fieldName, RobaCM)
+        Dim rb As Object = -1
+        rb = _findRowLike(searchString, fieldName, RobaCM)
 
         ' -1 means no match; otherwise the currency manager and the grid row move together.
         If rb > -1 Then
