@@ -1393,7 +1393,7 @@ PFL3:
             Dim drP As DataRowView
             drP = lfm.Current
             drP.Delete()
-            dsPartneri.AcceptChanges()
+            dsPartneri.Tables("Dummy").AcceptChanges()
         End If
     End Sub
 

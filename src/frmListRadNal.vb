@@ -1208,7 +1208,7 @@ Public Class frmListRadNal
             cmDummy.Position = 1
             Dim DRV As DataRowView = cmDummy.Current
             DRV.Delete()
-            dsListRadNal.AcceptChanges()
+            dsListRadNal.Tables("Dummy").AcceptChanges()
         End If
     End Sub
 

@@ -198,13 +198,13 @@ Partial Public Class frmMedjuskladisnica
         novidummyRow.EndEdit()
 
         ' If the table holds exactly two rows, the second one is deleted. AcceptChanges then
-        ' removes it for good, and it also commits every other pending change in
-        ' dsMedjuskladisnice.
+        ' removes it for good; it runs only on Dummy, so other pending changes in
+        ' dsMedjuskladisnice are kept.
         If mdummy.Count = 2 Then
             CurMgrd.Position = 1
             Dim mdrv As DataRowView = CurMgrd.Current
             mdrv.Delete()
-            Me.dsMedjuskladisnice.AcceptChanges()
+            Me.dsMedjuskladisnice.Tables("Dummy").AcceptChanges()
         End If
     End Sub
 

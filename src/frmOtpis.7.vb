@@ -410,13 +410,13 @@ Partial Public Class frmOtpis
         r.EndEdit()
 
         ' Dummy must end up with a single row. If two are present, the one at position 1 is
-        ' deleted. AcceptChanges then commits pending changes in every table of dsOtpis, not only
-        ' Dummy.
+        ' deleted. AcceptChanges then runs only on Dummy, so pending changes in the other tables
+        ' of dsOtpis are kept.
         If DV.Count = 2 Then
             CM.Position = 1
             p = CM.Current
             p.Delete()
-            dsOtpis.AcceptChanges()
+            dsOtpis.Tables("Dummy").AcceptChanges()
         End If
     End Sub
 

@@ -231,13 +231,13 @@ Partial Public Class frmPovratnicaNab
         End If
         dr.EndEdit()
 
-        ' If two rows exist, the second is removed. AcceptChanges applies to every table in
-        ' dsPovratnicaNab, so pending changes in DokStavke are also marked unchanged.
+        ' If two rows exist, the second is removed. AcceptChanges applies only to Dummy, so
+        ' pending changes in DokStavke are kept.
         If dv.Count = 2 Then
             cm.Position = 1
             Dim drv As DataRowView = cm.Current
             drv.Delete()
-            dsPovratnicaNab.AcceptChanges()
+            dsPovratnicaNab.Tables("Dummy").AcceptChanges()
         End If
 
 

@@ -313,14 +313,14 @@ Partial Public Class frmPovratnicaProd
         End If
         DummyRow.EndEdit()
 
-        ' With two rows, the second is deleted. AcceptChanges then marks pending changes in every
-        ' table of the dataset as unchanged, not only in Dummy.
+        ' With two rows, the second is deleted. AcceptChanges then runs only on Dummy, so pending
+        ' changes in the other tables of the dataset are kept.
         If DummyDVTmp.Count = 2 Then
             DummyCM.Position = 1
             Dim DummyRowView As DataRowView
             DummyRowView = CType(DummyCM.Current, DataRowView)
             DummyRowView.Delete()
-            dsPovratnicaProd.AcceptChanges()
+            dsPovratnicaProd.Tables("Dummy").AcceptChanges()
         End If
 
     End Sub

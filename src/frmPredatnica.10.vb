@@ -163,9 +163,8 @@ Partial Public Class frmPredatnica
          CmDummy.Position = 1
          Dummy_CurEntry = CmDummy.Current
          Dummy_CurEntry.Delete()
-         ' This accepts changes on all of DsPredatnice, not only Dummy. Pending note lines are
-         ' marked unchanged too.
-         DsPredatnice.AcceptChanges()
+         ' This accepts changes only on Dummy, so pending note lines of DsPredatnice are kept.
+         DsPredatnice.Tables("Dummy").AcceptChanges()
       End If
    End Sub
    Private Sub btnNaEkran_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNaEkran.Click

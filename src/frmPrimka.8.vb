@@ -502,13 +502,13 @@ Partial Public Class frmPrimka
         dr.EndEdit()
 
 
-        ' A second row, if present, is removed; AcceptChanges then applies to all of dsPrimka, so
-        ' every pending change in every table becomes Unchanged.
+        ' A second row, if present, is removed; AcceptChanges then applies only to Dummy, so
+        ' pending changes in the other tables of dsPrimka are kept.
         If dvDummy.Count = 2 Then
             cmDummy.Position = 1
             Dim drv As DataRowView = cmDummy.Current
             drv.Delete()
-            dsPrimka.AcceptChanges()
+            dsPrimka.Tables("Dummy").AcceptChanges()
         End If
 
     End Sub

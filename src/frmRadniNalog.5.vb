@@ -330,9 +330,9 @@ Partial Public Class frmRadniNalog
         If newDummyDW.Count = 2 Then
             newDummyCM.Position = 1
             CType(newDummyCM.Current, DataRowView).Delete()
-            ' AcceptChanges runs on the whole dsRadniNalog. It marks pending RadniNalozi changes
-            ' as unchanged too, not just the Dummy row.
-            dsRadniNalog.AcceptChanges()
+            ' AcceptChanges runs only on Dummy, so pending RadniNalozi changes of dsRadniNalog
+            ' are kept.
+            dsRadniNalog.Tables("Dummy").AcceptChanges()
         End If
 
     End Sub

@@ -570,9 +570,9 @@ Partial Public Class frmRadniNalogVise
             drv = cm.Current
             drv.Delete()
 
-            ' AcceptChanges runs on the whole dataset, not only Dummy, so every pending edit in
-            ' dsRadniNalog's tables is marked unchanged at this point.
-            dsRadniNalog.AcceptChanges()
+            ' AcceptChanges runs only on Dummy, so pending edits in dsRadniNalog's other tables
+            ' are kept.
+            dsRadniNalog.Tables("Dummy").AcceptChanges()
         End If
 
     End Sub

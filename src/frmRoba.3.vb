@@ -151,7 +151,7 @@ Partial Public Class frmRoba
             Dim rv As DataRowView
             rv = CType(cm.Current, DataRowView)
             rv.Delete()
-            dsRoba.AcceptChanges()
+            dsRoba.Tables("Dummy").AcceptChanges()
         End If
     End Sub
     Public Sub SpremiDataSet()

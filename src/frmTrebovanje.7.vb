@@ -505,14 +505,13 @@ Partial Public Class frmTrebovanje
 
         reddum.EndEdit()
 
-        ' If the table ever holds two rows, the second is deleted. AcceptChanges works on the
-        ' whole dataset, so it also marks pending edits in DokStavke and every other table as
-        ' unchanged.
+        ' If the table ever holds two rows, the second is deleted. AcceptChanges works only on
+        ' Dummy, so pending edits in DokStavke and every other table are kept.
         If dummyDV.Count = 2 Then
             dummyCM.Position = 1
             reddum1 = dummyCM.Current
             reddum1.Delete()
-            dsTrebovanje.AcceptChanges()
+            dsTrebovanje.Tables("Dummy").AcceptChanges()
         End If
 
     End Sub

@@ -331,9 +331,9 @@ Partial Public Class frmTrebovanjeVise
             DummyCM.Position = 1
             Row333 = DummyCM.Current
             Row333.Delete()
-            ' AcceptChanges commits every pending change in the whole dataset, not only in Dummy,
-            ' so document lines edited since the last save are also marked unchanged here.
-            dsTrebovanje.AcceptChanges()
+            ' AcceptChanges commits only Dummy, so document lines edited since the last save stay
+            ' pending here.
+            dsTrebovanje.Tables("Dummy").AcceptChanges()
         End If
     End Sub
 

@@ -579,6 +579,24 @@ Public Class Dokumenti
         Assert.That(Liste("SELECT Idb FROM ListPart WHERE Ime_partnera='Novi dobavljac Dok'").Rows.Cast(Of DataRow).Select(Function(r) CLng(r(0))), [Is].EqualTo({idb + 1}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    ''' <summary>A receipt shown on screen before OK, while the Dummy table holds two rows, still saves its line.</summary>
+    <Test>
+    Public Sub ReceiptPrintedBeforeOKIsSaved()
+        Artikl("DOK12")
+        Sesija.Izvrsi(ZDekl.IMEMDB, "DELETE FROM Dummy")
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO Dummy (Text1) VALUES ('')")
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO Dummy (Text1) VALUES ('')")
+        Kad(Of frmReport)(Sub(f) f.Button1.PerformClick())
+        Dokument(Of frmListaPrimki, frmPrimka)(Sesija.Glavna.mnuPrimke, Sub(f)
+                                                                              f.txtDobavljac.Text = "Dobavljac Dok"
+                                                                              Stavka(f, "DOK12", "Kolicina", "5", "NabJcj", "2")
+                                                                              f.btnNaEkran.PerformClick()
+                                                                          End Sub)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "DELETE FROM Dummy")
+        Assert.That(Stanje("DOK12"), [Is].EqualTo(5))
+        Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
     <Test>
     Public Sub ServiceIsRefusedAndTheCancelledReceiptLeavesNoDocument()
         Artikl("DOKU", 0)
