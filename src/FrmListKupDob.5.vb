@@ -77,7 +77,7 @@ Partial Public Class frmListKupDob
             If STATDOZV = 3 Then Exit Sub
 
             ' The pending grid edit is committed first, so the numbering below sees its values.
-            Me.BindingContext(dsPartneri.Tables("ListPart")).EndCurrentEdit()
+            Me.BindingContext(ListPartDV).EndCurrentEdit()
 
             filterPom = ListPartDV.RowFilter
             ' The user's filter is cleared so the next numbers come from every row. It is put back

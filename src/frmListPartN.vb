@@ -936,7 +936,7 @@ PFL3:
         Try
             If ZDekl.STATDOZV = 3 Then Exit Sub
 
-            Me.BindingContext(Me.dsPartneri.Tables("ListPart")).EndCurrentEdit()
+            Me.BindingContext(ListPartDV).EndCurrentEdit()
 
             If ListPartDV.Count > 0 Then
                 Dim lrdbp As DataRowView

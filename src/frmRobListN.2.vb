@@ -24,10 +24,10 @@ Partial Public Class frmRobListN
         If OK_KLIKNUT = False Then
             ' Pending edits are committed first so that HasChanges below also counts values still
             ' being typed in the bound controls.
-            Me.BindingContext(dsRobList.Tables("Roba")).EndCurrentEdit()
+            If RobaCM IsNot Nothing Then RobaCM.EndCurrentEdit()
             Me.BindingContext(dsRobList.Tables("Postava")).EndCurrentEdit()
             Me.BindingContext(dsRobList.Tables("Dummy")).EndCurrentEdit()
-            Me.BindingContext(dsRobList.Tables("ListUsl")).EndCurrentEdit()
+            If ListUslCM IsNot Nothing Then ListUslCM.EndCurrentEdit()
 
             ' When editing is off, no question is asked and everything below always runs.
             If chkOmogIzm.Checked = True Then

@@ -27,10 +27,10 @@ Partial Public Class frmRobListN
 
             ' Commits edits still open in bound controls so they count in HasChanges and get
             ' saved. Only these four tables get this step.
-            Me.BindingContext(dsRobList.Tables("Roba")).EndCurrentEdit()
+            If RobaCM IsNot Nothing Then RobaCM.EndCurrentEdit()
             Me.BindingContext(dsRobList.Tables("Postava")).EndCurrentEdit()
             Me.BindingContext(dsRobList.Tables("Dummy")).EndCurrentEdit()
-            Me.BindingContext(dsRobList.Tables("ListUsl")).EndCurrentEdit()
+            If ListUslCM IsNot Nothing Then ListUslCM.EndCurrentEdit()
 
 
             If dsRobList.HasChanges Then

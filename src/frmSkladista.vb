@@ -466,7 +466,7 @@ Public Class frmSkladista
             If SQLSPOJEN = False Then
                 Exit Sub
             End If
-            Me.BindingContext(dsSkladista.Tables("Skladista")).EndCurrentEdit()
+            If SkladistaCM IsNot Nothing Then SkladistaCM.EndCurrentEdit()
             If dsSkladista.HasChanges Then
                 System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
                 If PREKO_WEB_SERVISA = True Then

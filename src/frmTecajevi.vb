@@ -170,7 +170,7 @@ Public Class frmTecajevi
             Else
                 retVal = ZDekl.PrefiksBaza + "EXT_KnjigZ"
             End If
-            Me.BindingContext(dsTec.Tables("Tecajevi")).EndCurrentEdit()
+            If myCurrencyManager IsNot Nothing Then myCurrencyManager.EndCurrentEdit()
             If ZDekl.Authent = 1 Then
                 ConnStrng = "Server=" + ZDekl.ImeServera + "; DataBase=" + retVal + ";Integrated Security=SSPI"
             Else

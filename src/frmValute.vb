@@ -344,7 +344,7 @@ Public Class frmValute
                 e.Cancel = True
                 Exit Sub
             End If
-            Me.BindingContext.Item(dsVal.Tables("Valute")).EndCurrentEdit()
+            If myCurrencyManager IsNot Nothing Then myCurrencyManager.EndCurrentEdit()
 
             If ZDekl.Authent = 1 Then 'authent 1
                 ConnStr = "Server=" + ZDekl.ImeServera + "; DataBase=" + Prefix + ";Integrated Security=SSPI" 'authent 1
@@ -429,7 +429,7 @@ Public Class frmValute
             Dim novitecajevi As frmTecajevi
 
             ZDekl.PONISTI = False
-            Me.BindingContext.Item(dsVal.Tables("Valute")).EndCurrentEdit()
+            Me.BindingContext.Item(dv).EndCurrentEdit()
 
             If Kontrola() = False Then
                 Exit Sub
@@ -473,7 +473,7 @@ Public Class frmValute
             Dim drv As DataRowView
 
             ZDekl.PONISTI = False
-            Me.BindingContext.Item(dsVal.Tables("Valute")).EndCurrentEdit()
+            Me.BindingContext.Item(dv).EndCurrentEdit()
             If Kontrola() = False Then
                 Exit Sub
             End If

@@ -276,7 +276,7 @@ Public Class frmZiroRacuniFirme
         Dim frmstat As New frmStatus
         frmstat.Show(prc("Snimam ...") + ControlChars.Cr + prc("Pričekajte... "))
 
-        Me.BindingContext(dsZiroRacuniFirme.Tables("ZiroRacuniFirme")).EndCurrentEdit()
+        If ZiroRacuniFirmeCM IsNot Nothing Then ZiroRacuniFirmeCM.EndCurrentEdit()
         If dsZiroRacuniFirme.HasChanges Then
 
             Cursor.Current = Cursors.WaitCursor
