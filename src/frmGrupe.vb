@@ -218,11 +218,11 @@ Public Class frmGrupe
     Private Sub btnBrisi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrisi.Click
         Dim rv As DataRowView
         Try
-            rv = ListGrpCM.Current
             If ListGrpDV.Count = 0 Then
                 Me.C1TrueDBGrid1.Focus()
                 Exit Sub
             End If
+            rv = ListGrpCM.Current
             If MessageBox.Show("Brišete grupu artikala?" + Chr(13) + "Jeste li sigurni?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then
                 Exit Sub
             End If

@@ -164,13 +164,13 @@ Public Class frmZiroRacuniFirme
 
     Private Sub btnBrisi_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBrisi.Click
         Try
-            Dim MyRowView As DataRowView = ZiroRacuniFirmeCM.Current
             Dim TKonto
-            TKonto = MyRowView.Item("Red_br")
             If ZiroRacuniFirmeDV.Count = 0 Then
                 C1TrueDBGrid1.Focus()
                 Exit Sub
             End If
+            Dim MyRowView As DataRowView = ZiroRacuniFirmeCM.Current
+            TKonto = MyRowView.Item("Red_br")
             If MessageBox.Show("Brišete redak?" & vbCr & "Jeste li sigurni?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then
                 Exit Sub
             End If
