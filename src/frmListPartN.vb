@@ -803,7 +803,7 @@ Public Class frmListPartN
             End If
 
             e.Handled = True
-            If ZDekl.c1keykod = Keys.Back Or ZDekl.c1keykod = Keys.Delete Then Exit Sub
+            If ZDekl.c1keykod = Keys.Back Or ZDekl.c1keykod = Keys.Delete Or e.KeyChar = Chr(Keys.Enter) Then Exit Sub
 
             _searchString &= e.KeyChar
             TextBox1.Text = _searchString
@@ -837,6 +837,7 @@ Public Class frmListPartN
             End While
 PFL2:
             Me.C1TrueDBGrid1.Row = N
+            Timer2.Enabled = False
             Timer2.Enabled = True
 
         End If
@@ -846,7 +847,7 @@ PFL2:
 
             If CheckBox1.Checked = False Then
                 e.Handled = True
-                If ZDekl.c1keykod = Keys.Back Or ZDekl.c1keykod = Keys.Delete Then Exit Sub
+                If ZDekl.c1keykod = Keys.Back Or ZDekl.c1keykod = Keys.Delete Or e.KeyChar = Chr(Keys.Enter) Then Exit Sub
 
                 _searchString &= e.KeyChar
                 TextBox1.Text = _searchString
@@ -880,6 +881,7 @@ PFL2:
                 End While
 PFL3:
                 Me.C1TrueDBGrid1.Row = N
+                Timer2.Enabled = False
                 Timer2.Enabled = True
 
             End If

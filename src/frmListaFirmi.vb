@@ -181,6 +181,7 @@ Public Class frmListaFirmi
         End If
 
         e.Handled = True
+        If e.KeyChar = Chr(Keys.Enter) Then Exit Sub
         _searchString += e.KeyChar
 
 
@@ -204,6 +205,7 @@ Public Class frmListaFirmi
         End While
         C1TrueDBGrid2.Row = i
 
+        Timer2.Enabled = False
         Timer2.Enabled = True
 
     End Sub

@@ -864,7 +864,7 @@ Public Class frmListaMedjuskladisnica
 
     Private Sub C1TrueDBGrid1_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles C1TrueDBGrid1.KeyPress
         e.Handled = True
-        If ZDekl.c1keykod = 8 Or ZDekl.c1keykod = 46 Then Exit Sub
+        If ZDekl.c1keykod = 8 Or ZDekl.c1keykod = 46 Or e.KeyChar = Chr(13) Then Exit Sub
         _searchString += e.KeyChar
         TextBox1.Text = _searchString
         Dim gridList As Int32 = C1TrueDBGrid1.Splits(0).Rows.Count
@@ -882,6 +882,7 @@ Public Class frmListaMedjuskladisnica
             i = (i + 1) Mod gridList
         End While
         C1TrueDBGrid1.Row = i
+        Timer2.Enabled = False
         Timer2.Enabled = True
     End Sub
 

@@ -984,7 +984,7 @@ Public Class frmListaOtpisa
         Dim tekst As String
         e.Handled = True
 
-        If c1keykod = 8 Or c1keykod = 46 Then
+        If c1keykod = 8 Or c1keykod = 46 Or e.KeyChar = Chr(13) Then
             Exit Sub
         Else
             _searchString &= e.KeyChar
@@ -1006,6 +1006,7 @@ Public Class frmListaOtpisa
             i = (i + 1) Mod n
         End While
         C1TrueDBGrid1.Row = i
+        Timer2.Enabled = False
         Timer2.Enabled = True
     End Sub
 

@@ -1015,7 +1015,7 @@ Public Class frmListaPovratnica
 
     Private Sub C1TrueDBGrid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles C1TrueDBGrid1.KeyPress
         e.Handled = True
-        If ZDekl.c1keykod = 8 Or ZDekl.c1keykod = 46 Then Exit Sub
+        If ZDekl.c1keykod = 8 Or ZDekl.c1keykod = 46 Or e.KeyChar = Chr(13) Then Exit Sub
         _searchString += e.KeyChar
         TextBox1.Text = _searchString
 
@@ -1031,6 +1031,7 @@ Public Class frmListaPovratnica
             currentRow = (currentRow + 1) Mod gLen
         End While
         C1TrueDBGrid1.Row = currentRow
+        Timer2.Enabled = False
         Timer2.Enabled = True
     End Sub
 

@@ -1038,7 +1038,7 @@ Public Class frmListaPrimki
 
     Private Sub C1TrueDBGrid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles C1TrueDBGrid1.KeyPress
         e.Handled = True
-        If c1keykod = 8 Or c1keykod = 46 Then
+        If c1keykod = 8 Or c1keykod = 46 Or e.KeyChar = Chr(13) Then
             Exit Sub
         End If
         _searchString += e.KeyChar
@@ -1065,6 +1065,7 @@ Public Class frmListaPrimki
             PPoc = (PPoc + 1) Mod counter
         Loop
         C1TrueDBGrid1.Row = PPoc
+        Timer2.Enabled = False
         Timer2.Enabled = True
 
     End Sub

@@ -151,7 +151,7 @@ Public Class frmPreslikajRadniNalog
         e.Handled = True
 
 
-        If c1keykod = 8 Or c1keykod = 46 Then Exit Sub
+        If c1keykod = 8 Or c1keykod = 46 Or e.KeyChar = Chr(13) Then Exit Sub
 
         _searchString &= e.KeyChar
 
@@ -180,6 +180,7 @@ Public Class frmPreslikajRadniNalog
             first_matching_row = (first_matching_row + 1) Mod Rows
         Loop
         C1TrueDBGrid1.Row = first_matching_row
+        Timer2.Enabled = False
         Timer2.Enabled = True
     End Sub
 

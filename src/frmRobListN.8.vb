@@ -329,13 +329,14 @@ Partial Public Class frmRobListN
             e.Handled = True
             ' KeyDown runs before KeyPress, so c1keykod holds this key. Keys 8 and 46 (Backspace
             ' and Delete) do not extend the string.
-            If c1keykod = 8 Or c1keykod = 46 Then Exit Sub
+            If c1keykod = 8 Or c1keykod = 46 Or e.KeyChar = Chr(13) Then Exit Sub
             _searchString = _searchString & e.KeyChar
 
 
             Me.TextBox1.Text = _searchString
             ' Seacrh entire grid
             Dim rowCount As Integer = C1TrueDBGrid1.Splits(0).Rows.Count
+            If rowCount = 0 Then Exit Sub
             Dim curRow As Integer = C1TrueDBGrid1.Row
             ' The search starts at the row after the current one and wraps around. With 5 rows and
             ' current row 3, it checks 4, 0, 1, 2. If nothing matches, the loop ends back on the
@@ -358,6 +359,7 @@ Partial Public Class frmRobListN
             Loop
 
             Me.C1TrueDBGrid1.Row = iRow
+            Timer2.Enabled = False
             Timer2.Enabled = True
         End If
 
