@@ -139,7 +139,7 @@ Partial Public Class frmRobListN
 
                 RobaDRV.Delete()
 
-                NormativDV.RowFilter = "SifrNorm='" + Sifra + "'"
+                NormativDV.RowFilter = "SifrNorm='" + Replace(Sifra, "'", "''") + "'"
 
                 Dim NormativDRV As DataRowView
                 Dim I1 As Long
@@ -267,7 +267,7 @@ Partial Public Class frmRobListN
 
                         ' For each selected item, its bill of materials goes before the item row
                         ' itself.
-                        NormativDV.RowFilter = "SifrNorm='" & marked(i00).ToString & "'"
+                        NormativDV.RowFilter = "SifrNorm='" & Replace(marked(i00).ToString, "'", "''") & "'"
                         Dim i01 As Long
                         For i01 = 0 To NormativDV.Count - 1
                             Dim NormativDRV As DataRowView = CType(NormativCM.Current, DataRowView)

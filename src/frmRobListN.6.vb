@@ -322,7 +322,7 @@ Partial Public Class frmRobListN
                 ' The new MPC is copied to every normativ row with this code, and UkMPC is
                 ' recomputed, e.g. Kolicina 4 at MPC 2.50 gives 10. The filter stays set
                 ' afterwards.
-                NormativDV.RowFilter = "Sifra='" + PreslSifra + "'"
+                NormativDV.RowFilter = "Sifra='" + Replace(Convert.ToString(PreslSifra), "'", "''") + "'"
                 For Each my As DataRowView In NormativDV
                     Dim p As DataRow
                     p = my.Row
