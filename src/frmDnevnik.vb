@@ -436,7 +436,7 @@ Public Class frmDnevnik
             cmDummy.Position = 1
             dRowView = cmDummy.Current
             dRowView.Delete()
-            dsDnevnik.AcceptChanges()
+            dsDnevnik.Tables("Dummy").AcceptChanges()
         End If
 
     End Sub
