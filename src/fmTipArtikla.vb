@@ -106,7 +106,7 @@ Public Class fmTipArtikla
                 .AllowEdit = True
                 .AllowNew = True
 
-                .RowFilter = "SifrNorm='" & ZDekl.preslSifraNorm & "'"
+                .RowFilter = "SifrNorm='" & Replace(ZDekl.preslSifraNorm, "'", "''") & "'"
                 .Sort = "Red_br"
             End With
             NormativCM = Me.BindingContext(NormativDV)
@@ -695,7 +695,7 @@ Public Class fmTipArtikla
                 Exit Sub
             End If
 
-            NormativDV2.RowFilter = "SifrNorm='" & Dekl.preslSifraProizvodaKopiraj & "'"
+            NormativDV2.RowFilter = "SifrNorm='" & Replace(Dekl.preslSifraProizvodaKopiraj, "'", "''") & "'"
 
             Dim Red_br = 1
             For Each drv As DataRowView In NormativDV2

@@ -383,7 +383,7 @@ Partial Public Class frmRadniNalog
                 txtSifraProizvoda.Text = preslSifraProizvoda
                 txtNazivProizvoda.Text = preslNazivProizvoda
                 txtBrojKomada.Text = PreslBROJKOMADA
-                NormativDV.RowFilter = "SifrNorm='" + preslSifraProizvoda + "'"
+                NormativDV.RowFilter = "SifrNorm='" + Replace(preslSifraProizvoda, "'", "''") + "'"
                 NormativDV.Sort = "Red_br"
                 Redb = 1
 

@@ -41,7 +41,7 @@ Partial Public Class frmRadniNalogVise
                 txtNazivProizvoda.Text = ZDekl.preslNazivProizvoda
                 txtBrojKomada.Text = Dekl.PreslBROJKOMADA
 
-                NormativDV.RowFilter = "SifrNorm='" + ZDekl.preslSifraProizvoda + "'"
+                NormativDV.RowFilter = "SifrNorm='" + Replace(ZDekl.preslSifraProizvoda, "'", "''") + "'"
                 NormativDV.Sort = "Red_br"
                 RedBr = 1
 

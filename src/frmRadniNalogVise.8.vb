@@ -11,7 +11,7 @@ Partial Public Class frmRadniNalogVise
         Usluga = False
         Funkcije.RefreshTable(dsListe, "Normativ", TConnStr3, ZDekl.IMELISTMDB, StrSQLListe(2))
         Mnozitelj = 1
-        NormativDV.RowFilter = "SifrNorm='" + ZDekl.preslSifraProizvoda + "'"
+        NormativDV.RowFilter = "SifrNorm='" + Replace(ZDekl.preslSifraProizvoda, "'", "''") + "'"
         NormativDV.Sort = "Red_br"
         RedniBr = 1
         Dim RedRadniNalog As DataRow

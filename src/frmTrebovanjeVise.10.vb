@@ -145,7 +145,7 @@ Partial Public Class frmTrebovanjeVise
         Dim val = 0
         Call Funkcije.RefreshTable(dsListe, "Normativ", TConnStr3, ZDekl.IMELISTMDB, StrSQLListe(2))
         Dim tkol = 1
-        NormativDV.RowFilter = "SifrNorm='" + ZDekl.preslSifraProizvoda + "'"
+        NormativDV.RowFilter = "SifrNorm='" + Replace(ZDekl.preslSifraProizvoda, "'", "''") + "'"
         NormativDV.Sort = "Red_br"
         Dim i = 1
 

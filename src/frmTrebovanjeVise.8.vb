@@ -40,7 +40,7 @@ Partial Public Class frmTrebovanjeVise
                     ' The product code is placed between single quotes in the filter expression,
                     ' so a code containing a quote makes the filter fail. The filter is left in
                     ' place after the method ends.
-                    NormativDV.RowFilter = "SifrNorm='" + ZDekl.preslSifraProizvoda + "'"
+                    NormativDV.RowFilter = "SifrNorm='" + Replace(ZDekl.preslSifraProizvoda, "'", "''") + "'"
 
                     For Each drv As DataRowView In NormativDV
                         Dim dr As DataRow = drv.Row
@@ -251,7 +251,7 @@ Partial Public Class frmTrebovanjeVise
                                 ' Taken fresh from the dialog for each flagged product.
                                 Dim BrKom = Dekl.PreslBROJKOMADA
 
-                                NormativDV.RowFilter = "SifrNorm='" + ZDekl.preslSifraProizvoda + "'"
+                                NormativDV.RowFilter = "SifrNorm='" + Replace(ZDekl.preslSifraProizvoda, "'", "''") + "'"
 
                                 ' Same component expansion as the single-product branch, so a
                                 ' change to one must be made in both.
