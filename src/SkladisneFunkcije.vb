@@ -111,4 +111,19 @@ Partial Module SkladisneFunkcije
         End Try
     End Sub
 
+    ''' <summary>True where a line of DokStavke other than osim, deleted ones included, already has this Ids.</summary>
+    Public Function IdsZauzet(ByVal DokStavke As DataTable, ByVal ids As String, Optional ByVal osim As DataRow = Nothing) As Boolean
+        For Each r As DataRow In DokStavke.Rows
+            If r Is osim Then Continue For
+            Dim v As Object
+            If r.RowState = DataRowState.Deleted Then
+                v = r.Item("Ids", DataRowVersion.Original)
+            Else
+                v = r.Item("Ids")
+            End If
+            If Not IsDBNull(v) AndAlso v.ToString = ids Then Return True
+        Next
+        Return False
+    End Function
+
 End Module

@@ -225,14 +225,6 @@ Partial Public Class frmMedjuskladisnica
         Me.Table3.Location = New System.Drawing.Point(pozx, pozy)
     End Sub
 
-    Private Function IdsPostoji(ByVal ids As String) As Boolean
-        For Each r As DataRow In dsMedjuskladisnice.Tables("DokStavke").Rows
-            Dim v As DataRowVersion = If(r.RowState = DataRowState.Deleted, DataRowVersion.Original, DataRowVersion.Current)
-            If r("Ids", v).ToString() = ids Then Return True
-        Next
-        Return False
-    End Function
-
     Private Sub DodajPrazanRed()
         ' Rows can't be added when STATDOZV is 3. btnDodaj checks the same thing.
         If STATDOZV = 3 Then Exit Sub
@@ -241,7 +233,7 @@ Partial Public Class frmMedjuskladisnica
         rbd = DokStavkeDV.Count + 1
         ' Ids is built by joining text, e.g. IDB 15 and rbd 3 give "2153".
         tmpidb = 2.ToString + IDB.ToString + rbd.ToString
-        Do While IdsPostoji(tmpidb)
+        Do While IdsZauzet(dsMedjuskladisnice.Tables("DokStavke"), tmpidb)
             rbd = rbd + 1
             tmpidb = 2.ToString + IDB.ToString + rbd.ToString
         Loop

@@ -268,7 +268,7 @@ Partial Public Class frmMedjuskladisnica
                             ' is "2154". Count grows only when a row is added, so new rows take
                             ' one more than that, to stay apart from the reused first row.
                             NovIDS = 2.ToString + ZDekl.IDB.ToString + maxids.ToString
-                            Do While IdsPostoji(NovIDS)
+                            Do While IdsZauzet(dsMedjuskladisnice.Tables("DokStavke"), NovIDS)
                                 maxids += 1
                                 NovIDS = 2.ToString + ZDekl.IDB.ToString + maxids.ToString
                             Loop
@@ -373,7 +373,7 @@ Partial Public Class frmMedjuskladisnica
         ' "2155".
         Dim maxids = DokStavkeDV.Count + 1
         Dim newids = 2.ToString + ZDekl.IDB.ToString + maxids.ToString
-        Do While IdsPostoji(newids)
+        Do While IdsZauzet(dsMedjuskladisnice.Tables("DokStavke"), newids)
             maxids += 1
             newids = 2.ToString + ZDekl.IDB.ToString + maxids.ToString
         Loop

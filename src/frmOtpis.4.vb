@@ -238,7 +238,7 @@ Partial Public Class frmOtpis
 
         Dim idst
         Dim idss As Object = DokStavkeDV.Count + 1
-        Do While IdsZauzet("14" & IDB.ToString & idss.ToString)
+        Do While IdsZauzet(dsOtpis.Tables("DokStavke"), "14" & IDB.ToString & idss.ToString)
             idss = idss + 1
         Loop
         ' Ids is a concatenated string, not a sum: with IDB 25 and three rows it is "14254". The
@@ -285,20 +285,6 @@ Partial Public Class frmOtpis
         RowDT.EndEdit()
 
     End Sub
-
-    Private Function IdsZauzet(ByVal ids As String, Optional ByVal osim As DataRow = Nothing) As Boolean
-        For Each r As DataRow In dsOtpis.Tables("DokStavke").Rows
-            If r Is osim Then Continue For
-            Dim v As Object
-            If r.RowState = DataRowState.Deleted Then
-                v = r.Item("Ids", DataRowVersion.Original)
-            Else
-                v = r.Item("Ids")
-            End If
-            If Not IsDBNull(v) AndAlso v.ToString = ids Then Return True
-        Next
-        Return False
-    End Function
 
 
 End Class

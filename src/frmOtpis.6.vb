@@ -218,7 +218,7 @@ Partial Public Class frmOtpis
                                     PRedDS = DokStavkeCM.Current
                                     PRedDSp = PRedDS.Row
                                 End If
-                                Do While IdsZauzet(IdsSt, PRedDSp)
+                                Do While IdsZauzet(dsOtpis.Tables("DokStavke"), IdsSt, PRedDSp)
                                     NoviRedBr = NoviRedBr + 1
                                     IdsSt = Pvrstadok.ToString & IDB.ToString & NoviRedBr.ToString
                                 Loop
@@ -294,7 +294,7 @@ Partial Public Class frmOtpis
         Dim IdsSt
         Dim Pvrstadok As Integer = 14
         NoviRedBr = DokStavkeDV.Count + 1
-        Do While IdsZauzet(Pvrstadok.ToString & IDB.ToString & NoviRedBr.ToString)
+        Do While IdsZauzet(dsOtpis.Tables("DokStavke"), Pvrstadok.ToString & IDB.ToString & NoviRedBr.ToString)
             NoviRedBr = NoviRedBr + 1
         Loop
         IdsSt = Pvrstadok.ToString & IDB.ToString & NoviRedBr.ToString

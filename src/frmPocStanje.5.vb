@@ -113,7 +113,7 @@ Partial Public Class frmPocStanje
                                 rdv = DokStavkeCM.Current
                                 red = rdv.Row
                             End If
-                            Do While IdsZauzet(vrBroj, red)
+                            Do While IdsZauzet(dsPocStanje.Tables("DokStavke"), vrBroj, red)
                                 TekRedBr = TekRedBr + 1
                                 vrBroj = redbroj.ToString & IDB.ToString & TekRedBr.ToString
                             Loop
@@ -442,7 +442,7 @@ Partial Public Class frmPocStanje
         End If
 
         TekRedBr = DokStavkeDV.Count
-        Do While IdsZauzet("0" & IDB.ToString & TekRedBr.ToString)
+        Do While IdsZauzet(dsPocStanje.Tables("DokStavke"), "0" & IDB.ToString & TekRedBr.ToString)
             TekRedBr = TekRedBr + 1
         Loop
 
@@ -476,20 +476,6 @@ Partial Public Class frmPocStanje
 
         CurrRow.EndEdit()
     End Sub
-
-    Private Function IdsZauzet(ByVal ids As String, Optional ByVal osim As DataRow = Nothing) As Boolean
-        For Each r As DataRow In dsPocStanje.Tables("DokStavke").Rows
-            If r Is osim Then Continue For
-            Dim v As Object
-            If r.RowState = DataRowState.Deleted Then
-                v = r.Item("Ids", DataRowVersion.Original)
-            Else
-                v = r.Item("Ids")
-            End If
-            If Not IsDBNull(v) AndAlso v.ToString = ids Then Return True
-        Next
-        Return False
-    End Function
 
 #End Region
 

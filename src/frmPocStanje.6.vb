@@ -129,7 +129,7 @@ Partial Public Class frmPocStanje
         End If
 
         Rb = DokStavkeDV.Count + 1
-        Do While IdsZauzet(CStr(0) & IDB.ToString() & Rb.ToString())
+        Do While IdsZauzet(dsPocStanje.Tables("DokStavke"), CStr(0) & IDB.ToString() & Rb.ToString())
             Rb = Rb + 1
         Loop
         ' Ids joins "0", IDB and the row count plus one as text: IDB 25 with 3 rows gives "0254".

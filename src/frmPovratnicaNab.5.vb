@@ -99,7 +99,7 @@ Partial Public Class frmPovratnicaNab
                                 Dim drv3 As DataRowView = DokStavkeCM.Current
                                 dr3 = drv3.Row
                             End If
-                            Do While IdsZauzet(IDSnovan, dr3)
+                            Do While IdsZauzet(dsPovratnicaNab.Tables("DokStavke"), IDSnovan, dr3)
                                 BrojR = BrojR + 1
                                 IDSnovan = BrojProd.ToString + IDB.ToString + BrojR.ToString
                             Loop

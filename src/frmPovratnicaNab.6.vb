@@ -106,7 +106,7 @@ Partial Public Class frmPovratnicaNab
         Dim IDS
 
         Dim red_br = DokStavkeDV.Count + 1
-        Do While IdsZauzet("8" + ZDekl.IDB.ToString + red_br.ToString)
+        Do While IdsZauzet(dsPovratnicaNab.Tables("DokStavke"), "8" + ZDekl.IDB.ToString + red_br.ToString)
             red_br = red_br + 1
         Loop
         ' The line id is "8", the document id and the row number joined as text; for example, IDB
@@ -250,7 +250,7 @@ Partial Public Class frmPovratnicaNab
         Dim DRV As DataRow
         Dim IDS
         Dim red_br = DokStavkeDV.Count + 1
-        Do While IdsZauzet("8" + IDB.ToString + red_br.ToString)
+        Do While IdsZauzet(dsPovratnicaNab.Tables("DokStavke"), "8" + IDB.ToString + red_br.ToString)
             red_br = red_br + 1
         Loop
         ' Uses the same id scheme as OnAddNew.
@@ -292,20 +292,6 @@ Partial Public Class frmPovratnicaNab
         dsPovratnicaNab.Tables("DokStavke").Rows.Add(DRV)
         DRV.EndEdit()
     End Sub
-
-    Private Function IdsZauzet(ByVal ids As String, Optional ByVal osim As DataRow = Nothing) As Boolean
-        For Each r As DataRow In dsPovratnicaNab.Tables("DokStavke").Rows
-            If r Is osim Then Continue For
-            Dim v As Object
-            If r.RowState = DataRowState.Deleted Then
-                v = r.Item("Ids", DataRowVersion.Original)
-            Else
-                v = r.Item("Ids")
-            End If
-            If Not IsDBNull(v) AndAlso v.ToString = ids Then Return True
-        Next
-        Return False
-    End Function
     ''' <summary>
     ''' Checks an article code against the catalogue, copies a match into the presl* values and
     ''' offers to add an unknown code. PONISTI True on return means the code was refused; a blank

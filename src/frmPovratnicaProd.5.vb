@@ -109,7 +109,7 @@ Partial Public Class frmPovratnicaProd
                                 rrow = DokStavkeCM.Current
                                 row = rrow.Row
                             End If
-                            Do While IdsZauzet(IDs, row)
+                            Do While IdsZauzet(dsPovratnicaProd.Tables("DokStavke"), IDs, row)
                                 rbtk = rbtk + 1
                                 IDs = (6).ToString + ZDekl.IDB.ToString + rbtk.ToString
                             Loop

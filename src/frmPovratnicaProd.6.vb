@@ -68,7 +68,7 @@ Partial Public Class frmPovratnicaProd
         Dim Id
         Dim TekRBS
         TekRBS = DokStavkeDV.Count
-        Do While IdsZauzet("6" & ZDekl.IDB.ToString() & TekRBS.ToString())
+        Do While IdsZauzet(dsPovratnicaProd.Tables("DokStavke"), "6" & ZDekl.IDB.ToString() & TekRBS.ToString())
             TekRBS = TekRBS + 1
         Loop
         ' Example: IDB 12 with 3 rows in the view gives the Ids "6" & "12" & "3" = "6123".
@@ -211,7 +211,7 @@ Partial Public Class frmPovratnicaProd
         Dim Id
         Dim TekRBS
         TekRBS = DokStavkeDV.Count + 1
-        Do While IdsZauzet("6" & ZDekl.IDB.ToString() & TekRBS.ToString())
+        Do While IdsZauzet(dsPovratnicaProd.Tables("DokStavke"), "6" & ZDekl.IDB.ToString() & TekRBS.ToString())
             TekRBS = TekRBS + 1
         Loop
         ' Count + 1 because the row is not added yet. Example: IDB 12 with 3 rows gives "6124".
@@ -252,20 +252,6 @@ Partial Public Class frmPovratnicaProd
         row.EndEdit()
 
     End Sub
-
-    Private Function IdsZauzet(ByVal ids As String, Optional ByVal osim As DataRow = Nothing) As Boolean
-        For Each r As DataRow In dsPovratnicaProd.Tables("DokStavke").Rows
-            If r Is osim Then Continue For
-            Dim v As Object
-            If r.RowState = DataRowState.Deleted Then
-                v = r.Item("Ids", DataRowVersion.Original)
-            Else
-                v = r.Item("Ids")
-            End If
-            If Not IsDBNull(v) AndAlso v.ToString = ids Then Return True
-        Next
-        Return False
-    End Function
 
     Private Sub KontrolaSifre(ByVal TValue)
         Try

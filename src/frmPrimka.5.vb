@@ -137,7 +137,7 @@ Partial Public Class frmPrimka
                                         dr3 = DokStavkeCM.Current
                                         NoviRed = dr3.Row
                                     End If
-                                    Do While IdsZauzet(str3, NoviRed)
+                                    Do While IdsZauzet(dsPrimka.Tables("DokStavke"), str3, NoviRed)
                                         rbrS = rbrS + 1
                                         str3 = rbrM.ToString + ZDekl.IDB.ToString + rbrS.ToString
                                     Loop

@@ -201,7 +201,7 @@ Partial Public Class frmPrimka
         Dim MasterRec As DataRowView
 
         TMP = DokStavkeDV.Count
-        Do While IdsZauzet(1.ToString + IDB.ToString + TMP.ToString)
+        Do While IdsZauzet(dsPrimka.Tables("DokStavke"), 1.ToString + IDB.ToString + TMP.ToString)
             TMP = TMP + 1
         Loop
         ' Ids is string concatenation, not a sum. For example, IDB 25 with 3 rows gives "1253".
@@ -351,7 +351,7 @@ Partial Public Class frmPrimka
 
         Dim TMP, IDS As Object
         TMP = DokStavkeDV.Count + 1
-        Do While IdsZauzet(1.ToString + IDB.ToString + TMP.ToString)
+        Do While IdsZauzet(dsPrimka.Tables("DokStavke"), 1.ToString + IDB.ToString + TMP.ToString)
             TMP = TMP + 1
         Loop
         IDS = 1.ToString + IDB.ToString + TMP.ToString
@@ -399,19 +399,5 @@ Partial Public Class frmPrimka
             .EndEdit()
         End With
     End Sub
-
-    Private Function IdsZauzet(ByVal ids As String, Optional ByVal osim As DataRow = Nothing) As Boolean
-        For Each r As DataRow In dsPrimka.Tables("DokStavke").Rows
-            If r Is osim Then Continue For
-            Dim v As Object
-            If r.RowState = DataRowState.Deleted Then
-                v = r.Item("Ids", DataRowVersion.Original)
-            Else
-                v = r.Item("Ids")
-            End If
-            If Not IsDBNull(v) AndAlso v.ToString = ids Then Return True
-        Next
-        Return False
-    End Function
 
 End Class

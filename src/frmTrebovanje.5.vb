@@ -20,7 +20,7 @@ Partial Public Class frmTrebovanje
         ' The line id is "23", then IDB, then the 1-based line number, joined with no separator.
         ' For example, IDB 105 and the third line give "231053".
         TCounter = DokStavkeDV.Count + 1
-        Do While IdsZauzet("23" + IDB.ToString + TCounter.ToString)
+        Do While IdsZauzet(dsTrebovanje.Tables("DokStavke"), "23" + IDB.ToString + TCounter.ToString)
             TCounter = TCounter + 1
         Loop
         TIDS = "23" + "" + IDB.ToString + "" + TCounter.ToString
@@ -65,20 +65,6 @@ Partial Public Class frmTrebovanje
         dsTrebovanje.Tables("DokStavke").Rows.Add(NoviRed)
         NoviRed.EndEdit()
     End Sub
-
-    Private Function IdsZauzet(ByVal ids As String, Optional ByVal osim As DataRow = Nothing) As Boolean
-        For Each r As DataRow In dsTrebovanje.Tables("DokStavke").Rows
-            If r Is osim Then Continue For
-            Dim v As Object
-            If r.RowState = DataRowState.Deleted Then
-                v = r.Item("Ids", DataRowVersion.Original)
-            Else
-                v = r.Item("Ids")
-            End If
-            If Not IsDBNull(v) AndAlso v.ToString = ids Then Return True
-        Next
-        Return False
-    End Function
     Private Sub KontrolaSifre(ByVal TValue)
         Try
             If Not Trim(TValue) = "" Then

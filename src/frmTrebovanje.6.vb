@@ -303,7 +303,7 @@ Partial Public Class frmTrebovanje
                                 drv = DokStavkeCM.Current
                                 rowGlava = drv.Row
                             End If
-                            Do While IdsZauzet(red_br, rowGlava)
+                            Do While IdsZauzet(dsTrebovanje.Tables("DokStavke"), red_br, rowGlava)
                                 rNum = rNum + 1
                                 red_br = 23.ToString + IDB.ToString + rNum.ToString
                             Loop
@@ -392,7 +392,7 @@ Partial Public Class frmTrebovanje
         ' it stays last in the view.
         DokStavkeDV.Sort = ""
         rowNum = DokStavkeDV.Count + 1
-        Do While IdsZauzet(23.ToString + IDB.ToString + rowNum.ToString)
+        Do While IdsZauzet(dsTrebovanje.Tables("DokStavke"), 23.ToString + IDB.ToString + rowNum.ToString)
             rowNum = rowNum + 1
         Loop
         ' Same Ids rule as in ButtonClick: "23" + IDB + line number. For example, IDB 12 with 3

@@ -110,7 +110,7 @@ Partial Public Class frmTrebovanjeVise
                                     DMC = CType(DokStavkeCM.Current, DataRowView)
                                     DVrow = DMC.Row
                                 End If
-                                Do While IdsZauzet(IDS, DVrow)
+                                Do While IdsZauzet(dsTrebovanje.Tables("DokStavke"), IDS, DVrow)
                                     pozMax = pozMax + 1
                                     IDS = CStr(23) & CStr(ZDekl.IDB) & CStr(pozMax)
                                 Loop
@@ -307,7 +307,7 @@ Partial Public Class frmTrebovanjeVise
         DokStavkeDV.Sort = ""
         Dim Pozicija, NoviIDS
         Pozicija = DokStavkeDV.Count + 1
-        Do While IdsZauzet(CStr(23) & CStr(ZDekl.IDB) & CStr(Pozicija))
+        Do While IdsZauzet(dsTrebovanje.Tables("DokStavke"), CStr(23) & CStr(ZDekl.IDB) & CStr(Pozicija))
             Pozicija = Pozicija + 1
         Loop
         NoviIDS = CStr(23) & CStr(ZDekl.IDB) & CStr(Pozicija)

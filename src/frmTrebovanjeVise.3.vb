@@ -169,7 +169,7 @@ Partial Public Class frmTrebovanjeVise
         Dim nRow As DataRow
         Dim Novi_Ids
         Dim RedBr = DokStavkeDV.Count + 1
-        Do While IdsZauzet(23.ToString + IDB.ToString + RedBr.ToString)
+        Do While IdsZauzet(dsTrebovanje.Tables("DokStavke"), 23.ToString + IDB.ToString + RedBr.ToString)
             RedBr = RedBr + 1
         Loop
 
@@ -213,19 +213,5 @@ Partial Public Class frmTrebovanjeVise
         dsTrebovanje.Tables("DokStavke").Rows.Add(nRow)
         nRow.EndEdit()
     End Sub
-
-    Private Function IdsZauzet(ByVal ids As String, Optional ByVal osim As DataRow = Nothing) As Boolean
-        For Each r As DataRow In dsTrebovanje.Tables("DokStavke").Rows
-            If r Is osim Then Continue For
-            Dim v As Object
-            If r.RowState = DataRowState.Deleted Then
-                v = r.Item("Ids", DataRowVersion.Original)
-            Else
-                v = r.Item("Ids")
-            End If
-            If Not IsDBNull(v) AndAlso v.ToString = ids Then Return True
-        Next
-        Return False
-    End Function
 
 End Class
