@@ -939,6 +939,15 @@ Namespace C1.Win.C1TrueDBGrid
             Return True
         End Function
 
+        ' Up and Down during an edit go to the form's KeyDown first, as in the real grid; the form may take them.
+        Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
+            If (e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down) AndAlso editor IsNot Nothing Then
+                RaiseEvent KeyDown(Me, e)
+                If e.Handled Then Return True
+            End If
+            Return MyBase.ProcessDataGridViewKey(e)
+        End Function
+
         ''' <summary>Enter not taken by the form's handlers ends the edit and moves to the next column.</summary>
         Private Sub EnterKey(e As KeyPressEventArgs)
             If e.Handled OrElse e.KeyChar <> ChrW(13) Then Return

@@ -182,7 +182,7 @@ Public Class Dokumenti
 
     <Test>
     Public Sub ArticleListBehindTheCodeCellFillsTheLines()
-        Artikl("DOK7") : Artikl("DOK8") : Artikl("DOK9")
+        Artikl("DOK7") : Artikl("DOK8") : Artikl("DOK9") : Artikl("DOKD1") : Artikl("DOKD2")
         Dim sifre As New List(Of String)
         Dokument(Of frmListaPrimki, frmPrimka)(Sesija.Glavna.mnuPrimke, Sub(f)
                                                                               f.txtDobavljac.Text = "Dobavljac Dok"
@@ -190,13 +190,18 @@ Public Class Dokumenti
                                                                               IzListe(f, "DOK8", "DOK9")
                                                                               Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
                                                                               sifre.AddRange(dv.Cast(Of DataRowView).Select(Function(r) CStr(r("Sifra"))))
+                                                                              ' Down in the list of codes under a typed code moves to the next article, and Enter takes it.
+                                                                              f.btnDodaj.PerformClick()
+                                                                              Ekran.Pritisni(f, "DOKD" & ChrW(Keys.Down))
+                                                                              Ekran.Tipkaj(f.Table3, vbCr)
+                                                                              sifre.Add(f.C1TrueDBGrid1.Columns("Sifra").Text)
                                                                               ' A new line's code typed after an edit begun there was cancelled with Esc.
                                                                               f.btnDodaj.PerformClick()
                                                                               Ekran.Pritisni(f, "x" & ChrW(27) & "DOK7")
                                                                               sifre.Add(f.C1TrueDBGrid1.Columns("Sifra").Text)
                                                                               f.btnOdustani.PerformClick()
                                                                           End Sub)
-        Assert.That(sifre, [Is].EqualTo({"DOK7", "DOK8", "DOK9", "DOK7"}), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(sifre, [Is].EqualTo({"DOK7", "DOK8", "DOK9", "DOKD2", "DOK7"}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
     ''' <summary>Articles marked in the list go below the lines already there, each line with its own Ids, also the next line added.</summary>

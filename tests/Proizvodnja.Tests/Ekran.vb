@@ -75,7 +75,7 @@ Friend Module Ekran
             Loop
             If c Is Nothing Then Continue For
             For Each m In {Message.Create(c.Handle, &H100, New IntPtr(AscW(Char.ToUpper(z))), IntPtr.Zero), Message.Create(c.Handle, &H102, New IntPtr(AscW(z)), IntPtr.Zero)}
-                If c.PreProcessMessage(m) Then Exit For
+                If c.IsDisposed OrElse c.PreProcessMessage(m) Then Exit For
                 wp.Invoke(c, {m})
             Next
         Next
