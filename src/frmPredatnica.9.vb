@@ -76,88 +76,13 @@ Partial Public Class frmPredatnica
 
             Dim Sifra, StariRBTKN, RbSort As Object
             RbSort = -1
-            If (Dekl.NOVIDOK = True) Or (IsDBNull(Dekl.IDBPRIM) = True) Then
-                'ako prerada nije spremljena uzmi ID prijemnice kao zadnji+1
-                Dim RowFiltertrgknj, Sorttrgknj As Object
-                RowFiltertrgknj = DVTrgKnj2.RowFilter
-                Sorttrgknj = DVTrgKnj2.Sort
-
-                DVTrgKnj2.RowFilter = ""
-                DVTrgKnj2.Sort = "Idb"
-
-                If DVTrgKnj2.Count > 0 Then
-                    Dim dRowC As DataRowView
-                    dRowC = DVTrgKnj2(DVTrgKnj2.Count - 1)
-                    Dekl.IDBPRIM = dRowC("Idb")
-                    Dekl.IDBPRIM += 1
-                Else
-                    Dekl.IDBPRIM = 1
-                End If
-
-                DVTrgKnj2.Sort = "Red_br"
-                If DVTrgKnj2.Count > 0 Then
-                    Dim dRowC As DataRowView
-                    dRowC = DVTrgKnj2(DVTrgKnj2.Count - 1)
-                    RED_BR_PRIM = dRowC("Red_br")
-                    RED_BR_PRIM += 1
-                Else
-                    RED_BR_PRIM = 1
-                End If
-                DVTrgKnj2.Sort = "RbSort"
-                If DVTrgKnj2.Count > 0 Then
-                    Dim dRowC As DataRowView
-                    dRowC = DVTrgKnj2(DVTrgKnj2.Count - 1)
-                    RbSort = dRowC("RbSort")
-                    RbSort += 1
-                Else
-                    RbSort = 1
-                End If
-
-                DVTrgKnj2.RowFilter = RowFiltertrgknj
-                DVTrgKnj2.Sort = Sorttrgknj
-            Else
+            Dim NovaPrijemnica As Boolean = (Dekl.NOVIDOK = True) Or (IsDBNull(Dekl.IDBPRIM) = True)
+            If Not NovaPrijemnica Then
                 i = Funkcije._findRowJedanPoJedan0(Dekl.IDBPRIM, "Idb", CmTrgKnj2, DVTrgKnj2)
 
                 If i = -1 Then
                     MsgBox("Nelogičnost:14532 - Ne mogu naći prijemnicu ID " + Dekl.IDBPRIM.ToString + Chr(13) + "Fomiram novu ...")
-
-                    Dim RowFiltertrgknj, Sorttrgknj As Object
-                    RowFiltertrgknj = DVTrgKnj2.RowFilter
-                    Sorttrgknj = DVTrgKnj2.Sort
-
-                    DVTrgKnj2.RowFilter = ""
-                    DVTrgKnj2.Sort = "Idb"
-
-                    If DVTrgKnj2.Count > 0 Then
-                        Dim dRowC As DataRowView
-                        dRowC = DVTrgKnj2(DVTrgKnj2.Count - 1)
-                        Dekl.IDBPRIM = dRowC("Idb")
-                        Dekl.IDBPRIM += 1
-                    Else
-                        Dekl.IDBPRIM = 1
-                    End If
-
-                    DVTrgKnj2.Sort = "Red_br"
-                    If DVTrgKnj2.Count > 0 Then
-                        Dim dRowC As DataRowView
-                        dRowC = DVTrgKnj2(DVTrgKnj2.Count - 1)
-                        RED_BR_PRIM = dRowC("Red_br")
-                        RED_BR_PRIM += 1
-                    Else
-                        RED_BR_PRIM = 1
-                    End If
-                    DVTrgKnj2.Sort = "RbSort"
-                    If DVTrgKnj2.Count > 0 Then
-                        Dim dRowC As DataRowView
-                        dRowC = DVTrgKnj2(DVTrgKnj2.Count - 1)
-                        RbSort = dRowC("RbSort")
-                        RbSort += 1
-                    Else
-                        RbSort = 1
-                    End If
-
-                    DVTrgKnj2.RowFilter = RowFiltertrgknj
-                    DVTrgKnj2.Sort = Sorttrgknj
+                    NovaPrijemnica = True
                 Else
                     CmTrgKnj2.Position = i
                     Dim ROWDVD As DataRowView
@@ -221,6 +146,46 @@ Partial Public Class frmPredatnica
                     SkladisneFunkcije.IzracunajIUpisiNV(DVTrgKnj2, DVStavke)
                     SpremiDataSetPrim()
                 End If
+            End If
+            If NovaPrijemnica Then
+                'ako prerada nije spremljena uzmi ID prijemnice kao zadnji+1
+                Dim RowFiltertrgknj, Sorttrgknj As Object
+                RowFiltertrgknj = DVTrgKnj2.RowFilter
+                Sorttrgknj = DVTrgKnj2.Sort
+
+                DVTrgKnj2.RowFilter = ""
+                DVTrgKnj2.Sort = "Idb"
+
+                If DVTrgKnj2.Count > 0 Then
+                    Dim dRowC As DataRowView
+                    dRowC = DVTrgKnj2(DVTrgKnj2.Count - 1)
+                    Dekl.IDBPRIM = dRowC("Idb")
+                    Dekl.IDBPRIM += 1
+                Else
+                    Dekl.IDBPRIM = 1
+                End If
+
+                DVTrgKnj2.Sort = "Red_br"
+                If DVTrgKnj2.Count > 0 Then
+                    Dim dRowC As DataRowView
+                    dRowC = DVTrgKnj2(DVTrgKnj2.Count - 1)
+                    RED_BR_PRIM = dRowC("Red_br")
+                    RED_BR_PRIM += 1
+                Else
+                    RED_BR_PRIM = 1
+                End If
+                DVTrgKnj2.Sort = "RbSort"
+                If DVTrgKnj2.Count > 0 Then
+                    Dim dRowC As DataRowView
+                    dRowC = DVTrgKnj2(DVTrgKnj2.Count - 1)
+                    RbSort = dRowC("RbSort")
+                    RbSort += 1
+                Else
+                    RbSort = 1
+                End If
+
+                DVTrgKnj2.RowFilter = RowFiltertrgknj
+                DVTrgKnj2.Sort = Sorttrgknj
             End If
 
             DVStavke.RowFilter = "Tip=" + Str(1) + " AND Idb=" + Str(Dekl.IDBPRIM)
