@@ -250,15 +250,7 @@ Partial Module Funkcije
         ' With a single-column sort, the found row's index under the original sort is returned
         ' and the cursor is not moved.
         If NewD = False Then
-            Dim DRn As DataRow = Nothing
-            If UP > -1 Then DRn = TDV(UP).Row
-            TDV.Sort = TempSort
-            If DRn IsNot Nothing Then
-                For UP = 0 To TDV.Count - 1
-                    If TDV(UP).Row Is DRn Then Exit For
-                Next
-            End If
-            _findRow_NovZbrst = UP
+            _findRow_NovZbrst = PozicijaPoSortu(TDV, UP, TempSort)
             Exit Function
         End If
 
@@ -305,6 +297,18 @@ Partial Module Funkcije
         ' The original sort is restored on every path that reaches the end.
         TDV.Sort = TempSort
     End Function
+    ''' <summary>Sorts TDV by Sort and gives the index there of the row that stood at Poz before (-1 where Poz is -1).</summary>
+    Private Function PozicijaPoSortu(ByVal TDV As DataView, ByVal Poz As Integer, ByVal Sort As Object) As Integer
+        Dim DRn As DataRow = Nothing
+        If Poz > -1 Then DRn = TDV(Poz).Row
+        TDV.Sort = Sort
+        If DRn Is Nothing Then Return -1
+        For Poz = 0 To TDV.Count - 1
+            If TDV(Poz).Row Is DRn Then Return Poz
+        Next
+        Return -1
+    End Function
+
     Function _findRowJedanPoJedan0N(ByVal rijec As String, ByVal field As String _
             , ByVal TCM As CurrencyManager, ByVal TDV As DataView) As Object
 
@@ -316,16 +320,8 @@ Partial Module Funkcije
         ' Find needs the view sorted by the searched column.
         TDV.Sort = field
         Dim TekPoz As Integer
-        TekPoz = TDV.Find(rijec)
         ' The position returned and set is the found row's under the original sort.
-        Dim DRn As DataRow = Nothing
-        If TekPoz > -1 Then DRn = TDV(TekPoz).Row
-        TDV.Sort = OldSort
-        If DRn IsNot Nothing Then
-            For TekPoz = 0 To TDV.Count - 1
-                If TDV(TekPoz).Row Is DRn Then Exit For
-            Next
-        End If
+        TekPoz = PozicijaPoSortu(TDV, TDV.Find(rijec), OldSort)
 
         TCM.Position = TekPoz
         _findRowJedanPoJedan0N = TekPoz
