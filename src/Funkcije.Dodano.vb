@@ -3,6 +3,11 @@ Imports Microsoft.Win32
 
 Partial Module Funkcije
 
+    ''' <summary>Asks, when a window whose changes failed to save is closed, whether to close it anyway; True keeps it open.</summary>
+    Public Function OdustaniOdZatvaranja() As Boolean
+        Return MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No
+    End Function
+
     ''' <summary>
     ''' The retail database holds the same documents as the materials one (TrgKnj, DokStavke,
     ''' InvListe, work orders...), which the forms read from IMEMDB, so it gets the same tables.

@@ -40,7 +40,7 @@ Public Class frmDnevnik
     Private Sub frmDnevnik_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         SpremiDataSet()
         If dsDnevnik.HasChanges Then
-            If MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then e.Cancel = True
+            If OdustaniOdZatvaranja() Then e.Cancel = True
         End If
     End Sub
 

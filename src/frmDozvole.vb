@@ -38,7 +38,7 @@ Public Class frmDozvole
 
         SpremiDataSet()
         If dsDozvole.HasChanges Then
-            If MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then e.Cancel = True
+            If OdustaniOdZatvaranja() Then e.Cancel = True
         End If
 
         If chkZabrIzmjene.Checked = True Then

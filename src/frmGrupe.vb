@@ -30,7 +30,7 @@ Public Class frmGrupe
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             If Me.dsListGrp.HasChanges Then
-                If MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then e.Cancel = True
+                If OdustaniOdZatvaranja() Then e.Cancel = True
             End If
         End Try
     End Sub

@@ -36,7 +36,7 @@ Public Class frmKartica
     Private Sub frmKartica_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         SpremiDataSet()
         If Not spremljeno Then
-            If MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then e.Cancel = True
+            If OdustaniOdZatvaranja() Then e.Cancel = True
         End If
     End Sub
 

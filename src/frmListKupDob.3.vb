@@ -31,7 +31,7 @@ Partial Public Class frmListKupDob
             rdbDob.Checked = False
             SpremiDataSet()
             If dsPartneri.HasChanges Then
-                If MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then
+                If OdustaniOdZatvaranja() Then
                     e.Cancel = True
                     Exit Sub
                 End If

@@ -32,7 +32,7 @@ Public Class frmListTBR
             dsListTbr.Tables(0).Clear()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
-            e.Cancel = dsListTbr.HasChanges AndAlso MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No
+            e.Cancel = dsListTbr.HasChanges AndAlso OdustaniOdZatvaranja()
         End Try
 
     End Sub

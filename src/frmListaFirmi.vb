@@ -28,7 +28,7 @@ Public Class frmListaFirmi
     Private Sub frmListaFirmi_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         SpremiDataSet()
-        If dsFirme.HasChanges AndAlso MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then e.Cancel = True
+        If dsFirme.HasChanges AndAlso OdustaniOdZatvaranja() Then e.Cancel = True
 
     End Sub
     Private Sub ListaFirmi_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

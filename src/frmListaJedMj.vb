@@ -23,7 +23,7 @@ Public Class frmListaJedMj
             dsListJedMj.Tables(0).Clear()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
-            e.Cancel = dsListJedMj.HasChanges AndAlso MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No
+            e.Cancel = dsListJedMj.HasChanges AndAlso OdustaniOdZatvaranja()
         End Try
     End Sub
 

@@ -23,7 +23,7 @@ Public Class frmListaKupDobKonta
             End If
         Catch s As Exception
             MessageBox.Show(s.Message)
-            e.Cancel = dsListaKupDobKonta.HasChanges AndAlso MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No
+            e.Cancel = dsListaKupDobKonta.HasChanges AndAlso OdustaniOdZatvaranja()
 
         End Try
     End Sub
