@@ -70,6 +70,16 @@ Public Class Dokumenti
                                 End Sub)
     End Sub
 
+    ''' <summary>A second materials warehouse, number broj, which the transfer's warehouse list picks when it opens.</summary>
+    Private Shared Sub DrugoSkladiste(broj As Integer)
+        Liste("INSERT INTO Skladista (Red_br,ImeSkl,Tip,ImeTipa) VALUES (" & broj & ",'Skladiste Dok " & broj & "',2,'Materijalno')")
+        Kad(Of frmSkladista)(Sub(f)
+                                 Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                 f.C1TrueDBGrid1.Row = dv.Find(broj)
+                                 f.btnPreslikaj.PerformClick()
+                             End Sub)
+    End Sub
+
     ''' <summary>A control of form f by name.</summary>
     Private Shared Function K(f As Form, ime As String) As Object
         Return f.Controls.Find(ime, True).First()
@@ -248,13 +258,8 @@ Public Class Dokumenti
     <Test>
     Public Sub TransferMovesTheStockToTheOtherWarehouse()
         Artikl("DOK3")
-        Liste("INSERT INTO Skladista (Red_br,ImeSkl,Tip,ImeTipa) VALUES (9,'Skladiste Dok',2,'Materijalno')")
         Primka("DOK3", "5", "2")
-        Kad(Of frmSkladista)(Sub(f)
-                                 Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
-                                 f.C1TrueDBGrid1.Row = dv.Find(9)
-                                 f.btnPreslikaj.PerformClick()
-                             End Sub)
+        DrugoSkladiste(9)
         Dokument(Of frmListaMedjuskladisnica, frmMedjuskladisnica)(Sesija.Glavna.mnuMedjuskl, Sub(f)
                                                                                                   f.Button1.PerformClick()
                                                                                                   Stavka(f, "DOK3", "Kolicina", "3")
@@ -270,12 +275,7 @@ Public Class Dokumenti
     <Test>
     Public Sub ArticlesPickedIntoATransferKeepItsLines()
         For Each s In {"DOMS1", "DOMS2", "DOMS3", "DOMS4"} : Artikl(s) : Next
-        Liste("INSERT INTO Skladista (Red_br,ImeSkl,Tip,ImeTipa) VALUES (10,'Skladiste Dok 10',2,'Materijalno')")
-        Kad(Of frmSkladista)(Sub(f)
-                                 Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
-                                 f.C1TrueDBGrid1.Row = dv.Find(10)
-                                 f.btnPreslikaj.PerformClick()
-                             End Sub)
+        DrugoSkladiste(10)
         Dokument(Of frmListaMedjuskladisnica, frmMedjuskladisnica)(Sesija.Glavna.mnuMedjuskl, Sub(f)
                                                                                                   f.Button1.PerformClick()
                                                                                                   Stavka(f, "DOMS1", "Kolicina", "1")
