@@ -80,6 +80,12 @@ Public Class Dokumenti
                              End Sub)
     End Sub
 
+    ''' <summary>Puts the receipts list's current row on the receipt idb.</summary>
+    Private Shared Sub NaPrimku(f As frmListaPrimki, idb As Object)
+        Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+        f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) dv(i)("Idb").Equals(idb))
+    End Sub
+
     ''' <summary>A control of form f by name.</summary>
     Private Shared Function K(f As Form, ime As String) As Object
         Return f.Controls.Find(ime, True).First()
@@ -497,8 +503,7 @@ Public Class Dokumenti
                               f.btnOK.PerformClick()
                           End Sub)
         Kad(Of frmListaPrimki)(Sub(f)
-                                   Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
-                                   f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) dv(i)("Idb").Equals(idb))
+                                   NaPrimku(f, idb)
                                    f.btnOtvori.PerformClick()
                                    f.Close()
                                End Sub)
@@ -516,8 +521,7 @@ Public Class Dokumenti
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO DokStavke (Idb,Tip,BrSkl,Red_br,Sifra,Sadrzaj,Datum) VALUES (9931,3,@p0,7,'DOK12N','Niv br.7',@p1)", Dekl.SklBroj, Date.Today)
         Dim idb = Baza("SELECT Idb FROM DokStavke WHERE Sifra='DOK12'").Rows(0)(0)
         Kad(Of frmListaPrimki)(Sub(f)
-                                   Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
-                                   f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) dv(i)("Idb").Equals(idb))
+                                   NaPrimku(f, idb)
                                    f.mnuBrisi.PerformClick()
                                    f.Close()
                                End Sub)
@@ -535,8 +539,7 @@ Public Class Dokumenti
         Dim idb = Baza("SELECT Idb FROM DokStavke WHERE Sifra='DOK13'").Rows(0)(0)
         Dim dozvola = ZDekl.STATDOZV, zabrana = ZDekl.TZabrIzmjene
         Kad(Of frmListaPrimki)(Sub(f)
-                                   Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
-                                   f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) dv(i)("Idb").Equals(idb))
+                                   NaPrimku(f, idb)
                                    f.mnuBrisi.PerformClick()
                                    f.Close()
                                End Sub)
@@ -587,18 +590,18 @@ Public Class Dokumenti
     ''' <summary>A receipt shown on screen before OK, while the Dummy table holds two rows, still saves its line.</summary>
     <Test>
     Public Sub ReceiptPrintedBeforeOKIsSaved()
-        Artikl("DOK12")
+        Artikl("DOK14")
         Sesija.Izvrsi(ZDekl.IMEMDB, "DELETE FROM Dummy")
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO Dummy (Text1) VALUES ('')")
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO Dummy (Text1) VALUES ('')")
         Kad(Of frmReport)(Sub(f) f.Button1.PerformClick())
         Dokument(Of frmListaPrimki, frmPrimka)(Sesija.Glavna.mnuPrimke, Sub(f)
                                                                               f.txtDobavljac.Text = "Dobavljac Dok"
-                                                                              Stavka(f, "DOK12", "Kolicina", "5", "NabJcj", "2")
+                                                                              Stavka(f, "DOK14", "Kolicina", "5", "NabJcj", "2")
                                                                               f.btnNaEkran.PerformClick()
                                                                           End Sub)
         Sesija.Izvrsi(ZDekl.IMEMDB, "DELETE FROM Dummy")
-        Assert.That(Stanje("DOK12"), [Is].EqualTo(5))
+        Assert.That(Stanje("DOK14"), [Is].EqualTo(5))
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 
