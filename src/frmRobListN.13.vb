@@ -185,35 +185,35 @@ Partial Public Class frmRobListN
             Else
                 rddvR.Item("OblikKaroserije") = rddv2.Item("OblikKaroserije")
             End If
-            ' Rule for the numeric fields: an empty article field takes Val of the model value. A
-            ' filled field is overwritten only when the model has a value, so model values win
-            ' whenever present.
+            ' Rule for the numeric fields: an empty article field takes Val of the model value when
+            ' the model has one. A filled field is overwritten only when the model has a value, so
+            ' model values win whenever present.
             If IsDBNull(rddvR.Item("BrojVrata")) Then
-                rddvR.Item("BrojVrata") = Val(rddv2.Item("BrojVrata"))
+                If Not IsDBNull(rddv2.Item("BrojVrata")) Then rddvR.Item("BrojVrata") = Val(rddv2.Item("BrojVrata"))
             Else
                 If Not IsDBNull(rddv2.Item("BrojVrata")) Then rddvR.Item("BrojVrata") = Val(rddv2.Item("BrojVrata"))
             End If
 
             If IsDBNull(rddvR.Item("MjestaZaSjedenje")) Then
-                rddvR.Item("MjestaZaSjedenje") = Val(rddv2.Item("MjestaZaSjedenje"))
+                If Not IsDBNull(rddv2.Item("MjestaZaSjedenje")) Then rddvR.Item("MjestaZaSjedenje") = Val(rddv2.Item("MjestaZaSjedenje"))
             Else
                 If Not IsDBNull(rddv2.Item("MjestaZaSjedenje")) Then rddvR.Item("MjestaZaSjedenje") = Val(rddv2.Item("MjestaZaSjedenje"))
             End If
 
             If IsDBNull(rddvR.Item("Masa")) Then
-                rddvR.Item("Masa") = Val(rddv2.Item("Tezina"))
+                If Not IsDBNull(rddv2.Item("Tezina")) Then rddvR.Item("Masa") = Val(rddv2.Item("Tezina"))
             Else
                 If Not IsDBNull(rddv2.Item("Tezina")) Then rddvR.Item("Masa") = Val(rddv2.Item("Tezina"))
             End If
 
             If IsDBNull(rddvR.Item("Snaga")) Then
-                rddvR.Item("Snaga") = Val(rddv2.Item("Snaga"))
+                If Not IsDBNull(rddv2.Item("Snaga")) Then rddvR.Item("Snaga") = Val(rddv2.Item("Snaga"))
             Else
                 If Not IsDBNull(rddv2.Item("Snaga")) Then rddvR.Item("Snaga") = Val(rddv2.Item("Snaga"))
             End If
 
             If IsDBNull(rddvR.Item("Obujam")) Then
-                rddvR.Item("Obujam") = Val(rddv2.Item("Obujam"))
+                If Not IsDBNull(rddv2.Item("Obujam")) Then rddvR.Item("Obujam") = Val(rddv2.Item("Obujam"))
             Else
                 If Not IsDBNull(rddv2.Item("Obujam")) Then rddvR.Item("Obujam") = Val(rddv2.Item("Obujam"))
             End If
