@@ -73,9 +73,9 @@ Partial Public Class frmRobListN
 
     Public Sub UpisiPDVove()
 
-        ' Errors from any row are skipped and the loop carries on, so the status form still closes
-        ' and the data set is still saved.
-        On Error Resume Next
+        ' An error in any row stops the update; the status form is closed and the data set is not
+        ' saved.
+        On Error GoTo Greska
         Dim frm As New frmStatus
         frm.Show("Računa i upisujem ..." & vbCrLf & vbCrLf & "Pričekajte... ")
 
@@ -104,6 +104,8 @@ Partial Public Class frmRobListN
         'PDV se racuna i upisuje unazad... pocetna MPC idu natrag npr 20% od 100 je 20 ukupno 120 iliti 20% od 120 je 24 stare cijene
         For Each rowView In RobaDV
             row = rowView.Row
+            ' An article without a rate has no VAT to move.
+            If IsDBNull(row("StopaPDV")) Then Continue For
             pc = row("PC")
 
             ' PC is treated as the net price, so PCsaPDV is rebuilt from it at the new rate, e.g.
@@ -151,8 +153,7 @@ Partial Public Class frmRobListN
 
             If row("StopaPDV") = StpPDV1St Then
                 row("StopaPDV") = StpPDV1Nv
-            End If
-            If row("StopaPDV") = StpPDV2St Then
+            ElseIf row("StopaPDV") = StpPDV2St Then
                 row("StopaPDV") = StpPDV2Nv
             End If
 
@@ -202,6 +203,11 @@ Partial Public Class frmRobListN
         SpremiDataSet()
         C1TrueDBGrid1.Focus()
         MsgBox("Gotovo.")
+        Exit Sub
+Greska:
+        If stariSort IsNot Nothing Then RobaDV.Sort = stariSort
+        If frm IsNot Nothing Then frm.Close()
+        MsgBox("Greška: " & Err.Description)
 
     End Sub
 
@@ -209,7 +215,7 @@ Partial Public Class frmRobListN
     ''' This does the same bill of materials update as UpisiPDVove, without changing any VAT rate.
     ''' </summary>
     Public Sub UpisiCijeneNormativa()
-        On Error Resume Next
+        On Error GoTo Greska
         Dim frm As New frmStatus
         frm.Show("Računam i upisujem ..." & vbCrLf & vbCrLf & "Pričekajte... ")
 
@@ -261,6 +267,11 @@ Partial Public Class frmRobListN
         SpremiDataSet()
         C1TrueDBGrid1.Focus()
         MsgBox("Gotovo.")
+        Exit Sub
+Greska:
+        If stariSort IsNot Nothing Then RobaDV.Sort = stariSort
+        If frm IsNot Nothing Then frm.Close()
+        MsgBox("Greška: " & Err.Description)
 
     End Sub
 
