@@ -90,7 +90,7 @@ Partial Public Class frmRobListN
         End If
         Exit Sub
 err1:
-        MsgBox("Greška sa stampanjem..." + Chr(13) + "(Broj " + Str(Err()) + " )")
+        MsgBox("Greška sa stampanjem..." + Chr(13) + "(Broj " + Str(Err.Number) + " )")
         Exit Sub
     End Sub
 
@@ -102,7 +102,7 @@ err1:
             ' each call replaces the previous label.
             Dim fs As New FileStream(CType((TekPath + "\ZEBRA_T.DAT"), String), FileMode.Create, FileAccess.Write)
 
-            Dim sw As New StreamWriter(fs, System.Text.Encoding.UTF8)
+            Using sw As New StreamWriter(fs, System.Text.Encoding.UTF8)
 
             sw.BaseStream.Seek(0, SeekOrigin.End)
             Dim sHTML As Object
@@ -112,12 +112,13 @@ err1:
             iCnt = 0
             For Each myString In RichTextBox1.Lines
                 sHTML = myString.ToString
-                sHTML = String.Format(sHTML)
-                sw.WriteLine(sHTML, 1)
+                sHTML = String.Format("{0}", sHTML)
+                sw.WriteLine(CStr(sHTML))
                 iCnt = iCnt + 1
 
             Next
             sw.Close()
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -227,7 +228,7 @@ err1:
         End With
         Dim cm As CurrencyManager = Me.BindingContext(Kartica)
         Dim fs As New FileStream("D:\VBNET04\Privr\Syteto\listart.txt", FileMode.Create, FileAccess.Write)
-        Dim sw As New StreamWriter(fs)
+        Using sw As New StreamWriter(fs)
         sw.BaseStream.Seek(0, SeekOrigin.End)
         sw.WriteLine("Lista artikala Syteto")
         sw.WriteLine(Strng("Sifra", 10, 1) + Strng("Naziv", 30, 1) + Strng("Jedmj", 6, 1) + Strng("PDV", 5, 2) + Strng("MPC", 10, 2) + Strng("Stanje", 10, 2) + "  " + Strng("Barkod", 15, 1))
@@ -242,7 +243,7 @@ err1:
             If Not IsDBNull(ro("Sifra")) Then sfr2 = ro("Sifra")
             ' This counts the document lines for the article. An article with a null code is
             ' matched against ''.
-            Kartica.RowFilter = "Sifra='" + sfr2 + "'"
+            Kartica.RowFilter = "Sifra='" + Replace(sfr2, "'", "''") + "'"
 
             If Kartica.Count = 0 Then
                 ' The Gramaza column is overwritten in the underlying rows to mark articles with
@@ -298,6 +299,7 @@ err1:
         MsgBox("ok")
 
         sw.Close()
+        End Using
 
     End Sub
 
