@@ -17,8 +17,8 @@ Partial Public Class frmRobListN
     ''' tables in the order they are written below.
     ''' </summary>
     Sub SpremiDataSet()
+        Dim f As New frmStatus()
         Try
-            Dim f As New frmStatus()
             f.Show("Snimam ..." & vbCr & "Pričekajte... ")
 
             Dim DataView1 As DataView
@@ -78,9 +78,12 @@ Partial Public Class frmRobListN
                 PROMJENA = False
             End If
 
-            f.Close()
         Catch exc As Exception
+            PROMJENA = False
             MessageBox.Show(exc.Message)
+        Finally
+            f.Close()
+            Cursor.Current = Cursors.Default
         End Try
     End Sub
 
@@ -126,7 +129,7 @@ Partial Public Class frmRobListN
 
                 ' A row with a blank Sifra skips the stock check. Any nonzero total blocks it,
                 ' including a negative one.
-                If Trim(Sifra) <> "" Then
+                If Not IsDBNull(Sifra) AndAlso Trim(Sifra) <> "" Then
                     If Not IsDBNull(RobaDRV.Item("TekKolUk")) Then
                         If RobaDRV.Item("TekKolUk") <> 0 Then
                             MsgBox("Ne možete izbaciti sa popisa" & vbCr & "artikl čije stanje nije na nuli.", MsgBoxStyle.OkOnly, "Nordaza")
@@ -139,7 +142,7 @@ Partial Public Class frmRobListN
 
                 RobaDRV.Delete()
 
-                NormativDV.RowFilter = "SifrNorm='" + Replace(Sifra, "'", "''") + "'"
+                NormativDV.RowFilter = "SifrNorm='" + Replace(Sifra & "", "'", "''") + "'"
 
                 Dim NormativDRV As DataRowView
                 Dim I1 As Long
