@@ -368,7 +368,7 @@ Partial Public Class frmRobListN
             If KojaKolona <> "Sifra" Then
                 Dim dr As DataRowView
                 dr = RobaCM.Current
-                If Trim(dr.Item("Sifra")) = "" Then e.Handled = True
+                If IsDBNull(dr.Item("Sifra")) OrElse Trim(dr.Item("Sifra")) = "" Then e.Handled = True
             End If
         End If
 
