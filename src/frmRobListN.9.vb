@@ -42,9 +42,9 @@ Partial Public Class frmRobListN
 
         rowview("FPUpd") = 1
 
-        ' Counts only rows passing the current RowFilter, so with a filter active Rb follows the
-        ' filtered count, e.g. 10 visible rows give 11.
-        rowview("Rb") = Me.RobaDV.Count + 1
+        ' Counts the rows of the underlying table, whatever the current RowFilter, so Rb follows
+        ' the table count, e.g. 10 rows give 11.
+        rowview("Rb") = Me.RobaDV.Table.Rows.Count + 1
 
         ' After EndEdit the row is subject to the view's filter and sort.
         rowview.EndEdit()
