@@ -166,6 +166,7 @@ Partial Public Class frmRoba
         If dView.Count = 0 Then Exit Sub
         frmSt = New frmStatus()
         frmSt.Show("Snimam ..." & Chr(13) & "Pričekajte... ")
+        Try
         Me.BindingContext(dsRoba.Tables("Roba")).EndCurrentEdit()
         Me.BindingContext(dsRoba.Tables("Postava")).EndCurrentEdit()
         Me.BindingContext(dsRoba.Tables("Dummy")).EndCurrentEdit()
@@ -197,7 +198,10 @@ Partial Public Class frmRoba
         Else
             PROMJENA = False
         End If
-        frmSt.Close()
+        Finally
+            frmSt.Close()
+            Cursor.Current = Cursors.Default
+        End Try
 
     End Sub
     Public Sub PodesiVerzijuUProzoru()
