@@ -113,7 +113,7 @@ Partial Public Class frmRoba
             Sifra = row.Item("Sifra")
             ' Leading and trailing spaces are trimmed from the code, so a code stored with padding
             ' still finds its card rows.
-            DokStavkeDV.RowFilter = "Sifra='" & Trim(Sifra) & "'"
+            DokStavkeDV.RowFilter = "Sifra='" & Replace(Trim(Sifra), "'", "''") & "'"
             TekStanje = 0
             TekNSaldo = 0
             TekPSaldo = 0
