@@ -15,20 +15,27 @@ Public Class frmSkladista
     Private WithEvents DAcc As DataAccessLayer.DataAccess
     Private StrSQLP(1) As String, ImenaTablica(1) As String
     Dim TConnStr3, TConnStr2, OMOGIZM, DUGME As Object
+    Private SpremanjeNeuspjelo As Boolean
 #End Region
     Private Sub frmSkladista_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         'Sortiram.
+        If SkladistaDV Is Nothing Then Exit Sub
         SkladistaDV.Sort = "Red_br"
     End Sub
 
     Private Sub frmSkladista_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If SkladistaDV Is Nothing Then Exit Sub
         SpremiDataSet()
+        If SpremanjeNeuspjelo = True Then
+            If OdustaniOdZatvaranja() Then e.Cancel = True
+        End If
     End Sub
 
     Private Sub frmSkladista_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim showStatus As Boolean
+        Dim frmstat As frmStatus = Nothing
         Try
-            Dim frmstat As New frmStatus
+            frmstat = New frmStatus
             OMOGIZM = False
             showStatus = False
             If SQLSPOJEN = False Then
@@ -167,7 +174,7 @@ Public Class frmSkladista
                     Rw = dsSkladista.Tables.Item(0).NewRow
                     Rw("Red_br") = dRed_br
                     Rw("Tip") = 4
-                    Rw("ImeTipa") = "Ugostiteljtvo"
+                    Rw("ImeTipa") = "Ugostiteljstvo"
                     Rw("ImeSkl") = "Skladište" + dRed_br.ToString
                     dsSkladista.Tables.Item(0).Rows.Add(Rw)
                     Rw.EndEdit()
@@ -232,6 +239,9 @@ Public Class frmSkladista
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            If frmstat IsNot Nothing Then frmstat.Close()
+            PONISTI = True
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
         End Try
     End Sub
 
@@ -342,7 +352,7 @@ Public Class frmSkladista
                 End If
 
                 tRowDV = SkladistaDV.Item(SkladistaDV.Count - 1)
-                n = tRowDV("Red_br")
+                n = dsSkladista.Tables.Item(0).Compute("Max(Red_br)", "")
                 imeSkl = tRowDV("ImeSkl")
                 n += 1
             Else
@@ -458,8 +468,9 @@ Public Class frmSkladista
 
 
     Private Sub SpremiDataSet()
-        Dim tstatus1 As frmStatus
+        Dim tstatus1 As frmStatus = Nothing
         Try
+            SpremanjeNeuspjelo = False
             tstatus1 = New frmStatus
             tstatus1.Show(prc("Snimam ...") + vbCr + prc("Pričekajte... "))
 
@@ -480,9 +491,11 @@ Public Class frmSkladista
                 End If
             End If
             dsSkladista.Tables(0).Clear()
-            tstatus1.Close()
         Catch ex As Exception
+            SpremanjeNeuspjelo = True
             MessageBox.Show(ex.Message)
+        Finally
+            If tstatus1 IsNot Nothing Then tstatus1.Close()
         End Try
     End Sub
 
