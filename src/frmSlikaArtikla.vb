@@ -29,6 +29,7 @@ Public Class frmSlikaArtikla
                 Else
                     PictureBox1.SizeMode = PictureBoxSizeMode.Normal
                 End If
+                img.Dispose()
                 Me.Height = 666
                 btnOtvori.Visible = False
                 ' PictureBox2 lies over PictureBox1 and must be hidden for the stretched view to
@@ -74,6 +75,10 @@ Public Class frmSlikaArtikla
                     PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
                 Else
                     PictureBox1.SizeMode = PictureBoxSizeMode.Normal
+                End If
+                img.Dispose()
+                If CheckBox1.Checked Then
+                    FitPictureToBox(PictureBox1, PictureBox2)
                 End If
 
             Else
@@ -123,8 +128,11 @@ Public Class frmSlikaArtikla
 
         ' Resize the image.
         If (dest.Width > 0) And (dest.Height > 0) Then
+            Dim old_bm As Image = Me.PictureBox2.Image
             Me.PictureBox2.Image = New Bitmap(src_bm, dest)
+            If old_bm IsNot Nothing Then old_bm.Dispose()
         End If
+        src_bm.Dispose()
         PictureBox1.Visible = False
         PictureBox2.Visible = True
     End Sub
