@@ -10,6 +10,7 @@ Public Class frmSortListArt
         If SPECSORTLA = 5 Then RadioButton5.Checked = True
         If SPECSORTLA = 6 Then RadioButton6.Checked = True
         If SPECSORTLA = 7 Then RadioButton7.Checked = True
+        If VRZ_ZLATAR = False Then RadioButton7.Visible = False
         ' Set on load so that closing the window without OK still counts as cancelled; only OK
         ' clears it.
         PONISTI = True
@@ -26,7 +27,6 @@ Public Class frmSortListArt
         If RadioButton5.Checked Then SPECSORTLA = 5
         If RadioButton6.Checked Then SPECSORTLA = 6
         If RadioButton7.Checked Then SPECSORTLA = 7
-        If VRZ_ZLATAR = False Then RadioButton7.Visible = False
         PONISTI = False
         Me.Close()
     End Sub
