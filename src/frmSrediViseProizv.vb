@@ -100,13 +100,14 @@ Public Class frmSrediViseProizv
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Button1.Enabled = False
         End Try
     End Sub
 
 
     Sub SpremiDataSet()
+        Dim Stat As New frmStatus
         Try
-            Dim Stat As New frmStatus
             Stat.Show("Snimam ..." + Chr(13) + "Pričekajte... ")
             Me.BindingContext(dsSrediProizvode.Tables("ListRadNal")).EndCurrentEdit()
             Me.BindingContext(dsSrediProizvode.Tables("RadniNalozi")).EndCurrentEdit()
@@ -142,9 +143,10 @@ Public Class frmSrediViseProizv
 
                 dsSrediProizvode.AcceptChanges()
             End If
-            Stat.Close()
         Catch ex As System.Exception
             MessageBox.Show(ex.Message)
+        Finally
+            Stat.Close()
         End Try
 
     End Sub
@@ -167,7 +169,7 @@ Public Class frmSrediViseProizv
         BrKomSkl = ""
         Idb = -1
         Postoji = False
-        i = 1
+        i = 0
         lblBroj.Visible = True
         lblBroj.Text = ""
         btnIzlaz.Enabled = False
@@ -202,7 +204,7 @@ Public Class frmSrediViseProizv
                     Dim DRW1 As DataRowView = RadNalProizvCM.Current
                     Dim DR1 As Object = DRW1.Row
 
-                    If Trim(DR1.Item("SifProiz")) = "" Then
+                    If IsDBNull(DR1.Item("SifProiz")) OrElse Trim(DR1.Item("SifProiz")) = "" Then
                         Postoji = True
                     End If
                 End If
