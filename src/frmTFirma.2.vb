@@ -12,6 +12,8 @@ Partial Public Class frmTFirma
     ''' the new company.
     ''' </summary>
     Private Sub frmTFirma_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        Dim Forma As frmStatus = Nothing
+        Dim Frm As frmStatus = Nothing
         Try
 
 
@@ -23,8 +25,8 @@ Partial Public Class frmTFirma
 
             ' Forma is used only around URA/IRA creation. Frm is used for module databases and for
             ' the final wait message.
-            Dim Forma As New frmStatus
-            Dim Frm As New frmStatus
+            Forma = New frmStatus
+            Frm = New frmStatus
                 
            ' NEPROVERAVAJBAZE is the inverse of the checkbox. It is set before the name check, so
            ' it changes even when the close is cancelled below.
@@ -806,9 +808,12 @@ Partial Public Class frmTFirma
                 End If
             End If
         Catch ex As Exception
-            ' An exception does not set e.Cancel, so the window still closes. Databases created
-            ' before the failure stay, and the later save steps do not run.
+            ' An exception closes the status windows; a confirmed close then asks whether to close
+            ' anyway. Databases created before the failure stay, and the later save steps do not run.
+            If Forma IsNot Nothing Then Forma.Close()
+            If Frm IsNot Nothing Then Frm.Close()
             Call MessageBox.Show(ex.Message)
+            If DUGME = True AndAlso OdustaniOdZatvaranja() Then e.Cancel = True
         End Try
     End Sub
 
