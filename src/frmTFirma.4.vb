@@ -200,6 +200,7 @@ Partial Public Class frmTFirma
   Public Sub SpremiDataSet()
     Dim TmpFrmStatus = New frmStatus
     TmpFrmStatus.Show(prc("Snimam ...") + Chr(13) + prc("Pričekajte... "))
+    Try
     Dim ImeBaze
     ImeBaze = PrefiksBaza + "KnjigZ"
     If TImeKrsnk <> "Extol" Then
@@ -235,15 +236,20 @@ Partial Public Class frmTFirma
         ws.UpdateDst(StrSQLListe(3), IMELISTMDB, "ListTbr", dsListe, TConnStr3)
         dsListe.Tables("ListTbr").AcceptChanges()
         ws.UpdateDst(StrSQLListe(4), IMELISTMDB, "Roba", dsListe, TConnStr3)
+        dsListe.Tables("Roba").AcceptChanges()
+        ws.UpdateDst(StrSQLListe(1), IMELISTMDB, "Postava", dsListe, TConnStr3)
 
       Else
         DAcc.UpdateDstLok(StrSQLListe(3), IMELISTMDB, "ListTbr", dsListe, TConnStr3)
         DAcc.UpdateDstLok(StrSQLListe(4), IMELISTMDB, "Roba", dsListe, TConnStr3)
+        DAcc.UpdateDstLok(StrSQLListe(1), IMELISTMDB, "Postava", dsListe, TConnStr3)
 
       End If
       dsListe.AcceptChanges()
     End If
-    TmpFrmStatus.Close()
+    Finally
+      TmpFrmStatus.Close()
+    End Try
   End Sub
 
   Private Sub txtMobilni_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtMobilni.KeyDown
