@@ -342,7 +342,7 @@ Partial Public Class frmTrebovanje
                         Else
                             Dim vr1 As DataRowView = CType(Me.DokStavkeCM.Current, DataRowView)
                             Dim rw As Object = vr1("Sifra")
-                            If IsDBNull(rw) = True Or Trim(rw) = "" Then
+                            If IsDBNull(rw) = True OrElse Trim(rw) = "" Then
                                 bvarBrStavke = False
                             Else
                                 bvarBrStavke = True
