@@ -17,7 +17,7 @@ Partial Public Class frmTrebovanje
         'ne može ako je nepovezani izlaz (STATDOZV=3)
         If STATDOZV = 3 Then Exit Sub
 
-        ' The line id is "23", then IDB, then the 1-based line number, joined with no separator.
+        ' The line id is "23", then IDB, then a 1-based line number not used by another line, joined with no separator.
         ' For example, IDB 105 and the third line give "231053".
         TCounter = DokStavkeDV.Count + 1
         Do While IdsZauzet(dsTrebovanje.Tables("DokStavke"), "23" + IDB.ToString + TCounter.ToString)
@@ -200,6 +200,7 @@ Partial Public Class frmTrebovanje
                         End If
                     End If
                 Catch ex As System.Exception
+                    ZDekl.PONISTI = True
                     MessageBox.Show(ex.Message)
                 End Try
             Else
