@@ -114,8 +114,8 @@ Partial Public Class frmTrebovanje
                     drr("Vrijednost") = row("Kolicina") * TCijena
                     drr("NormVrijed") = 0
                     drr("NarKol") = 0
-                    drr("IzdKolN") = 0
-                    drr("IzdNormVr") = 0
+                    drr("IzdKolN") = row("IzdKolN")
+                    drr("IzdNormVr") = row("IzdKolN") * TCijena
 
                     dsTrebovanje.Tables("RadniNalozi").Rows.Add(drr)
                     drr.EndEdit()
