@@ -159,6 +159,7 @@ Partial Public Class frmTrebovanjeVise
             ' of 2.5 gives a Kolicina and Izlaz of 2.5.
             sal = tkol * drNorm("Kolicina")
             ZDekl.PreslStanje = 0 '  0 -  1
+            ZDekl.preslRobUsl = 0
             Dim ind3 As Object = -1
             Dekl.preslJed_mj = ""
             ' Find matches against RobaDV's sort key, so the material code must match that key
