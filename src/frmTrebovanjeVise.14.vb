@@ -379,7 +379,11 @@ Partial Public Class frmTrebovanjeVise
                         If BRPROIZPODOK = 2 Then
                             PromjenaStanja = drds("Kolicina")
                         Else
-                            PromjenaStanja = (DR("NarKol") / INIKolicina) * PreslBROJKOMADA
+                            If IsDBNull(DR("NarKol")) = True Then
+                                PromjenaStanja = 0
+                            Else
+                                PromjenaStanja = (DR("NarKol") / INIKolicina) * PreslBROJKOMADA
+                            End If
                         End If
                         If IsDBNull(drds("Kolicina")) Then drds("Kolicina") = 0
                         If IsDBNull(drds("PC")) Then drds("PC") = 0
