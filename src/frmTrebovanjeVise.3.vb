@@ -30,7 +30,7 @@ Partial Public Class frmTrebovanjeVise
                     dsTrebovanje.Tables("Postava").AcceptChanges()
                     ADCWebServis.UpdateDst(StrSQLP(5), IMEMDB, "Dummy", dsTrebovanje, TConnStr2)
                     dsTrebovanje.Tables("Dummy").AcceptChanges()
-                    ADCWebServis.UpdateDst(StrSQLP(7), IMEMDB, "RadniNalozi", dsTrebovanje, TConnStr)
+                    ADCWebServis.UpdateDst(StrSQLP(7), IMEMDB, "RadniNalozi", dsTrebovanje, TConnStr2)
                     dsTrebovanje.Tables("RadniNalozi").AcceptChanges()
                     ADCWebServis.UpdateDst(StrSQLP(8), IMEMDB, "ListRadNal", dsTrebovanje, TConnStr2)
                     dsTrebovanje.Tables("ListRadNal").AcceptChanges()
