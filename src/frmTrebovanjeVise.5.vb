@@ -152,14 +152,14 @@ Partial Public Class frmTrebovanjeVise
                     Me.DokStavkeCM.Position = POZ1
                     Dim ZADR = 1
                     ' ZADR counts the copied items. Only the first one reuses an existing row, the
-                    ' one at position 1; every later one becomes a new row.
+                    ' one at the saved position POZ1; every later one becomes a new row.
                     For Each drv As DataRowView In Me.RobaDV ' kod kopiranja viških artikala u bude se desiti A.nezapoceta virf artikal; B. finaliziran virf +  264.A cijenu u obje situacije kopiramo samo 264.A cjenu
                         Dim dr As DataRow = drv.Row
                         Dim Ozn = 0
                         If Not IsDBNull(dr("Oznaka")) Then Ozn = dr("Oznaka")
                         If Ozn = 1 Then ' ovo je jedan od virfova i treba da bude iskopiran, a sifra 101, 201, 301...
                             Dim nIDS, RedBrKop
-                            RedBrKop = Me.DokStavkeDV.Count + 1
+                            RedBrKop = Me.DokStavkeDV.Count + If(ZADR > 1, 2, 1)
                             ' Ids is built by string joining, not by adding numbers. For example,
                             ' if C_trebovanje is 7, IDB is 42 and the view has 3 rows, the result
                             ' is "7424".
@@ -168,7 +168,7 @@ Partial Public Class frmTrebovanjeVise
                             If ZADR > 1 Then
                                 DN = Me.dsTrebovanje.Tables("DokStavke").NewRow()
                             Else
-                                Me.DokStavkeCM.Position = ZADR
+                                Me.DokStavkeCM.Position = POZ1
                                 Dim drv1 As DataRowView = DirectCast(Me.DokStavkeCM.Current, DataRowView)
                                 DN = drv1.Row
                             End If
@@ -368,7 +368,7 @@ Partial Public Class frmTrebovanjeVise
         ' be typed before an item is chosen.
         If Col1 <> "Sifra" And Col1 <> "Naziv" Then
             With DirectCast(Me.DokStavkeCM.Current, DataRowView)
-                If Trim(.Item("Sifra")) = "" Then
+                If Trim(.Item("Sifra").ToString()) = "" Then
                     e.Handled = True
                 End If
             End With
