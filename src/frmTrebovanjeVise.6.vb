@@ -61,12 +61,12 @@ Partial Public Class frmTrebovanjeVise
                 If e.KeyCode = Keys.Down Then
                     Me.Table3.Focus()
                     PONISTI = 5
-                    Me.RobaCM.Position += 1
+                    Me.RobaCM3.Position += 1
                 End If
                 If e.KeyCode = Keys.Up Then
                     Me.Table3.Focus()
                     PONISTI = 5
-                    Me.RobaCM.Position -= 1
+                    Me.RobaCM3.Position -= 1
                 End If
                 ' While the list is shown, every key in these two columns is marked handled so the
                 ' grid does not act on it itself.
