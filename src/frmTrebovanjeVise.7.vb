@@ -77,8 +77,8 @@ Partial Public Class frmTrebovanjeVise
                     NoviDR("Vrijednost") = DR("Kolicina") * JedCJ
                     NoviDR("NormVrijed") = 0
                     NoviDR("NarKol") = 0
-                    NoviDR("IzdKolN") = 0
-                    NoviDR("IzdNormVr") = 0
+                    NoviDR("IzdKolN") = DR("IzdKolN")
+                    NoviDR("IzdNormVr") = DR("IzdKolN") * JedCJ
                     dsTrebovanje.Tables("RadniNalozi").Rows.Add(NoviDR)
                     NoviDR.EndEdit()
                 End If
@@ -103,9 +103,9 @@ Partial Public Class frmTrebovanjeVise
                 End If
             End If
         Next DRV
+        RadniNaloziDV.RowFilter = Filter1
         ' IDB here holds the order of the last requisition line.
         If Not IsDBNull(IDB) Then
-            RadniNaloziDV.RowFilter = Filter1
             P1 = 0
             IndexLR = _findrowJedanPoJedan0(IDB.ToString(), "Idb", ListRadNalCM, ListRadNalDV)
             If IndexLR > -1 Then
@@ -136,7 +136,7 @@ Partial Public Class frmTrebovanjeVise
                 SifProiz = DR("SifProiz")
                 IDB = DR("IdbRn")
                 BrKom = DR("BrojKom")
-                RadNalProizvDV.RowFilter = "Idb=" + Str(IDB) & "AND SifProiz ='" + SifProiz + "'"
+                RadNalProizvDV.RowFilter = "Idb=" + Str(IDB) & " AND SifProiz ='" + SifProiz + "'"
                 IndexLR = _findrowJedanPoJedan0(IDB.ToString(), "Idb", RadNalProizvCM, RadNalProizvDV)
                 If IndexLR > -1 Then
                     RadNalProizvCM.Position = IndexLR
