@@ -210,7 +210,7 @@ Partial Public Class frmTrebovanjeVise
                     Dim Pozicija = DokStavkeCM.Position
                     DokStavkeCM.Position = Pozicija
 
-                    Dim RobaFilter = RobaDV.RowFilter
+                    Dim RobaFilter = RobaDV3.RowFilter
 
                     Dim pom234 = "RobUsl=1"
                     Dim pomz11 = " AND Normativ=1"
@@ -244,6 +244,7 @@ Partial Public Class frmTrebovanjeVise
                                 ' already added for earlier products stay, and totals are not
                                 ' recalculated.
                                 If ZDekl.PONISTI = True Then
+                                    RobaDV3.RowFilter = RobaFilter
                                     C1TrueDBGrid1.Focus()
                                     Exit Sub
                                 End If
