@@ -383,7 +383,7 @@ Partial Public Class frmTrebovanjeVise
         If kol = "SifProiz" Then
             Dim idxKol As Object = TrebProizvCM.Position
             Dim sifra As Object = C1TrueDBGrid2.Columns("SifProiz").Text
-            ' On a duplicate code the edit is not cancelled. PRONADJENASIFRA False only stops
+            ' On a duplicate code the edit is cancelled. PRONADJENASIFRA False only stops
             ' AfterColUpdate from filling in the name and materials.
             If KontolaDuplogProizvoda(sifra) = True Then
                 MsgBox("Proizvod sa šifrom " + sifra + " već postoji" + Chr(13) + "u ovoj izdatnici.")
@@ -391,7 +391,7 @@ Partial Public Class frmTrebovanjeVise
                 dc = C1TrueDBGrid2.Splits(0).DisplayColumns("SifProiz")
                 ind = C1TrueDBGrid2.Splits(0).DisplayColumns.IndexOf(dc)
                 C1TrueDBGrid2.Col = ind - 1
-                e.Cancel = False
+                e.Cancel = True
                 PRONADJENASIFRA = False
                 Exit Sub
             Else

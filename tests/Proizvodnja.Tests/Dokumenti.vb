@@ -53,9 +53,9 @@ Public Class Dokumenti
     End Sub
 
     ''' <summary>An article without stock, as the article list stores it (robUsl 0: a service).</summary>
-    Private Shared Sub Artikl(sifra As String, Optional robUsl As Integer = 1)
+    Private Shared Sub Artikl(sifra As String, Optional robUsl As Integer = 1, Optional normativ As Integer = 0)
         Liste("INSERT INTO Roba (Rb,Sifra,Naziv,Artikl,Spec,BarKod,Jed_mj,SifraGrupe,PC,MPC,PCVal,Mjera,StopaPDV,PCsaPDV,TipPoreza,MinKol,Proizvodac,RobUsl,Normativ,GotProizv,Oznaka," &
-            ZDekl.GTekKol & "," & ZDekl.GTekSaldN & "," & ZDekl.GTekSaldP & ") VALUES (900,'" & sifra & "','Vijak " & sifra & "','Vijak','M8','','kom','',2,2.5,0,1,25,2.5,'0',0,''," & robUsl & ",0,0,0,0,0,0)")
+            ZDekl.GTekKol & "," & ZDekl.GTekSaldN & "," & ZDekl.GTekSaldP & ") VALUES (900,'" & sifra & "','Vijak " & sifra & "','Vijak','M8','','kom','',2,2.5,0,1,25,2.5,'0',0,''," & robUsl & "," & normativ & ",0,0,0,0,0)")
     End Sub
 
     ''' <summary>As Ekran.KadSeOtvori; a failing action closes its form and fails the test.</summary>
@@ -368,6 +368,27 @@ Public Class Dokumenti
                                                                                    End Sub)
         Assert.That(sifre, [Is].EqualTo({"DOI1", "DOI3", "DOI4", "DOI5"}), String.Join(vbLf, Ekran.Poruke))
         Assert.That(ids, [Is].Unique)
+    End Sub
+
+    ''' <summary>A product already on an issue is refused on its next product line.</summary>
+    <Test>
+    Public Sub ProductAlreadyOnAnIssueIsRefusedOnTheNextLine()
+        Artikl("DOQP1", normativ:=1)
+        Dim sifre As New List(Of String)
+        Kad(Of frmTipTrebovanja)(Sub(f)
+                                     f.rbtObično.Checked = True
+                                     f.btnNastavi.PerformClick()
+                                 End Sub)
+        Dokument(Of frmListaTrebovanja, frmTrebovanjeVise)(Sesija.Glavna.mnuIntIzd, Sub(f)
+                                                                                       For i = 1 To 2
+                                                                                           f.btnDodProizv.PerformClick()
+                                                                                           Upisi(f.C1TrueDBGrid2, "SifProiz", "DOQP1")
+                                                                                       Next
+                                                                                       sifre.AddRange(CType(f.C1TrueDBGrid2.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("SifProiz"))))
+                                                                                       f.btnOdustani.PerformClick()
+                                                                                   End Sub)
+        Assert.That(Ekran.Poruke, Has.Member("Proizvod sa šifrom DOQP1 već postoji" & vbCr & "u ovoj izdatnici."))
+        Assert.That(sifre, [Is].EqualTo({"DOQP1", ""}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
     <Test>
