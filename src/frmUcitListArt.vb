@@ -15,7 +15,11 @@ Public Class frmUcitListArt
     Dim ImeTempBazeRob As Object
     '---------------------------
     Private Sub frmUcitListArt_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        SpremiDataSet()
+        Try
+            SpremiDataSet()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
     End Sub
     Private Sub frmUcitListArt_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
@@ -249,7 +253,7 @@ Public Class frmUcitListArt
         Dim row As DataRow
         Dim us As Object
 
-        BR = 1
+        BR = 0
         For Each rowView In RobaTDV
             rowX = rowView.Row
             Sif = rowX.Item("Sifra")
@@ -282,7 +286,7 @@ Public Class frmUcitListArt
             End If
         Next
 
-        If RobaTDV.Count = 0 Then
+        If BR = 0 Then
             MsgBox("U tom fajlu nema novih artikala za kopiranje.")
             Exit Sub
         End If
