@@ -304,6 +304,8 @@ Public Class frmUcitListPartn
         Dim WinStatus As New frmStatus
         WinStatus.Show(prc("Snimam ...") + Chr(13) + prc("Pričekajte... "))
 
+        Try
+
         BindingContext(dsPartneriTemp.Tables("ListPart")).EndCurrentEdit()
         BindingContext(dsPartneriTemp.Tables("Dummy")).EndCurrentEdit()
 
@@ -344,7 +346,9 @@ Public Class frmUcitListPartn
 
         End If
 
-        WinStatus.Close()
+        Finally
+            WinStatus.Close()
+        End Try
 
     End Sub
 
@@ -436,18 +440,21 @@ Public Class frmUcitListPartn
                     TRowNew = dsPartneri.Tables("ListPart").NewRow()
 
                     If TipP = 1 Then
-                        TRowNew("Broj") = Broj1 + Rcd
-                        TRowNew("StrBroj") = Broj1 + Rcd
+                        Broj1 += 1
+                        TRowNew("Broj") = Broj1
+                        TRowNew("StrBroj") = Broj1
                     End If
 
                     If TipP = 2 Then
-                        TRowNew("Broj") = Broj2 + Rcd
-                        TRowNew("StrBroj") = Broj2 + Rcd
+                        Broj2 += 1
+                        TRowNew("Broj") = Broj2
+                        TRowNew("StrBroj") = Broj2
                     End If
 
                     If TipP = 3 Then
-                        TRowNew("Broj") = Broj3 + Rcd
-                        TRowNew("StrBroj") = Broj3 + Rcd
+                        Broj3 += 1
+                        TRowNew("Broj") = Broj3
+                        TRowNew("StrBroj") = Broj3
                     End If
 
                     TRowNew("Idb") = Rbr + Rcd
@@ -495,7 +502,7 @@ Public Class frmUcitListPartn
             Next
 
 
-            If ListPartTDV.Count = 0 Then
+            If Rcd = 1 Then
                 MsgBox("U tom fajlu nema novih partnera za kopiranje.")
                 Exit Sub
             End If
