@@ -10,6 +10,7 @@ Public Class frmUredTab
     Dim ws As New RensaVia.FenmeFen
 
     Dim MaxRow, TRed_br As Object
+    Dim PunjenjeKontrola As Boolean
 #End Region
 
 
@@ -109,6 +110,8 @@ Public Class frmUredTab
             ZDekl.PONISTI = False
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            ZDekl.PONISTI = True
+            Me.Close()
 
         End Try
 #End Region
@@ -172,7 +175,7 @@ Public Class frmUredTab
             Me.rbtNevidljiva.Enabled = True
         End If
         ' Filling these controls raises their change handlers, which write the same values back to
-        ' the current column.
+        ' the current column; the alignment handlers skip this while PunjenjeKontrola is set.
         Me.txtNaslov.Text = dataview1.Item("Naslov")
         ' Display columns are looked up by Ime, the DataField. The caption handler instead indexes
         ' Columns by Red_br.
@@ -186,7 +189,8 @@ Public Class frmUredTab
         align_col = Me.C1TrueDBGrid1.Splits(0, 0).DisplayColumns.Item(ime_kol).style.horizontalalignment
 
         ' Codes 1, 2 and 3 match those written by the Lijevo, Sredina and Desno handlers. Any
-        ' other value leaves the alignment buttons as they were.
+        ' other value clears all three alignment buttons.
+        PunjenjeKontrola = True
         Select Case align_col
             Case 1
                 Me.rbtLijevo.Checked = True
@@ -194,8 +198,12 @@ Public Class frmUredTab
                 Me.rbtSredina.Checked = True
             Case 3
                 Me.rbtDesno.Checked = True
-
+            Case Else
+                Me.rbtLijevo.Checked = False
+                Me.rbtSredina.Checked = False
+                Me.rbtDesno.Checked = False
         End Select
+        PunjenjeKontrola = False
     End Sub
 
 #End Region
@@ -227,7 +235,7 @@ Public Class frmUredTab
         ime_kol = dataview1.Item("Ime")
         ' Only the newly checked button applies the alignment, and it sets both the cell and the
         ' heading alignment.
-        If Me.rbtDesno.Checked = True Then
+        If Me.rbtDesno.Checked = True AndAlso Not PunjenjeKontrola Then
             Me.C1TrueDBGrid1.Splits(0, 0).DisplayColumns.Item(ime_kol).style.horizontalalignment = 3
             Me.C1TrueDBGrid1.Splits(0, 0).DisplayColumns.Item(ime_kol).headingstyle.horizontalalignment = 3
         End If
@@ -291,7 +299,7 @@ Public Class frmUredTab
         dataview1 = UredTabCM.Current
         red_br = dataview1.Item("Red_br")
         ime_kol = dataview1.Item("Ime")
-        If Me.rbtLijevo.Checked = True Then
+        If Me.rbtLijevo.Checked = True AndAlso Not PunjenjeKontrola Then
             Me.C1TrueDBGrid1.Splits(0, 0).DisplayColumns.Item(ime_kol).style.horizontalalignment = 1
             Me.C1TrueDBGrid1.Splits(0, 0).DisplayColumns.Item(ime_kol).headingstyle.horizontalalignment = 1
         End If
@@ -304,7 +312,7 @@ Public Class frmUredTab
         dataview1 = UredTabCM.Current
         red_br = dataview1.Item("Red_br")
         ime_kol = dataview1.Item("Ime")
-        If Me.rbtSredina.Checked = True Then
+        If Me.rbtSredina.Checked = True AndAlso Not PunjenjeKontrola Then
             Me.C1TrueDBGrid1.Splits(0, 0).DisplayColumns.Item(ime_kol).style.horizontalalignment = 2
             Me.C1TrueDBGrid1.Splits(0, 0).DisplayColumns.Item(ime_kol).headingstyle.horizontalalignment = 2
 
