@@ -160,8 +160,9 @@ Public Class frmVratiStanje
     End Sub
 
     Sub SpremiDataSet()
+        Dim fBrza As frmStatus = Nothing
         Try
-            Dim fBrza As New frmStatus
+            fBrza = New frmStatus
             fBrza.Show("Snimam ..." + Chr(13) + "Pričekajte... ")
             Me.BindingContext(Me.dsVratiStanje.Tables("TrgKnj")).EndCurrentEdit()
             Me.BindingContext(Me.dsVratiStanje.Tables("DokStavke")).EndCurrentEdit()
@@ -208,10 +209,11 @@ Public Class frmVratiStanje
                 End If
                 Me.dsListe.AcceptChanges()
             End If
-            fBrza.Close()
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            If fBrza IsNot Nothing Then fBrza.Close()
         End Try
 
     End Sub
