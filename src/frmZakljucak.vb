@@ -116,12 +116,12 @@ Public Class frmZakljucak
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
+        Dim f3 As New frmStatus
         Try
             ProgressBar1.Visible = True
 
             Dim f1 As New frmStatus
             Dim f2 As New frmStatus
-            Dim f3 As New frmStatus
 
             DUGME = True
 
@@ -283,6 +283,7 @@ Public Class frmZakljucak
             f3.Close()
             MsgBox(Promj)
         Catch ex As Exception
+            f3.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -319,11 +320,13 @@ Public Class frmZakljucak
 
             Dim BezPocUNov As Object = False
             Dim NIdbPos As Object
+            TrgKnjNDV.RowFilter = "BrSkl=" & Str(TBrskl)
             NIdbPos = _findRowJedanPoJedan0("0", "Tip", TrgKnjNCM, TrgKnjNDV)
             If NIdbPos = -1 Then
                 BezPocUNov = True
             Else
                 BezPocUNov = False
+                TrgKnjNCM.Position = NIdbPos
                 ZRowView = TrgKnjNCM.Current
                 ZRow = ZRowView.Row
                 NIdb = ZRowView.Item("Idb")
@@ -379,8 +382,10 @@ Public Class frmZakljucak
             Dim ZPos As Object
             ZPos = _findRowJedanPoJedan0("20", "Tip", TrgKnjSCM, TrgKnjSDV)
             If ZPos = -1 Then
+                VECZAKLJ = False
                 ZRow = dsZakljS.Tables("TrgKnj").NewRow
             Else
+                VECZAKLJ = True
                 ZRowView = TrgKnjSCM.Current
                 ZRow = ZRowView.Row
             End If
@@ -435,7 +440,8 @@ Public Class frmZakljucak
             ZRow.EndEdit()
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message)
+            DUGME = False
+            Throw
         End Try
     End Sub
 
