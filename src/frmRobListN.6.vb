@@ -287,6 +287,8 @@ Partial Public Class frmRobListN
 
                 stopapdv = Rrow("StopaPDV")
                 PC = Rrow("PC")
+                If IsDBNull(PC) Then PC = 0
+                If IsDBNull(stopapdv) Then stopapdv = 0
                 PCsapdv = PC + ((stopapdv / 100) * PC)
                 Rrow("PCsaPDV") = PCsapdv
             Case "Tbr"
@@ -309,6 +311,7 @@ Partial Public Class frmRobListN
                 End If
                 stopapdv = preslStopaPDV
                 PC = Rrow("PC")
+                If IsDBNull(PC) Then PC = 0
                 PCsapdv = PC + ((stopapdv / 100) * PC)
                 Rrow("PCsaPDV") = PCsapdv
 
