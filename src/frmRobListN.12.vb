@@ -50,11 +50,13 @@ Partial Public Class frmRobListN
                         sgr = dr.Item("SifraGrupe")
                         ' VLPCENE chooses whether PC or MPC is paired with PCVal.
                         If VLPCENE = True Then
+                            Err.Clear()
                             Dim NVal = CDbl(Format(dr.Item("PC") * (1 / TTecaj), "fixed"))
-                            dr.Item("PCVal") = NVal
+                            If Err.Number = 0 Then dr.Item("PCVal") = NVal
                         Else
+                            Err.Clear()
                             Dim MPVal = CDbl(Format(dr.Item("MPC") * (1 / TTecaj), "fixed"))
-                            dr.Item("PCVal") = MPVal
+                            If Err.Number = 0 Then dr.Item("PCVal") = MPVal
                         End If
                         dr.EndEdit()
                     Next
@@ -64,11 +66,13 @@ Partial Public Class frmRobListN
                         sgr = dr.Item("SifraGrupe")
                         If PreslSifraGrupeCene = sgr Then
                             If VLPCENE = True Then
+                                Err.Clear()
                                 Dim NVal = CDbl(Format(dr.Item("PC") * (1 / TTecaj), "fixed"))
-                                dr.Item("PCVal") = NVal
+                                If Err.Number = 0 Then dr.Item("PCVal") = NVal
                             Else
+                                Err.Clear()
                                 Dim MPVal = CDbl(Format(dr.Item("MPC") * (1 / TTecaj), "fixed"))
-                                dr.Item("PCVal") = MPVal
+                                If Err.Number = 0 Then dr.Item("PCVal") = MPVal
                             End If
                             dr.EndEdit()
                         End If
@@ -82,13 +86,17 @@ Partial Public Class frmRobListN
                     For Each drv As DataRowView In RobaDV
                         Dim dr As DataRow = drv.Row
                         If VLPCENE = True Then
+                            Err.Clear()
                             Dim NVal = CDbl(Format(dr.Item("PCVal") / (1 / TTecaj), "fixed"))
-                            dr.Item("PC") = NVal
-                            dr.Item("PCsaPDV") = NVal * (1 + dr.Item("StopaPDV") / 100)
+                            If Err.Number = 0 Then
+                                dr.Item("PC") = NVal
+                                dr.Item("PCsaPDV") = NVal * (1 + dr.Item("StopaPDV") / 100)
+                            End If
                         Else
                             ' The MPC branch leaves PCsaPDV as it was.
+                            Err.Clear()
                             Dim MPVal = CDbl(Format(dr.Item("PCVal") / (1 / TTecaj), "fixed"))
-                            dr.Item("MPC") = MPVal
+                            If Err.Number = 0 Then dr.Item("MPC") = MPVal
                         End If
                         dr.EndEdit()
                     Next
@@ -98,12 +106,16 @@ Partial Public Class frmRobListN
                         sgr = dr.Item("SifraGrupe")
                         If PreslSifraGrupeCene = sgr Then
                             If VLPCENE = True Then
+                                Err.Clear()
                                 Dim NVal = CDbl(Format(dr.Item("PCVal") / (1 / TTecaj), "fixed"))
-                                dr.Item("PC") = NVal
-                                dr.Item("PCsaPDV") = NVal * (1 + dr.Item("StopaPDV") / 100)
+                                If Err.Number = 0 Then
+                                    dr.Item("PC") = NVal
+                                    dr.Item("PCsaPDV") = NVal * (1 + dr.Item("StopaPDV") / 100)
+                                End If
                             Else
+                                Err.Clear()
                                 Dim MPVal = CDbl(Format(dr.Item("PCVal") / (1 / TTecaj), "fixed"))
-                                dr.Item("MPC") = MPVal
+                                If Err.Number = 0 Then dr.Item("MPC") = MPVal
                             End If
                             dr.EndEdit()
                         End If
@@ -150,6 +162,10 @@ Partial Public Class frmRobListN
         End If
         If TVERZIJA = 8 Or TVERZIJA = 4 Or TVERZIJA = 1 Then
             MsgBox("U ovoj verziji nedostupno")
+            Exit Sub
+        End If
+        If RobaDV.Count = 0 Then
+            Me.C1TrueDBGrid1.Focus()
             Exit Sub
         End If
         Dim drv0 As DataRowView = RobaCM.Current
