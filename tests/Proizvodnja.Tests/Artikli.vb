@@ -193,6 +193,22 @@ Public Class Artikli
         Assert.That(Roba("ART12").Rows(0)("GotProizv"), [Is].EqualTo(0), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    ''' <summary>F9's new VAT rates (UpisiPDVove): each article moves from its old rate once, also where the first
+    ''' new rate is the second old one; an article without a rate keeps none.</summary>
+    <Test>
+    Public Sub NewVatRatesMoveEachArticleOnce()
+        UpisiArtikl("ARV1", "Boja", 0)
+        UpisiArtikl("ARV2", "Lak", 0)
+        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra,Naziv,Jed_mj,RobUsl) VALUES ('ARV0','Razrjeđivač','kom',1)")
+        Sesija.Upit(ZDekl.IMELISTMDB, "UPDATE Roba SET StopaPDV=7 WHERE Sifra='ARV1'; UPDATE Roba SET StopaPDV=9 WHERE Sifra='ARV2'")
+        ZDekl.StpPDV1St = 7 : ZDekl.StpPDV1Nv = 9 : ZDekl.StpPDV2St = 9 : ZDekl.StpPDV2Nv = 11
+        ZDekl.PromjPDVvel = False : ZDekl.PromjPDVmal = False
+        Lista(Sub(f) f.UpisiPDVove())
+        Dim stope = Sesija.Upit(ZDekl.IMELISTMDB, "SELECT StopaPDV FROM Roba WHERE Sifra LIKE 'ARV_' ORDER BY Sifra").Rows.Cast(Of DataRow).Select(Function(r) r(0))
+        Assert.That(Ekran.Poruke, [Is].EqualTo({"Gotovo."}))
+        Assert.That(stope, [Is].EqualTo({DBNull.Value, 9, 11}))
+    End Sub
+
     ''' <summary>A material put into the norm of an article made composite stays in its norm when the type is switched to
     ''' simple and back before the norm is closed.</summary>
     <Test>
