@@ -166,7 +166,7 @@ Partial Public Class frmRobListN
 
                 ' Checks the last row of the view for a blank Sifra, which marks an added row that
                 ' was never filled in.
-                If Trim(Sifra) = "" Then MsgBox("Dodali ste prazan redak." & vbCr & "Upišite podatke ili obrišite  redak.") : Exit Sub
+                If Trim(Sifra & "") = "" Then MsgBox("Dodali ste prazan redak." & vbCr & "Upišite podatke ili obrišite  redak.") : Exit Sub
 
                 If MessageBox.Show("Brišete sve označene retke iz liste?" & vbCr & "Jeste li sigurni?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then C1TrueDBGrid1.Focus() : Exit Sub
 

@@ -107,7 +107,7 @@ Partial Public Class frmRobListN
             If RobaDV.Count > 0 Then
                 rv = RobaCM.Current
                 Jdmj = ""
-                lblSifra.Text = rv("Sifra")
+                lblSifra.Text = rv("Sifra").ToString
                 lblNaziv.Text = rv("Naziv")
                 If Not IsDBNull(rv("Jed_mj")) Then Jdmj = rv("Jed_mj")
 
