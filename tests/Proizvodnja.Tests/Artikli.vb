@@ -156,6 +156,19 @@ Public Class Artikli
         Assert.That(Roba("ART7").Rows.Count, [Is].EqualTo(0))
     End Sub
 
+    ''' <summary>A row whose code was left empty (NULL) is deleted like any other.</summary>
+    <Test>
+    Public Sub ArticleWithoutACodeIsDeleted()
+        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO Roba (Naziv,Jed_mj,RobUsl) VALUES ('ARNUL','kom',1)")
+        Lista(Sub(f)
+            Dim dv As DataView = f.C1TrueDBGrid1.DataSource
+            f.BindingContext(dv).Position = Enumerable.Range(0, dv.Count).First(Function(i) IsDBNull(dv(i)("Sifra")))
+            f.btnBrisi.PerformClick()
+        End Sub)
+        Assert.That(Ekran.Poruke.Count, [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM Roba WHERE Naziv='ARNUL'").Rows.Count, [Is].EqualTo(0))
+    End Sub
+
     ''' <summary>Opened to pick for a document (services hidden), the list stands on the last article used; Preslikaj hands it over.</summary>
     <Test>
     Public Sub PickingListStandsOnTheLastArticleUsed()
