@@ -530,6 +530,8 @@ Public Class frmListaPrizvodaZaNormativ
             Case "StopaPDV"
                 StopaPDV = wCurrent.Item("StopaPDV")
                 PC = wCurrent.Item("PC")
+                If IsDBNull(PC) Then PC = 0
+                If IsDBNull(StopaPDV) Then StopaPDV = 0
                 NewPC = PC + (((StopaPDV / 100) * PC))
                 wCurrent.Item("PCsaPDV") = NewPC
 
@@ -538,6 +540,7 @@ Public Class frmListaPrizvodaZaNormativ
                 wCurrent.Item("TipPoreza") = preslTipPoreza
                 StopaPDV = preslStopaPDV
                 PC = wCurrent.Item("PC")
+                If IsDBNull(PC) Then PC = 0
                 NewPC = PC + (((StopaPDV / 100) * PC))
                 wCurrent.Item("PCsaPDV") = NewPC
 

@@ -561,6 +561,8 @@ Public Class frmListaProizvoda
             Case "StopaPDV"
                 TekStopaPDV = NoviZap("StopaPDV")
                 TekPC = NoviZap("PC")
+                If IsDBNull(TekPC) Then TekPC = 0
+                If IsDBNull(TekStopaPDV) Then TekStopaPDV = 0
                 TekPCSaPDV = TekPC + TekStopaPDV / 100 * TekPC
                 NoviZap("PCsaPDV") = TekPCSaPDV
             Case "Tbr"
@@ -568,6 +570,7 @@ Public Class frmListaProizvoda
                 NoviZap("TipPoreza") = Dekl.preslTipPoreza
                 TekStopaPDV = Dekl.preslStopaPDV
                 TekPC = NoviZap("PC")
+                If IsDBNull(TekPC) Then TekPC = 0
                 TekPCSaPDV = TekPC + TekStopaPDV / 100 * TekPC
                 NoviZap("PCsaPDV") = TekPCSaPDV
             Case "MPC"
