@@ -54,8 +54,9 @@ Partial Public Class frmTrebovanje
             If Nazkolone = "Kolicina" Then
                 Dim PozDok As Object
                 PozDok = DokStavkeCM.Position()
-                PromjenaStanja = DV.Item("Kolicina") - PrevKol
                 If IsDBNull(DV.Item("Kolicina")) Then DV.Item("Kolicina") = 0
+                If IsDBNull(PrevKol) Then PrevKol = 0
+                PromjenaStanja = DV.Item("Kolicina") - PrevKol
                 DV("Vrednost") = ((DV.Item("Jed_cj") * Rbt) * DV.Item("Kolicina")) / Jed_mj
                 DV("PV") = ((DV.Item("Kolicina") * DV.Item("PC"))) / Jed_mj
                 DV("PVSaPDV") = ((DV.Item("Kolicina") * DV.Item("PC"))) / Jed_mj * (1 + (PDVSt / 100))
