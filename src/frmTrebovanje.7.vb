@@ -127,8 +127,12 @@ Partial Public Class frmTrebovanje
         pozcol1 = C1TrueDBGrid1.Splits(0).DisplayColumns(pozcol).DataColumn.DataField
         ' Typing in any other column is ignored until the line has an item code.
         If (pozcol1 <> "Sifra" And pozcol1 <> "Naziv") Then
-            red = DokStavkeCM.Current
-            If Trim(red("Sifra")) = "" Then e.Handled = True
+            If DokStavkeCM.Count = 0 Then
+                e.Handled = True
+            Else
+                red = DokStavkeCM.Current
+                If Trim(red("Sifra")) = "" Then e.Handled = True
+            End If
 
         End If
 

@@ -391,6 +391,32 @@ Public Class Dokumenti
         Assert.That(sifre, [Is].EqualTo({"DOQP1", ""}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    ''' <summary>An issue for one product (frmTrebovanje): a key typed in the quantity column once its only line is deleted is ignored.</summary>
+    <Test>
+    Public Sub IssueForOneProductIgnoresAKeyWithoutALine()
+        Artikl("DOJ1")
+        Dim sifre As New List(Of String), staro = Dekl.BRPROIZPODOK
+        Kad(Of frmTipTrebovanja)(Sub(f)
+                                     f.rbtObično.Checked = True
+                                     f.btnNastavi.PerformClick()
+                                 End Sub)
+        Dekl.BRPROIZPODOK = 1
+        Try
+            Dokument(Of frmListaTrebovanja, frmTrebovanje)(Sesija.Glavna.mnuIntIzd, Sub(f)
+                                                                                   Stavka(f, "DOJ1", "Kolicina", "5")
+                                                                                   f.btnBrisi.PerformClick()
+                                                                                   Ekran.Tipkaj(f.C1TrueDBGrid1, "5")
+                                                                                   Stavka(f, "DOJ1", "Kolicina", "5")
+                                                                                   sifre.AddRange(CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) $"{r("Sifra")} {r("Kolicina")}"))
+                                                                                   f.btnOdustani.PerformClick()
+                                                                               End Sub)
+        Finally
+            Dekl.BRPROIZPODOK = staro
+        End Try
+        Assert.That(sifre, [Is].EqualTo({"DOJ1 5"}))
+        Assert.That(Ekran.Poruke, [Is].EqualTo({"Brišete redak?" & vbCr & "Jeste li sigurni?", "Jeste li sigurni da želite odustati od nove izdatnice?"}))
+    End Sub
+
     <Test>
     Public Sub MaterialTurnoverAndJournalShowTheDocuments()
         Artikl("DOK5")
