@@ -44,9 +44,8 @@ Partial Public Class frmTrebovanje
                         Dim i = -1
                         Dekl.preslJed_mj = ""
                         ' Find searches RobaDV's sort key and returns -1 when the code is absent.
-                        ' In that case only Sifra and Naziv come from the bill of materials and
-                        ' Jed_mj stays empty. Artikl, Spec, PreslStanje and preslRobUsl keep the
-                        ' values they held before.
+                        ' In that case only Sifra and Naziv come from the bill of materials,
+                        ' Jed_mj, Artikl and Spec stay empty, and PreslStanje and preslRobUsl are 0.
                         i = RobaDV.Find(Dekl.preslSifra)
                         If i > -1 Then
                             Dekl.preslNaziv = RobaDV.Item(i).Item("Naziv")
@@ -66,6 +65,11 @@ Partial Public Class frmTrebovanje
                                 Dekl.preslSaldoN = 0
                             End If
                             ZDekl.preslRobUsl = RobaDV.Item(i).Item("RobUsl")
+                        Else
+                            Dekl.preslArtikl = ""
+                            Dekl.preslSpec = ""
+                            ZDekl.PreslStanje = 0
+                            ZDekl.preslRobUsl = 0
                         End If
                         ' A new line is created when there are no work orders, or when the current
                         ' work order has a code. When the current work order's code is null or
@@ -76,7 +80,7 @@ Partial Public Class frmTrebovanje
                         Else
                             Dim drVRN As DataRowView = RadniNaloziCM.Current
                             Dim Sifra = drVRN.Item("Sifra")
-                            If IsDBNull(Sifra) Or Trim(Sifra) = "" Then
+                            If IsDBNull(Sifra) OrElse Trim(Sifra) = "" Then
                                 NOVIRED = False
                             Else
                                 NOVIRED = True
@@ -172,14 +176,14 @@ Partial Public Class frmTrebovanje
                     'DODATO 11.06.2009
                     Dim CPOZPOS = DokStavkeCM.Position
                     DokStavkeCM.Position = CPOZPOS
-                    Dim STARIFILTER = RobaDV.RowFilter
+                    Dim STARIFILTER = RobaDV3.RowFilter
                     ' RobaDV3 is iterated instead of RobaDV, so RobaDV keeps the sort and filter
                     ' that RobaDV.Find relies on inside the loop.
                     RobaDV3.RowFilter = "RobUsl=1" + " AND Normativ=1"
                     Dim BrOZ = 1
                     ' Each marked product opens its own piece-count dialog. Cancelling any of them
-                    ' leaves the method at once. Rows already added for earlier products stay, and
-                    ' IzrUk, the grid locking and the filter restore below are skipped.
+                    ' stops the loop. Rows already added for earlier products stay, and the
+                    ' filter restore, IzrUk and the grid locking below still run.
                     For Each drvRob As DataRowView In RobaDV3
                         Dim drRob As DataRow = drvRob.Row
                         If IsDBNull(drRob.Item("Oznaka")) = False Then
@@ -203,7 +207,7 @@ Partial Public Class frmTrebovanje
                                 frm2.Dispose()
                                 If ZDekl.PONISTI = True Then
                                     C1TrueDBGrid1.Focus()
-                                    Exit Sub
+                                    Exit For
                                 End If
                                 Dim BrKom = Dekl.PreslBROJKOMADA
                                 NormativDV.RowFilter() = "SifrNorm=" + "'" + ZDekl.preslSifraProizvoda + "'"
@@ -234,6 +238,11 @@ Partial Public Class frmTrebovanje
                                         End If
 
                                         ZDekl.preslRobUsl = RobaDV.Item(i).Item("RobUsl")
+                                    Else
+                                        Dekl.preslArtikl = ""
+                                        Dekl.preslSpec = ""
+                                        ZDekl.PreslStanje = 0
+                                        ZDekl.preslRobUsl = 0
                                     End If
                                     Dim NOVIRED As Object = False
                                     If RadniNaloziDV.Count = 0 Then
@@ -241,7 +250,7 @@ Partial Public Class frmTrebovanje
                                     Else
                                         Dim drVRN As DataRowView = RadniNaloziCM.Current
                                         Dim Sifra = drVRN.Item("Sifra")
-                                        If IsDBNull(Sifra) Or Trim(Sifra) = "" Then
+                                        If IsDBNull(Sifra) OrElse Trim(Sifra) = "" Then
                                             NOVIRED = False
                                         Else
                                             NOVIRED = True

@@ -417,6 +417,44 @@ Public Class Dokumenti
         Assert.That(Ekran.Poruke, [Is].EqualTo({"Brišete redak?" & vbCr & "Jeste li sigurni?", "Jeste li sigurni da želite odustati od nove izdatnice?"}))
     End Sub
 
+    ''' <summary>An issue for one product filled from the norm of a product marked in the products list: a material missing
+    ''' from the article list takes no article name from the one before it, and the list of codes under a line keeps its filter.</summary>
+    <Test>
+    Public Sub IssueForOneProductFilledFromAMarkedProductsNorm()
+        Artikl("DOJM1") : Artikl("DOJP1")
+        Liste("UPDATE Roba SET Normativ=1, Oznaka=1 WHERE Sifra='DOJP1'")
+        Liste("INSERT INTO Normativ (Red_br,SifrNorm,Sifra,Naziv,Kolicina) VALUES (1,'DOJP1','DOJM1','Vijak DOJM1',2)")
+        Liste("INSERT INTO Normativ (Red_br,SifrNorm,Sifra,Naziv,Kolicina) VALUES (2,'DOJP1','DOJX1','Matica',1)")
+        Dim redovi As New List(Of String), filtri As New List(Of String), staro = Dekl.BRPROIZPODOK
+        Kad(Of frmTipTrebovanja)(Sub(f)
+                                     f.rbtObično.Checked = True
+                                     f.btnNastavi.PerformClick()
+                                 End Sub)
+        Kad(Of frmListaProizvoda)(Sub(l)
+                                      l.C1TrueDBGrid1.SelectedRows.Add(CType(l.C1TrueDBGrid1.DataSource, DataView).Find("DOJP1"))
+                                      l.btnPreslikaj.PerformClick()
+                                  End Sub)
+        Kad(Of frmBrKomadaIBrRN)(Sub(b)
+                                     b.txtBrojKomada.Text = "3"
+                                     b.btnOK.PerformClick()
+                                 End Sub)
+        Dekl.BRPROIZPODOK = 1
+        Try
+            Dokument(Of frmListaTrebovanja, frmTrebovanje)(Sesija.Glavna.mnuIntIzd, Sub(f)
+                                                                                   filtri.Add(CType(f.Table3.DataSource, DataView).RowFilter)
+                                                                                   f.btnListaNormativa.PerformClick()
+                                                                                   redovi.AddRange(CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) $"{r("Sifra")} {r("Kolicina")} {r("Artikl")}"))
+                                                                                   filtri.Add(CType(f.Table3.DataSource, DataView).RowFilter)
+                                                                                   f.btnOdustani.PerformClick()
+                                                                               End Sub)
+        Finally
+            Dekl.BRPROIZPODOK = staro
+            Liste("UPDATE Roba SET Oznaka=0 WHERE Sifra='DOJP1'")
+        End Try
+        Assert.That(redovi.Where(Function(r) r.StartsWith("DOJ")), [Is].EqualTo({"DOJM1 6 Vijak", "DOJX1 3 "}), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(filtri(1), [Is].EqualTo(filtri(0)))
+    End Sub
+
     <Test>
     Public Sub MaterialTurnoverAndJournalShowTheDocuments()
         Artikl("DOK5")
