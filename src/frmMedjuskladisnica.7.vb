@@ -124,6 +124,7 @@ Partial Public Class frmMedjuskladisnica
         ' Outside the code and name columns, typing is blocked until the row has an item code.
         If trKol <> "Sifra" And trKol <> "Naziv" Then
             Dim drv As DataRowView
+            If DokStavkeCM.Count = 0 Then e.Handled = True : Exit Sub
             drv = CType(DokStavkeCM.Current, DataRowView)
 
             If Trim(drv("Sifra")) = "" Then

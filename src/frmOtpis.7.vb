@@ -17,6 +17,7 @@ Partial Public Class frmOtpis
         If nn <> "Sifra" And nn <> "Naziv" Then
             Dim c As DataRowView
 
+            If DokStavkeCM.Count = 0 Then e.Handled = True : Exit Sub
             c = DokStavkeCM.Current
 
             If Trim(c.Item("Sifra")) = "" Then

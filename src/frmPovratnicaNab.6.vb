@@ -85,6 +85,7 @@ Partial Public Class frmPovratnicaNab
         ' Outside the code and name columns, typing is swallowed until the row has a code, so
         ' quantities and prices cannot be entered for a line without an article.
         If VarijDataField <> "Sifra" And VarijDataField <> "Naziv" Then
+            If DokStavkeCM.Count = 0 Then e.Handled = True : Exit Sub
             DRV = DokStavkeCM.Current
             If Trim(DRV("Sifra")) = "" Then
                 e.Handled = True

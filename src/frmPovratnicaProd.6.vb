@@ -51,6 +51,7 @@ Partial Public Class frmPovratnicaProd
         ' Outside the code and name columns typing is swallowed until the row has a code, so
         ' quantities cannot be entered on a row with no article.
         If TTekPolje <> "Sifra" And TTekPolje <> "Naziv" Then
+            If DokStavkeCM.Count = 0 Then e.Handled = True : Exit Sub
             Dim rw As DataRowView = DokStavkeCM.Current
             If Trim(rw("Sifra")) = "" Then
                 e.Handled = True

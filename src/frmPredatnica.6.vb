@@ -164,6 +164,7 @@ Partial Public Class frmPredatnica
         If Stupac_str <> "Sifra" And Stupac_str <> "Naziv" Then
             'ovo bude samo kad je prazan pa mu želiš da u tom specijalnom slučaju ne dopusti ništa upisat od KOLICINE, CIJENE...
             Dim oRow As DataRowView
+            If PredatniceCM.Count = 0 Then e.Handled = True : Exit Sub
             oRow = PredatniceCM.Current
             If Trim(oRow("Sifra")) = "" Then
                 e.Handled = True

@@ -173,6 +173,7 @@ Partial Public Class frmPrimka
         ' article code.
         If NazivPolje <> "Sifra" And NazivPolje <> "Naziv" Then
             Dim RRR As DataRowView
+            If DokStavkeCM.Count = 0 Then e.Handled = True : Exit Sub
             RRR = Me.DokStavkeCM.Current
             If Trim(RRR("Sifra")) = "" Then
                 e.Handled = True

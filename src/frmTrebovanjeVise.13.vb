@@ -292,6 +292,7 @@ Partial Public Class frmTrebovanjeVise
         If polje <> "Sifra" And polje <> "Naziv" Then
             'SPRECAVANJE UNOSA ZA NERELEVANTNA POLJA ako nije upisana sifra
             Dim DVrow As DataRowView
+            If DokStavkeCM.Count = 0 Then e.Handled = True : Exit Sub
             DVrow = CType(DokStavkeCM.Current, DataRowView)
             ' Typing in other columns is dropped while the row has a blank code, so quantity or
             ' price cannot precede a product.
