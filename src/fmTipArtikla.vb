@@ -667,6 +667,7 @@ Public Class fmTipArtikla
                         ZDekl.PONISTI = True
                     End If
                 Catch ex As Exception
+                    ZDekl.PONISTI = True
                     MessageBox.Show(ex.Message)
                 End Try
             Else

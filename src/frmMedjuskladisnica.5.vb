@@ -135,6 +135,7 @@ Partial Public Class frmMedjuskladisnica
                         End If
                     End If
                 Catch ex As Exception
+                    ZDekl.PONISTI = True
                     MessageBox.Show(ex.Message)
                 End Try
             Else

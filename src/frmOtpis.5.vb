@@ -156,9 +156,9 @@ Partial Public Class frmOtpis
                         End If
                     End If
                 Catch ex As Exception
+                    PONISTI = True
                     For Each r As DataRow In dsListe.Tables("Roba").Select("", "", DataViewRowState.Added)
                         r.RejectChanges()
-                        PONISTI = True
                     Next
                     MessageBox.Show(ex.Message)
                 End Try

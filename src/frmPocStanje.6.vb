@@ -287,7 +287,8 @@ Partial Public Class frmPocStanje
 
 
         Catch ex As Exception
-            ' Any error is only shown, and PONISTI keeps whatever value it had before the failure.
+            ' Any error is shown, and PONISTI refuses the code.
+            PONISTI = True
             MessageBox.Show(ex.Message)
         End Try
     End Sub

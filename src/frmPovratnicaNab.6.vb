@@ -437,6 +437,7 @@ Partial Public Class frmPovratnicaNab
                 End If
             End If
         Catch ex As Exception
+            PONISTI = True
             MessageBox.Show(ex.Message)
         End Try
     End Sub

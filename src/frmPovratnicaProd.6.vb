@@ -395,6 +395,7 @@ Partial Public Class frmPovratnicaProd
                 End If
             End If
         Catch ex As Exception
+            ZDekl.PONISTI = True
             MessageBox.Show(ex.Message)
         End Try
     End Sub

@@ -128,6 +128,7 @@ Partial Public Class frmPredatnica
                     End If
 
                 Catch ex As Exception
+                    ZDekl.PONISTI = True
                     MessageBox.Show(ex.Message)
                 End Try
             Else

@@ -127,6 +127,7 @@ Partial Public Class frmPrimka
                         End If
                     End If
                 Catch ex As Exception
+                    ZDekl.PONISTI = True
                     MessageBox.Show(ex.Message)
                 End Try
             Else

@@ -166,6 +166,7 @@ Partial Public Class frmRadniNalog
 						Exit Sub
 					End If
 				Catch ex As Exception
+					ZDekl.PONISTI = True
 					MessageBox.Show(ex.Message)
 				End Try
 			Else

@@ -140,6 +140,7 @@ Partial Public Class frmTrebovanjeVise
                         End If
                     End If
                 Catch ex As Exception
+                    PONISTI = True
                     MessageBox.Show(ex.Message)
                 End Try
             Else
