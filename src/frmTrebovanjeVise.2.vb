@@ -182,7 +182,7 @@ Partial Public Class frmTrebovanjeVise
             RobaDV4.Table = dsListe.Tables("Roba")
             RobaDV4.Sort = "Sifra"
             RobaDV4.RowFilter = "RobUsl=1 AND Normativ=1"
-            RobaCM4 = CType(Me.BindingContext.Item(RobaDV3), CurrencyManager)
+            RobaCM4 = CType(Me.BindingContext.Item(RobaDV4), CurrencyManager)
 
             'NormativDV
             NormativDV = New DataView
@@ -268,6 +268,7 @@ Partial Public Class frmTrebovanjeVise
 
             UkBrojObrisanih = 0
 
+            Dim TTipTreb = TIPTREBOVANJA
             Ucitaj()
 
             'POVEZIVANJE TEXT BOX-OVA I DRUGIH KONTROLA NA FORMI SA FIELDOVIMA U DATAVIEW-U
@@ -288,7 +289,7 @@ Partial Public Class frmTrebovanjeVise
             txtDatum.MinDate = New Date(GODINA, 1, 1)
             txtDatum.MaxDate = New Date(GODINA, 12, 31)
 
-            If TIPTREBOVANJA = 0 Then grpProizvod.Visible = False
+            If TTipTreb = 0 Then grpProizvod.Visible = False
 
             If NOVIDOK = False Then
                 chkOmogIzm.Visible = True

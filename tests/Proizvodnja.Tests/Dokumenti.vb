@@ -455,6 +455,30 @@ Public Class Dokumenti
         Assert.That(filtri(1), [Is].EqualTo(filtri(0)))
     End Sub
 
+    ''' <summary>An issue made from a work order shows the order's product above its lines.</summary>
+    <Test>
+    Public Sub IssueFromAWorkOrderShowsItsProduct()
+        Artikl("DOQP2", normativ:=1)
+        Dim idb = CInt(Baza("SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0)), vidljiv = False
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
+                      "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 0, 0, 0, 0, 0, 0, 0)", idb, Today)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadNalProizv (Idb, Red_br, SifProiz, Naziv, Kolicina, BrKomIzd, BrKomSkl, UkRNPVr) VALUES (@p0, 1, 'DOQP2', 'Stol', 2, 0, 0, 0)", idb)
+        Kad(Of frmTipTrebovanja)(Sub(f)
+                                     f.RadioButton1.Checked = True
+                                     f.btnNastavi.PerformClick()
+                                 End Sub)
+        Kad(Of frmListRadNal)(Sub(f)
+                                  Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                  f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) CInt(dv(i)("Idb")) = idb)
+                                  f.btnPreslikaj.PerformClick()
+                              End Sub)
+        Dokument(Of frmListaTrebovanja, frmTrebovanjeVise)(Sesija.Glavna.mnuIntIzd, Sub(f)
+                                                                                       vidljiv = f.grpProizvod.Visible
+                                                                                       f.btnOdustani.PerformClick()
+                                                                                   End Sub)
+        Assert.That(vidljiv, String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     <Test>
     Public Sub MaterialTurnoverAndJournalShowTheDocuments()
         Artikl("DOK5")
