@@ -65,8 +65,9 @@ Partial Public Class frmTrebovanjeVise
 
             If item = "Kolicina" Then
                 Dim pozicija = DokStavkeCM.Position
-                PromjenaStanja = drv("Kolicina") - PrevKol
                 If IsDBNull(drv("Kolicina")) = True Then drv("Kolicina") = 0
+                If IsDBNull(PrevKol) Then PrevKol = 0
+                PromjenaStanja = drv("Kolicina") - PrevKol
                 drv("Vrednost") = drv("Jed_cj") * RabatPost * drv("Kolicina") / Mjera
                 drv("PV") = drv("Kolicina") * drv("PC") / Mjera
                 ' StopaPDV is a percent. With PV 100 and rate 17, PVSaPDV is 117 and PDV is 17.
