@@ -296,7 +296,7 @@ Partial Public Class frmTrebovanjeVise
             DVrow = CType(DokStavkeCM.Current, DataRowView)
             ' Typing in other columns is dropped while the row has a blank code, so quantity or
             ' price cannot precede a product.
-            If Strings.Trim(DVrow.Item("Sifra")) = "" Then e.Handled = True
+            If IsDBNull(DVrow.Item("Sifra")) OrElse Strings.Trim(DVrow.Item("Sifra")) = "" Then e.Handled = True
         End If
         'ZAREZ I TAČKA
         If e.KeyChar = "," Or e.KeyChar = "." Then e.KeyChar = "."
