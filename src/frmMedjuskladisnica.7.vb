@@ -127,7 +127,7 @@ Partial Public Class frmMedjuskladisnica
             If DokStavkeCM.Count = 0 Then e.Handled = True : Exit Sub
             drv = CType(DokStavkeCM.Current, DataRowView)
 
-            If Trim(drv("Sifra")) = "" Then
+            If IsDBNull(drv("Sifra")) OrElse Trim(drv("Sifra")) = "" Then
                 e.Handled = True
             End If
         End If

@@ -20,7 +20,7 @@ Partial Public Class frmOtpis
             If DokStavkeCM.Count = 0 Then e.Handled = True : Exit Sub
             c = DokStavkeCM.Current
 
-            If Trim(c.Item("Sifra")) = "" Then
+            If IsDBNull(c.Item("Sifra")) OrElse Trim(c.Item("Sifra")) = "" Then
 
                 e.Handled = True
             End If

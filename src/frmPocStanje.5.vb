@@ -419,7 +419,7 @@ Partial Public Class frmPocStanje
 
         If ColumnName <> "Sifra" Then
             CurrRowKeyPress = Me.DokStavkeCM.Current
-            If Trim(CurrRowKeyPress("Sifra")) = "" Then
+            If IsDBNull(CurrRowKeyPress("Sifra")) OrElse Trim(CurrRowKeyPress("Sifra")) = "" Then
                 e.Handled = True
 
             End If

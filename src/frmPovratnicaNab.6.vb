@@ -87,7 +87,7 @@ Partial Public Class frmPovratnicaNab
         If VarijDataField <> "Sifra" And VarijDataField <> "Naziv" Then
             If DokStavkeCM.Count = 0 Then e.Handled = True : Exit Sub
             DRV = DokStavkeCM.Current
-            If Trim(DRV("Sifra")) = "" Then
+            If IsDBNull(DRV("Sifra")) OrElse Trim(DRV("Sifra")) = "" Then
                 e.Handled = True
             End If
         End If

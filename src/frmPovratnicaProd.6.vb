@@ -53,7 +53,7 @@ Partial Public Class frmPovratnicaProd
         If TTekPolje <> "Sifra" And TTekPolje <> "Naziv" Then
             If DokStavkeCM.Count = 0 Then e.Handled = True : Exit Sub
             Dim rw As DataRowView = DokStavkeCM.Current
-            If Trim(rw("Sifra")) = "" Then
+            If IsDBNull(rw("Sifra")) OrElse Trim(rw("Sifra")) = "" Then
                 e.Handled = True
             End If
         End If

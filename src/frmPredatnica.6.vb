@@ -166,7 +166,7 @@ Partial Public Class frmPredatnica
             Dim oRow As DataRowView
             If PredatniceCM.Count = 0 Then e.Handled = True : Exit Sub
             oRow = PredatniceCM.Current
-            If Trim(oRow("Sifra")) = "" Then
+            If IsDBNull(oRow("Sifra")) OrElse Trim(oRow("Sifra")) = "" Then
                 e.Handled = True
             End If
         End If

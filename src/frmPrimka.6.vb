@@ -175,7 +175,7 @@ Partial Public Class frmPrimka
             Dim RRR As DataRowView
             If DokStavkeCM.Count = 0 Then e.Handled = True : Exit Sub
             RRR = Me.DokStavkeCM.Current
-            If Trim(RRR("Sifra")) = "" Then
+            If IsDBNull(RRR("Sifra")) OrElse Trim(RRR("Sifra")) = "" Then
                 e.Handled = True
             End If
         End If
