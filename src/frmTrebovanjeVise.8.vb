@@ -52,10 +52,13 @@ Partial Public Class frmTrebovanjeVise
 
                         Dim ind As Integer = -1
                         Dekl.preslJed_mj = ""
+                        Dekl.preslArtikl = ""
+                        Dekl.preslSpec = ""
+                        ZDekl.preslRobUsl = 0
                         ' Find searches on RobaDV's sort key, so that sort must match the
                         ' component codes. If the code is not found, the name from the bill line
-                        ' is kept, Jed_mj stays empty, and Artikl, Spec, stock and RobUsl keep the
-                        ' values last stored in Dekl and ZDekl.
+                        ' is kept, Jed_mj, Artikl and Spec stay empty, and RobUsl is 0, so the
+                        ' line gets no projected stock.
                         ind = RobaDV.Find(Dekl.preslSifra)
                         If ind > -1 Then
                             Dekl.preslNaziv = RobaDV.Item(ind).Item("Naziv")
@@ -266,6 +269,9 @@ Partial Public Class frmTrebovanjeVise
 
                                     Dim ind As Integer = -1
                                     Dekl.preslJed_mj = ""
+                                    Dekl.preslArtikl = ""
+                                    Dekl.preslSpec = ""
+                                    ZDekl.preslRobUsl = 0
                                     ind = RobaDV.Find(Dekl.preslSifra)
                                     If ind > -1 Then
                                         Dekl.preslNaziv = RobaDV.Item(ind).Item("Naziv")
