@@ -182,7 +182,7 @@ Public Class Sifrarnici
         Assert.That(Stupac(ZDekl.IMELISTMDB, "SELECT Ime FROM Zaposleni WHERE Ime = '' OR Ime IS NULL"), [Is].Empty)
     End Sub
 
-    ''' <summary>A new company from the company list is saved under the next number and becomes the open one, with its own databases; the first one opens again.</summary>
+    ''' <summary>A new company from the company list is saved under the next number and becomes the open one, with its own databases and its name in its lists' settings (Postava); the first one opens again.</summary>
     <Test>
     Public Sub NewCompanyIsSavedAndOpened()
         Dim rb = CInt(ZDekl.RbFirme)
@@ -197,6 +197,7 @@ Public Class Sifrarnici
             Dim nova = Stupac("KnjigZ", "SELECT Rbr FROM Firme WHERE Naziv = 'Druga firma'")
             Assert.That(nova, [Is].EqualTo({CStr(ZDekl.RbFirme)}), String.Join(vbLf, Ekran.Poruke))
             Assert.That(Stupac("master", "SELECT name FROM master..sysdatabases"), [Is].SupersetOf({"MatZ" & nova(0) & "_" & ZDekl.GODINA, "UraIraZ" & nova(0) & "_" & ZDekl.GODINA}))
+            Assert.That(Stupac("ListeZ" & nova(0), "SELECT ImeFirme FROM Postava"), [Is].EqualTo({"Druga firma"}))
         Finally
             Kad(Of frmTFirma)(Sub(f) f.btnOK.PerformClick())
             Kad(Of frmListaFirmi)(Sub(f)
