@@ -92,6 +92,25 @@ Public Class Godina
         Sesija.Glavna.mnuZakljuci.PerformClick()
         Assert.That(Stupac("MatZ1_" & (ZDekl.GODINA + 1), "SELECT Ulaz FROM DokStavke WHERE Tip=0 AND Sifra='GZ2'"), [Is].EqualTo({9.0}), String.Join(vbLf, Ekran.Poruke))
         Assert.That(Stupac(ZDekl.IMEMDB, "SELECT Ulaz FROM DokStavke WHERE Tip=20 AND Sifra='GZ2'"), [Is].EqualTo({-9.0}))
+        StringAssert.Contains("Ponovo zaključena godina " & ZDekl.GODINA, Ekran.Poruke.LastOrDefault())
+    End Sub
+
+    ''' <summary>Closing again keeps the warehouse's own opening document when another warehouse has one in the next year.</summary>
+    <Test>
+    Public Sub ClosingAgainKeepsTheWarehousesOwnOpeningDocument()
+        Dim iduca = "MatZ1_" & (ZDekl.GODINA + 1)
+        Primka("GZH4", 94401, 3, New Date(ZDekl.GODINA, 3, 5))
+        Ekran.KadSeOtvori(Of frmZakljucak)(Sub(f) f.btnOK.PerformClick())
+        Sesija.Glavna.mnuZakljuci.PerformClick()
+        Sesija.Izvrsi(iduca, "INSERT INTO TrgKnj (Idb, Tip, BrSkl, RbTK, Opis) VALUES (4477, 0, 9, -1, 'Početno stanje')")
+        Try
+            Sesija.Glavna.mnuZakljuci.PerformClick()
+        Finally
+            Sesija.Izvrsi(iduca, "DELETE FROM TrgKnj WHERE BrSkl=9")
+        End Try
+        Dim idb = Vrijednost(iduca, "SELECT Idb FROM TrgKnj WHERE Tip=0 AND BrSkl=1")
+        Assert.That(idb, [Is].Not.EqualTo(4477), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Stupac(iduca, "SELECT Idb FROM DokStavke WHERE Tip=0 AND Sifra='GZH4'"), [Is].EqualTo({idb}))
     End Sub
 
     ''' <summary>Deleting a year drops its database and makes it again, empty; for retail through FormirajBazuMalopr.</summary>
