@@ -24,6 +24,7 @@ Public Class frmValute
     End Sub
 
     Private Sub Valute_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim SplashEkr As New frmStatus
         Try
             Dim ConnStr
             Dim Prefix
@@ -37,7 +38,6 @@ Public Class frmValute
                 Prefix = ZDekl.PrefiksBaza + "EXT_KnjigZ"
             End If
 
-            Dim SplashEkr As New frmStatus
             Dim SpojenNaServer As Boolean
 
             SpojenNaServer = False
@@ -149,6 +149,7 @@ Public Class frmValute
 
         Catch ex As Exception
 
+            If SplashEkr.Visible Then SplashEkr.Close()
             MessageBox.Show(ex.Message)
             ZDekl.SQLSPOJEN = False
 
@@ -303,7 +304,7 @@ Public Class frmValute
 
             For Each dr In dt1.Rows
                 valuta = dr.Item("Valuta")
-                If Trim(valuta) = "" Then
+                If IsDBNull(valuta) OrElse Trim(valuta) = "" Then
                     TRed_br = dr.Item("Red_br")
                     Exit For
 
@@ -340,11 +341,11 @@ Public Class frmValute
             If Not ZDekl.SQLSPOJEN Then
                 Exit Sub
             End If
+            If myCurrencyManager IsNot Nothing Then myCurrencyManager.EndCurrentEdit()
             If Kontrola() = False Then
                 e.Cancel = True
                 Exit Sub
             End If
-            If myCurrencyManager IsNot Nothing Then myCurrencyManager.EndCurrentEdit()
 
             If ZDekl.Authent = 1 Then 'authent 1
                 ConnStr = "Server=" + ZDekl.ImeServera + "; DataBase=" + Prefix + ";Integrated Security=SSPI" 'authent 1
@@ -372,6 +373,7 @@ Public Class frmValute
         Catch ex As Exception
 
             MessageBox.Show(ex.Message)
+            e.Cancel = Me.dsVal.HasChanges AndAlso OdustaniOdZatvaranja()
 
         End Try
     End Sub
