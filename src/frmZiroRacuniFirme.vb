@@ -26,6 +26,7 @@ Public Class frmZiroRacuniFirme
             dsZiroRacuniFirme.Tables(0).Clear()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            e.Cancel = dsZiroRacuniFirme.HasChanges AndAlso OdustaniOdZatvaranja()
         End Try
 
     End Sub
@@ -265,6 +266,7 @@ Public Class frmZiroRacuniFirme
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            Return True
         End Try
     End Function
 
@@ -275,6 +277,7 @@ Public Class frmZiroRacuniFirme
     Public Sub SpremiDataSet()
         Dim frmstat As New frmStatus
         frmstat.Show(prc("Snimam ...") + ControlChars.Cr + prc("Pričekajte... "))
+        Try
 
         If ZiroRacuniFirmeCM IsNot Nothing Then ZiroRacuniFirmeCM.EndCurrentEdit()
         If dsZiroRacuniFirme.HasChanges Then
@@ -292,9 +295,14 @@ Public Class frmZiroRacuniFirme
             End If
 
         End If
-        frmstat.Close()
+        Finally
+            frmstat.Close()
+        End Try
     End Sub
     Private Sub btnPreslikaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreslikaj.Click
+        If ZiroRacuniFirmeDV.Count = 0 Then
+            Exit Sub
+        End If
         Dim MyRowView As DataRowView = ZiroRacuniFirmeCM.Current
         ZDekl.preslZirRacun = ""
         ZDekl.preslNazivBanke = ""
