@@ -524,6 +524,8 @@ Public Class frmUcitListPartn
         Dim WinStatus As New frmStatus
         WinStatus.Show(prc("Snimam ...") + Chr(13) + prc("Pričekajte... "))
 
+        Try
+
         BindingContext(dsPartneri.Tables("ListPart")).EndCurrentEdit()
         BindingContext(dsPartneri.Tables("Dummy")).EndCurrentEdit()
 
@@ -564,7 +566,9 @@ Public Class frmUcitListPartn
             PROMJENA = False
         End If
 
-        WinStatus.Close()
+        Finally
+            WinStatus.Close()
+        End Try
 
     End Sub
 

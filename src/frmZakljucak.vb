@@ -605,8 +605,8 @@ Public Class frmZakljucak
     End Sub
 
     Public Sub SpremiDataSetS()
+        Dim f As New frmStatus
         Try
-            Dim f As New frmStatus
             f.Show("Snimam ..." & vbCr & "Pričekajte... ")
             BindingContext(dsZakljS.Tables("TrgKnj")).EndCurrentEdit()
             BindingContext(dsZakljS.Tables("DokStavke")).EndCurrentEdit()
@@ -635,15 +635,16 @@ Public Class frmZakljucak
             Else
                 ZDekl.PROMJENA = False
             End If
-            f.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            f.Close()
         End Try
     End Sub
 
     Public Sub SpremiDataSetN()
+        Dim f As New frmStatus
         Try
-            Dim f As New frmStatus
             f.Show("Snimam ..." & vbCr & "Pričekajte... ")
             BindingContext(dsZakljN.Tables("TrgKnj")).EndCurrentEdit()
             BindingContext(dsZakljN.Tables("DokStavke")).EndCurrentEdit()
@@ -672,9 +673,10 @@ Public Class frmZakljucak
             Else
                 ZDekl.PROMJENA = False
             End If
-            f.Close()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            f.Close()
         End Try
     End Sub
 
