@@ -100,6 +100,7 @@ Public Class frmListaZaposlenih
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            e.Cancel = dsZaposleni.HasChanges AndAlso OdustaniOdZatvaranja()
         End Try
     End Sub
 

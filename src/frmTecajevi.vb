@@ -204,6 +204,7 @@ Public Class frmTecajevi
             dsTec.Tables(0).Clear()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            e.Cancel = dsTec.HasChanges AndAlso OdustaniOdZatvaranja()
         End Try
     End Sub
     Private Sub txtDatum_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDatum.KeyPress
