@@ -24,7 +24,11 @@ Public Class frmUcitListPartn
 
     Private Sub frmUcitListPartn_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        SpremiDataSet()
+        Try
+            SpremiDataSet()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
 
     End Sub
 
