@@ -374,7 +374,7 @@ Partial Public Class frmRobListN
             workRow("Normativ") = 0
             workRow("GotProizv") = 0
             workRow("Ambalaza") = 0
-            workRow("Rb") = RobaDV.Count + 1
+            workRow("Rb") = RobaDV.Table.Rows.Count + 1
 
             dsRobList.Tables("Roba").Rows.Add(workRow)
             workRow.EndEdit()

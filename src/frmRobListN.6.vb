@@ -104,7 +104,7 @@ Partial Public Class frmRobListN
                 .Item("GotProizv") = preslGotProizv
                 .Item("Ambalaza") = preslAmbalaza
                 ' Rb is the next ordinal, counted before the add. With 7 rows the new row gets 8.
-                .Item("Rb") = RobaDV.Count + 1
+                .Item("Rb") = RobaDV.Table.Rows.Count + 1
                 .Item("SifraGrupe") = PreslSifraGrupe
                 .Item("Gramaza") = PreslGramaza
                 .Item("MPCVal") = PreslMPCVal

@@ -190,6 +190,38 @@ Public Class Artikli
         Assert.That(Dekl.preslSifra, [Is].EqualTo("ARX1"))
     End Sub
 
+    ''' <summary>Opened from a document, the list hides composites; an article added there by Novi or Dodaj redak is still
+    ''' numbered (Rb) after all the rows of Roba, not after the rows shown.</summary>
+    <Test>
+    Public Sub ArticleAddedWhileCompositesAreHiddenIsNumberedAfterAllArticles()
+        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra,Naziv,Jed_mj,RobUsl,Normativ,GotProizv) VALUES ('RBF1','Ormar','kom',1,1,1)")
+        Dim stanje = {ZDekl.PRESLIKAJ, ZDekl.PRIKAZUJ_USLUGE, ZDekl.PRIKAZUJ_NORMATIV}
+        ZDekl.PRESLIKAJ = True : ZDekl.PRIKAZUJ_USLUGE = False : ZDekl.PRIKAZUJ_NORMATIV = False
+        Dim rb As New List(Of Object), broj As New List(Of Object)
+        Kartica("RBF2", "Ručka")
+        Na(Of frmRobListN)(Sub(f)
+            Dim t = f.dsRobList.Tables("Roba")
+            f.rbUredi.Checked = True
+            f.chkOmogIzm.Checked = True
+            f.btnNovi.PerformClick()
+            rb.Add(t.Select("Sifra='RBF2'")(0)("Rb")) : broj.Add(t.Rows.Count)
+            f.btnDodaj.PerformClick()
+            rb.Add(t.Rows(t.Rows.Count - 1)("Rb")) : broj.Add(t.Rows.Count)
+            Dokumenti.Upisi(f.C1TrueDBGrid1, "Sifra", "RBF3")
+            Dokumenti.Upisi(f.C1TrueDBGrid1, "Naziv", "Šarka")
+            f.btnIzlaz.PerformClick()
+        End Sub)
+        Try
+            Dim lista As New frmRobListN
+            lista.ShowDialog()
+            lista.Dispose()
+        Finally
+            ZDekl.PRESLIKAJ = stanje(0) : ZDekl.PRIKAZUJ_USLUGE = stanje(1) : ZDekl.PRIKAZUJ_NORMATIV = stanje(2)
+        End Try
+        Assert.That(broj.Count, [Is].EqualTo(2), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(rb, [Is].EqualTo(broj))
+    End Sub
+
     ''' <summary>fmTipArtikla from the list's Normativ button: a composite article is marked in Roba; a simple article added
     ''' with Novi after it is no composite's product (GotProizv 0), as the stock card's picker wants.</summary>
     <Test>
