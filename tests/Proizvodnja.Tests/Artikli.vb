@@ -32,6 +32,19 @@ Public Class Artikli
         Sesija.Glavna.mnuListArt.PerformClick()
     End Sub
 
+    ''' <summary>Opens the article list as a document's code cell does: Preslikaj on, services and composites hidden.</summary>
+    Private Shared Sub ListaKaoIzDokumenta()
+        Dim stanje = {ZDekl.PRESLIKAJ, ZDekl.PRIKAZUJ_USLUGE, ZDekl.PRIKAZUJ_NORMATIV}
+        ZDekl.PRESLIKAJ = True : ZDekl.PRIKAZUJ_USLUGE = False : ZDekl.PRIKAZUJ_NORMATIV = False
+        Try
+            Dim lista As New frmRobListN
+            lista.ShowDialog()
+            lista.Dispose()
+        Finally
+            ZDekl.PRESLIKAJ = stanje(0) : ZDekl.PRIKAZUJ_USLUGE = stanje(1) : ZDekl.PRIKAZUJ_NORMATIV = stanje(2)
+        End Try
+    End Sub
+
     ''' <summary>Fills the next article card with a code and a name, then runs kraj (OK by default).</summary>
     Private Shared Sub Kartica(sifra As String, naziv As String, Optional kraj As Action(Of frmArtikl) = Nothing)
         Na(Of frmArtikl)(Sub(k)
@@ -175,17 +188,9 @@ Public Class Artikli
         Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra,Naziv,Jed_mj,RobUsl) VALUES ('ARU1','Prijevoz','kom',0)")
         UpisiArtikl("ARX1", "Ljepilo", 0)
         UpisiArtikl("ARX2", "Kist", 0)
-        Dim stanje = {ZDekl.PRESLIKAJ, ZDekl.PRIKAZUJ_USLUGE, ZDekl.PRIKAZUJ_NORMATIV}
-        ZDekl.PRESLIKAJ = True : ZDekl.PRIKAZUJ_USLUGE = False : ZDekl.PRIKAZUJ_NORMATIV = False
         ZDekl.ZArtikl = "ARX1"
         Na(Of frmRobListN)(Sub(f) f.btnPreslikaj.PerformClick())
-        Try
-            Dim lista As New frmRobListN
-            lista.ShowDialog()
-            lista.Dispose()
-        Finally
-            ZDekl.PRESLIKAJ = stanje(0) : ZDekl.PRIKAZUJ_USLUGE = stanje(1) : ZDekl.PRIKAZUJ_NORMATIV = stanje(2)
-        End Try
+        ListaKaoIzDokumenta()
         Assert.That(ZDekl.PONISTI, [Is].False, String.Join(vbLf, Ekran.Poruke))
         Assert.That(Dekl.preslSifra, [Is].EqualTo("ARX1"))
     End Sub
@@ -195,8 +200,6 @@ Public Class Artikli
     <Test>
     Public Sub ArticleAddedWhileCompositesAreHiddenIsNumberedAfterAllArticles()
         Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO Roba (Sifra,Naziv,Jed_mj,RobUsl,Normativ,GotProizv) VALUES ('RBF1','Ormar','kom',1,1,1)")
-        Dim stanje = {ZDekl.PRESLIKAJ, ZDekl.PRIKAZUJ_USLUGE, ZDekl.PRIKAZUJ_NORMATIV}
-        ZDekl.PRESLIKAJ = True : ZDekl.PRIKAZUJ_USLUGE = False : ZDekl.PRIKAZUJ_NORMATIV = False
         Dim rb As New List(Of Object), broj As New List(Of Object)
         Kartica("RBF2", "Ručka")
         Na(Of frmRobListN)(Sub(f)
@@ -211,13 +214,7 @@ Public Class Artikli
             Dokumenti.Upisi(f.C1TrueDBGrid1, "Naziv", "Šarka")
             f.btnIzlaz.PerformClick()
         End Sub)
-        Try
-            Dim lista As New frmRobListN
-            lista.ShowDialog()
-            lista.Dispose()
-        Finally
-            ZDekl.PRESLIKAJ = stanje(0) : ZDekl.PRIKAZUJ_USLUGE = stanje(1) : ZDekl.PRIKAZUJ_NORMATIV = stanje(2)
-        End Try
+        ListaKaoIzDokumenta()
         Assert.That(broj.Count, [Is].EqualTo(2), String.Join(vbLf, Ekran.Poruke))
         Assert.That(rb, [Is].EqualTo(broj))
     End Sub
