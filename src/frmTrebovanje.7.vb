@@ -131,7 +131,7 @@ Partial Public Class frmTrebovanje
                 e.Handled = True
             Else
                 red = DokStavkeCM.Current
-                If Trim(red("Sifra")) = "" Then e.Handled = True
+                If IsDBNull(red("Sifra")) OrElse Trim(red("Sifra")) = "" Then e.Handled = True
             End If
 
         End If
