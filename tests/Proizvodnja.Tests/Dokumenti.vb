@@ -135,12 +135,29 @@ Public Class Dokumenti
                                                                           End Sub)
     End Sub
 
-    ''' <summary>An issue (obična) with a line of the article; then, before it is saved, its printout on screen if ispis.</summary>
-    Private Shared Sub Izdatnica(sifra As String, kolicina As String, Optional ispis As Boolean = False)
+    ''' <summary>Answers the next question of the issue's type (frmTipTrebovanja) with an ordinary issue.</summary>
+    Private Shared Sub ObicnaIzdatnica()
         Kad(Of frmTipTrebovanja)(Sub(f)
                                      f.rbtObično.Checked = True
                                      f.btnNastavi.PerformClick()
                                  End Sub)
+    End Sub
+
+    ''' <summary>A new ordinary issue for one product (frmTrebovanje, BRPROIZPODOK 1), filled by popuni.</summary>
+    Private Shared Sub IzdatnicaZaJedanProizvod(popuni As Action(Of frmTrebovanje))
+        Dim staro = Dekl.BRPROIZPODOK
+        ObicnaIzdatnica()
+        Dekl.BRPROIZPODOK = 1
+        Try
+            Dokument(Of frmListaTrebovanja, frmTrebovanje)(Sesija.Glavna.mnuIntIzd, popuni)
+        Finally
+            Dekl.BRPROIZPODOK = staro
+        End Try
+    End Sub
+
+    ''' <summary>An issue (obična) with a line of the article; then, before it is saved, its printout on screen if ispis.</summary>
+    Private Shared Sub Izdatnica(sifra As String, kolicina As String, Optional ispis As Boolean = False)
+        ObicnaIzdatnica()
         Dokument(Of frmListaTrebovanja, frmTrebovanjeVise)(Sesija.Glavna.mnuIntIzd, Sub(f)
                                                                                        Stavka(f, sifra, "Kolicina", kolicina)
                                                                                        If ispis Then f.btnNaEkran.PerformClick()
@@ -350,10 +367,7 @@ Public Class Dokumenti
     Public Sub ArticlesFromTheListGoIntoTheNewLineOfAnIssue()
         For Each s In {"DOI1", "DOI2", "DOI3", "DOI4", "DOI5"} : Artikl(s) : Next
         Dim sifre As New List(Of String), ids As New List(Of String)
-        Kad(Of frmTipTrebovanja)(Sub(f)
-                                     f.rbtObično.Checked = True
-                                     f.btnNastavi.PerformClick()
-                                 End Sub)
+        ObicnaIzdatnica()
         Dokument(Of frmListaTrebovanja, frmTrebovanjeVise)(Sesija.Glavna.mnuIntIzd, Sub(f)
                                                                                        Stavka(f, "DOI1")
                                                                                        Stavka(f, "DOI2")
@@ -375,10 +389,7 @@ Public Class Dokumenti
     Public Sub ProductAlreadyOnAnIssueIsRefusedOnTheNextLine()
         Artikl("DOQP1", normativ:=1)
         Dim sifre As New List(Of String)
-        Kad(Of frmTipTrebovanja)(Sub(f)
-                                     f.rbtObično.Checked = True
-                                     f.btnNastavi.PerformClick()
-                                 End Sub)
+        ObicnaIzdatnica()
         Dokument(Of frmListaTrebovanja, frmTrebovanjeVise)(Sesija.Glavna.mnuIntIzd, Sub(f)
                                                                                        For i = 1 To 2
                                                                                            f.btnDodProizv.PerformClick()
@@ -395,24 +406,15 @@ Public Class Dokumenti
     <Test>
     Public Sub IssueForOneProductIgnoresAKeyWithoutALine()
         Artikl("DOJ1")
-        Dim sifre As New List(Of String), staro = Dekl.BRPROIZPODOK
-        Kad(Of frmTipTrebovanja)(Sub(f)
-                                     f.rbtObično.Checked = True
-                                     f.btnNastavi.PerformClick()
+        Dim sifre As New List(Of String)
+        IzdatnicaZaJedanProizvod(Sub(f)
+                                     Stavka(f, "DOJ1", "Kolicina", "5")
+                                     f.btnBrisi.PerformClick()
+                                     Ekran.Tipkaj(f.C1TrueDBGrid1, "5")
+                                     Stavka(f, "DOJ1", "Kolicina", "5")
+                                     sifre.AddRange(CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) $"{r("Sifra")} {r("Kolicina")}"))
+                                     f.btnOdustani.PerformClick()
                                  End Sub)
-        Dekl.BRPROIZPODOK = 1
-        Try
-            Dokument(Of frmListaTrebovanja, frmTrebovanje)(Sesija.Glavna.mnuIntIzd, Sub(f)
-                                                                                   Stavka(f, "DOJ1", "Kolicina", "5")
-                                                                                   f.btnBrisi.PerformClick()
-                                                                                   Ekran.Tipkaj(f.C1TrueDBGrid1, "5")
-                                                                                   Stavka(f, "DOJ1", "Kolicina", "5")
-                                                                                   sifre.AddRange(CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) $"{r("Sifra")} {r("Kolicina")}"))
-                                                                                   f.btnOdustani.PerformClick()
-                                                                               End Sub)
-        Finally
-            Dekl.BRPROIZPODOK = staro
-        End Try
         Assert.That(sifre, [Is].EqualTo({"DOJ1 5"}))
         Assert.That(Ekran.Poruke, [Is].EqualTo({"Brišete redak?" & vbCr & "Jeste li sigurni?", "Jeste li sigurni da želite odustati od nove izdatnice?"}))
     End Sub
@@ -425,11 +427,7 @@ Public Class Dokumenti
         Liste("UPDATE Roba SET Normativ=1, Oznaka=1 WHERE Sifra='DOJP1'")
         Liste("INSERT INTO Normativ (Red_br,SifrNorm,Sifra,Naziv,Kolicina) VALUES (1,'DOJP1','DOJM1','Vijak DOJM1',2)")
         Liste("INSERT INTO Normativ (Red_br,SifrNorm,Sifra,Naziv,Kolicina) VALUES (2,'DOJP1','DOJX1','Matica',1)")
-        Dim redovi As New List(Of String), filtri As New List(Of String), staro = Dekl.BRPROIZPODOK
-        Kad(Of frmTipTrebovanja)(Sub(f)
-                                     f.rbtObično.Checked = True
-                                     f.btnNastavi.PerformClick()
-                                 End Sub)
+        Dim redovi As New List(Of String), filtri As New List(Of String)
         Kad(Of frmListaProizvoda)(Sub(l)
                                       l.C1TrueDBGrid1.SelectedRows.Add(CType(l.C1TrueDBGrid1.DataSource, DataView).Find("DOJP1"))
                                       l.btnPreslikaj.PerformClick()
@@ -438,17 +436,15 @@ Public Class Dokumenti
                                      b.txtBrojKomada.Text = "3"
                                      b.btnOK.PerformClick()
                                  End Sub)
-        Dekl.BRPROIZPODOK = 1
         Try
-            Dokument(Of frmListaTrebovanja, frmTrebovanje)(Sesija.Glavna.mnuIntIzd, Sub(f)
-                                                                                   filtri.Add(CType(f.Table3.DataSource, DataView).RowFilter)
-                                                                                   f.btnListaNormativa.PerformClick()
-                                                                                   redovi.AddRange(CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) $"{r("Sifra")} {r("Kolicina")} {r("Artikl")}"))
-                                                                                   filtri.Add(CType(f.Table3.DataSource, DataView).RowFilter)
-                                                                                   f.btnOdustani.PerformClick()
-                                                                               End Sub)
+            IzdatnicaZaJedanProizvod(Sub(f)
+                                         filtri.Add(CType(f.Table3.DataSource, DataView).RowFilter)
+                                         f.btnListaNormativa.PerformClick()
+                                         redovi.AddRange(CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) $"{r("Sifra")} {r("Kolicina")} {r("Artikl")}"))
+                                         filtri.Add(CType(f.Table3.DataSource, DataView).RowFilter)
+                                         f.btnOdustani.PerformClick()
+                                     End Sub)
         Finally
-            Dekl.BRPROIZPODOK = staro
             Liste("UPDATE Roba SET Oznaka=0 WHERE Sifra='DOJP1'")
         End Try
         Assert.That(redovi.Where(Function(r) r.StartsWith("DOJ")), [Is].EqualTo({"DOJM1 6 Vijak", "DOJX1 3 "}), String.Join(vbLf, Ekran.Poruke))
