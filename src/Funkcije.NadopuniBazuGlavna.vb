@@ -26,23 +26,23 @@ Partial Module Funkcije
             KonStrKnjigZ = "Server=" + ZDekl.ImeServera + "; DataBase=" + ZDekl.PrefiksBaza + "KnjigZ" + ";User Id=" + ZDekl.LoginID + ";" + "Password=" + ZDekl.Password + ";"
         End If
         ' When Girme already exists in the KnjigZ database, the method returns before any change.
-        ' This check always reads PrefiksBaza + "KnjigZ" through KonStrKnjigZ, even when QtljBz
+        ' This check always reads PrefiksBaza + "KnjigZ" through KonStrKnjigZ, even when BazaFirme
         ' below points at the EXT_KnjigZ database. KonStrKnjigZ is used only for this check.
         If TablicaPostoji("Girme", "KnjigZ", KonStrKnjigZ) = True Then
             Exit Sub
         End If
-        Dim QtljBz As Object
-        ' QtljBz picks the company database that receives the Firme columns and the KamStope and
+        Dim BazaFirme As Object
+        ' BazaFirme picks the company database that receives the Firme columns and the KamStope and
         ' MailPodaci tables. The comparison is against the exact text "Jalnedor"; any other value
         ' selects PrefiksBaza + "KnjigZ", and that value selects PrefiksBaza + "EXT_KnjigZ".
         If ZDekl.TImeKrsnk <> "Jalnedor" Then
-            QtljBz = ZDekl.PrefiksBaza + "KnjigZ"
+            BazaFirme = ZDekl.PrefiksBaza + "KnjigZ"
         Else
-            QtljBz = ZDekl.PrefiksBaza + "EXT_KnjigZ"
+            BazaFirme = ZDekl.PrefiksBaza + "EXT_KnjigZ"
         End If
         ' When the chosen company database does not exist, the method returns before the status
         ' window opens and before NadopuniBazuVirmani runs.
-        If BazaPostoji(QtljBz) = False Then Exit Sub
+        If BazaPostoji(BazaFirme) = False Then Exit Sub
         ' The status window is shown without blocking. TopMost keeps it above other windows while
         ' the database calls below run on this thread. It is closed only once all of them have
         ' finished.
@@ -68,9 +68,9 @@ Partial Module Funkcije
 
         ' One credential object, built once from CrdntKorisnIme and CrdntLozinka and reused for
         ' every web-service call below. CStr turns both values into strings for the constructor.
-        Dim QqwQ As System.Net.NetworkCredential
-        QqwQ = New System.Net.NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
-        Dim UpYT As String
+        Dim Kredencijali As System.Net.NetworkCredential
+        Kredencijali = New System.Net.NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
+        Dim UpitBanke As String
         ' Each CREATE batch switches to the named database with USE, then creates the table only
         ' if sysobjects has no user table (type 'u') with that name, so running it again does
         ' nothing. The name in the WHERE clause must match the name after CREATE TABLE; if they
@@ -79,25 +79,25 @@ Partial Module Funkcije
         ' also needs a DodajPolje call to reach databases that already have the table. Primary key
         ' constraint names such as BANK_Counter must be unique within the schema, so a new table
         ' needs a new name.
-        UpYT = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'Banke' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE Banke (" & "Counter bigint IDENTITY," & "Red_br Int," & "Sifra NVarChar(15)," & "Naziv NVarChar(80)," & "MaticniBroj NVarChar(30)," & "Adresa NVarChar(200)," & "CONSTRAINT [BANK_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
+        UpitBanke = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'Banke' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE Banke (" & "Counter bigint IDENTITY," & "Red_br Int," & "Sifra NVarChar(15)," & "Naziv NVarChar(80)," & "MaticniBroj NVarChar(30)," & "Adresa NVarChar(200)," & "CONSTRAINT [BANK_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If BazaPostoji(IMELISTMDB) = True Then
             If PREKO_WEB_SERVISA = True Then
                 ' With PreAuthenticate on, once a request has been authenticated, later requests
                 ' send the credentials without waiting for the server to challenge first.
                 ws.PreAuthenticate = True
-                ws.Credentials = QqwQ
+                ws.Credentials = Kredencijali
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 ' The web service reports success as the string "5". Any other result shows a
                 ' message box and the method carries on with the next step; it does not stop.
                 ' TConnStr only opens the connection; the USE line inside the batch picks the
                 ' database the table is created in.
-                If ws.obaviSQLkomandu(UpYT, TConnStr) <> "5" Then
+                If ws.obaviSQLkomandu(UpitBanke, TConnStr) <> "5" Then
                     MsgBox("Banke Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
             Else
                 ' On the direct path, success is the number 5. As on the web path, a failure shows
                 ' a message box and the method continues.
-                If DAcc.obaviSQLkomanduLok(UpYT, TConnStr) <> 5 Then
+                If DAcc.obaviSQLkomanduLok(UpitBanke, TConnStr) <> 5 Then
                     MsgBox("Banke Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
             End If
@@ -228,10 +228,10 @@ Partial Module Funkcije
         DodajPolje(ZDekl.IMELISTMDB, "Normativ", "UkMPC", "double precision")
         DodajPolje(ZDekl.IMELISTMDB, "Roba", "Gramaza", "double precision")
         DodajPolje(ZDekl.IMELISTMDB, "Roba", "MPCVal", "double precision")
-        ' Firme columns go to the company database chosen through QtljBz, not to IMELISTMDB or
+        ' Firme columns go to the company database chosen through BazaFirme, not to IMELISTMDB or
         ' IMEUIMDB.
-        DodajPolje(QtljBz, "Firme", "JMBGVlasnika", "NVarChar(30)")
-        DodajPolje(QtljBz, "Firme", "SifSjedFirme", "NVarChar(10)")
+        DodajPolje(BazaFirme, "Firme", "JMBGVlasnika", "NVarChar(30)")
+        DodajPolje(BazaFirme, "Firme", "SifSjedFirme", "NVarChar(10)")
         DodajPolje(ZDekl.IMEUIMDB, "ListPred", "NacinNaplate", "Int")
         DodajPolje(ZDekl.IMEUIMDB, "ListPred", "RbProdavca", "Int")
         DodajPolje(ZDekl.IMEUIMDB, "ListPred", "Prodavac", "NVarChar(100)")
@@ -257,102 +257,102 @@ Partial Module Funkcije
         DodajPolje(ZDekl.IMEUIMDB, "UraIraZ", "Adresa", "NVarChar(100)")
         DodajPolje(ZDekl.IMEUIMDB, "UraIraZ", "Post_broj", "NVarChar(30)")
         DodajPolje(ZDekl.IMEUIMDB, "UraIraZ", "DatIzd", "smalldatetime")
-        DodajPolje(QtljBz, "Firme", "NazivPorZast", "NVarChar(80)")
-        DodajPolje(QtljBz, "Firme", "MjestPorZast", "NVarChar(40)")
-        DodajPolje(QtljBz, "Firme", "AdresaPorZast", "NVarChar(100)")
-        DodajPolje(QtljBz, "Firme", "OIBPorZast", "NVarChar(30)")
-        DodajPolje(QtljBz, "Firme", "Ispostava", "NVarChar(30)")
-        DodajPolje(QtljBz, "Firme", "SifraOpcine", "NVarChar(15)")
+        DodajPolje(BazaFirme, "Firme", "NazivPorZast", "NVarChar(80)")
+        DodajPolje(BazaFirme, "Firme", "MjestPorZast", "NVarChar(40)")
+        DodajPolje(BazaFirme, "Firme", "AdresaPorZast", "NVarChar(100)")
+        DodajPolje(BazaFirme, "Firme", "OIBPorZast", "NVarChar(30)")
+        DodajPolje(BazaFirme, "Firme", "Ispostava", "NVarChar(30)")
+        DodajPolje(BazaFirme, "Firme", "SifraOpcine", "NVarChar(15)")
         DodajPolje(ZDekl.IMEUIMDB, "UraIraZ", "OslPorN", "double precision")
-        Dim Qupit6666 As String
+        Dim UpitListaKupDobKonta As String
         ' ListaKupDobKonta is created in IMELISTMDB, with its own constraint name
         ' LKPDBKNT_Counter.
-        Qupit6666 = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'ListaKupDobKonta' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE ListaKupDobKonta (" & "Counter bigint IDENTITY," & "Idb bigint," & "Broj bigint," & "Konto NVarChar(30)," & "KonStr NVarChar(100)," & "Opis NVarChar(100)," & "Bilj NVarChar(500)," & "CONSTRAINT [LKPDBKNT_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
+        UpitListaKupDobKonta = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'ListaKupDobKonta' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE ListaKupDobKonta (" & "Counter bigint IDENTITY," & "Idb bigint," & "Broj bigint," & "Konto NVarChar(30)," & "KonStr NVarChar(100)," & "Opis NVarChar(100)," & "Bilj NVarChar(500)," & "CONSTRAINT [LKPDBKNT_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If BazaPostoji(IMELISTMDB) = True Then
             If PREKO_WEB_SERVISA = True Then
                 ws.PreAuthenticate = True
-                ws.Credentials = QqwQ
+                ws.Credentials = Kredencijali
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If ws.obaviSQLkomandu(Qupit6666, TConnStr) <> "5" Then MsgBox("ListaKupDobKonta Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If ws.obaviSQLkomandu(UpitListaKupDobKonta, TConnStr) <> "5" Then MsgBox("ListaKupDobKonta Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
-                If DAcc.obaviSQLkomanduLok(Qupit6666, TConnStr) <> 5 Then MsgBox("ListaKupDobKonta Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If DAcc.obaviSQLkomanduLok(UpitListaKupDobKonta, TConnStr) <> 5 Then MsgBox("ListaKupDobKonta Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
         End If
-        Dim Qupit999 As String
-        Qupit999 = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'Blagajne' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE Blagajne (" & "Counter bigint IDENTITY," & "Broj int," & "Naziv NVarChar(20)," & "Razdoblje NVarChar(30)," & "Konto NVarChar(15)," & "Valuta NVarChar(10)," & "ValutaStr NVarChar(10)," & "PocSt double precision," & "CONSTRAINT [BL_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
+        Dim UpitBlagajne As String
+        UpitBlagajne = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'Blagajne' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE Blagajne (" & "Counter bigint IDENTITY," & "Broj int," & "Naziv NVarChar(20)," & "Razdoblje NVarChar(30)," & "Konto NVarChar(15)," & "Valuta NVarChar(10)," & "ValutaStr NVarChar(10)," & "PocSt double precision," & "CONSTRAINT [BL_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If BazaPostoji(IMELISTMDB) = True Then
             If PREKO_WEB_SERVISA = True Then
                 ws.PreAuthenticate = True
-                ws.Credentials = QqwQ
+                ws.Credentials = Kredencijali
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If ws.obaviSQLkomandu(Qupit999, TConnStr) <> "5" Then MsgBox("Blagajne Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If ws.obaviSQLkomandu(UpitBlagajne, TConnStr) <> "5" Then MsgBox("Blagajne Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
-                If DAcc.obaviSQLkomanduLok(Qupit999, TConnStr) <> 5 Then MsgBox("Blagajne Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If DAcc.obaviSQLkomanduLok(UpitBlagajne, TConnStr) <> 5 Then MsgBox("Blagajne Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
         End If
         ' Blagajne already has ValutaStr when the CREATE above builds it. This call reaches a
         ' Blagajne table that already existed without the column, because the CREATE left such a
         ' table unchanged. It stays after the CREATE so the table exists before a column is added.
         DodajPolje(ZDekl.IMELISTMDB, "Blagajne", "ValutaStr", "NVarChar(10)")
-        Dim Upit666 As String
-        Upit666 = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'Etikete' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE Etikete (" & "Counter bigint IDENTITY," & "Red_br int," & "Tip int," & "BrKom int," & "Tekst1 NVarChar(70)," & "Tekst2 NVarChar(70)," & "Tekst3 NVarChar(70)," & "Tekst4 NVarChar(70)," & "Tekst5 NVarChar(70)," & "Tekst6 NVarChar(70)," & "Tekst7 NVarChar(70)," & "Tekst8 NVarChar(70)," & "Tekst9 NVarChar(70)," & "Tekst10 NVarChar(70)," & "Tekst11 NVarChar(70)," & "Tekst12 NVarChar(70)," & "Tekst13 NVarChar(70)," & "Tekst14 NVarChar(70)," & "Tekst15 NVarChar(70)," & "Tekst16 NVarChar(70)," & "Tekst17 NVarChar(70)," & "Tekst18 NVarChar(70)," & "Tekst19 NVarChar(70)," & "Tekst20 NVarChar(70)," & "CONSTRAINT [ETK_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
+        Dim UpitEtikete As String
+        UpitEtikete = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'Etikete' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE Etikete (" & "Counter bigint IDENTITY," & "Red_br int," & "Tip int," & "BrKom int," & "Tekst1 NVarChar(70)," & "Tekst2 NVarChar(70)," & "Tekst3 NVarChar(70)," & "Tekst4 NVarChar(70)," & "Tekst5 NVarChar(70)," & "Tekst6 NVarChar(70)," & "Tekst7 NVarChar(70)," & "Tekst8 NVarChar(70)," & "Tekst9 NVarChar(70)," & "Tekst10 NVarChar(70)," & "Tekst11 NVarChar(70)," & "Tekst12 NVarChar(70)," & "Tekst13 NVarChar(70)," & "Tekst14 NVarChar(70)," & "Tekst15 NVarChar(70)," & "Tekst16 NVarChar(70)," & "Tekst17 NVarChar(70)," & "Tekst18 NVarChar(70)," & "Tekst19 NVarChar(70)," & "Tekst20 NVarChar(70)," & "CONSTRAINT [ETK_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If BazaPostoji(IMELISTMDB) = True Then
             If PREKO_WEB_SERVISA = True Then
                 ws.PreAuthenticate = True
-                ws.Credentials = QqwQ
+                ws.Credentials = Kredencijali
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If ws.obaviSQLkomandu(Upit666, TConnStr) <> "5" Then MsgBox("Etikete Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If ws.obaviSQLkomandu(UpitEtikete, TConnStr) <> "5" Then MsgBox("Etikete Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
-                If DAcc.obaviSQLkomanduLok(Upit666, TConnStr) <> 5 Then MsgBox("Etikete Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If DAcc.obaviSQLkomanduLok(UpitEtikete, TConnStr) <> 5 Then MsgBox("Etikete Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
         End If
-        Dim Qupit8888 As String
-        ' KamStope is created in the company database QtljBz, not in IMELISTMDB. From here on the
+        Dim UpitKamStope As String
+        ' KamStope is created in the company database BazaFirme, not in IMELISTMDB. From here on the
         ' CREATE blocks run without a BazaPostoji check, so a second run depends on IF NOT EXISTS
         ' inside the batch.
-        Qupit8888 = "USE " + QtljBz + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + QtljBz + ".dbo.sysobjects " & "WHERE Name = 'KamStope' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE KamStope (" & "Counter bigint IDENTITY," & "Red_br int," & "TipStopa int," & "PocDat smalldatetime," & "ZavDat smalldatetime," & "BrDan int," & "Objava NVarChar(20)," & "GodSt double precision," & "MjSt double precision," & "DnSt double precision," & "CONSTRAINT [KAMST_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
+        UpitKamStope = "USE " + BazaFirme + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + BazaFirme + ".dbo.sysobjects " & "WHERE Name = 'KamStope' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE KamStope (" & "Counter bigint IDENTITY," & "Red_br int," & "TipStopa int," & "PocDat smalldatetime," & "ZavDat smalldatetime," & "BrDan int," & "Objava NVarChar(20)," & "GodSt double precision," & "MjSt double precision," & "DnSt double precision," & "CONSTRAINT [KAMST_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If PREKO_WEB_SERVISA = True Then
             ws.PreAuthenticate = True
-            ws.Credentials = QqwQ
+            ws.Credentials = Kredencijali
             ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-            If ws.obaviSQLkomandu(Qupit8888, TConnStr) <> "5" Then MsgBox("KamStope Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+            If ws.obaviSQLkomandu(UpitKamStope, TConnStr) <> "5" Then MsgBox("KamStope Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If DAcc.obaviSQLkomanduLok(Qupit8888, TConnStr) <> 5 Then MsgBox("KamStope Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+            If DAcc.obaviSQLkomanduLok(UpitKamStope, TConnStr) <> 5 Then MsgBox("KamStope Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
         ' The Vlasnik table is created only when VRZ_AUTOSERVIS is True, like the vehicle columns
         ' above.
         If VRZ_AUTOSERVIS = True Then
-            Dim Qupit8889 As String
-            Qupit8889 = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'Vlasnik' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE Vlasnik (" & "Counter bigint IDENTITY," & "Red_br int," & "IdArt bigint," & "IdPartn bigint," & "Sifra NVarChar(30)," & "Naziv NVarChar(100)," & "BarKod NVarChar(15)," & "Artikl NVarChar(50)," & "Spec NVarChar(50)," & "SifraGrupe NVarChar(15)," & "Ime_partnera NVarChar(100)," & "UCDbroj NVarChar(15)," & "Marka NVarChar(20)," & "TipAuta NVarChar(20)," & "Model NVarChar(20)," & "Boja NVarChar(20)," & "BojaG NVarChar(40)," & "SifraBoje NVarChar(10)," & "BrojSasije NVarChar(20)," & "OblikKaroserije Int," & "BrojVrata Int," & "GodinaProizvodnje Int," & "MjestaZaSjedenje Int," & "Masa Int," & "Snaga Int," & "Obujam Int," & "RegistBroj NVarChar(10)," & "DatumReg NVarChar(60)," & "DatumUCD NVarChar(20)," & "CONSTRAINT [Vlasnik_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
+            Dim UpitVlasnik As String
+            UpitVlasnik = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'Vlasnik' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE Vlasnik (" & "Counter bigint IDENTITY," & "Red_br int," & "IdArt bigint," & "IdPartn bigint," & "Sifra NVarChar(30)," & "Naziv NVarChar(100)," & "BarKod NVarChar(15)," & "Artikl NVarChar(50)," & "Spec NVarChar(50)," & "SifraGrupe NVarChar(15)," & "Ime_partnera NVarChar(100)," & "UCDbroj NVarChar(15)," & "Marka NVarChar(20)," & "TipAuta NVarChar(20)," & "Model NVarChar(20)," & "Boja NVarChar(20)," & "BojaG NVarChar(40)," & "SifraBoje NVarChar(10)," & "BrojSasije NVarChar(20)," & "OblikKaroserije Int," & "BrojVrata Int," & "GodinaProizvodnje Int," & "MjestaZaSjedenje Int," & "Masa Int," & "Snaga Int," & "Obujam Int," & "RegistBroj NVarChar(10)," & "DatumReg NVarChar(60)," & "DatumUCD NVarChar(20)," & "CONSTRAINT [Vlasnik_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
             If PREKO_WEB_SERVISA = True Then
                 ws.PreAuthenticate = True
-                ws.Credentials = QqwQ
+                ws.Credentials = Kredencijali
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If ws.obaviSQLkomandu(Qupit8889, TConnStr) <> "5" Then MsgBox("Vlasnik Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If ws.obaviSQLkomandu(UpitVlasnik, TConnStr) <> "5" Then MsgBox("Vlasnik Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
-                If DAcc.obaviSQLkomanduLok(Qupit8889, TConnStr) <> 5 Then MsgBox("Vlasnik Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If DAcc.obaviSQLkomanduLok(UpitVlasnik, TConnStr) <> 5 Then MsgBox("Vlasnik Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
         End If
         ' GenVirm keeps Iznos as NVarChar(20), so the amount is stored as text, not as a number.
-        Dim Qupit8890 As String
-        Qupit8890 = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'GenVirm' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE GenVirm (" & "Counter bigint IDENTITY," & "VirmText NVarChar(100)," & "Iznos NVarChar(20)," & "VirmanBroj Int," & "ZiroRn NVarChar(100)," & "UKorist NVarChar(100)," & "PNB1 NVarChar(100)," & "PNB2 NVarChar(100)," & "CONSTRAINT [GV_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
+        Dim UpitGenVirm As String
+        UpitGenVirm = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'GenVirm' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE GenVirm (" & "Counter bigint IDENTITY," & "VirmText NVarChar(100)," & "Iznos NVarChar(20)," & "VirmanBroj Int," & "ZiroRn NVarChar(100)," & "UKorist NVarChar(100)," & "PNB1 NVarChar(100)," & "PNB2 NVarChar(100)," & "CONSTRAINT [GV_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If PREKO_WEB_SERVISA = True Then
             ws.PreAuthenticate = True
-            ws.Credentials = QqwQ
+            ws.Credentials = Kredencijali
             ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-            If ws.obaviSQLkomandu(Qupit8890, TConnStr) <> "5" Then MsgBox("GenVirmNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
+            If ws.obaviSQLkomandu(UpitGenVirm, TConnStr) <> "5" Then MsgBox("GenVirmNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If DAcc.obaviSQLkomanduLok(Qupit8890, TConnStr) <> 5 Then MsgBox("GenVirmNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
+            If DAcc.obaviSQLkomanduLok(UpitGenVirm, TConnStr) <> 5 Then MsgBox("GenVirmNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
-        Dim Qupit888 As String
-        Qupit888 = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'ZiroRacuniFirme' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE ZiroRacuniFirme (" & "Counter bigint IDENTITY," & "ID bigint," & "RbFirme Int," & "Red_br Int," & "NazivBanke NVarChar(50)," & "SwiftCode NVarChar(30)," & "Iban NVarChar(30)," & "ZirRacun NVarChar(30)," & "CONSTRAINT [ZRNFRM_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
+        Dim UpitZiroRacuniFirme As String
+        UpitZiroRacuniFirme = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'ZiroRacuniFirme' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE ZiroRacuniFirme (" & "Counter bigint IDENTITY," & "ID bigint," & "RbFirme Int," & "Red_br Int," & "NazivBanke NVarChar(50)," & "SwiftCode NVarChar(30)," & "Iban NVarChar(30)," & "ZirRacun NVarChar(30)," & "CONSTRAINT [ZRNFRM_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If PREKO_WEB_SERVISA = True Then
             ws.PreAuthenticate = True
-            ws.Credentials = QqwQ
+            ws.Credentials = Kredencijali
             ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-            If ws.obaviSQLkomandu(Qupit888, TConnStr) <> "5" Then MsgBox("ZiroRacuniFirme Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+            If ws.obaviSQLkomandu(UpitZiroRacuniFirme, TConnStr) <> "5" Then MsgBox("ZiroRacuniFirme Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If DAcc.obaviSQLkomanduLok(Qupit888, TConnStr) <> 5 Then MsgBox("ZiroRacuniFirme Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+            If DAcc.obaviSQLkomanduLok(UpitZiroRacuniFirme, TConnStr) <> 5 Then MsgBox("ZiroRacuniFirme Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
         ' Placed after the GenVirm CREATE so the table exists before these columns are added to
         ' it.
@@ -405,8 +405,8 @@ Partial Module Funkcije
         DodajPolje(ZDekl.IMEUIMDB, "PUraIra", "PDVSpec2", "double precision")
         DodajPolje(ZDekl.IMEUIMDB, "UraIraZ", "PovNakn", "Int")
         DodajPolje(ZDekl.IMEUIMDB, "UraIraZ", "PovNaknIznos", "double precision")
-        DodajPolje(QtljBz, "Firme", "Swift", "NVarChar(30)")
-        DodajPolje(QtljBz, "Firme", "Iban", "NVarChar(30)")
+        DodajPolje(BazaFirme, "Firme", "Swift", "NVarChar(30)")
+        DodajPolje(BazaFirme, "Firme", "Iban", "NVarChar(30)")
         DodajPolje(ZDekl.IMELISTMDB, "ListPart", "Swift", "NVarChar(30)")
         DodajPolje(ZDekl.IMELISTMDB, "ListPart", "Iban", "NVarChar(30)")
         DodajPolje(ZDekl.IMEUIMDB, "UraIraZ", "NazivBanke", "NVarChar(50)")
@@ -607,51 +607,51 @@ Partial Module Funkcije
         DodajPolje(ZDekl.IMELISTMDB, "Roba", "ONEN5", "double precision")
         DodajPolje(ZDekl.IMEUIMDB, "UraIraZ", "RbTip", "Int")
         DodajPolje(ZDekl.IMEUIMDB, "UraIraZ", "ObrTip", "Int")
-        Dim Qupit28008 As String
+        Dim UpitListFiskSklad As String
         ' Most columns here have the same names and widths as the Skladista columns added above:
         ' OIBSkl 11, OznPoslProst 20, Ulica 100, KucBroj 4, DodKucBroj 4, BrojPoste 12, Naselje
         ' 35, Opcina 35, RadVr 1000. Copying between the two tables therefore cannot truncate
         ' those values. DatPoc is the exception: it is NVarChar(30) here but smalldatetime in
         ' Skladista. UUID NVarChar(36) fits the hyphenated text form of a GUID: 32 hex digits plus
         ' 4 hyphens.
-        Qupit28008 = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'ListFiskSklad' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE ListFiskSklad (" & "Counter bigint IDENTITY," & "ID bigint," & "RedBrSkl Int," & "ImeSkl NVarChar(100)," & "Datum smalldatetime," & "Red_br Int," & "OIBSkl NVarChar(11)," & "OznPoslProst NVarChar(20)," & "Ulica NVarChar(100)," & "KucBroj NVarChar(4)," & "DodKucBroj NVarChar(4)," & "BrojPoste NVarChar(12)," & "Naselje NVarChar(35)," & "Opcina NVarChar(35)," & "RadVr NVarChar(1000)," & "DatPoc NVarChar(30)," & "UUID NVarChar(36)," & "CONSTRAINT [LFSKL_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
+        UpitListFiskSklad = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'ListFiskSklad' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE ListFiskSklad (" & "Counter bigint IDENTITY," & "ID bigint," & "RedBrSkl Int," & "ImeSkl NVarChar(100)," & "Datum smalldatetime," & "Red_br Int," & "OIBSkl NVarChar(11)," & "OznPoslProst NVarChar(20)," & "Ulica NVarChar(100)," & "KucBroj NVarChar(4)," & "DodKucBroj NVarChar(4)," & "BrojPoste NVarChar(12)," & "Naselje NVarChar(35)," & "Opcina NVarChar(35)," & "RadVr NVarChar(1000)," & "DatPoc NVarChar(30)," & "UUID NVarChar(36)," & "CONSTRAINT [LFSKL_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If PREKO_WEB_SERVISA = True Then
             ws.PreAuthenticate = True
-            ws.Credentials = QqwQ
+            ws.Credentials = Kredencijali
             ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-            If ws.obaviSQLkomandu(Qupit28008, TConnStr) <> "5" Then MsgBox("ListFiskSklad Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+            If ws.obaviSQLkomandu(UpitListFiskSklad, TConnStr) <> "5" Then MsgBox("ListFiskSklad Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If DAcc.obaviSQLkomanduLok(Qupit28008, TConnStr) <> 5 Then MsgBox("ListFiskSklad Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+            If DAcc.obaviSQLkomanduLok(UpitListFiskSklad, TConnStr) <> 5 Then MsgBox("ListFiskSklad Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
-        Dim Qupit2200 As String
-        ' MailPodaci, like KamStope, is created in the company database QtljBz.
-        Qupit2200 = "USE " + QtljBz + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + QtljBz + ".dbo.sysobjects " & "WHERE Name = 'MailPodaci' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE MailPodaci (" & "Counter bigint IDENTITY," & "ID bigint," & "SMTPServer NVarChar(200)," & "AccountName NVarChar(200)," & "Password NVarChar(200)," & "FromMail NVarChar(200)," & "CONSTRAINT [MLPDC_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
+        Dim UpitMailPodaci As String
+        ' MailPodaci, like KamStope, is created in the company database BazaFirme.
+        UpitMailPodaci = "USE " + BazaFirme + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + BazaFirme + ".dbo.sysobjects " & "WHERE Name = 'MailPodaci' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE MailPodaci (" & "Counter bigint IDENTITY," & "ID bigint," & "SMTPServer NVarChar(200)," & "AccountName NVarChar(200)," & "Password NVarChar(200)," & "FromMail NVarChar(200)," & "CONSTRAINT [MLPDC_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If PREKO_WEB_SERVISA = True Then
             ws.PreAuthenticate = True
-            ws.Credentials = QqwQ
+            ws.Credentials = Kredencijali
             ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-            If ws.obaviSQLkomandu(Qupit2200, TConnStr) <> "5" Then MsgBox("MailPodaci Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+            If ws.obaviSQLkomandu(UpitMailPodaci, TConnStr) <> "5" Then MsgBox("MailPodaci Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
-            If DAcc.obaviSQLkomanduLok(Qupit2200, TConnStr) <> 5 Then MsgBox("MailPodaci Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
+            If DAcc.obaviSQLkomanduLok(UpitMailPodaci, TConnStr) <> 5 Then MsgBox("MailPodaci Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         End If
     
-        Dim Mng3Qpt666 As String
+        Dim UpitZDummy As String
         ' NVarChar stores 2 bytes per character. The 31 Text columns at 150 characters can hold up
         ' to 31 × 150 × 2 = 9300 bytes, and Memo up to 6000 bytes, which together exceed SQL
         ' Server's 8060-byte in-row limit. SQL Server creates such a table and moves oversized
         ' variable-length values out of the row. NVarChar(3000) is within the 4000-character limit
         ' for a sized NVarChar.
-        Mng3Qpt666 = "USE " + ZDekl.IMEUIMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMEUIMDB + ".dbo.sysobjects " & "WHERE Name = 'ZDummy' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE ZDummy (" & "Counter bigint IDENTITY," & "Text NVarChar(150)," & "Text1 NVarChar(150)," & "Text2 NVarChar(150)," & "Text3 NVarChar(150)," & "Text4 NVarChar(150)," & "Text5 NVarChar(150)," & "Text6 NVarChar(150)," & "Text7 NVarChar(150)," & "Text8 NVarChar(150)," & "Text9 NVarChar(150)," & "Text10 NVarChar(150)," & "Text11 NVarChar(150)," & "Text12 NVarChar(150)," & "Text13 NVarChar(150)," & "Text14 NVarChar(150)," & "Text15 NVarChar(150)," & "Text16 NVarChar(150)," & "Text17 NVarChar(150)," & "Text18 NVarChar(150)," & "Text19 NVarChar(150)," & "Text20 NVarChar(150)," & "Text21 NVarChar(150)," & "Text22 NVarChar(150)," & "Text23 NVarChar(150)," & "Text24 NVarChar(150)," & "Text25 NVarChar(150)," & "Text26 NVarChar(150)," & "Text27 NVarChar(150)," & "Text28 NVarChar(150)," & "Text29 NVarChar(150)," & "Text30 NVarChar(150)," & "Broj1 double precision," & "Broj2 double precision," & "Broj3 double precision," & "Broj4 double precision," & "Broj5 double precision," & "Broj6 double precision," & "Broj7 double precision," & "Broj8 double precision," & "Broj9 double precision," & "Broj10 double precision," & "Broj11 double precision," & "Broj12 double precision," & "Broj13 double precision," & "Broj14 double precision," & "Broj15 double precision," & "Broj16 double precision," & "Broj17 double precision," & "Broj18 double precision," & "Broj19 double precision," & "Broj20 double precision," & "Broj21 double precision," & "Broj22 double precision," & "Broj23 double precision," & "Broj24 double precision," & "Broj25 double precision," & "Broj26 double precision," & "Broj27 double precision," & "Broj28 double precision," & "Broj29 double precision," & "Broj30 double precision," & "Memo NVarChar(3000)," & "CONSTRAINT [ZDummy_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
+        UpitZDummy = "USE " + ZDekl.IMEUIMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMEUIMDB + ".dbo.sysobjects " & "WHERE Name = 'ZDummy' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE ZDummy (" & "Counter bigint IDENTITY," & "Text NVarChar(150)," & "Text1 NVarChar(150)," & "Text2 NVarChar(150)," & "Text3 NVarChar(150)," & "Text4 NVarChar(150)," & "Text5 NVarChar(150)," & "Text6 NVarChar(150)," & "Text7 NVarChar(150)," & "Text8 NVarChar(150)," & "Text9 NVarChar(150)," & "Text10 NVarChar(150)," & "Text11 NVarChar(150)," & "Text12 NVarChar(150)," & "Text13 NVarChar(150)," & "Text14 NVarChar(150)," & "Text15 NVarChar(150)," & "Text16 NVarChar(150)," & "Text17 NVarChar(150)," & "Text18 NVarChar(150)," & "Text19 NVarChar(150)," & "Text20 NVarChar(150)," & "Text21 NVarChar(150)," & "Text22 NVarChar(150)," & "Text23 NVarChar(150)," & "Text24 NVarChar(150)," & "Text25 NVarChar(150)," & "Text26 NVarChar(150)," & "Text27 NVarChar(150)," & "Text28 NVarChar(150)," & "Text29 NVarChar(150)," & "Text30 NVarChar(150)," & "Broj1 double precision," & "Broj2 double precision," & "Broj3 double precision," & "Broj4 double precision," & "Broj5 double precision," & "Broj6 double precision," & "Broj7 double precision," & "Broj8 double precision," & "Broj9 double precision," & "Broj10 double precision," & "Broj11 double precision," & "Broj12 double precision," & "Broj13 double precision," & "Broj14 double precision," & "Broj15 double precision," & "Broj16 double precision," & "Broj17 double precision," & "Broj18 double precision," & "Broj19 double precision," & "Broj20 double precision," & "Broj21 double precision," & "Broj22 double precision," & "Broj23 double precision," & "Broj24 double precision," & "Broj25 double precision," & "Broj26 double precision," & "Broj27 double precision," & "Broj28 double precision," & "Broj29 double precision," & "Broj30 double precision," & "Memo NVarChar(3000)," & "CONSTRAINT [ZDummy_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         ' ZDummy goes into IMEUIMDB, and its CREATE is sent only when BazaPostoji reports that
         ' database as present.
         If BazaPostoji(IMEUIMDB) = True Then
             If PREKO_WEB_SERVISA = True Then
                 ws.PreAuthenticate = True
-                ws.Credentials = QqwQ
+                ws.Credentials = Kredencijali
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If ws.obaviSQLkomandu(Mng3Qpt666, TConnStr) <> "5" Then MsgBox("ZDummyNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If ws.obaviSQLkomandu(UpitZDummy, TConnStr) <> "5" Then MsgBox("ZDummyNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
-                If DAcc.obaviSQLkomanduLok(Mng3Qpt666, TConnStr) <> 5 Then MsgBox("ZDummyNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
+                If DAcc.obaviSQLkomanduLok(UpitZDummy, TConnStr) <> 5 Then MsgBox("ZDummyNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
             End If
         End If
         ' Dummy gets Broj21 to Broj30 in both IMELISTMDB and IMEUIMDB, in the same order.
