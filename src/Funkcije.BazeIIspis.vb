@@ -78,7 +78,7 @@ Partial Module Funkcije
     Public Function obaviSQLkomanduPrivr(ByVal TekSqlString As String, ByVal T_CONNECTION_STRING As String) As Integer
         Dim Gotovo As Boolean = False
 
-        Dim Labela = T_CONNECTION_STRING
+        Dim KonStr = T_CONNECTION_STRING
         Dim Sf = TekSqlString
         Dim Konekcija As SqlClient.SqlConnection
         Dim Komanda As SqlClient.SqlCommand
@@ -86,7 +86,7 @@ Partial Module Funkcije
         Dim Gr As Boolean = True
         While Gr = True
             Try
-                Konekcija = New SqlClient.SqlConnection(Labela)
+                Konekcija = New SqlClient.SqlConnection(KonStr)
                 Komanda = New SqlClient.SqlCommand(Sf, Konekcija)
                 Konekcija.Open()
                 Komanda.ExecuteNonQuery()
@@ -179,13 +179,13 @@ Partial Module Funkcije
         NazivTabele(1) = "Firme"
         DAcc = New DataAccessLayer.DataAccess()
 
-        Dim M2Labela
+        Dim KonStrFirme
         If Authent = 1 Then
-            M2Labela = "Server=" + ImeServera + _
+            KonStrFirme = "Server=" + ImeServera + _
             "; DataBase=" + Mydbase + _
             ";Integrated Security=SSPI"
         Else
-            M2Labela = "Server=" + ImeServera + _
+            KonStrFirme = "Server=" + ImeServera + _
             "; DataBase=" + Mydbase + _
             ";User Id=" + LoginID + ";" + _
             "Password=" + Password + ";"
@@ -197,9 +197,9 @@ Partial Module Funkcije
             MyWebServis.PreAuthenticate = True
             MyWebServis.Credentials = myCredential
             MyWebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-            dst.Merge(MyWebServis.XMLDataSet(1, TabeleCitanje, NazivTabele, Mydbase, M2Labela))
+            dst.Merge(MyWebServis.XMLDataSet(1, TabeleCitanje, NazivTabele, Mydbase, KonStrFirme))
         Else
-            dst.Merge(DAcc.XMLDataSetLok(1, TabeleCitanje, NazivTabele, Mydbase, M2Labela))
+            dst.Merge(DAcc.XMLDataSetLok(1, TabeleCitanje, NazivTabele, Mydbase, KonStrFirme))
         End If
 
         p = dst.Tables("Firme").NewRow()
@@ -215,9 +215,9 @@ Partial Module Funkcije
                 MyWebServis.PreAuthenticate = True
                 MyWebServis.Credentials = myCredential3
                 MyWebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                MyWebServis.UpdateDst(TabeleCitanje(1), Mydbase, "Firme", dst, M2Labela)
+                MyWebServis.UpdateDst(TabeleCitanje(1), Mydbase, "Firme", dst, KonStrFirme)
             Else
-                DAcc.UpdateDstLok(TabeleCitanje(1), Mydbase, "Firme", dst, M2Labela)
+                DAcc.UpdateDstLok(TabeleCitanje(1), Mydbase, "Firme", dst, KonStrFirme)
             End If
         End If
     End Sub

@@ -17,17 +17,17 @@ Partial Module Funkcije
             Dim ImeBazeTekst As String = ("" & TInit).Replace("'", "''")
             Dim BazaAdPomocSQL As String
             BazaAdPomocSQL = "IF NOT EXISTS (SELECT * FROM master..sysdatabases " & "WHERE Name = '" + ImeBazeTekst + "')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE DATABASE [" + ImeBaze + "]" & vbNewLine & "END"
-            Dim Svjet As New RensaVia.FenmeFen
+            Dim WebServis As New RensaVia.FenmeFen
             Dim adnetcredential As New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
-            Svjet.PreAuthenticate = True
-            Svjet.Credentials = adnetcredential
+            WebServis.PreAuthenticate = True
+            WebServis.Credentials = adnetcredential
             If PREKO_WEB_SERVISA = True Then
-                Svjet.PreAuthenticate = True
-                Svjet.Credentials = adnetcredential
-                Svjet.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
+                WebServis.PreAuthenticate = True
+                WebServis.Credentials = adnetcredential
+                WebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 ' Success is signalled only by "5" here and 5 locally. Any other result just
                 ' warns, and table creation is still attempted.
-                If Svjet.obaviSQLkomandu(BazaAdPomocSQL, TConnStr) <> "5" Then
+                If WebServis.obaviSQLkomandu(BazaAdPomocSQL, TConnStr) <> "5" Then
                     MsgBox("Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
             Else
@@ -53,10 +53,10 @@ Partial Module Funkcije
                               "(Counter))" & _
                         "END"
             If PREKO_WEB_SERVISA = True Then
-                Svjet.PreAuthenticate = True
-                Svjet.Credentials = adnetcredential
-                Svjet.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If Svjet.obaviSQLkomandu(PomocSQL, TConnStr) <> "5" Then
+                WebServis.PreAuthenticate = True
+                WebServis.Credentials = adnetcredential
+                WebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
+                If WebServis.obaviSQLkomandu(PomocSQL, TConnStr) <> "5" Then
                     MsgBox("Ne mogu formirati tablicu AdPomoc/Pomoc.")
                 End If
             Else

@@ -32,18 +32,18 @@ Partial Module Funkcije
                          "END"
             ' One proxy object serves every step. It is created even when the local path is used,
             ' and in that case it is never called.
-            Dim SocketProxyDBZaIzrSt As New RensaVia.FenmeFen
+            Dim WebServis As New RensaVia.FenmeFen
             ' Both branches send the same script with the same connection string. Only the
             ' transport and the type of the result differ between them.
             If ZDekl.PREKO_WEB_SERVISA = True Then
                 Dim LoginInfo As New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
-                SocketProxyDBZaIzrSt.PreAuthenticate = True
-                SocketProxyDBZaIzrSt.Credentials = LoginInfo
-                SocketProxyDBZaIzrSt.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
+                WebServis.PreAuthenticate = True
+                WebServis.Credentials = LoginInfo
+                WebServis.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 ' The web service returns a string, so success is tested against the text "5". Any
                 ' other reply counts as a failure, but it only shows a message and never stops the
                 ' method.
-                If SocketProxyDBZaIzrSt.obaviSQLkomandu(DBZaIzrSt1, ZDekl.TConnStr) <> "5" Then
+                If WebServis.obaviSQLkomandu(DBZaIzrSt1, ZDekl.TConnStr) <> "5" Then
                     MsgBox("1Ne  mogu otvoriti tu bazu na SQL Server ili MSDE", MsgBoxStyle.OkOnly)
                 End If
             Else
@@ -108,12 +108,12 @@ Partial Module Funkcije
             ' to the connection or the success test has to be made in all eight places.
             If ZDekl.PREKO_WEB_SERVISA = True Then
                 Dim LoginInfo As New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
-                SocketProxyDBZaIzrSt.PreAuthenticate = True
-                SocketProxyDBZaIzrSt.Credentials = LoginInfo
-                SocketProxyDBZaIzrSt.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
+                WebServis.PreAuthenticate = True
+                WebServis.Credentials = LoginInfo
+                WebServis.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 ' Each step has its own message text, so a failure report shows which step it came
                 ' from.
-                If SocketProxyDBZaIzrSt.obaviSQLkomandu(DBZaIzrSt, ZDekl.TConnStr) <> "5" Then
+                If WebServis.obaviSQLkomandu(DBZaIzrSt, ZDekl.TConnStr) <> "5" Then
                     MsgBox("FormirajBazuKam: Ne mogu formirati tablicu Dozvole", MsgBoxStyle.OkOnly)
                 End If
             Else
@@ -141,10 +141,10 @@ Partial Module Funkcije
 
             If ZDekl.PREKO_WEB_SERVISA = True Then
                 Dim LoginInfo As New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
-                SocketProxyDBZaIzrSt.PreAuthenticate = True
-                SocketProxyDBZaIzrSt.Credentials = LoginInfo
-                SocketProxyDBZaIzrSt.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If SocketProxyDBZaIzrSt.obaviSQLkomandu(DBZaIzrMeta, ZDekl.TConnStr) <> "5" Then
+                WebServis.PreAuthenticate = True
+                WebServis.Credentials = LoginInfo
+                WebServis.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
+                If WebServis.obaviSQLkomandu(DBZaIzrMeta, ZDekl.TConnStr) <> "5" Then
                     MsgBox("4Ne  mogu otvoriti tu bazu na SQL Server ili MSDE", MsgBoxStyle.OkOnly)
                 End If
             Else
@@ -237,10 +237,10 @@ Partial Module Funkcije
 
             If ZDekl.PREKO_WEB_SERVISA = True Then
                 Dim LoginInfo As New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
-                SocketProxyDBZaIzrSt.PreAuthenticate = True
-                SocketProxyDBZaIzrSt.Credentials = LoginInfo
-                SocketProxyDBZaIzrSt.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If SocketProxyDBZaIzrSt.obaviSQLkomandu(DBZaIzrZamr, ZDekl.TConnStr) <> "5" Then
+                WebServis.PreAuthenticate = True
+                WebServis.Credentials = LoginInfo
+                WebServis.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
+                If WebServis.obaviSQLkomandu(DBZaIzrZamr, ZDekl.TConnStr) <> "5" Then
                     MsgBox("DummyNe  mogu otvoriti tu bazu na SQL Server ili MSDE", MsgBoxStyle.OkOnly)
                 End If
             Else
@@ -313,10 +313,10 @@ Partial Module Funkcije
 
             If ZDekl.PREKO_WEB_SERVISA = True Then
                 Dim LoginInfo As New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
-                SocketProxyDBZaIzrSt.PreAuthenticate = True
-                SocketProxyDBZaIzrSt.Credentials = LoginInfo
-                SocketProxyDBZaIzrSt.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If SocketProxyDBZaIzrSt.obaviSQLkomandu(DBZaIzrSt1, ZDekl.TConnStr) <> "5" Then
+                WebServis.PreAuthenticate = True
+                WebServis.Credentials = LoginInfo
+                WebServis.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
+                If WebServis.obaviSQLkomandu(DBZaIzrSt1, ZDekl.TConnStr) <> "5" Then
                     MsgBox("6Ne  mogu otvoriti tu bazu na SQL Server ili MSDE", MsgBoxStyle.OkOnly)
                 End If
             Else
@@ -403,10 +403,10 @@ Partial Module Funkcije
 
             If ZDekl.PREKO_WEB_SERVISA = True Then
                 Dim LoginInfo As New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
-                SocketProxyDBZaIzrSt.PreAuthenticate = True
-                SocketProxyDBZaIzrSt.Credentials = LoginInfo
-                SocketProxyDBZaIzrSt.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If SocketProxyDBZaIzrSt.obaviSQLkomandu(DBZaIzrZDum, ZDekl.TConnStr) <> "5" Then
+                WebServis.PreAuthenticate = True
+                WebServis.Credentials = LoginInfo
+                WebServis.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
+                If WebServis.obaviSQLkomandu(DBZaIzrZDum, ZDekl.TConnStr) <> "5" Then
                     MsgBox("ZDummyNe  mogu otvoriti tu bazu na SQL Server ili MSDE", MsgBoxStyle.OkOnly)
                 End If
             Else
@@ -437,10 +437,10 @@ Partial Module Funkcije
 
             If ZDekl.PREKO_WEB_SERVISA = True Then
                 Dim LoginInfo As New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
-                SocketProxyDBZaIzrSt.PreAuthenticate = True
-                SocketProxyDBZaIzrSt.Credentials = LoginInfo
-                SocketProxyDBZaIzrSt.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If SocketProxyDBZaIzrSt.obaviSQLkomandu(DBZaIzrList, ZDekl.TConnStr) <> "5" Then
+                WebServis.PreAuthenticate = True
+                WebServis.Credentials = LoginInfo
+                WebServis.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
+                If WebServis.obaviSQLkomandu(DBZaIzrList, ZDekl.TConnStr) <> "5" Then
                     MsgBox("ListObrNe  mogu otvoriti tu bazu na SQL Server ili MSDE", MsgBoxStyle.OkOnly)
                 End If
             Else
@@ -476,10 +476,10 @@ Partial Module Funkcije
 
             If ZDekl.PREKO_WEB_SERVISA = True Then
                 Dim LoginInfo As New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
-                SocketProxyDBZaIzrSt.PreAuthenticate = True
-                SocketProxyDBZaIzrSt.Credentials = LoginInfo
-                SocketProxyDBZaIzrSt.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If SocketProxyDBZaIzrSt.obaviSQLkomandu(DBZaIzrObr, ZDekl.TConnStr) <> "5" Then
+                WebServis.PreAuthenticate = True
+                WebServis.Credentials = LoginInfo
+                WebServis.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
+                If WebServis.obaviSQLkomandu(DBZaIzrObr, ZDekl.TConnStr) <> "5" Then
                     MsgBox("ObracuniNe  mogu otvoriti tu bazu na SQL Server ili MSDE", MsgBoxStyle.OkOnly)
                 End If
             Else
@@ -516,10 +516,10 @@ Partial Module Funkcije
 
             If ZDekl.PREKO_WEB_SERVISA = True Then
                 Dim LoginInfo As New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
-                SocketProxyDBZaIzrSt.PreAuthenticate = True
-                SocketProxyDBZaIzrSt.Credentials = LoginInfo
-                SocketProxyDBZaIzrSt.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If SocketProxyDBZaIzrSt.obaviSQLkomandu(DBZaIzrRez, ZDekl.TConnStr) <> "5" Then
+                WebServis.PreAuthenticate = True
+                WebServis.Credentials = LoginInfo
+                WebServis.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
+                If WebServis.obaviSQLkomandu(DBZaIzrRez, ZDekl.TConnStr) <> "5" Then
                     MsgBox("RezObrNe  mogu otvoriti tu bazu na SQL Server ili MSDE", MsgBoxStyle.OkOnly)
                 End If
             Else

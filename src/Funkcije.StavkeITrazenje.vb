@@ -259,11 +259,11 @@ Partial Module Funkcije
 
             Dim DRV As DataRowView
             Dim DR As DataRow
-            Dim Kvalty
+            Dim Brojac
             DRV = TCM.Current
             DR = DRV.Row
             ' The row must have a "Counter" column, or this throws.
-            Kvalty = DR.Item("Counter")
+            Brojac = DR.Item("Counter")
             If Trim(TempSort) <> "" Then
                 VrF2 = DR.Item(OldF1)
                 TDV.Sort = TempSort
@@ -334,23 +334,23 @@ Partial Module Funkcije
 
         Dim DRV As DataRowView
         Dim DR As DataRow
-        Dim Kvalty
+        Dim VrijednostPolja
         Dim DB
         _findRowJedanPoJedanZaBrisati = -1
         DB = 0
 
         For Each DRV In TDV
             DR = DRV.Row
-            Kvalty = DRV.Item(field)
-            If Not IsDBNull(Kvalty) Then
+            VrijednostPolja = DRV.Item(field)
+            If Not IsDBNull(VrijednostPolja) Then
             ' Numeric text is normalised, so "01" becomes "1". Values ending in "." are left
             ' unchanged. rijec is not normalised, so numeric search text must already be in that
             ' form.
-            If Right(Kvalty, 1) <> "." Then
+            If Right(VrijednostPolja, 1) <> "." Then
                 'kada je brojčana vrijednost pred tačkom je nula ispred, kao na pimjer 01
-                If IsNumeric(Kvalty) Then Kvalty = Format(Kvalty, "General number")
+                If IsNumeric(VrijednostPolja) Then VrijednostPolja = Format(VrijednostPolja, "General number")
             End If
-            If rijec = Kvalty Then
+            If rijec = VrijednostPolja Then
                 ' This returns the position in the view's order and does not move the cursor.
                 _findRowJedanPoJedanZaBrisati = DB
                 Exit For
@@ -366,7 +366,7 @@ Partial Module Funkcije
 
         Dim DRV As DataRowView
         Dim DR As DataRow
-        Dim Kvalty
+        Dim VrijednostPolja
         ' The return value is also used as scratch text until the final assignment.
         _findRowJedanPoJedan0 = ""
         Dim TekPoz
@@ -380,46 +380,46 @@ Partial Module Funkcije
         DB = 0
         For Each DRV In TDV
             DR = DRV.Row
-            Kvalty = DRV.Item(field)
+            VrijednostPolja = DRV.Item(field)
             'kada je brojčana vrijednost pred tačkom je nula ispred, kao na pimjer 01
-            If IsDBNull(Kvalty) Then Kvalty = ""
-            If Right(Kvalty, 1) <> "." Then
-                If IsNumeric(Kvalty) Then Kvalty = Format(Kvalty, "General number")
+            If IsDBNull(VrijednostPolja) Then VrijednostPolja = ""
+            If Right(VrijednostPolja, 1) <> "." Then
+                If IsNumeric(VrijednostPolja) Then VrijednostPolja = Format(VrijednostPolja, "General number")
             End If
             ' Both sides are compared in "General number" form, so "01" matches "1".
-            If IsNumeric(Kvalty) Then
+            If IsNumeric(VrijednostPolja) Then
                 If IsNumeric(rijec) Then
                     _findRowJedanPoJedan0 = Format(rijec, "General number")
-                    If _findRowJedanPoJedan0 = Kvalty Then
+                    If _findRowJedanPoJedan0 = VrijednostPolja Then
                         TekPoz = DB
                         Exit For
                     End If
                 End If
 
-                If rijec = Kvalty Then
+                If rijec = VrijednostPolja Then
                     TekPoz = DB
                     Exit For
                 End If
-            ElseIf IsDate(Kvalty) Then
+            ElseIf IsDate(VrijednostPolja) Then
                 If IsDate(rijec) Then
                     Dim DatVal As Date
                     DatVal = DateValue(rijec)
                     _findRowJedanPoJedan0 = DatVal.ToShortDateString
-                    DatVal = DateValue(Kvalty)
-                    Kvalty = DatVal.ToShortDateString
-                    If _findRowJedanPoJedan0 = Kvalty Then
+                    DatVal = DateValue(VrijednostPolja)
+                    VrijednostPolja = DatVal.ToShortDateString
+                    If _findRowJedanPoJedan0 = VrijednostPolja Then
                         TekPoz = DB
                         Exit For
                     End If
                 End If
 
-                If rijec = Kvalty Then
+                If rijec = VrijednostPolja Then
                     TekPoz = DB
                     Exit For
                 End If
             Else
                 ' Other text is compared case-insensitively and with surrounding spaces trimmed.
-                If UCase(Trim(rijec)) = UCase(Trim(Kvalty)) Then
+                If UCase(Trim(rijec)) = UCase(Trim(VrijednostPolja)) Then
                     TekPoz = DB
                     Exit For
                 End If
@@ -442,13 +442,13 @@ Partial Module Funkcije
         Dim bindinglist As IBindingList = TCM.List
         Dim pd As System.ComponentModel.PropertyDescriptor
         pd = TCM.GetItemProperties()(field)
-        Dim Ktoj As Object
+        Dim VrijednostPolja As Object
         ' The loop walks the list in its current order. Null values are skipped, and the first
         ' case-insensitive prefix match wins.
         For DB = 0 To bindinglist.Count - 1
-            Ktoj = pd.GetValue(bindinglist(DB))
-            If IsDBNull(Ktoj) = False Then
-                If UCase(Left(Ktoj, Len(rijec))) = UCase(rijec) Then
+            VrijednostPolja = pd.GetValue(bindinglist(DB))
+            If IsDBNull(VrijednostPolja) = False Then
+                If UCase(Left(VrijednostPolja, Len(rijec))) = UCase(rijec) Then
                     iPoz = DB
                     Exit For
                 End If

@@ -7,7 +7,7 @@ Partial Module Funkcije
 #Region "Procjedura za upis šifrarnika"
     Public Sub UpisiIniPorDopr(ByVal tDs As DataSet, ByVal TFrm As Form)
         Dim MtrString(2), NzvTbls(2) As String
-        Dim STRINGGG As Object
+        Dim KonStrListe As Object
         Dim red1, red2 As DataRow
         Dim ddd1, ddd2 As DataView
         Dim dReg1, dReg2 As CurrencyManager
@@ -27,9 +27,9 @@ Partial Module Funkcije
 
 
         If Authent = 1 Then
-            STRINGGG = "Server=" + ImeServera + "; DataBase=" + IMELISTMDB + ";Integrated Security=SSPI"
+            KonStrListe = "Server=" + ImeServera + "; DataBase=" + IMELISTMDB + ";Integrated Security=SSPI"
         Else
-            STRINGGG = "Server=" + ImeServera + "; DataBase=" + IMELISTMDB + ";User Id=" + LoginID + ";" + "Password=" + Password + ";"
+            KonStrListe = "Server=" + ImeServera + "; DataBase=" + IMELISTMDB + ";User Id=" + LoginID + ";" + "Password=" + Password + ";"
         End If
 
         DAcc = New DataAccessLayer.DataAccess
@@ -40,9 +40,9 @@ Partial Module Funkcije
             ws.PreAuthenticate = True
             ws.Credentials = ovaKorisIme
             ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-            tDs.Merge(ws.XMLDataSet(2, MtrString, NzvTbls, IMELISTMDB, STRINGGG))
+            tDs.Merge(ws.XMLDataSet(2, MtrString, NzvTbls, IMELISTMDB, KonStrListe))
         Else
-            tDs.Merge(DAcc.XMLDataSetLok(2, MtrString, NzvTbls, IMELISTMDB, STRINGGG))
+            tDs.Merge(DAcc.XMLDataSetLok(2, MtrString, NzvTbls, IMELISTMDB, KonStrListe))
         End If
 
         ddd1 = New DataView
@@ -375,12 +375,12 @@ Partial Module Funkcije
                 ws.PreAuthenticate = True
                 ws.Credentials = ovaKorisIme
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                ws.UpdateDst(MtrString(1), IMELISTMDB, "PorDopr", tDs, STRINGGG)
+                ws.UpdateDst(MtrString(1), IMELISTMDB, "PorDopr", tDs, KonStrListe)
                 tDs.Tables("PorDopr").AcceptChanges()
-                ws.UpdateDst(MtrString(2), IMELISTMDB, "PlaKonstante", tDs, STRINGGG)
+                ws.UpdateDst(MtrString(2), IMELISTMDB, "PlaKonstante", tDs, KonStrListe)
             Else
-                DAcc.UpdateDstLok(MtrString(1), IMELISTMDB, "PorDopr", tDs, STRINGGG)
-                DAcc.UpdateDstLok(MtrString(2), IMELISTMDB, "PlaKonstante", tDs, STRINGGG)
+                DAcc.UpdateDstLok(MtrString(1), IMELISTMDB, "PorDopr", tDs, KonStrListe)
+                DAcc.UpdateDstLok(MtrString(2), IMELISTMDB, "PlaKonstante", tDs, KonStrListe)
             End If
 
             tDs.AcceptChanges()
