@@ -36,7 +36,7 @@ Partial Module Funkcije
             Dim tws As New RensaVia.FenmeFen
             Dim myCredentialBlag As NetworkCredential
             If PREKO_WEB_SERVISA = True Then
-                myCredentialBlag = New NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
+                myCredentialBlag = New NetworkCredential(CrdntKorisnIme, CrdntLozinka)
                 With tws
                     ' PreAuthenticate sends the credentials with the first request instead of
                     ' waiting for the server to ask for them.
@@ -101,7 +101,7 @@ Partial Module Funkcije
                "END"
             If PREKO_WEB_SERVISA = True Then
                 Dim myCredentialDozv As NetworkCredential
-                myCredentialDozv = New NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
+                myCredentialDozv = New NetworkCredential(CrdntKorisnIme, CrdntLozinka)
                 With tws
                     .PreAuthenticate = True
                     .Credentials = myCredentialDozv
@@ -131,7 +131,7 @@ Partial Module Funkcije
                "END"
             If PREKO_WEB_SERVISA = True Then
                 Dim myCredentialDozvTemp As NetworkCredential
-                myCredentialDozvTemp = New NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
+                myCredentialDozvTemp = New NetworkCredential(CrdntKorisnIme, CrdntLozinka)
                 With tws
                     .PreAuthenticate = True
                     .Credentials = myCredentialDozvTemp
@@ -222,7 +222,7 @@ Partial Module Funkcije
                "END"
             If PREKO_WEB_SERVISA = True Then
                 Dim myCredentialDummy As NetworkCredential
-                myCredentialDummy = New NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
+                myCredentialDummy = New NetworkCredential(CrdntKorisnIme, CrdntLozinka)
                 With tws
                     .PreAuthenticate = True
                     .Credentials = myCredentialDummy
@@ -296,7 +296,7 @@ Partial Module Funkcije
                "END"
             If PREKO_WEB_SERVISA = True Then
                 Dim myCredentialPost As NetworkCredential
-                myCredentialPost = New NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
+                myCredentialPost = New NetworkCredential(CrdntKorisnIme, CrdntLozinka)
                 With tws
                     .PreAuthenticate = True
                     .Credentials = myCredentialPost
@@ -382,7 +382,7 @@ Partial Module Funkcije
                "END"
             If PREKO_WEB_SERVISA = True Then
                 Dim myCredentialZDummy As NetworkCredential
-                myCredentialZDummy = New NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
+                myCredentialZDummy = New NetworkCredential(CrdntKorisnIme, CrdntLozinka)
                 With tws
                     .PreAuthenticate = True
                     .Credentials = myCredentialZDummy
@@ -413,7 +413,7 @@ Partial Module Funkcije
                "END"
             If PREKO_WEB_SERVISA = True Then
                 Dim myCredentialListBIzv As NetworkCredential
-                myCredentialListBIzv = New NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
+                myCredentialListBIzv = New NetworkCredential(CrdntKorisnIme, CrdntLozinka)
                 With tws
                     .PreAuthenticate = True
                     .Credentials = myCredentialListBIzv
@@ -446,7 +446,7 @@ Partial Module Funkcije
                "END"
             If PREKO_WEB_SERVISA = True Then
                 Dim myCredentialUplIspl As NetworkCredential
-                myCredentialUplIspl = New NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
+                myCredentialUplIspl = New NetworkCredential(CrdntKorisnIme, CrdntLozinka)
                 With tws
                     .PreAuthenticate = True
                     .Credentials = myCredentialUplIspl
@@ -490,7 +490,7 @@ Partial Module Funkcije
                "END"
             If PREKO_WEB_SERVISA = True Then
                 Dim myCredentialBlIzv As NetworkCredential
-                myCredentialBlIzv = New NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
+                myCredentialBlIzv = New NetworkCredential(CrdntKorisnIme, CrdntLozinka)
                 With tws
                     .PreAuthenticate = True
                     .Credentials = myCredentialBlIzv

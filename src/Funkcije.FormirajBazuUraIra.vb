@@ -36,7 +36,7 @@ Partial Module Funkcije
             Dim Servis As New RensaVia.FenmeFen()
             ' One credential object is shared by every request below. CStr turns the two module
             ' values into the strings that NetworkCredential takes.
-            Dim CrdntLokDB As New System.Net.NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
+            Dim CrdntLokDB As New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
             With Servis
                 ' PreAuthenticate makes the proxy send the credentials with the first request,
                 ' where the authentication scheme allows it, instead of waiting for a 401

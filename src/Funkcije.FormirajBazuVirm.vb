@@ -35,7 +35,7 @@ Partial Module Funkcije
             End If
             ' These credentials come from ZDekl and are attached to every web service call below.
             ' The local route does not use them.
-            Dim crdnt As New System.Net.NetworkCredential(CType(ZDekl.CrdntKorisnIme, String), CType(ZDekl.CrdntLozinka, String))
+            Dim crdnt As New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
             ' The name is placed inside a quoted literal and also as a bare identifier in CREATE
             ' DATABASE and USE. It therefore has to be a valid unquoted SQL Server identifier with
             ' no apostrophe, or every statement below fails.

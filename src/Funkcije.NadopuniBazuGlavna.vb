@@ -67,9 +67,9 @@ Partial Module Funkcije
         DodajPolje(ZDekl.IMELISTMDB, "Roba", "TarifOznaka", "NVarChar(20)")
 
         ' One credential object, built once from CrdntKorisnIme and CrdntLozinka and reused for
-        ' every web-service call below. CStr turns both values into strings for the constructor.
+        ' every web-service call below.
         Dim Kredencijali As System.Net.NetworkCredential
-        Kredencijali = New System.Net.NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
+        Kredencijali = New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
         Dim UpitBanke As String
         ' Each CREATE batch switches to the named database with USE, then creates the table only
         ' if sysobjects has no user table (type 'u') with that name, so running it again does
