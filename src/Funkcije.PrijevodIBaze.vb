@@ -43,23 +43,23 @@ Partial Module Funkcije
         End If
 
         Dim TZiF As Object = "HRV"
-        If tJezik = 0 Then TZiF = "HRV"
-        If tJezik = 1 Then TZiF = "ENG"
-        If tJezik = 2 Then TZiF = "GER"
-        If tJezik = 3 Then TZiF = "ITA"
-        If tJezik = 4 Then TZiF = "ESP"
-        If tJezik = 5 Then TZiF = "SLO"
-        If tJezik = 6 Then TZiF = "ALB"
+        If tJezik = HRV Then TZiF = "HRV"
+        If tJezik = ENG Then TZiF = "ENG"
+        If tJezik = GER Then TZiF = "GER"
+        If tJezik = ITA Then TZiF = "ITA"
+        If tJezik = ESP Then TZiF = "ESP"
+        If tJezik = SLO Then TZiF = "SLO"
+        If tJezik = ALB Then TZiF = "ALB"
 
 
         Dim odZiF As Object = "HRV"
-        If fJezik = 0 Then odZiF = "HRV"
-        If fJezik = 1 Then odZiF = "ENG"
-        If fJezik = 2 Then odZiF = "GER"
-        If fJezik = 3 Then odZiF = "ITA"
-        If fJezik = 4 Then odZiF = "ESP"
-        If fJezik = 5 Then odZiF = "SLO"
-        If fJezik = 6 Then odZiF = "ALB"
+        If fJezik = HRV Then odZiF = "HRV"
+        If fJezik = ENG Then odZiF = "ENG"
+        If fJezik = GER Then odZiF = "GER"
+        If fJezik = ITA Then odZiF = "ITA"
+        If fJezik = ESP Then odZiF = "ESP"
+        If fJezik = SLO Then odZiF = "SLO"
+        If fJezik = ALB Then odZiF = "ALB"
 
         If Trim(TRijec) = "" Then
             PrevediRijec = ""
@@ -148,13 +148,13 @@ Partial Module Funkcije
         End If
 
         TZiF = "HRV"
-        If bJezik = 0 Then TZiF = "HRV"
-        If bJezik = 1 Then TZiF = "ENG"
-        If bJezik = 2 Then TZiF = "GER"
-        If bJezik = 3 Then TZiF = "ITA"
-        If bJezik = 4 Then TZiF = "ESP"
-        If bJezik = 5 Then TZiF = "SLO"
-        If bJezik = 6 Then TZiF = "ALB"
+        If bJezik = HRV Then TZiF = "HRV"
+        If bJezik = ENG Then TZiF = "ENG"
+        If bJezik = GER Then TZiF = "GER"
+        If bJezik = ITA Then TZiF = "ITA"
+        If bJezik = ESP Then TZiF = "ESP"
+        If bJezik = SLO Then TZiF = "SLO"
+        If bJezik = ALB Then TZiF = "ALB"
 
         dtv = New DataView
         With dtv
@@ -186,7 +186,7 @@ Partial Module Funkcije
     End Function
 
     Public Function prc(ByVal tekst As Object) As Object
-        prc = PrevediRijec(tekst, 0, JEZIK)
+        prc = PrevediRijec(tekst, HRV, JEZIK)
 
     End Function
 

@@ -88,7 +88,7 @@ Partial Module Funkcije
 
             If xNode IsNot Nothing Then
                 Dim Stavka As XmlElement = xNode
-                MsgBox(Stavka.InnerText, 0)
+                MsgBox(Stavka.InnerText, MsgBoxStyle.OkOnly)
             End If
 
         Else
