@@ -984,7 +984,7 @@ Public Class frmListaOtpisa
         Dim tekst As String
         e.Handled = True
 
-        If c1keykod = 8 Or c1keykod = 46 Or e.KeyChar = Chr(13) Then
+        If c1keykod = Keys.Back Or c1keykod = Keys.Delete Or e.KeyChar = ChrW(Keys.Enter) Then
             Exit Sub
         Else
             _searchString &= e.KeyChar
