@@ -861,7 +861,7 @@ Public Class frmListaPredatnica
     Private Sub C1TrueDBGrid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles C1TrueDBGrid1.KeyPress
         e.Handled = True
 
-        If c1keykod = 8 Or c1keykod = 46 Or e.KeyChar = Chr(13) Then Exit Sub
+        If c1keykod = Keys.Back Or c1keykod = Keys.Delete Or e.KeyChar = ChrW(Keys.Enter) Then Exit Sub
 
         _searchString += e.KeyChar
 
