@@ -1038,7 +1038,7 @@ Public Class frmListaPrimki
 
     Private Sub C1TrueDBGrid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles C1TrueDBGrid1.KeyPress
         e.Handled = True
-        If c1keykod = 8 Or c1keykod = 46 Or e.KeyChar = Chr(13) Then
+        If c1keykod = Keys.Back Or c1keykod = Keys.Delete Or e.KeyChar = ChrW(Keys.Enter) Then
             Exit Sub
         End If
         _searchString += e.KeyChar
