@@ -238,7 +238,7 @@ Partial Public Class frmMedjuskladisnica
     Private Sub Table3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Table3.KeyPress
         ' Keys never reach the lookup grid itself; only Enter and Escape do anything.
         e.Handled = True
-        If e.KeyChar = ChrW(13) Then 'ENTER
+        If e.KeyChar = ChrW(Keys.Enter) Then 'ENTER
             PreslikajartiklIzTable3()
         End If
         If e.KeyChar = ChrW(Keys.Escape) Then
