@@ -383,9 +383,9 @@ Partial Public Class frmPovratnicaNab
         ' All keys are marked handled so typing never edits Table3. Enter copies the item, and Esc
         ' writes blanks into the row.
         e.Handled = True
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             PreslikajartiklIzTable3()
-        ElseIf e.KeyChar = Chr(27) Then
+        ElseIf e.KeyChar = ChrW(Keys.Escape) Then
             UpisiPraznineURed()
         End If
     End Sub
