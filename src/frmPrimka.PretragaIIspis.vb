@@ -246,8 +246,8 @@ Partial Public Class frmPrimka
         ' Every key is swallowed; only Enter (copy the article) and Esc (clear the line) act.
         e.Handled = True
         Select Case e.KeyChar
-            Case Chr(13) : PreslikajartiklIzTable3()
-            Case Chr(27) : UpisiPraznineURed()
+            Case ChrW(Keys.Enter) : PreslikajartiklIzTable3()
+            Case ChrW(Keys.Escape) : UpisiPraznineURed()
         End Select
 
     End Sub
