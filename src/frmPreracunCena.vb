@@ -85,12 +85,12 @@ Public Class frmPreracunCena
     End Sub
 
     Private Sub txtTecaj_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTecaj.KeyPress
-        ' A comma is turned into a dot so that Val later reads the decimal part; Chr(8) lets
+        ' A comma is turned into a dot so that Val later reads the decimal part; ControlChars.Back lets
         ' Backspace through.
         If e.KeyChar = "," Or e.KeyChar = "." Then
             e.KeyChar = "."
         Else
-            If Not IsNumeric(e.KeyChar) And e.KeyChar <> Chr(8) Then e.Handled = True
+            If Not IsNumeric(e.KeyChar) And e.KeyChar <> ControlChars.Back Then e.Handled = True
         End If
     End Sub
 
