@@ -29,7 +29,7 @@ Partial Public Class frmPocStanje
             End If
         End If
 
-        If C1TrueDBGrid1.AddNewMode = 1 Then
+        If C1TrueDBGrid1.AddNewMode = C1.Win.C1TrueDBGrid.AddNewModeEnum.AddNewCurrent Then
             If DEMO Then
                 If DokStavkeDV.Count > 10 Then
                     MsgBox("U DEMO verziji ne može više od 10 redaka.", , "Nordaza")
@@ -349,7 +349,7 @@ Partial Public Class frmPocStanje
         Try
             Dim CurrRow As DataRowView
 
-            If C1TrueDBGrid1.AddNewMode = 1 Then
+            If C1TrueDBGrid1.AddNewMode = C1.Win.C1TrueDBGrid.AddNewModeEnum.AddNewCurrent Then
                 C1TrueDBGrid1.Focus()
                 Exit Sub
             End If
