@@ -8,7 +8,7 @@ Partial Public Class frmPovratnicaNab
         Try
 
             ' Deleting is refused while a new row is being added or the view is empty.
-            If C1TrueDBGrid1.AddNewMode = 1 Then
+            If C1TrueDBGrid1.AddNewMode = C1.Win.C1TrueDBGrid.AddNewModeEnum.AddNewCurrent Then
                 C1TrueDBGrid1.Focus()
                 Exit Sub
             End If
@@ -154,7 +154,7 @@ Partial Public Class frmPovratnicaNab
 
             Zap1 = DokStavkeDV.Count()
 
-            If C1TrueDBGrid1.AddNewMode = 1 Then C1TrueDBGrid1.Col = 0
+            If C1TrueDBGrid1.AddNewMode = C1.Win.C1TrueDBGrid.AddNewModeEnum.AddNewCurrent Then C1TrueDBGrid1.Col = 0
 
             RedLabela = C1TrueDBGrid1.Row
             ' The row index equal to the count is the position after the last row. A blank row is
@@ -181,7 +181,7 @@ Partial Public Class frmPovratnicaNab
             ' is entered it is locked, so the line's article cannot be swapped.
             If VarijDataField = "Sifra" Then
                 VNazivKol = C1TrueDBGrid1.Columns("Sifra").Text
-                If C1TrueDBGrid1.AddNewMode = 1 Then
+                If C1TrueDBGrid1.AddNewMode = C1.Win.C1TrueDBGrid.AddNewModeEnum.AddNewCurrent Then
                     C1TrueDBGrid1.Splits(0, 0).DisplayColumns("Sifra").Locked = False
                     C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.SolidCellBorder
                 ElseIf VNazivKol <> "" Then
