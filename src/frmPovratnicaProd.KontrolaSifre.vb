@@ -116,7 +116,7 @@ Partial Public Class frmPovratnicaProd
             TKolone = C1TrueDBGrid1.Col 'redni broj kolone u kojoj se trenutno nalazi kursor
             TekPolje = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(TKolone).DataColumn.DataField  'naziv kolone u bazi
             TBrRed = DokStavkeDV.Count
-            If C1TrueDBGrid1.AddNewMode = 1 Then
+            If C1TrueDBGrid1.AddNewMode = C1.Win.C1TrueDBGrid.AddNewModeEnum.AddNewCurrent Then
                 C1TrueDBGrid1.Col = 0
             End If
 
@@ -145,7 +145,7 @@ Partial Public Class frmPovratnicaProd
                 TSifra = C1TrueDBGrid1.Columns("Sifra").Text
                 ' Existing rows with a code get the code column locked, so the article cannot be
                 ' swapped. Empty rows and the add-new row stay editable.
-                If C1TrueDBGrid1.AddNewMode = 1 Then
+                If C1TrueDBGrid1.AddNewMode = C1.Win.C1TrueDBGrid.AddNewModeEnum.AddNewCurrent Then
                     C1TrueDBGrid1.Splits(0, 0).DisplayColumns("Sifra").Locked = False 'otkljucava se sifra za unosenje podatak 
                     C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.SolidCellBorder 'selektuje se cell
                 Else
