@@ -440,7 +440,7 @@ Public Class frmListaOtpisa
                 dvr.Delete()
                 UkBrojObrisanih = 0
 
-                Dim ofDTwr = DokStavkeDV.RowFilter
+                Dim oldDokStavkeFilter = DokStavkeDV.RowFilter
                 DokStavkeDV.RowFilter = "Idb = " & Str(IDB) & " And Tip=" & Str(14)
 
                 For i = 0 To DokStavkeDV.Count - 1 Step 1
@@ -471,20 +471,20 @@ Public Class frmListaOtpisa
                     DrUR.EndEdit()
                 End If
 
-                DokStavkeDV.RowFilter = ofDTwr
+                DokStavkeDV.RowFilter = oldDokStavkeFilter
 
                 'Refreshanje datavewova
-                Dim ofTowr = TrgKnjDV.RowFilter
-                Dim olTows = TrgKnjDV.Sort
-                ofDTwr = DokStavkeDV.RowFilter
-                Dim olDTows = DokStavkeDV.Sort
+                Dim oldTrgKnjFilter = TrgKnjDV.RowFilter
+                Dim oldTrgKnjSort = TrgKnjDV.Sort
+                oldDokStavkeFilter = DokStavkeDV.RowFilter
+                Dim oldDokStavkeSort = DokStavkeDV.Sort
                 If IdbZPC > -1 Then
                     Call ObrisiZPC(IdbZPC)
                 End If
-                TrgKnjDV.RowFilter = ofTowr
-                TrgKnjDV.Sort = olTows
-                DokStavkeDV.RowFilter = ofDTwr
-                DokStavkeDV.Sort = olDTows
+                TrgKnjDV.RowFilter = oldTrgKnjFilter
+                TrgKnjDV.Sort = oldTrgKnjSort
+                DokStavkeDV.RowFilter = oldDokStavkeFilter
+                DokStavkeDV.Sort = oldDokStavkeSort
 
                 Call SrediObrisaneStavke()
 
@@ -561,17 +561,17 @@ Public Class frmListaOtpisa
                         Next
 
                         DokStavkeDV.RowFilter = noviRowFilter
-                        Dim ofTowr = TrgKnjDV.RowFilter
-                        Dim olTows = TrgKnjDV.Sort
-                        Dim ofDTwr = DokStavkeDV.RowFilter
-                        Dim olDTows = DokStavkeDV.Sort
+                        Dim oldTrgKnjFilter = TrgKnjDV.RowFilter
+                        Dim oldTrgKnjSort = TrgKnjDV.Sort
+                        Dim oldDokStavkeFilter = DokStavkeDV.RowFilter
+                        Dim oldDokStavkeSort = DokStavkeDV.Sort
                         If IdbZPC > -1 Then
                             Call ObrisiZPC(IdbZPC)
                         End If
-                        TrgKnjDV.RowFilter = ofTowr
-                        TrgKnjDV.Sort = olTows
-                        DokStavkeDV.RowFilter = ofDTwr
-                        DokStavkeDV.Sort = olDTows
+                        TrgKnjDV.RowFilter = oldTrgKnjFilter
+                        TrgKnjDV.Sort = oldTrgKnjSort
+                        DokStavkeDV.RowFilter = oldDokStavkeFilter
+                        DokStavkeDV.Sort = oldDokStavkeSort
                         Dim PoljeZaUriru As DataRowView
                         Dim BrPol = _findRowJedanPoJedan0(IDBD, "IdOtp", UraIraCM, UraIraDV)
                         If BrPol > -1 Then
