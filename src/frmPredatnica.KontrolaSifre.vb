@@ -308,7 +308,7 @@ Partial Public Class frmPredatnica
 
     Public Function KontolaDuplogArtikla()
         'provjerava dupli artikl
-        Dim test As Object = False
+        Dim OznDuplog As Object = False
         Dim sifra As Object = Nothing
         Dim naziv As Object = Nothing
         For Each GR As DataRowView In RobaDV
@@ -321,12 +321,12 @@ Partial Public Class frmPredatnica
                 naziv = GR1.Item("Naziv")
                 Dim poz As Object = _findRowJedanPoJedan0(sifra, "Sifra", PredatniceCM, PredatniceDV)
                 If poz > -1 Then
-                    test = True
+                    OznDuplog = True
                     Exit For
                 End If
             End If
         Next
-        If test = True Then
+        If OznDuplog = True Then
             Return sifra + "-" + naziv
         Else
             Return ""
