@@ -313,9 +313,9 @@ Partial Public Class frmPovratnicaNab
     ''' or "" if there is none. A null Oznaka counts as unmarked.
     ''' </summary>
     Function KontolaDuplogArtikla()
-        Dim Sifra, Naziv, Pozicija, Fouund As Object
+        Dim Sifra, Naziv, Pozicija, OznDuplog As Object
         Dim DRV As DataRowView, DRD As DataRow
-        Fouund = False
+        OznDuplog = False
         Dim Oznaka As Object
         For Each DRV In RobaDV
             DRD = DRV.Row
@@ -326,12 +326,12 @@ Partial Public Class frmPovratnicaNab
                 Naziv = DRD("Naziv")
                 Pozicija = Funkcije._findRowJedanPoJedan0(Sifra, "Sifra", DokStavkeCM, DokStavkeDV)
                 If Pozicija > -1 Then
-                    Fouund = True
+                    OznDuplog = True
                     Exit For
                 End If
             End If
         Next
-        If Fouund = True Then
+        If OznDuplog = True Then
             Return Sifra + "-" + Naziv
         Else
             Return ""
