@@ -11,7 +11,7 @@ Partial Public Class frmPovratnicaNab
         Dim frmListRab2 As frmRobListN
         Dim drv As DataRowView
         Dim DodajRed
-        Dim drv88 As DataRowView
+        Dim RobaDRV As DataRowView
 
         If C1TrueDBGrid1.MarqueeStyle = MarqueeEnum.HighlightCell Then Exit Sub
 
@@ -75,11 +75,11 @@ Partial Public Class frmPovratnicaNab
                     Me.DokStavkeCM.Position = PomRed
                     Dim Proso As Object = 1
 
-                    For Each drv88 In RobaDV
-                        Dim drv77 As DataRow = drv88.Row
+                    For Each RobaDRV In RobaDV
+                        Dim RobaRow As DataRow = RobaDRV.Row
                         Dim Provjera As Object = 0
-                        If IsDBNull(drv77.Item("Oznaka")) = False Then
-                            Provjera = drv77.Item("Oznaka")
+                        If IsDBNull(RobaRow.Item("Oznaka")) = False Then
+                            Provjera = RobaRow.Item("Oznaka")
                         End If
 
                         If Provjera = 1 Then 'ako je oznaceno
@@ -132,17 +132,17 @@ Partial Public Class frmPovratnicaNab
                             dr3.Item("MarzaPost") = 0
                             dr3.Item("MarzaIzn") = 0
 
-                            dr3.Item("Sifra") = drv77.Item("Sifra")
-                            dr3.Item("Naziv") = drv77.Item("Naziv")
-                            dr3.Item("Jed_mj") = drv77.Item("Jed_mj")
-                            dr3.Item("Mjera") = drv77.Item("Mjera")
-                            dr3.Item("Artikl") = drv77.Item("Artikl")
-                            dr3.Item("Spec") = drv77.Item("Spec")
-                            dr3.Item("PC") = drv77.Item("PC")
-                            dr3.Item("PocPC") = drv77.Item("PC")
-                            dr3.Item("PocStanje") = drv77.Item(GTekKol)
+                            dr3.Item("Sifra") = RobaRow.Item("Sifra")
+                            dr3.Item("Naziv") = RobaRow.Item("Naziv")
+                            dr3.Item("Jed_mj") = RobaRow.Item("Jed_mj")
+                            dr3.Item("Mjera") = RobaRow.Item("Mjera")
+                            dr3.Item("Artikl") = RobaRow.Item("Artikl")
+                            dr3.Item("Spec") = RobaRow.Item("Spec")
+                            dr3.Item("PC") = RobaRow.Item("PC")
+                            dr3.Item("PocPC") = RobaRow.Item("PC")
+                            dr3.Item("PocStanje") = RobaRow.Item(GTekKol)
 
-                            dr3.Item("StopaPDV") = drv77.Item("StopaPDV")
+                            dr3.Item("StopaPDV") = RobaRow.Item("StopaPDV")
 
                             dr3.Item("DugujeN") = 0
                             dr3.Item("DugujeP") = 0
