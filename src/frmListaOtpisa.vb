@@ -902,16 +902,16 @@ Public Class frmListaOtpisa
 
     Sub SrediObrisaneStavke()
         Dim ii
-        Dim ikj
+        Dim Pozicija
         Dim DvrTmp As DataRowView
         Dim DrTmp As DataRow
 
         For ii = 1 To UkBrojObrisanih Step 1
             ObračunajKarticu(DokStavkeDV, DokStavkeCM, ObrisaneStavke(ii, 2), dsListaOtpisa.Tables("DokStavkeZpc"), Me)
 
-            ikj = RobaDV.Find(ObrisaneStavke(ii, 2))
-            If ikj > -1 Then
-                RobaCM.Position = ikj
+            Pozicija = RobaDV.Find(ObrisaneStavke(ii, 2))
+            If Pozicija > -1 Then
+                RobaCM.Position = Pozicija
                 DvrTmp = RobaCM.Current
                 DrTmp = DvrTmp.Row
                 DrTmp.Item(GTekKol) = PreslStanje
@@ -925,9 +925,9 @@ Public Class frmListaOtpisa
 
     Private Sub ObrisiZPC(ByVal TekIDBZPC)
         TrgKnjDV.RowFilter = "Tip=" & Str(3)
-        Dim sef = _findRowJedanPoJedan0(TekIDBZPC.ToString, "Idb", TrgKnjCM, TrgKnjDV)
-        If sef > -1 Then
-            TrgKnjCM.Position = sef
+        Dim Pozicija = _findRowJedanPoJedan0(TekIDBZPC.ToString, "Idb", TrgKnjCM, TrgKnjDV)
+        If Pozicija > -1 Then
+            TrgKnjCM.Position = Pozicija
             Dim dvr As DataRowView = TrgKnjCM.Current
             dvr.Delete()
 
