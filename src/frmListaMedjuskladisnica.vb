@@ -939,7 +939,7 @@ Public Class frmListaMedjuskladisnica
     Private Sub BrisiPrimkuOdr(ByVal TIDBPRIM, ByVal TRbSkl2, ByVal TTekTipSkl2)
         Dim dRow As DataRow, TrgKnjDVR As DataRowView
         IMEMDBODR = ""
-        Dim postojiprimkaodrediste, pom1, x78, IDBSTAROBR
+        Dim postojiprimkaodrediste, pom1, IdbPrimke, IDBSTAROBR
         Dim TrgKnjDVP As DataView, DokStavkeDVP As DataView, DokStavkeZpcDVP As DataView, TRowFilter2 As Object, UkBrojObrisanihPrim As Object, ObrisaneStav(,) As String
         Dim i As Long
 
@@ -1119,12 +1119,12 @@ Public Class frmListaMedjuskladisnica
         Dim Redserbr = 1
         For Each TrgKnjDVR In TrgKnjDVP
             dRow = TrgKnjDVR.Row
-            x78 = dRow("Idb")
+            IdbPrimke = dRow("Idb")
             dRow = TrgKnjDVR.Row()
             dRow("Red_br") = Redserbr
             dRow("Opis") = "Primka br." + Str(Redserbr)
             dRow.EndEdit()
-            DokStavkeDVP.RowFilter = "Idb = " + Str(x78) + " And Tip=" + Str(1)
+            DokStavkeDVP.RowFilter = "Idb = " + Str(IdbPrimke) + " And Tip=" + Str(1)
             For Each DokStavkeDVR As DataRowView In DokStavkeDVP
                 Dim dRow2 As DataRow = DokStavkeDVR.Row
                 dRow2("Red_br") = Redserbr
