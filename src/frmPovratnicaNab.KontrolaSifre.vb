@@ -353,9 +353,9 @@ Partial Public Class frmPovratnicaNab
                         DODAJ = True
                         preslSifra = TValue
                         DozvoliRobUsl = False
-                        Dim JoNeVidimFrm As New frmArtikl
-                        JoNeVidimFrm.ShowDialog()
-                        JoNeVidimFrm.Dispose()
+                        Dim FrmArt As New frmArtikl
+                        FrmArt.ShowDialog()
+                        FrmArt.Dispose()
 
                         ' frmArtikl fills the presl* values, and PONISTI must still be False
                         ' afterwards for the new article to be kept.
