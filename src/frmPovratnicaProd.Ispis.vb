@@ -111,7 +111,7 @@ Partial Public Class frmPovratnicaProd
 
         Try
             Dim DokStavkeDR As DataRowView
-            Dim DattailsDR As DataRow
+            Dim DetailsDR As DataRow
             Dim TmpDV As DataView
             TmpDV = DokStavkeDV
             ' Totals are reset before the empty check, so an empty view leaves them at 0.
@@ -123,8 +123,8 @@ Partial Public Class frmPovratnicaProd
             If DokStavkeDV.Count = 0 Then Exit Sub
 
             For Each DokStavkeDR In TmpDV
-                DattailsDR = DokStavkeDR.Row
-                UkNV = UkNV + DattailsDR.Item("NV")
+                DetailsDR = DokStavkeDR.Row
+                UkNV = UkNV + DetailsDR.Item("NV")
 
             Next
 
