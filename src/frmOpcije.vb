@@ -93,9 +93,9 @@ Public Class frmOpcije
          OpenFileDialog1.InitialDirectory = "c:\"
 
          odgovor = OpenFileDialog1.ShowDialog()
-         ' DialogResult.OK has the value 1, so any other answer, such as Cancel, clears the path
+         ' Any answer other than OK, such as Cancel, clears the path
          ' that was shown before.
-         If odgovor <> 1 Then
+         If odgovor <> Windows.Forms.DialogResult.OK Then
             MsgBox("Onda ništa ...")
             jm = ""
             lblDir.Text = jm
@@ -145,7 +145,7 @@ Public Class frmOpcije
 
          odgovor = OpenFileDialog1.ShowDialog()
          ' Cancelling here clears the backdrop path, which is then saved as "0" on close.
-         If odgovor <> 1 Then
+         If odgovor <> Windows.Forms.DialogResult.OK Then
             MsgBox("Onda ništa ...")
             jm = ""
             lblPozadina.Text = jm
