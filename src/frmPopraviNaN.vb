@@ -90,7 +90,7 @@ Public Class frmPopraviNaN
                         tmpID = row("Counter")
                         BNPostoji = True
 
-                        lblTNazivPolja.Text = CStr(tmpRead)
+                        lblTNazivPolja.Text = tmpRead
                         lblTID.Text = tmpID.ToString
                     End If
                 Next
@@ -252,7 +252,7 @@ Public Class frmPopraviNaN
                         tmpID = row("Counter")
                         BNPostoji = True
 
-                        lblTNazivPolja2.Text = CStr(tmpRead)
+                        lblTNazivPolja2.Text = tmpRead
                         lblTID.Text = tmpID.ToString
 
                         ' Each matching cell gets its own UPDATE, and each one adds 1 to the
