@@ -62,7 +62,7 @@ Public Class frmRestauriram
 
         If ZDekl.PREKO_WEB_SERVISA = True Then
             Dim networkCred As NetworkCredential
-            networkCred = New NetworkCredential(CStr(ZDekl.CrdntKorisnIme), CStr(ZDekl.CrdntLozinka))
+            networkCred = New NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
 
             objService.PreAuthenticate = True
             objService.Credentials = networkCred
@@ -114,7 +114,7 @@ Public Class frmRestauriram
             Else
                 strStringKonekcije = "Server=" + ZDekl.ImeServera + "; DataBase=" + ";User Id=" + ZDekl.LoginID + ";" + "Password=" + ZDekl.Password + ";"
             End If
-            networkCred = New NetworkCredential(CStr(ZDekl.CrdntKorisnIme), CStr(ZDekl.CrdntLozinka))
+            networkCred = New NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
 
             ImeKreiraneBazeStrSQL = "IF NOT EXISTS (SELECT * FROM master..sysdatabases WHERE Name = '" & Replace(TIMEBAZE, "'", "''") & "')" & vbCrLf & "BEGIN" & vbCrLf & "CREATE DATABASE [" & Replace(TIMEBAZE, "]", "]]") & "]" & vbCrLf & "END"
 
@@ -150,7 +150,7 @@ Public Class frmRestauriram
 
         Try
             ImeConstrainta = tImeTable + "_Counter"
-            networkCred = New NetworkCredential(CStr(ZDekl.CrdntKorisnIme), CStr(ZDekl.CrdntLozinka))
+            networkCred = New NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
 
 
             ConstrStr = "USE [" & Replace(CStr(tImeBaze), "]", "]]") & "]" & vbCrLf & _
@@ -238,7 +238,7 @@ Public Class frmRestauriram
 
                 For i = 1 To UkBr
                     If ZDekl.PREKO_WEB_SERVISA = True Then
-                        networkCred = New NetworkCredential(CStr(ZDekl.CrdntKorisnIme), CStr(ZDekl.CrdntLozinka))
+                        networkCred = New NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
 
                         objService.PreAuthenticate = True
                         objService.Credentials = networkCred
