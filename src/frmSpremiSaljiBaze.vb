@@ -232,8 +232,7 @@ Public Class frmSpremiSaljiBaze
                 For Each fi In aryFi
                     x = Math.Round(fi.Length / 1024)
                     fstr = x.ToString
-                    Dim yy As Object = fi.FullName
-                    zip.AddFile(CType(yy, String), "")
+                    zip.AddFile(fi.FullName, "")
                 Next
                 zip.Save(IO.Path.Combine(radniDir, "Baze.zip"))
             End Using
