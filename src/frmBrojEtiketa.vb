@@ -76,10 +76,10 @@ Public Class frmBrojEtiketa
 
             If PREKO_WEB_SERVISA = True Then
 
-                Dim SvjetovnoIme As New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
+                Dim Kredencijali As New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
 
                 ws.PreAuthenticate = True
-                ws.Credentials = SvjetovnoIme
+                ws.Credentials = Kredencijali
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                 dsKnjig.Merge(ws.XMLDataSet(1, StrSQLP, ImenaTablica, NazivKat, TConnStr2))
@@ -357,11 +357,11 @@ Public Class frmBrojEtiketa
         Me.Close()
     End Sub
     Public Sub SpremiDataSet()
-        Dim XXMsgBox As frmStatus = Nothing
+        Dim frmStat As frmStatus = Nothing
         SpremanjeUspjelo = False
         Try
-            XXMsgBox = New frmStatus
-            XXMsgBox.Show("Snimam ..." & Chr(13) & "Pričekajte... ")
+            frmStat = New frmStatus
+            frmStat.Show("Snimam ..." & Chr(13) & "Pričekajte... ")
             Me.BindingContext(EtiketeDV).EndCurrentEdit()
             If dsRobList.HasChanges Then
                 PROMJENA = True
@@ -369,10 +369,10 @@ Public Class frmBrojEtiketa
                 Dim ws As New RensaVia.FenmeFen
                 If PREKO_WEB_SERVISA = True Then
 
-                    Dim SvjetovnoIme As New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
+                    Dim Kredencijali As New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
 
                     ws.PreAuthenticate = True
-                    ws.Credentials = SvjetovnoIme
+                    ws.Credentials = Kredencijali
                     ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                     ws.UpdateDst(StrSQLListe(2), IMELISTMDB, "Etikete", dsRobList, TConnStr3)
@@ -389,10 +389,10 @@ Public Class frmBrojEtiketa
                 PROMJENA = False
             End If
             SpremanjeUspjelo = True
-            XXMsgBox.Close()
+            frmStat.Close()
 
         Catch ex As Exception
-            If XXMsgBox IsNot Nothing Then XXMsgBox.Close()
+            If frmStat IsNot Nothing Then frmStat.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
@@ -512,49 +512,49 @@ Public Class frmBrojEtiketa
 
     Private Sub PostaviDugZvjez()
 
-        Dim GGG, HHH, TTT, PPP
-        PPP = C1TrueDBGrid1.Col
+        Dim Kol, PoljeKol, LijevoDugmeta, TekKol
+        TekKol = C1TrueDBGrid1.Col
         Dim VelKol = 0
-        For GGG = 0 To PPP - 1
-            If C1TrueDBGrid1.Splits(0).DisplayColumns.Item(GGG).visible = True Then
-                HHH = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(GGG).datacolumn.datafield
-                VelKol = VelKol + C1TrueDBGrid1.Splits(0).DisplayColumns.Item(GGG).Width + 1
+        For Kol = 0 To TekKol - 1
+            If C1TrueDBGrid1.Splits(0).DisplayColumns.Item(Kol).visible = True Then
+                PoljeKol = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(Kol).datacolumn.datafield
+                VelKol = VelKol + C1TrueDBGrid1.Splits(0).DisplayColumns.Item(Kol).Width + 1
             End If
         Next
 
-        TTT = C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + VelKol - C1TrueDBGrid1.Splits(0).HorizontalOffset
-        Button1.Left = TTT
-        Button1.Width = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(PPP).Width
+        LijevoDugmeta = C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + VelKol - C1TrueDBGrid1.Splits(0).HorizontalOffset
+        Button1.Left = LijevoDugmeta
+        Button1.Width = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(TekKol).Width
 
 
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim CRed As System.Data.DataRowView
-        Dim HHH, HHH2 As System.Data.DataRow
+        Dim HHH, RedEtikete As System.Data.DataRow
         Dim ColNo, RowVal As Object
         Try
             For Each CRed In EtiketeDV
                 ColNo = C1TrueDBGrid1.Col
-                HHH2 = CRed.Row
+                RedEtikete = CRed.Row
                 ColNo = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(ColNo).DataColumn.DataField
-                RowVal = HHH2.Item(ColNo)
+                RowVal = RedEtikete.Item(ColNo)
                 If IsDBNull(RowVal) OrElse Trim(RowVal) = "" Then Continue For
                 If Strings.Left(RowVal, 1) <> "*" Then
 
-                    HHH2.Item(ColNo) = "*" + HHH2.Item(ColNo)
-                    HHH2.EndEdit()
+                    RedEtikete.Item(ColNo) = "*" + RedEtikete.Item(ColNo)
+                    RedEtikete.EndEdit()
                 Else
-                    HHH2.Item(ColNo) = Strings.Right(HHH2.Item(ColNo), Len(HHH2.Item(ColNo)) - 1)
-                    HHH2.EndEdit()
+                    RedEtikete.Item(ColNo) = Strings.Right(RedEtikete.Item(ColNo), Len(RedEtikete.Item(ColNo)) - 1)
+                    RedEtikete.EndEdit()
                 End If
-                If Strings.Right(HHH2.Item(ColNo), 1) <> "*" Then
+                If Strings.Right(RedEtikete.Item(ColNo), 1) <> "*" Then
 
-                    HHH2.Item(ColNo) = HHH2.Item(ColNo) + "*"
-                    HHH2.EndEdit()
+                    RedEtikete.Item(ColNo) = RedEtikete.Item(ColNo) + "*"
+                    RedEtikete.EndEdit()
                 Else
-                    HHH2.Item(ColNo) = Strings.Left(HHH2.Item(ColNo), Len(HHH2.Item(ColNo)) - 1)
-                    HHH2.EndEdit()
+                    RedEtikete.Item(ColNo) = Strings.Left(RedEtikete.Item(ColNo), Len(RedEtikete.Item(ColNo)) - 1)
+                    RedEtikete.EndEdit()
                 End If
             Next
         Catch ex As Exception
