@@ -13,11 +13,11 @@ Partial Public Class frmArtikl
     ''' this pattern.
     ''' </summary>
     Private Sub txtMPC_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMPC.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -37,11 +37,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtGodinaProizvodnje_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtGodinaProizvodnje.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -66,11 +66,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtSifra_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSifra.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -88,11 +88,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtNaziv_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNaziv.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -103,11 +103,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtMjera_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMjera.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -118,11 +118,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtMasa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMasa.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -140,11 +140,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtSpec_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSpec.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -179,11 +179,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtObujam_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtObujam.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -229,11 +229,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtRegistBroj_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRegistBroj.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -244,11 +244,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtDatumReg_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDatumReg.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -263,11 +263,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtSnaga_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSnaga.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -285,11 +285,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtMjestaZaSjedenje_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMjestaZaSjedenje.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -307,11 +307,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtStopaPDV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtStopaPDV.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -327,11 +327,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtTbr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTbr.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -362,11 +362,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtUCDbroj_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUCDbroj.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -377,11 +377,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtDatumUCD_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDatumUCD.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -421,11 +421,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtNapomena1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -436,11 +436,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtNapomena2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -451,11 +451,11 @@ Partial Public Class frmArtikl
     End Sub
 
     Private Sub txtStopaPPotr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtStopaPPotr.KeyDown
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -474,11 +474,11 @@ Partial Public Class frmArtikl
         ' KRECI is set to 1 on every key down here. After that, editing txtPC recalculates the
         ' gross price, and editing the gross price no longer recalculates txtPC.
         KRECI = 1
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
@@ -495,11 +495,11 @@ Partial Public Class frmArtikl
 
     Private Sub txtMPCVal_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMPCVal.KeyDown
         KRECI = 1
-        If e.KeyCode = 40 Then
+        If e.KeyCode = Keys.Down Then
             e.Handled = True
             SendKeys.Send("{Tab}")
         End If
-        If e.KeyCode = 38 Then
+        If e.KeyCode = Keys.Up Then
             e.Handled = True
             SendKeys.Send("+{Tab}")
         End If
