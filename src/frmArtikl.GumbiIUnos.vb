@@ -568,7 +568,7 @@ Partial Public Class frmArtikl
             Dim drCM As DataRow
             Dim RezTbr As Object
 
-            cmCM = CType(ListTbrCM, CurrencyManager)
+            cmCM = ListTbrCM
 
             drvCM = CType(cmCM.Current, DataRowView)
             drCM = drvCM.Row
