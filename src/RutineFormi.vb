@@ -64,7 +64,7 @@ Partial Class frmWebServisInit
         Try
             Dim wsT As New RensaVia.FenmeFen
             wsT.PreAuthenticate = True
-            wsT.Credentials = New NetworkCredential(CStr(CrdntKorisnIme), CStr(CrdntLozinka))
+            wsT.Credentials = New NetworkCredential(CrdntKorisnIme, CrdntLozinka)
             wsT.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
             wsT.HelloWorld()
             Return True
@@ -198,7 +198,7 @@ Partial Class frmRestauriram
         If ZDekl.PREKO_WEB_SERVISA = True Then
             Dim wsX As New RensaVia.FenmeFen
             wsX.PreAuthenticate = True
-            wsX.Credentials = New NetworkCredential(CStr(ZDekl.CrdntKorisnIme), CStr(ZDekl.CrdntLozinka))
+            wsX.Credentials = New NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
             wsX.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
             dsDataset.Merge(wsX.XMLDataSet(UkBr, StrSQLP, ImenaTablica, ImeBazeG, ZDekl.TConnStr))
         Else
