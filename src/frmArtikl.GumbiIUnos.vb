@@ -156,9 +156,9 @@ Partial Public Class frmArtikl
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ZDekl.PRESLIKAJ = True
-        Dim new0610F As New frmListaMarki()
-        new0610F.ShowDialog()
-        new0610F.Dispose()
+        Dim frm As New frmListaMarki()
+        frm.ShowDialog()
+        frm.Dispose()
         ' PONISTI is read only after the dialog has been disposed. False is taken to mean a row
         ' was picked.
         If ZDekl.PONISTI = False Then
@@ -228,9 +228,9 @@ Partial Public Class frmArtikl
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ZDekl.PRESLIKAJ = True
-        Dim new0631F As New frmListaBoja()
-        new0631F.ShowDialog()
-        new0631F.Dispose()
+        Dim frm As New frmListaBoja()
+        frm.ShowDialog()
+        frm.Dispose()
         If ZDekl.PONISTI = False Then
             txtBoja.Text = ZDekl.PreslIme
         Else
@@ -250,9 +250,9 @@ Partial Public Class frmArtikl
         Else
             ZDekl.PreslNazivMarke = txtMarka.Text
             ZDekl.PRESLIKAJ = True
-            Dim new0631F As New frmListaTipovaAuta()
-            new0631F.ShowDialog()
-            new0631F.Dispose()
+            Dim frm As New frmListaTipovaAuta()
+            frm.ShowDialog()
+            frm.Dispose()
             If ZDekl.PONISTI = False Then
                 txtTipAuta.Text = ZDekl.PreslIme
                 txtModel.Text = ZDekl.PreslNazivModela
@@ -333,9 +333,9 @@ Partial Public Class frmArtikl
                 ZDekl.PreslNazivMarke = txtMarka.Text
                 ZDekl.PreslNazivTipa = txtTipAuta.Text
                 ZDekl.PRESLIKAJ = True
-                Dim new0631F As New frmListaModela()
-                new0631F.ShowDialog()
-                new0631F.Dispose()
+                Dim frm As New frmListaModela()
+                frm.ShowDialog()
+                frm.Dispose()
                 If ZDekl.PONISTI = False Then
                     txtModel.Text = ZDekl.PreslIme
                     TextBox1.Text = ZDekl.TStopaTros1
@@ -387,9 +387,9 @@ Partial Public Class frmArtikl
     ''' </summary>
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         ZDekl.PRESLIKAJ = True
-        Dim new0631F As New frmListaProizvodjaca()
-        new0631F.ShowDialog()
-        new0631F.Dispose()
+        Dim frm As New frmListaProizvodjaca()
+        frm.ShowDialog()
+        frm.Dispose()
         If ZDekl.PONISTI = False Then
             txtProizvodac.Text = ZDekl.PreslIme
             txtDrzava.Text = ZDekl.preslDrzava
