@@ -216,10 +216,10 @@ Partial Module SkladisneFunkcije
         TTKDV.RowFilter = "Tip=" & Str(Dekl.GTIP)
         TTKDV.sort = "Idb"
 
-        Dim TMao As Object = TTKDV.Find(TIDB)
-        If TMao > -1 Then
+        Dim PozTK As Object = TTKDV.Find(TIDB)
+        If PozTK > -1 Then
             Dim TTTras As DataRowView
-            TTTras = TTKDV.Item(TMao)
+            TTTras = TTKDV.Item(PozTK)
             If Dekl.IDBNivelacijeZaRn = Nothing Then
                 Dekl.IDBNivelacijeZaRn = 0
             End If
