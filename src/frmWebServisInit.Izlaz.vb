@@ -43,11 +43,11 @@ Partial Public Class frmWebServisInit
             If TMODUL = 0 Then
                 sPath = sa
             Else
-                Dim doti As String = System.IO.Directory.GetParent(System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase).FullName
-                doti = System.IO.Directory.GetParent(doti).FullName
+                Dim parentDir As String = System.IO.Directory.GetParent(System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase).FullName
+                parentDir = System.IO.Directory.GetParent(parentDir).FullName
 
 
-                sPath = doti & "\Knjig"
+                sPath = parentDir & "\Knjig"
             End If
 
             PostavaSQLPath = sPath & "\SQLIni.XML"
