@@ -168,7 +168,7 @@ Public Sub ObracunajStanja(ByVal TDV, ByVal TRBDV, ByVal TRBCM, ByVal TdtTbl)
                     izlaz = izlaz + kolicina
                 End If
                 If tip = 5 Or _
-                    drw.Item("Tip") = 14 Or _
+                    drw.Item("Tip") = Dekl.OTPISI Or _
                     tip = 8 Or _
                     tip = 2 Or _
                     tip = 23 Or _

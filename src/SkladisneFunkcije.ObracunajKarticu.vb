@@ -97,7 +97,7 @@ Partial Module SkladisneFunkcije
                 ' These types are valued at the previous retail price rather than their own. For
                 ' example, Kolicina 10, PC 5, Mjera 1 and StopaPDV 20 give PV 50, PVSaPDV 60, PDV
                 ' 10 and DugujeP -50.
-                If tRow.Item("Tip") = 14 Or tRow.Item("Tip") = 2 Or tRow.Item("Tip") = 23 Or tRow.Item("Tip") = 25 Then
+                If tRow.Item("Tip") = Dekl.OTPISI Or tRow.Item("Tip") = Dekl.MEDJUSKLADISNICE Or tRow.Item("Tip") = Dekl.INTIZD Or tRow.Item("Tip") = Dekl.NALZARAST Then
                     tRow.Item("PC") = ZDekl.PrethPC
                     tRow.Item("PV") = (tRow.Item("Kolicina") * tRow.Item("PC")) / tRow.Item("Mjera")
                     tRow.Item("PVSaPDV") = (tRow.Item("Kolicina") * tRow.Item("PC")) / tRow.Item("Mjera") * (1 + tRow.Item("StopaPDV") / 100)
@@ -107,7 +107,7 @@ Partial Module SkladisneFunkcije
                 ' A price-change row is only possible from the second row on, and only when the
                 ' prices differ after rounding to two decimals.
                 If PrethStanPost > 0 And NovoPC <> StaroPC Then
-                    If tRow.Item("Tip") = 1 Or tRow.Item("Tip") = 0 Or tRow.Item("Tip") = 6 Or tRow.Item("Tip") = 17 Then
+                    If tRow.Item("Tip") = Dekl.PRIMKE Or tRow.Item("Tip") = Dekl.POCSTANJE Or tRow.Item("Tip") = Dekl.POVRATNICEPROD Or tRow.Item("Tip") = Dekl.INVplus Then
                         ' No row is added when nothing was in stock before, or when the receipt
                         ' quantity is zero.
                         If ZDekl.PrethStanje <> 0 And tRow.Item("Kolicina") <> 0 Then
@@ -121,7 +121,7 @@ Partial Module SkladisneFunkcije
                             tRow1 = TTableNiv.NewRow
                             tRow1.Item("Sadrzaj") = "Zpc"
                             tRow1.Item("Sifra") = tRow.Item("Sifra")
-                            tRow1.Item("Tip") = 3
+                            tRow1.Item("Tip") = Dekl.NIVELACIJE
                             tRow1.Item("Idb") = tRow.Item("IDBZPC")
                             tRow1.Item("IdbZPCDok") = tRow.Item("IDB")
                             tRow1.Item("RbTK") = RazlikaPC
@@ -198,7 +198,7 @@ Partial Module SkladisneFunkcije
 
                     ' For Tip 5 and 8, the revaluation uses this row's own Kolicina rather than
                     ' the previous stock.
-                    If tRow.Item("Tip") = 5 Or tRow.Item("Tip") = 8 Then
+                    If tRow.Item("Tip") = Dekl.OTPREMNICE Or tRow.Item("Tip") = Dekl.POVRATNICENAB Then
                         RbZaZPC = tRow.Item("RbTK")
                         If IsDBNull(RbZaZPC) Then RbZaZPC = 0
 
@@ -208,7 +208,7 @@ Partial Module SkladisneFunkcije
                         tRow2 = TTableNiv.NewRow
                         tRow2.Item("Sadrzaj") = "Zpc"
                         tRow2.Item("Sifra") = tRow.Item("Sifra")
-                        tRow2.Item("Tip") = 3
+                        tRow2.Item("Tip") = Dekl.NIVELACIJE
                         tRow2.Item("Idb") = tRow.Item("IDBZPC")
                         tRow2.Item("IdbZPCDok") = tRow.Item("IDB")
                         tRow2.Item("RbTK") = RazlikaPCZPC
@@ -275,7 +275,7 @@ Partial Module SkladisneFunkcije
 
                 ' Unless VRZ_IZMJENA_KOL_U_NIVELACIJAMA is True, the quantity and old price are
                 ' forced to the running stock and the previous retail price.
-                If tRow.Item("Tip") = 21 Then
+                If tRow.Item("Tip") = Dekl.RUCNENIVELACIJE Then
                     ' Nivelacija
 
                     If ZDekl.VRZ_IZMJENA_KOL_U_NIVELACIJAMA = False Then
@@ -346,7 +346,7 @@ Partial Module SkladisneFunkcije
 
                 ' Receipts add to the quantity. When the purchase balance is still zero, the value
                 ' comes from Stanje × NC, and Stanje defaults to the new running quantity.
-                If tRow.Item("Tip") = 1 Or tRow.Item("Tip") = 0 Or tRow.Item("Tip") = 3 Then
+                If tRow.Item("Tip") = Dekl.PRIMKE Or tRow.Item("Tip") = Dekl.POCSTANJE Or tRow.Item("Tip") = Dekl.NIVELACIJE Then
                     PrethStanje = ZDekl.PrethStanje + tRow.Item("Kolicina")
 
                     If ZDekl.PrethNSaldo = 0 Then
@@ -364,7 +364,7 @@ Partial Module SkladisneFunkcije
 
                 End If
 
-                If tRow.Item("Tip") = 21 Then
+                If tRow.Item("Tip") = Dekl.RUCNENIVELACIJE Then
                     tRow.Item("DugujeN") = tRow.Item("NV")
                     If ZDekl.TMODUL = 6 Then
                         tRow.Item("DugujeP") = PPVsaPDV
@@ -377,8 +377,8 @@ Partial Module SkladisneFunkcije
 
                 ' Issues are valued at the average purchase price NSaldo / Stanje, for example 100
                 ' / 20 = 5. With zero stock they fall back to the last Jed_cj.
-                If tRow.Item("Tip") = 5 Or tRow.Item("Tip") = 14 Or tRow.Item("Tip") = 8 Or tRow.Item("Tip") = 2 _
-                Or tRow.Item("Tip") = 23 Or tRow.Item("Tip") = 18 Or tRow.Item("Tip") = 25 Then
+                If tRow.Item("Tip") = Dekl.OTPREMNICE Or tRow.Item("Tip") = Dekl.OTPISI Or tRow.Item("Tip") = Dekl.POVRATNICENAB Or tRow.Item("Tip") = Dekl.MEDJUSKLADISNICE _
+                Or tRow.Item("Tip") = Dekl.INTIZD Or tRow.Item("Tip") = Dekl.INVminus Or tRow.Item("Tip") = Dekl.NALZARAST Then
                     Dim TJedCj
                     If ZDekl.PrethStanje <> 0 Then
                         TJedCj = ZDekl.PrethNSaldo / ZDekl.PrethStanje
@@ -388,7 +388,7 @@ Partial Module SkladisneFunkcije
                     tRow.Item("NC") = CDbl(Format(TJedCj, "FIxed"))
                     tRow.Item("Jed_cj") = CDbl(Format(TJedCj, "FIxed"))
                     tRow.Item("NV") = TJedCj * tRow.Item("Kolicina")
-                    If tRow.Item("Tip") = 5 Or tRow.Item("Tip") = 23 Or tRow.Item("Tip") = 18 Or tRow.Item("Tip") = 25 Then
+                    If tRow.Item("Tip") = Dekl.OTPREMNICE Or tRow.Item("Tip") = Dekl.INTIZD Or tRow.Item("Tip") = Dekl.INVminus Or tRow.Item("Tip") = Dekl.NALZARAST Then
                         tRow.Item("DugujeN") = 0
                         tRow.Item("DugujeP") = 0
                         tRow.Item("PotrazujeN") = TJedCj * tRow.Item("Kolicina")
@@ -397,7 +397,7 @@ Partial Module SkladisneFunkcije
                     ' Tip 25 is in both groups, so these values override the ones above. These
                     ' types are booked as negative receipts, and any positive PDV is moved to
                     ' UlPDV.
-                    If tRow.Item("Tip") = 14 Or tRow.Item("Tip") = 8 Or tRow.Item("Tip") = 2 Or tRow.Item("Tip") = 25 Then
+                    If tRow.Item("Tip") = Dekl.OTPISI Or tRow.Item("Tip") = Dekl.POVRATNICENAB Or tRow.Item("Tip") = Dekl.MEDJUSKLADISNICE Or tRow.Item("Tip") = Dekl.NALZARAST Then
                         tRow.Item("DugujeN") = -TJedCj * tRow.Item("Kolicina")
                         tRow.Item("PotrazujeN") = 0
                         tRow.Item("DugujeP") = -PVNiv
@@ -419,7 +419,7 @@ Partial Module SkladisneFunkcije
 
                 ' Tip 17 adds its quantity at the average purchase price, with PotrazujeN booked
                 ' as a negative amount.
-                If tRow.Item("Tip") = 17 Then
+                If tRow.Item("Tip") = Dekl.INVplus Then
                     Dim TJedCj
                     If ZDekl.PrethStanje <> 0 Then
                         TJedCj = ZDekl.PrethNSaldo / ZDekl.PrethStanje
@@ -444,7 +444,7 @@ Partial Module SkladisneFunkcije
                 End If
                 ' Tip 6 keeps its own NV when that is non-zero. Otherwise it is valued at the
                 ' average purchase price.
-                If tRow.Item("Tip") = 6 Then
+                If tRow.Item("Tip") = Dekl.POVRATNICEPROD Then
                     tRow.Item("DugujeN") = 0
                     tRow.Item("DugujeP") = 0
                     tRow.Item("PotrazujeP") = -tRow.Item("PV")
@@ -520,8 +520,8 @@ Partial Module SkladisneFunkcije
 
                 ' Only receipt-type rows and Tip 21 set the retail price. Other rows carry the
                 ' previous price forward.
-                If tRow.Item("Tip") = 1 Or tRow.Item("Tip") = 0 Or tRow.Item("Tip") = 6 _
-                Or tRow.Item("Tip") = 17 Or tRow.Item("Tip") = 21 Then
+                If tRow.Item("Tip") = Dekl.PRIMKE Or tRow.Item("Tip") = Dekl.POCSTANJE Or tRow.Item("Tip") = Dekl.POVRATNICEPROD _
+                Or tRow.Item("Tip") = Dekl.INVplus Or tRow.Item("Tip") = Dekl.RUCNENIVELACIJE Then
                     ZDekl.PrethPC = tRow.Item("PC")
                 End If
                 If PrethRbTK1 = 1 Then ZDekl.PrethPC = tRow.Item("PC")

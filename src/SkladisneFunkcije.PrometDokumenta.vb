@@ -122,7 +122,7 @@ Partial Module SkladisneFunkcije
                     Dim TRow As DataRowView
                     Dim TRow1 As DataRow
                     TRow = TTKCM.Current
-                    If TRow.item("Tip") = 3 Then
+                    If TRow.item("Tip") = Dekl.NIVELACIJE Then
                         TRow1 = TRow.Row
                         TRow1.Delete()
                     End If
@@ -154,7 +154,7 @@ Partial Module SkladisneFunkcije
                 TR.Item("BrSkl") = Dekl.SklBroj
                 TR("Idb") = TTekIDBZPC
                 TR("VezniIdb") = 0
-                TR("Tip") = 3
+                TR("Tip") = Dekl.NIVELACIJE
                 TR("IdbZPC") = -1
                 ' This places the entry just before its document, e.g. RbTK 15 gives 14.9999.
                 TR("RbTK") = Dekl.RbTK - 0.0001
@@ -199,7 +199,7 @@ Partial Module SkladisneFunkcije
                 TTKCM.position = TMax
                 Dim TTRow As DataRowView
                 TTRow = TTKCM.Current
-                If TTRow.item("Tip") = 3 Then
+                If TTRow.item("Tip") = Dekl.NIVELACIJE Then
                     TTRowTr = TTRow.Row
                     TTRowTr.Delete()
                 End If

@@ -54,7 +54,7 @@ Partial Module SkladisneFunkcije
 
               ' For type 19 rows in module 6, rows sharing the previous row's date keep the first
               ' IdbZPC; -2 means take it from the current row.
-              If row("Tip") = 19 And ZDekl.TMODUL = 6 Then
+              If row("Tip") = Dekl.DNPROMET And ZDekl.TMODUL = 6 Then
                   If d1 <> TrDat Then TTekIDBZPCGl = -2
                   If IsDBNull(TTekIDBZPCGl) Then TTekIDBZPCGl = -2
                 If TTekIDBZPCGl = -2 Then TTekIDBZPCGl = row("IdbZPC")
@@ -71,11 +71,11 @@ Partial Module SkladisneFunkcije
                 GTIP = row("Tip")
                 ' Type 16 is in both lists, so it gets the incoming pass and then the outgoing
                 ' pass.
-                If row("Tip") = 1 Or row("Tip") = 6 Or row("Tip") = 16 Or row("Tip") = 21 Then
+                If row("Tip") = Dekl.PRIMKE Or row("Tip") = Dekl.POVRATNICEPROD Or row("Tip") = Dekl.INVENTURE Or row("Tip") = Dekl.RUCNENIVELACIJE Then
                     SrediNivelacijuNUl(TDSDV, TTKDV, TDSCM, TTKCM, Tds, IdbPred, Datum, Idb)
                 End If
 
-                If row("Tip") = 5 Or row("Tip") = 8 Or row("Tip") = 23 Or row("Tip") = 2 Or row("Tip") = 16 Then
+                If row("Tip") = Dekl.OTPREMNICE Or row("Tip") = Dekl.POVRATNICENAB Or row("Tip") = Dekl.INTIZD Or row("Tip") = Dekl.MEDJUSKLADISNICE Or row("Tip") = Dekl.INVENTURE Then
                     SrediNivelacijuNIzl(TDSDV, TTKDV, TDSCM, TTKCM, Tds, IdbPred, Datum, Idb)
                 End If
 

@@ -57,7 +57,7 @@ If Init > -1 Then 'Ima rabata
             ' TTKCM must run over the same view as TTKDV, or this index points at a different row.
             TTKCM.Position = jest_niv
             PomX = TTKCM.Current
-            If PomX.item("Tip") = 3 Then
+            If PomX.item("Tip") = Dekl.NIVELACIJE Then
                 TRowCM = PomX.Row
                 TRowCM.Delete()
             End If
@@ -84,7 +84,7 @@ If Init > -1 Then 'Ima rabata
             .Item("BrSkl") = SklBroj
             .Item("Idb") = TTekIDBZPCGl
             .Item("VezniIdb") = 0
-            .Item("Tip") = 3
+            .Item("Tip") = Dekl.NIVELACIJE
             .Item("IdbZPC") = -1
             .Item("RbTK") = RbTK - 0.0001
             .Item("Datum") = DateValue(TTDatum).ToShortDateString
@@ -123,7 +123,7 @@ Else
     If jest_niv > -1 Then
         TTKCM.Position = jest_niv
         PomX = TTKCM.Current
-        If PomX.item("Tip") = 3 Then
+        If PomX.item("Tip") = Dekl.NIVELACIJE Then
             TRowCM = PomX.Row
             TRowCM.Delete()
         End If

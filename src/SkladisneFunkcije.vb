@@ -47,7 +47,7 @@ Partial Module SkladisneFunkcije
 
                         ' For a type 3 entry, saldo, quantity and prices come from the row two
                         ' back. For example, Pos 5 reads row 4, then row 3.
-                        If ZDekl.PrethTip = 3 Then
+                        If ZDekl.PrethTip = Dekl.NIVELACIJE Then
                             If Pos > 1 Then
                                 TCM1.Position = Pos - 2
                                 TRVM1 = CType(TCM1.Current, DataRowView)
