@@ -225,7 +225,7 @@ Partial Module Funkcije
     ''' This clears rows only. RJECNIKUCITAN stays True, so UcitajRjecnik will not reload
     ''' afterwards.
     ''' </summary>
-    Public Sub OdspojiRjecik()
+    Public Sub OdspojiRjecnik()
         On Error Resume Next
         If Not dsRjecnik Is Nothing Then
             dsRjecnik.Clear()
