@@ -218,11 +218,11 @@ Partial Public Class frmTrebovanje
 
             End If
 
-            If e.KeyCode = 13 AndAlso Table3.Visible = True Then
+            If e.KeyCode = Keys.Enter AndAlso Table3.Visible = True Then
                 Table3.Focus()
             End If
 
-            If e.KeyCode = 27 AndAlso Table3.Visible = True Then
+            If e.KeyCode = Keys.Escape AndAlso Table3.Visible = True Then
                 Table3.Visible = False
 
             End If
