@@ -798,7 +798,7 @@ Public Class frmListRadNal
 
     Private Sub C1TrueDBGrid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         e.Handled = True
-        If c1keykod = 8 Or c1keykod = 46 Then Exit Sub
+        If c1keykod = Keys.Back Or c1keykod = Keys.Delete Then Exit Sub
 
         _searchString += e.KeyChar
         TextBox1.Text = _searchString
