@@ -157,7 +157,7 @@ Public Class frmPreslikajRadniNalog
 
         ' Show the search string.
 
-        TextBox1.Text = CType(_searchString, String)
+        TextBox1.Text = _searchString
 
 
         ' Look for the first entry that matches.
@@ -240,8 +240,8 @@ Public Class frmPreslikajRadniNalog
         Else
             '     ' Remove the bad character.
 
-            TextBox1.Text = CType(Microsoft.VisualBasic.Left(CType(Me.TextBox1.Text, String), Len(CType(Me.TextBox1.Text, String)) - 1), String)
-            TextBox1.SelectionStart = CType(Len(CType(Me.TextBox1.Text, String)), Integer)
+            TextBox1.Text = Microsoft.VisualBasic.Left(Me.TextBox1.Text, Len(Me.TextBox1.Text) - 1)
+            TextBox1.SelectionStart = Len(Me.TextBox1.Text)
         End If
     End Sub
 
