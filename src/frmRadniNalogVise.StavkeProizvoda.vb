@@ -35,10 +35,10 @@ Partial Public Class frmRadniNalogVise
             End With
             Dim rm0
             rm0 = CType(Me.BindingContext(RadNal12DV), CurrencyManager)
-            Dim ileB
+            Dim i
             ' The bound is fixed once before deleting. Each Delete drops the row from the filtered
             ' view, so Current then moves to the next remaining material line of this product.
-            For ileB = 0 To RadNal12DV.Count - 1
+            For i = 0 To RadNal12DV.Count - 1
                 Dim TSifB As DataRowView
                 TSifB = rm0.Current
                 TSifB.Delete()
