@@ -288,7 +288,7 @@ Partial Public Class frmRadniNalog
                         Dim R1 As DataRow
                         Dim R As DataRowView
                         Dim STIPROB
-                        Dim IdStreta
+                        Dim IdsStavke
                         Dim L = 1
                         For Each R In RobaDV
                             R1 = R.Row
@@ -303,7 +303,7 @@ Partial Public Class frmRadniNalog
                                 'Iz šifarnika se preslikavaju samo artikli, tuđu uslugu ne preslikavamo
                                 'tuđu uslugu možemo ukucati ručno
                                 RBTABELE = RadniNaloziDV.Count + 1
-                                IdStreta = ""
+                                IdsStavke = ""
                                 If L > 1 Then
                                     drB = Me.dsRadniNalog.Tables("RadniNalozi").NewRow
                                 Else
@@ -316,7 +316,7 @@ Partial Public Class frmRadniNalog
                                 drB("Naziv") = ""
                                 drB("Tip") = 1
                                 drB("Idb") = ZDekl.IDB
-                                drB("Ids") = IdStreta
+                                drB("Ids") = IdsStavke
                                 drB("BrSkl") = Dekl.SklBroj
                                 'ovo je preslikavanje naziva -- promjena
                                 drB("Naziv") = R1("Naziv")
