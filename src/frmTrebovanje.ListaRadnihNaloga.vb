@@ -7,7 +7,7 @@ Imports Ionic.Zip
 Partial Public Class frmTrebovanje
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListRn.Click
+    Private Sub btnListRn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListRn.Click
         ' Must be set before ShowDialog so it holds while the list is open.
         ZDekl.PRESLIKAJ = True
         Dim prik As Object
