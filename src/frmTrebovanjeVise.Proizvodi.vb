@@ -68,7 +68,7 @@ Partial Public Class frmTrebovanjeVise
                 btnBrisProizv.Enabled = False
         End Select
     End Sub
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListRn.Click
+    Private Sub btnListRn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListRn.Click
 
         ' ZDekl.IDB is saved before the dialog and restored after it, so the document id survives
         ' whatever the list form leaves there.
