@@ -14,7 +14,7 @@ Partial Public Class frmTrebovanje
     ''' whether the document is new and what the user may do. Any exception is shown as a message
     ''' box, and the form closes.
     ''' </summary>
-    Private Sub IntIzdatnica_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTrebovanje_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
 
             TekPath = AppDomain.CurrentDomain.SetupInformation.ApplicationBase

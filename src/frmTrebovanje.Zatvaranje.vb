@@ -26,7 +26,7 @@ Partial Public Class frmTrebovanje
     ''' Runs on every close. DUGME True means a confirmed close that validates and saves; DUGME
     ''' False means a cancel that asks before discarding.
     ''' </summary>
-    Private Sub IntIzdatnica_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmTrebovanje_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             If UcitavanjeNeuspjelo Then
                 If Dekl.NOVIDOK Then ZDekl.PONISTI = True
