@@ -20,11 +20,11 @@ Public Class frmListaTrebovanja
 
     Dim marked() As Long ' niz oznacenih zapisa
 
-    Private Sub frmListIntIzd_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmListaTrebovanja_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         SpremiDataSet()
     End Sub
 
-    Private Sub frmListIntIzd_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmListaTrebovanja_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim obj
         Try
             TekPath = System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase
