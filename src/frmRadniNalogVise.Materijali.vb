@@ -5,10 +5,10 @@ Partial Public Class frmRadniNalogVise
     Dim MOZEDODAJ As Object
 
     Private Sub C1TrueDBGrid1_ButtonClick(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.ColEventArgs) Handles C1TrueDBGrid1.ButtonClick
-        ' Marquee style 2 falls through with nothing done and 3 leaves at once; only other styles
+        ' HighlightCell falls through with nothing done and HighlightRow leaves at once; only other styles
         ' open the picker.
-        If C1TrueDBGrid1.MarqueeStyle = 2 Then
-        ElseIf C1TrueDBGrid1.MarqueeStyle = 3 Then
+        If C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.HighlightCell Then
+        ElseIf C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.HighlightRow Then
             Exit Sub
         Else
             ' The position is remembered before any blank row is added, so a single pick lands
