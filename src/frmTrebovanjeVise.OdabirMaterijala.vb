@@ -14,7 +14,7 @@ Partial Public Class frmTrebovanjeVise
     Private Sub C1TrueDBGrid1_ButtonClick1(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.ColEventArgs) Handles C1TrueDBGrid1.ButtonClick
         Try
             'Ova linija sprecava davanje fokusa gridu prilikom promjene sirine splita
-            If C1TrueDBGrid1.MarqueeStyle = 2 Then Exit Sub
+            If C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.HighlightCell Then Exit Sub
             Dim TPozDS
             ' The position is saved before the dialog and the table refresh, which may move the
             ' current row.
