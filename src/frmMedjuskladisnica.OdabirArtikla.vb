@@ -15,7 +15,7 @@ Partial Public Class frmMedjuskladisnica
     ''' Returns "Sifra-Naziv" of the first article marked with Oznaka = 1 that is already among the
     ''' document items, or "" if there is none. A DBNull Oznaka counts as unmarked.
     ''' </summary>
-    Function KontolaDuplogArtikla()
+    Function KontrolaDuplogArtikla()
         Dim Sifra, Naziv
         Dim OznDuplog = False
         For Each rv As DataRowView In RobaDV

@@ -373,7 +373,7 @@ Partial Public Class frmOtpis
     ''' Returns "Sifra-Naziv" of the first article marked Oznaka = 1 that also appears in the
     ''' document, or "" when none does; a null Oznaka counts as unmarked.
     ''' </summary>
-    Public Function KontolaDuplogArtikla()
+    Public Function KontrolaDuplogArtikla()
         Dim Sifra, Naziv
         Dim DUP1 = False
         Dim DrOtp As DataRow
@@ -393,9 +393,9 @@ Partial Public Class frmOtpis
             End If
         Next
         If DUP1 = True Then
-            KontolaDuplogArtikla = Sifra + "-" + Naziv
+            KontrolaDuplogArtikla = Sifra + "-" + Naziv
         Else
-            KontolaDuplogArtikla = ""
+            KontrolaDuplogArtikla = ""
         End If
     End Function
 

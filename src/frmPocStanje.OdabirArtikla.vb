@@ -83,7 +83,7 @@ Partial Public Class frmPocStanje
 
                     PROZIVODJ = DokStavkeCM.Position
 
-                    OKUPI = KontolaDuplogArtikla()
+                    OKUPI = KontrolaDuplogArtikla()
 
                     DokStavkeCM.Position = PROZIVODJ
 

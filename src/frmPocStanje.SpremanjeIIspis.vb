@@ -155,7 +155,7 @@ Partial Public Class frmPocStanje
     ''' Returns "Sifra-Naziv" of the first catalogue item with Oznaka 1 that already appears in the
     ''' document, or "" when none does.
     ''' </summary>
-    Function KontolaDuplogArtikla() As Object
+    Function KontrolaDuplogArtikla() As Object
 
         Dim Retval As Object
         Dim PojavljivanjeArtikla As Object = False
@@ -182,9 +182,9 @@ Partial Public Class frmPocStanje
         Next
 
         If PojavljivanjeArtikla = True Then
-            KontolaDuplogArtikla = Sifra + "-" + Naziv
+            KontrolaDuplogArtikla = Sifra + "-" + Naziv
         Else
-            KontolaDuplogArtikla = ""
+            KontrolaDuplogArtikla = ""
         End If
     End Function
 

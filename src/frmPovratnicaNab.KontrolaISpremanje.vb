@@ -312,7 +312,7 @@ Partial Public Class frmPovratnicaNab
     ''' Returns "code-name" for the first Roba item marked Oznaka 1 that is already on the document,
     ''' or "" if there is none. A null Oznaka counts as unmarked.
     ''' </summary>
-    Function KontolaDuplogArtikla()
+    Function KontrolaDuplogArtikla()
         Dim Sifra, Naziv, Pozicija, OznDuplog As Object
         Dim DRV As DataRowView, DRD As DataRow
         OznDuplog = False

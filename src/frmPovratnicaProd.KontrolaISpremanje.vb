@@ -373,7 +373,7 @@ Partial Public Class frmPovratnicaProd
     ''' Returns "Sifra-Naziv" for the first article marked with Oznaka 1 that already appears in the
     ''' lines, or "" if there is none. A null Oznaka counts as unmarked.
     ''' </summary>
-    Function KontolaDuplogArtikla()
+    Function KontrolaDuplogArtikla()
         Dim DuplaSif As Object = False
         Dim SifraArt As Object
         Dim NazivArt As Object
@@ -398,9 +398,9 @@ Partial Public Class frmPovratnicaProd
 
         Next
         If DuplaSif = True Then
-            KontolaDuplogArtikla = SifraArt + "-" + NazivArt
+            KontrolaDuplogArtikla = SifraArt + "-" + NazivArt
         Else
-            KontolaDuplogArtikla = ""
+            KontrolaDuplogArtikla = ""
         End If
     End Function
 

@@ -306,7 +306,7 @@ Partial Public Class frmPredatnica
         btnBrisiretke_Click(sender, e)
     End Sub
 
-    Public Function KontolaDuplogArtikla()
+    Public Function KontrolaDuplogArtikla()
         'provjerava dupli artikl
         Dim OznDuplog As Object = False
         Dim sifra As Object = Nothing

@@ -146,7 +146,7 @@ Partial Public Class frmPrimka
     ''' Returns "Sifra-Naziv" of the first marked stock article (Oznaka = 1) already present among
     ''' the receipt lines, or "" when there is none.
     ''' </summary>
-    Function KontolaDuplogArtikla()
+    Function KontrolaDuplogArtikla()
         Dim Naziv As Object = "", Sifra As Object = "", IsDuplo As Object = False
         For Each DRV As DataRowView In RobaDV
             Dim DR As DataRow = DRV.Row

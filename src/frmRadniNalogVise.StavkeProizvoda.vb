@@ -75,7 +75,7 @@ Partial Public Class frmRadniNalogVise
             Dim pp = RadNalProizvCM.Position
             Dim lkj = C1TrueDBGrid2.Columns(("SifProiz")).Text
             ' provjerimo jel proizvod vec postoji u radnom nalogu
-            If KontolaDuplogProizvoda(lkj) = True Then
+            If KontrolaDuplogProizvoda(lkj) = True Then
                 MsgBox("Proizvod sa šifrom " + lkj + " već postoji" + Chr(13) + "u ovom radnom nalogu.")
                 ' vrati na prethodni red kojeg si editirao
                 RadNalProizvCM.Position = pp
@@ -218,7 +218,7 @@ Partial Public Class frmRadniNalogVise
 
                     'EDIT 19.06.2006
                     'provjerimo jel proizvod vec postoji u radnom nalogu
-                    If KontolaDuplogProizvoda(preslSifraProizvoda) = True Then
+                    If KontrolaDuplogProizvoda(preslSifraProizvoda) = True Then
                         MsgBox("Proizvod sa šifrom " + preslSifraProizvoda + " već postoji" + Chr(13) + "u ovom radnom nalogu.")
                         ' vrati na prethodni red kojeg si editirao
                         RadNalProizvCM.Position = ppp
@@ -259,7 +259,7 @@ Partial Public Class frmRadniNalogVise
 
     End Sub
 
-    Function KontolaDuplogProizvoda(ByVal TSifProiz)
+    Function KontrolaDuplogProizvoda(ByVal TSifProiz)
         Dim Pronadjeno = False
         ' Searches a copy through its own view and currency manager, so moving the search position
         ' cannot move the grid's current product row.

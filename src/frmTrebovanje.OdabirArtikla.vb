@@ -9,7 +9,7 @@ Partial Public Class frmTrebovanje
     ''' Returns "Sifra-Naziv" of the first marked item (Oznaka = 1) that is already a document line,
     ''' or "" if there is none. A null Oznaka counts as not marked.
     ''' </summary>
-    Public Function KontolaDuplogArtikla() As Object
+    Public Function KontrolaDuplogArtikla() As Object
         Dim kom0 As Object = False
         Dim br, sifra, naziv As Object
         Dim dr As DataRow

@@ -69,7 +69,7 @@ Partial Public Class frmTrebovanjeVise
                 If ZDekl.PONISTI = False Then
                     ' A product already on this document is refused before any row is filled, and
                     ' the position goes back to where it was.
-                    Dim ind2 = KontolaDuplogProizvoda(ZDekl.preslSifraProizvoda)
+                    Dim ind2 = KontrolaDuplogProizvoda(ZDekl.preslSifraProizvoda)
                     If ind2 = True Then
                         MsgBox("Proizvod sa šifrom " + ZDekl.preslSifraProizvoda + " već postoji" + Chr(13) + "u ovoj izdatnici.")
                         TrebProizvCM.Position = poz2
@@ -110,7 +110,7 @@ Partial Public Class frmTrebovanjeVise
     End Sub
 
 
-    Function KontolaDuplogProizvoda(ByVal TSifProiz) As Object
+    Function KontrolaDuplogProizvoda(ByVal TSifProiz) As Object
         Dim dtTrebProizvKontrola As DataTable, TrebProizvKontrolaCM As CurrencyManager
 
         Dim ind As Object = False

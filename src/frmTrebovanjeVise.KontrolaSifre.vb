@@ -353,12 +353,12 @@ Partial Public Class frmTrebovanjeVise
     ''' Returns "Sifra-Naziv" for the first article with Oznaka 1 that also appears in the document
     ''' lines, otherwise "".
     ''' </summary>
-    Public Function KontolaDuplogArtikla()
+    Public Function KontrolaDuplogArtikla()
         Dim rowView As DataRowView
         Dim row As DataRow
         Dim TPoz, Oznaka
         Dim Sifra, Naziv
-        KontolaDuplogArtikla = False
+        KontrolaDuplogArtikla = False
         For Each rowView In RobaDV
             row = rowView.Row
 
@@ -369,15 +369,15 @@ Partial Public Class frmTrebovanjeVise
                 Naziv = row.Item("Naziv")
                 TPoz = _findRowJedanPoJedan0(Sifra, "Sifra", DokStavkeCM, DokStavkeDV)
                 If TPoz > -1 Then
-                    KontolaDuplogArtikla = True
+                    KontrolaDuplogArtikla = True
                     Exit For
                 End If
             End If
         Next
-        If KontolaDuplogArtikla = True Then
-            KontolaDuplogArtikla = Sifra & "-" & Naziv
+        If KontrolaDuplogArtikla = True Then
+            KontrolaDuplogArtikla = Sifra & "-" & Naziv
         Else
-            KontolaDuplogArtikla = ""
+            KontrolaDuplogArtikla = ""
         End If
     End Function
 

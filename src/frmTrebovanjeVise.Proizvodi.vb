@@ -385,7 +385,7 @@ Partial Public Class frmTrebovanjeVise
             Dim sifra As Object = C1TrueDBGrid2.Columns("SifProiz").Text
             ' On a duplicate code the edit is cancelled. PRONADJENASIFRA False only stops
             ' AfterColUpdate from filling in the name and materials.
-            If KontolaDuplogProizvoda(sifra) = True Then
+            If KontrolaDuplogProizvoda(sifra) = True Then
                 MsgBox("Proizvod sa šifrom " + sifra + " već postoji" + Chr(13) + "u ovoj izdatnici.")
                 TrebProizvCM.Position = idxKol
                 dc = C1TrueDBGrid2.Splits(0).DisplayColumns("SifProiz")
