@@ -310,7 +310,7 @@ Partial Public Class frmRobListN
         KojaKolona = C1TrueDBGrid1.Splits(0).DisplayColumns(Trenutna).DataColumn.DataField
 
         ' TipPoreza takes only Enter, so its value cannot be typed.
-        If e.KeyChar <> Chr(13) Then
+        If e.KeyChar <> Chr(Keys.Enter) Then
             If KojaKolona = "TipPoreza" Then e.Handled = True
         End If
         ' A typed comma becomes a decimal point added at the end of the cell text, whatever the
@@ -329,7 +329,7 @@ Partial Public Class frmRobListN
             e.Handled = True
             ' KeyDown runs before KeyPress, so c1keykod holds this key. Keys 8 and 46 (Backspace
             ' and Delete) do not extend the string.
-            If c1keykod = 8 Or c1keykod = 46 Or e.KeyChar = Chr(13) Then Exit Sub
+            If c1keykod = Keys.Back Or c1keykod = Keys.Delete Or e.KeyChar = Chr(Keys.Enter) Then Exit Sub
             _searchString = _searchString & e.KeyChar
 
 
@@ -373,15 +373,15 @@ Partial Public Class frmRobListN
         End If
 
         ' These columns are filled from lookup dialogs, so only Enter gets through.
-        If (KojaKolona = "RobUsl") And e.KeyChar <> Chr(13) Then e.Handled = True
-        If (KojaKolona = "Marka") And e.KeyChar <> Chr(13) Then e.Handled = True
-        If (KojaKolona = "Model") And e.KeyChar <> Chr(13) Then e.Handled = True
-        If (KojaKolona = "TipAuta") And e.KeyChar <> Chr(13) Then e.Handled = True
-        If (KojaKolona = "BojaG") And e.KeyChar <> Chr(13) Then e.Handled = True
+        If (KojaKolona = "RobUsl") And e.KeyChar <> Chr(Keys.Enter) Then e.Handled = True
+        If (KojaKolona = "Marka") And e.KeyChar <> Chr(Keys.Enter) Then e.Handled = True
+        If (KojaKolona = "Model") And e.KeyChar <> Chr(Keys.Enter) Then e.Handled = True
+        If (KojaKolona = "TipAuta") And e.KeyChar <> Chr(Keys.Enter) Then e.Handled = True
+        If (KojaKolona = "BojaG") And e.KeyChar <> Chr(Keys.Enter) Then e.Handled = True
         ' Proizvodac is locked the same way only when VRZ_AUTOSERVIS is True.
         If ZDekl.VRZ_AUTOSERVIS = True Then
-            If (KojaKolona = "Proizvodac") And e.KeyChar <> Chr(13) Then e.Handled = True
+            If (KojaKolona = "Proizvodac") And e.KeyChar <> Chr(Keys.Enter) Then e.Handled = True
         End If
-        If (KojaKolona = "OblikKaroserije") And e.KeyChar <> Chr(13) Then e.Handled = True
+        If (KojaKolona = "OblikKaroserije") And e.KeyChar <> Chr(Keys.Enter) Then e.Handled = True
     End Sub
 End Class
