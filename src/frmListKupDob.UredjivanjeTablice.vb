@@ -505,7 +505,7 @@ Partial Public Class frmListKupDob
             e.Handled = True
 
             ' When c1keykod is 8 or 46, the key is swallowed without extending the search.
-            If ZDekl.c1keykod = 8 Or ZDekl.c1keykod = 46 Or e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Enter) Then
+            If ZDekl.c1keykod = Keys.Back Or ZDekl.c1keykod = Keys.Delete Or e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Enter) Then
                 Exit Sub
             End If
 
@@ -572,7 +572,7 @@ Partial Public Class frmListKupDob
                 End If
 
 
-                If ZDekl.c1keykod = 8 Or ZDekl.c1keykod = 46 Or e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Enter) Then
+                If ZDekl.c1keykod = Keys.Back Or ZDekl.c1keykod = Keys.Delete Or e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Enter) Then
                     Exit Sub
                 End If
 
