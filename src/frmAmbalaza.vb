@@ -3,11 +3,11 @@ Public Class frmAmbalaza
         ' Comma and dot both become a dot, so either key gives one separator.
         If e.KeyChar = ","c Or e.KeyChar = "."c Then
             e.KeyChar = "."c
-        ElseIf Not IsNumeric(e.KeyChar) And e.KeyChar <> Chr(8) Then
+        ElseIf Not IsNumeric(e.KeyChar) And e.KeyChar <> Chr(Keys.Back) Then
             e.Handled = True
         End If
         ' Enter is suppressed above but still reaches here, since KeyChar is unchanged.
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = Chr(Keys.Enter) Then
             btnOK_Click(sender, e)
             e.Handled = True
         End If
