@@ -463,7 +463,7 @@ Partial Public Class frmTFirma
 
         If e.KeyChar = "," Or e.KeyChar = "." Then
             e.KeyChar = "."
-        ElseIf Not IsNumeric(e.KeyChar) And (e.KeyChar <> Chr(8)) Then
+        ElseIf Not IsNumeric(e.KeyChar) And (e.KeyChar <> Chr(Keys.Back)) Then
             e.Handled = True
         End If
     End Sub
@@ -477,7 +477,7 @@ Partial Public Class frmTFirma
 
         If e.KeyChar = "," Or e.KeyChar = "." Then
             e.KeyChar = "."
-        ElseIf Not IsNumeric(e.KeyChar) And (e.KeyChar <> Chr(8)) Then
+        ElseIf Not IsNumeric(e.KeyChar) And (e.KeyChar <> Chr(Keys.Back)) Then
             e.Handled = True
         End If
     End Sub
@@ -489,7 +489,7 @@ Partial Public Class frmTFirma
 
         If e.KeyChar = "," Or e.KeyChar = "." Then
             e.KeyChar = "."
-        ElseIf Not IsNumeric(e.KeyChar) And (e.KeyChar <> Chr(8)) Then
+        ElseIf Not IsNumeric(e.KeyChar) And (e.KeyChar <> Chr(Keys.Back)) Then
             e.Handled = True
         End If
 
