@@ -295,8 +295,8 @@ Greska:
 
         ' If the label template file is missing, it is created first, so ProcitajZebru can find
         ' it.
-        Dim ppppp = TekPath + "\ZEBRA.DAT"
-        If File.Exists(ppppp) = False Then
+        Dim putanjaZebre = TekPath + "\ZEBRA.DAT"
+        If File.Exists(putanjaZebre) = False Then
             FormirajZebru()
         End If
 
