@@ -3,7 +3,7 @@ Option Explicit On
 Partial Public Class frmTFirma
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmTTFirma_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTFirma_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
 
             Dim prefBaze As Object
