@@ -30,10 +30,10 @@ Partial Public Class frmListKupDob
                 = DialogResult.No Then Exit Sub
                 Cursor.Current = Cursors.WaitCursor
                 pronadjen = ListPartCM.Current
-                ' BišiKontaKupDob runs only when the row has a StrBroj. A DBNull StrBroj skips it
+                ' BrišiKontaKupDob runs only when the row has a StrBroj. A DBNull StrBroj skips it
                 ' and deletes only the row.
                 nemaDec = IsDBNull(pronadjen.Item("StrBroj"))
-                If Not nemaDec Then BišiKontaKupDob(pronadjen.Item("StrBroj"))
+                If Not nemaDec Then BrišiKontaKupDob(pronadjen.Item("StrBroj"))
                 ' Delete only marks the row. The removal reaches storage through SpremiDataSet, so
                 ' that call must come before RefreshTable reloads the table.
                 pronadjen.Delete()

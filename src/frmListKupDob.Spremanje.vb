@@ -280,7 +280,7 @@ Partial Public Class frmListKupDob
         End If
     End Sub
 
-    Public Sub BišiKontaKupDob(ByVal TStrBrojPartnera)
+    Public Sub BrišiKontaKupDob(ByVal TStrBrojPartnera)
         Dim DRV1 As DataRowView
         Dim DV1 As DataView
         Dim DR1 As DataRow
@@ -405,7 +405,7 @@ Partial Public Class frmListKupDob
 
     End Sub
 
-    Private Sub listafirmi_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
+    Private Sub frmListKupDob_HelpButtonClicked(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         Button8_Click(sender, e)
         e.Cancel = True
     End Sub

@@ -271,11 +271,11 @@ Partial Public Class frmListKupDob
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
 
         Dim colone As C1DisplayColumn
-        Dim sutknaj As Object
+        Dim IndeksStupca As Object
         colone = C1TrueDBGrid1.Splits(0).DisplayColumns("Tel")
-        sutknaj = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(colone)
-        MsgBox(sutknaj.ToString)
-        C1TrueDBGrid1.Col = sutknaj
+        IndeksStupca = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(colone)
+        MsgBox(IndeksStupca.ToString)
+        C1TrueDBGrid1.Col = IndeksStupca
     End Sub
 
     Private Sub C1TrueDBGrid1_BeforeInsert(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.CancelEventArgs) Handles C1TrueDBGrid1.BeforeInsert
