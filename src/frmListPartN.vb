@@ -906,7 +906,7 @@ PFL3:
 
                 Dim brisidrv As DataRowView
                 brisidrv = ListPartCM.Current
-                Call BišiKontaKupDob(brisidrv("StrBroj"))
+                Call BrišiKontaKupDob(brisidrv("StrBroj"))
                 brisidrv.Delete()
                 If Me.TipSiR = SIROKO Then
                     dc = C1TrueDBGrid1.Splits(0).DisplayColumns("Broj")
@@ -1441,7 +1441,7 @@ PFL3:
         End If
     End Sub
 
-    Sub BišiKontaKupDob(ByVal TStrBrojPartnera As Object)
+    Sub BrišiKontaKupDob(ByVal TStrBrojPartnera As Object)
         Dim Tempk2, TempK, TempK1, RetPos As Object
         If ZDekl.TIPP = 1 Then
             TempK = ZDekl.KupKonto + TStrBrojPartnera
