@@ -429,9 +429,9 @@ Public Class frmSkladista
             SklBr = tRowDV("Red_br")
 
             Dim nMX1 As Object
-            Dim MISSING3 As Object
+            Dim NemaRobe As Object
             nMX1 = "TekKol" + SklBr.ToString
-            MISSING3 = True
+            NemaRobe = True
             Dim Itm1 As DataRowView
             Dim TekKol, UItm1 As Object
             For Each Itm1 In RobaDV
@@ -441,11 +441,11 @@ Public Class frmSkladista
                     TekKol = UItm1.Item(nMX1)
                 End If
                 If TekKol > 0 Then
-                    MISSING3 = False
+                    NemaRobe = False
                     Exit For
                 End If
             Next
-            If MISSING3 = False Then
+            If NemaRobe = False Then
                 MsgBox("Ne možete obrisati skladište na kojem još ima robe.")
                 Exit Sub
             End If
