@@ -278,8 +278,7 @@ Partial Public Class frmRobListN
 
             drv = RobaCM.Current
             rrr = drv.Row
-            Dim kkk = rrr("Naziv")
-            MsgBox(kkk)
+            MsgBox(rrr("Naziv"))
         End If
     End Sub
 

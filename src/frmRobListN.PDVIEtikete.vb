@@ -409,8 +409,7 @@ Greska:
             Dim sideContents = GetFileContents(tlpk, poruka)
             If poruka = "" Then
                 tPathFajlZaStampu = tlpk
-                Dim allContents = GetFileContents(tlpk, poruka)
-                RichTextBox1.Text = allContents
+                RichTextBox1.Text = GetFileContents(tlpk, poruka)
                 RichTextBox1.Font = FFONT
             Else
                 MsgBox("Error retrieving file: " & poruka)

@@ -141,8 +141,7 @@ Partial Public Class frmRobListN
             RobaCM.Position = pos
             Dim drv0 As DataRowView = RobaCM.Current
             Dim dr0 As DataRow = drv0.Row
-            Dim tst = dr0.Item("Naziv")
-            MsgBox(tst)
+            MsgBox(dr0.Item("Naziv"))
         End If
     End Sub
 

@@ -404,8 +404,7 @@ Partial Public Class frmRobListN
         Next
         Dim ekranXX As Drawing.Point = Me.Location 'razmak od l. ruba ekrana formi
         ' Scrolling right moves the box left by HorizontalOffset so it follows the visible column.
-        Dim L = ekranXX.X + Me.C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + Zbrojka - C1TrueDBGrid1.Splits(0).HorizontalOffset - 45
-        Me.TextBox1.Left = L
+        Me.TextBox1.Left = ekranXX.X + Me.C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + Zbrojka - C1TrueDBGrid1.Splits(0).HorizontalOffset - 45
         Me.TextBox1.Width = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(NewCol).Width
     End Sub
 
