@@ -181,8 +181,7 @@ Partial Public Class frmRoba
 
 
     Private Sub C1TrueDBGrid1_HeadClick(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.ColEventArgs) Handles C1TrueDBGrid1.HeadClick
-        Dim headFieldName As Object = e.Column.DataColumn.DataField
-        ZDekl.HeadClickField = headFieldName
+        ZDekl.HeadClickField = e.Column.DataColumn.DataField
     End Sub
 
     Private Sub C1TrueDBGrid1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles C1TrueDBGrid1.KeyDown

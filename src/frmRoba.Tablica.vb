@@ -18,8 +18,7 @@ Partial Public Class frmRoba
       UpisiStanjeSaldo0()
 
       Dim dc = C1TrueDBGrid1.Splits(0).DisplayColumns("TekKolUk")
-      Dim Kol = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
-      C1TrueDBGrid1.Col = Kol
+      C1TrueDBGrid1.Col = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
 
       PrikaziKolone()
 

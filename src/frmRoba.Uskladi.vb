@@ -321,11 +321,7 @@ Partial Public Class frmRoba
 #End Region
 
     Private Sub Button1_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim abc
-        Dim SkracenaVrsta
-        abc = "aaa.mniuz.telekom.rs"
-        SkracenaVrsta = SkratiProvajdera(abc)
-        Label6.Text = SkracenaVrsta
+        Label6.Text = SkratiProvajdera("aaa.mniuz.telekom.rs")
     End Sub
 
     Private Sub Label5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label5.Click
