@@ -319,8 +319,7 @@ Partial Public Class frmListKupDob
         Cursor.Current = Cursors.WaitCursor
 
 
-        Dim TPath As String = AppDomain.CurrentDomain.SetupInformation.ApplicationBase
-        Dim PPath As String = TPath
+        Dim PPath As String = AppDomain.CurrentDomain.SetupInformation.ApplicationBase
         If MREZNIREPORTI = True Then PPath = MrezniReportiDir
         Dim FPath As String = System.IO.Directory.GetParent(PPath).FullName
         FPath = System.IO.Directory.GetParent(FPath).FullName
