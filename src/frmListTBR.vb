@@ -458,9 +458,7 @@ Public Class frmListTBR
             Dim r As DataRow
             dr = ListTbrCM.Current
             r = dr.Row
-            Dim bla
-            bla = r("Tbr")
-            MsgBox(bla)
+            MsgBox(r("Tbr"))
         End If
 
     End Sub
