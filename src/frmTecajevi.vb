@@ -293,8 +293,7 @@ Public Class frmTecajevi
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         Dim BrojStupcaC1 As Object = Me.C1TrueDBGrid1.Splits(0).DisplayColumns("Tecaj1")
-        Dim x As Object = Me.C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(BrojStupcaC1)
-        C1TrueDBGrid1.Col = x
+        C1TrueDBGrid1.Col = Me.C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(BrojStupcaC1)
         myCurrencyManager.Position = dv.Count - 1
         C1TrueDBGrid1.Focus()
 
