@@ -347,7 +347,7 @@ Partial Public Class frmRobListN
                     ZDekl.PONISTI = True
                     Exit Sub
                 End If
-                ItemDRV = DirectCast(ListUslDV.Item(ListUslDV.Count - 1), DataRowView)
+                ItemDRV = ListUslDV.Item(ListUslDV.Count - 1)
                 naziv = ItemDRV("Naziv")
                 red_br = red_br + 1
             Else
@@ -359,7 +359,7 @@ Partial Public Class frmRobListN
                 Exit Sub
             End If
             If ListUslDV.Count > 0 Then
-                ItemDRV = DirectCast(ListUslDV.Item(ListUslDV.Count - 1), DataRowView)
+                ItemDRV = ListUslDV.Item(ListUslDV.Count - 1)
                 ' Numbering relies on the last line in the view holding the highest Red_br.
                 ' Deleting a line renumbers the rest 1..n, which keeps this true.
                 zadnji_broj = ItemDRV("Red_br")

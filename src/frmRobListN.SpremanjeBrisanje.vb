@@ -184,7 +184,7 @@ Partial Public Class frmRobListN
                     Dim SelectedRowsBm As Long
                     For Each SelectedRowsBm In C1TrueDBGrid1.SelectedRows
 
-                        Dim RobaDRV_Sel As DataRowView = CType(RobaDV(SelectedRowsBm), DataRowView)
+                        Dim RobaDRV_Sel As DataRowView = RobaDV(SelectedRowsBm)
 
                         ' Codes are captured before the view is re-sorted, because the selected
                         ' positions refer to the current order.
