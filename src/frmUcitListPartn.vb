@@ -391,7 +391,7 @@ Public Class frmUcitListPartn
             ListPartDV.Sort = "Broj"
 
             If ListPartDV.Count > 0 Then
-                ListPartR = CType(ListPartDV(ListPartDV.Count - 1), DataRowView)
+                ListPartR = ListPartDV(ListPartDV.Count - 1)
                 Broj1 = ListPartR("Broj")
             Else
                 Broj1 = 0
@@ -400,7 +400,7 @@ Public Class frmUcitListPartn
             ListPartDV.RowFilter = "Tip = 2"
 
             If ListPartDV.Count > 0 Then
-                ListPartR = CType(ListPartDV(ListPartDV.Count - 1), DataRowView)
+                ListPartR = ListPartDV(ListPartDV.Count - 1)
                 Broj2 = ListPartR("Broj")
             Else
                 Broj2 = 0
@@ -409,7 +409,7 @@ Public Class frmUcitListPartn
             ListPartDV.RowFilter = "Tip = 3"
 
             If ListPartDV.Count > 0 Then
-                ListPartR = CType(ListPartDV(ListPartDV.Count - 1), DataRowView)
+                ListPartR = ListPartDV(ListPartDV.Count - 1)
                 Broj3 = ListPartR("Broj")
             Else
                 Broj3 = 0
@@ -419,7 +419,7 @@ Public Class frmUcitListPartn
             ListPartDV.Sort = "Idb"
 
             If ListPartDV.Count > 0 Then
-                ListPartR = CType(ListPartDV(ListPartDV.Count - 1), DataRowView)
+                ListPartR = ListPartDV(ListPartDV.Count - 1)
                 Rbr = ListPartR("Idb")
             Else
                 Rbr = 0
