@@ -115,7 +115,7 @@ Public Class frmListPolj
                 row.Item("Ime") = ob
                 row.Item("Naslov") = C1TrueDBGrid1.Columns.Item(ii).Caption
                 If POM <> "" Then
-                    StringLijeveZnam = CStr(Microsoft.VisualBasic.Left(POM, 1))
+                    StringLijeveZnam = Microsoft.VisualBasic.Left(POM, 1)
                     POM = Microsoft.VisualBasic.Right(POM, Microsoft.VisualBasic.Len(POM) - 1)
                 Else
                     StringLijeveZnam = 0
@@ -258,7 +258,7 @@ Public Class frmListPolj
             'ovo radim kako bih provjerio samo oznaku, u varijablu pom2 ne stavljam jer sam pretpostavio da bude prazna ako nema nijednog oznacenog  polja
             'ovo pomocu brojeva koje je zapisalno na prazno mjesto
             If FeldStr <> "" Then
-                StringLijeveZnam = CStr(Microsoft.VisualBasic.Left(FeldStr, 1))
+                StringLijeveZnam = Microsoft.VisualBasic.Left(FeldStr, 1)
                 FeldStr = Microsoft.VisualBasic.Right(FeldStr, Microsoft.VisualBasic.Len(FeldStr) - 1)
             Else
                 StringLijeveZnam = 0
@@ -289,22 +289,22 @@ Public Class frmListPolj
         TStr = ""
         If DodStr <> "" Then
             TStr = Microsoft.VisualBasic.Left(DodStr, 7)
-            Dim Znak1 As Object = CStr(Microsoft.VisualBasic.Left(TStr, 1))
+            Dim Znak1 As Object = Microsoft.VisualBasic.Left(TStr, 1)
             TStr = Microsoft.VisualBasic.Right(TStr, Microsoft.VisualBasic.Len(TStr) - 1)
 
-            Dim Znak2 As Object = CStr(Microsoft.VisualBasic.Left(TStr, 1))
+            Dim Znak2 As Object = Microsoft.VisualBasic.Left(TStr, 1)
             TStr = Microsoft.VisualBasic.Right(TStr, Microsoft.VisualBasic.Len(TStr) - 1)
 
-            Dim Znak3 As Object = CStr(Microsoft.VisualBasic.Left(TStr, 1))
+            Dim Znak3 As Object = Microsoft.VisualBasic.Left(TStr, 1)
             TStr = Microsoft.VisualBasic.Right(TStr, Microsoft.VisualBasic.Len(TStr) - 1)
 
-            Dim Znak4 As Object = CStr(Microsoft.VisualBasic.Left(TStr, 1))
+            Dim Znak4 As Object = Microsoft.VisualBasic.Left(TStr, 1)
             TStr = Microsoft.VisualBasic.Right(TStr, Microsoft.VisualBasic.Len(TStr) - 1)
 
-            Dim Znak5 As Object = CStr(Microsoft.VisualBasic.Left(TStr, 1))
+            Dim Znak5 As Object = Microsoft.VisualBasic.Left(TStr, 1)
             TStr = Microsoft.VisualBasic.Right(TStr, Microsoft.VisualBasic.Len(TStr) - 1)
 
-            Dim Znak6 As Object = CStr(Microsoft.VisualBasic.Left(TStr, 1))
+            Dim Znak6 As Object = Microsoft.VisualBasic.Left(TStr, 1)
             TStr = Microsoft.VisualBasic.Right(TStr, Microsoft.VisualBasic.Len(TStr) - 1)
 
             Dim Znak7 As Object = TStr
