@@ -38,7 +38,7 @@ Partial Public Class frmListKupDob
                 ' that call must come before RefreshTable reloads the table.
                 pronadjen.Delete()
 
-                If TipSiR = 2 Then
+                If TipSiR = SIROKO Then
                     dc = C1TrueDBGrid1.Splits(0).DisplayColumns("Broj")
                     ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
                     C1TrueDBGrid1.Col = ind
@@ -119,7 +119,7 @@ Partial Public Class frmListKupDob
                 IDPartnPartnera = 1
             End If
 
-            If TipSiR = 1 Then
+            If TipSiR = USKO Then
                 ImePartnera = ""
                 Dim frmKupDb As New frmKupDob()
                 frmKupDb.ShowDialog()

@@ -145,7 +145,7 @@ Partial Public Class frmListKupDob
 
             Me.GroupBox1.Width = 368
 
-            TipSiR = 1
+            TipSiR = USKO
             Me.C1TrueDBGrid1.AllowAddNew = False
 
             Me.Button2.Visible = True
@@ -350,7 +350,7 @@ Partial Public Class frmListKupDob
 
         Me.C1TrueDBGrid1.Focus()
 
-        TipSiR = 2
+        TipSiR = SIROKO
 
         PostaviTextBox1()
 
@@ -381,7 +381,7 @@ Partial Public Class frmListKupDob
 
         Me.C1TrueDBGrid1.Focus()
 
-        TipSiR = 1
+        TipSiR = USKO
 
         Me.TextBox1.Left = 100
         TextBox1.Width = 280

@@ -17,14 +17,14 @@ Partial Public Class frmListKupDob
         Col = C1TrueDBGrid1.Col
         TBR2 = TextBox1.Text
 
-        If TipSiR = 2 Then
+        If TipSiR = SIROKO Then
             ImePolja = C1TrueDBGrid1.Splits.Item(0).DisplayColumns(Col).DataColumn.DataField
         Else
             ImePolja = C1TrueDBGrid1.Splits.Item(0).DisplayColumns(2).DataColumn.DataField
         End If
 
         If Trim(TBR2) = "" Then Exit Sub
-        If TipSiR <> 1 Then
+        If TipSiR <> USKO Then
             TBR = Funkcije._findRowLike(TBR2, ImePolja, ListPartCM)
             If TBR = -1 Then TBR = _findRowLike2(TBR2, ImePolja, ListPartCM)
         Else

@@ -35,7 +35,7 @@ Partial Public Class frmListKupDob
 
     Private Sub C1TrueDBGrid1_RowColChange(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.RowColChangeEventArgs) Handles C1TrueDBGrid1.RowColChange
         Try
-            If TipSiR = 2 Then
+            If TipSiR = SIROKO Then
                 'ako nema tablice ne dozvoli dodavanje
                 If ListPartDV.Count = 0 Then
                     C1TrueDBGrid1.AllowAddNew = False
@@ -435,7 +435,7 @@ Partial Public Class frmListKupDob
                 ' Mode 1 is switched to the wide editing layout (TipSiR 2) so the failing cell can
                 ' be edited. The form is centred, e.g. a 1920 wide screen gives Left = (1920 -
                 ' 976) / 2 = 472.
-                If TipSiR = 1 Then
+                If TipSiR = USKO Then
                     Me.Width = 976
                     C1TrueDBGrid1.Width = 936
 
@@ -448,7 +448,7 @@ Partial Public Class frmListKupDob
                     GroupBox1.Width = 936
 
                     C1TrueDBGrid1.Focus()
-                    TipSiR = 2
+                    TipSiR = SIROKO
                     C1TrueDBGrid1.AllowAddNew = True
                     C1TrueDBGrid1.MarqueeStyle = MarqueeEnum.HighlightCell
                 End If
@@ -489,7 +489,7 @@ Partial Public Class frmListKupDob
         Dim startRow As Integer
         Dim currentRow As Integer
         Dim rowCount As Integer
-        If TipSiR = 1 Then
+        If TipSiR = USKO Then
             If e.KeyChar = Microsoft.VisualBasic.ChrW(Keys.Enter) Then
 
                 If btnPreslikaj.Enabled Then
@@ -556,7 +556,7 @@ Partial Public Class frmListKupDob
 
         End If
 
-        If TipSiR = 2 Then
+        If TipSiR = SIROKO Then
 
             If CheckBox1.Checked = False Then
                 e.Handled = True
