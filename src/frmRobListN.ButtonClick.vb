@@ -325,7 +325,7 @@ Partial Public Class frmRobListN
 
         ' In search mode every key is swallowed, and the typed characters build the search string
         ' shown in TextBox1.
-        If IZGLED = 2 Then
+        If IZGLED = IZDVAJANJE Then
             e.Handled = True
             ' KeyDown runs before KeyPress, so c1keykod holds this key. Keys 8 and 46 (Backspace
             ' and Delete) do not extend the string.
@@ -363,7 +363,7 @@ Partial Public Class frmRobListN
             Timer2.Enabled = True
         End If
 
-        If IZGLED = 1 Then 'Ovo izaziva rusenje ukoliko se probaju dodati zapisi kad nema niti jednog zapisa u bazi!!
+        If IZGLED = UREDJIVANJE Then 'Ovo izaziva rusenje ukoliko se probaju dodati zapisi kad nema niti jednog zapisa u bazi!!
             ' Other columns ignore typing until Sifra holds a non-blank value.
             If KojaKolona <> "Sifra" Then
                 Dim dr As DataRowView

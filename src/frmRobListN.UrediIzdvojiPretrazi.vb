@@ -94,7 +94,7 @@ Partial Public Class frmRobListN
 
             ' In edit mode an empty view turns off adding and locks the grid; the exit leaves the
             ' labels and text box as they were.
-            If IZGLED = 1 Then
+            If IZGLED = UREDJIVANJE Then
                 If RobaDV.Count = 0 Then
                     C1TrueDBGrid1.AllowAddNew = False
                     C1TrueDBGrid1.Splits(0).Locked = True
@@ -162,7 +162,7 @@ Partial Public Class frmRobListN
 
         pnlUredi.Visible = True
 
-        IZGLED = 1
+        IZGLED = UREDJIVANJE
 
         ' When chkOmogIzm is shown, the grid and buttons keep the state of the previous mode; it
         ' is also unchecked below.
@@ -253,7 +253,7 @@ Partial Public Class frmRobListN
         pnlPretrazi.Visible = False
         pnlUredi.Visible = False
 
-        IZGLED = 2
+        IZGLED = IZDVAJANJE
 
         C1TrueDBGrid1.AllowUpdate = False
         C1TrueDBGrid1.Style.BackColor = Color.Gainsboro
@@ -340,7 +340,7 @@ Partial Public Class frmRobListN
         pnlPretrazi.Visible = True
         pnlUredi.Visible = False
 
-        IZGLED = 3
+        IZGLED = PRETRAZIVANJE
 
 
         C1TrueDBGrid1.AllowUpdate = False
