@@ -176,7 +176,7 @@ Public Class frmListPartN
             Me.GroupBox1.Width = 368
 
 
-            Me.TipSiR = SIROKO - 1
+            Me.TipSiR = USKO
             C1TrueDBGrid1.AllowAddNew = False
             Me.Button2.Visible = True
             Me.CheckBox1.Checked = False
@@ -374,7 +374,7 @@ Public Class frmListPartN
         Me.GroupBox1.Width = 368
 
         Me.C1TrueDBGrid1.Focus()
-        Me.TipSiR = SIROKO - 1
+        Me.TipSiR = USKO
 
         Me.TextBox1.Left = 100
         Me.TextBox1.Width = 280
