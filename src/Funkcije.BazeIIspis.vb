@@ -265,9 +265,9 @@ Partial Module Funkcije
             MyWebServis.Credentials = myCredential3
             MyWebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
-            Dim bb As Object
-            bb = MyWebServis.BazaPostoji(ImeBaze, TConnStr)
-            If bb <> "5" Then
+            Dim varPostoji As Object
+            varPostoji = MyWebServis.BazaPostoji(ImeBaze, TConnStr)
+            If varPostoji <> "5" Then
                 GlobalGRESKA1 = 0
             Else
                 GlobalGRESKA1 = 5
@@ -298,17 +298,17 @@ Partial Module Funkcije
             MyWebServis.PreAuthenticate = True
             MyWebServis.Credentials = myCredential3
             MyWebServis.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-            Dim ll As Object = MyWebServis.BazaPostoji("master", T_CONNECTION_STRING)
-            If ll <> "5" Then
+            Dim varPostoji As Object = MyWebServis.BazaPostoji("master", T_CONNECTION_STRING)
+            If varPostoji <> "5" Then
                 SqlServerPostoji = False
                 ImaLiSQLServer = SqlServerPostoji
-                MsgBox(ll)
+                MsgBox(varPostoji)
                 Exit Function
             End If
             SqlServerPostoji = True
         Else
-            Dim ll As Object = DAcc.BazaPostojiLok("master", T_CONNECTION_STRING)
-            If ll = 0 Or ll = 1 Then
+            Dim varPostoji As Object = DAcc.BazaPostojiLok("master", T_CONNECTION_STRING)
+            If varPostoji = 0 Or varPostoji = 1 Then
                 SqlServerPostoji = False
                 Return SqlServerPostoji
             End If

@@ -798,8 +798,8 @@ Partial Module Funkcije
 
             '**** Temeljnice
 
-            Dim S340 As String
-            S340 = "USE " + ImeBaze + "" & vbCrLf &
+            Dim STemTipovi As String
+            STemTipovi = "USE " + ImeBaze + "" & vbCrLf &
                    "IF NOT EXISTS (SELECT * FROM " + ImeBaze + ".dbo.sysobjects " &
                    "WHERE Name = 'TemTipovi' " &
                    "AND TYPE = 'u')" & vbCrLf & "BEGIN" & vbCrLf &
@@ -821,12 +821,12 @@ Partial Module Funkcije
                 objws.PreAuthenticate = True
                 objws.Credentials = credws20
                 objws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                If objws.obaviSQLkomandu(S340, ZDekl.TConnStr) <> "5" Then
+                If objws.obaviSQLkomandu(STemTipovi, ZDekl.TConnStr) <> "5" Then
                     MsgBox("19 Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
             Else
                 'Poziva se direktno metoda iz Class Library kad radimo bez interneta
-                If DAcc.obaviSQLkomanduLok(S340, ZDekl.TConnStr) <> 5 Then
+                If DAcc.obaviSQLkomanduLok(STemTipovi, ZDekl.TConnStr) <> 5 Then
                     MsgBox("19 Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
                 End If
             End If
@@ -1120,10 +1120,10 @@ Partial Module Funkcije
             'Provjera da li postoji Shema,ako ne onda napravi
             ZDekl.ImeFajlaSch = "FinSch"
             ZDekl.ImeBazeSch = ImeBaze
-            Dim Strr As Object
-            Strr = "c:\NordazaSchemeZ\" + ZDekl.ImeFajlaSch
+            Dim pFile As Object
+            pFile = "c:\NordazaSchemeZ\" + ZDekl.ImeFajlaSch
 
-            If Not File.Exists(Strr) Then
+            If Not File.Exists(pFile) Then
                 Dim MyfrmSchema As New frmFormirajSchemu
                 MyfrmSchema.ShowDialog()
                 MyfrmSchema.Dispose()

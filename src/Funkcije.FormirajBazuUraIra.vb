@@ -1408,11 +1408,11 @@ Partial Module Funkcije
             ' read, which opens the dialog as well.
             pFile = "c:\NordazaSchemeZ\" + ImeFajlaSch
             If System.IO.File.Exists(pFile) = False Then
-                Dim fff As New frmFormirajSchemu()
+                Dim frmSch As New frmFormirajSchemu()
                 ' The dialog is modal, so the routine returns only after it closes. Dispose is
                 ' needed because a form shown with ShowDialog is not disposed when it closes.
-                fff.ShowDialog()
-                fff.Dispose()
+                frmSch.ShowDialog()
+                frmSch.Dispose()
             End If
         Catch ex As Exception
             ' Only exceptions land here, such as a failed HTTP request or an error raised by the

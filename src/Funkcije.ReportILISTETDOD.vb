@@ -100,14 +100,14 @@ Partial Module Funkcije
     ''' "" four times.
     ''' </summary>
     Sub ProcitajLISTETDOD(ByVal tLISTETDOD)
-        Dim ImeString2, ImeString1, ZLista, ii
+        Dim ImeString2, ImeString1, ZLista, PozTockaZarez
         ' A blank input leaves all seven values as they were from the previous call.
         If Trim(tLISTETDOD) = "" Then Exit Sub
         ZLista = tLISTETDOD
-        ii = InStr(ZLista, ";")
-        If ii <> 0 Then
-            ImeString1 = Left(ZLista, ii - 1)
-            ImeString2 = Right(ZLista, Len(ZLista) - ii)
+        PozTockaZarez = InStr(ZLista, ";")
+        If PozTockaZarez <> 0 Then
+            ImeString1 = Left(ZLista, PozTockaZarez - 1)
+            ImeString2 = Right(ZLista, Len(ZLista) - PozTockaZarez)
             LISTETDOD1 = ImeString1
             ZLista = ImeString2
         Else
@@ -115,10 +115,10 @@ Partial Module Funkcije
             ZLista = ""
         End If
 
-        ii = InStr(ZLista, ";")
-        If ii <> 0 Then
-            ImeString1 = Left(ZLista, ii - 1)
-            ImeString2 = Right(ZLista, Len(ZLista) - ii)
+        PozTockaZarez = InStr(ZLista, ";")
+        If PozTockaZarez <> 0 Then
+            ImeString1 = Left(ZLista, PozTockaZarez - 1)
+            ImeString2 = Right(ZLista, Len(ZLista) - PozTockaZarez)
             LISTETDOD2 = ImeString1
             ZLista = ImeString2
         Else
@@ -126,10 +126,10 @@ Partial Module Funkcije
             ZLista = ""
         End If
 
-        ii = InStr(ZLista, ";")
-        If ii <> 0 Then
-            ImeString1 = Left(ZLista, ii - 1)
-            ImeString2 = Right(ZLista, Len(ZLista) - ii)
+        PozTockaZarez = InStr(ZLista, ";")
+        If PozTockaZarez <> 0 Then
+            ImeString1 = Left(ZLista, PozTockaZarez - 1)
+            ImeString2 = Right(ZLista, Len(ZLista) - PozTockaZarez)
             LISTETDOD3 = ImeString1
             ZLista = ImeString2
         Else
@@ -137,10 +137,10 @@ Partial Module Funkcije
             ZLista = ""
         End If
 
-        ii = InStr(ZLista, ";")
-        If ii <> 0 Then
-            ImeString1 = Left(ZLista, ii - 1)
-            ImeString2 = Right(ZLista, Len(ZLista) - ii)
+        PozTockaZarez = InStr(ZLista, ";")
+        If PozTockaZarez <> 0 Then
+            ImeString1 = Left(ZLista, PozTockaZarez - 1)
+            ImeString2 = Right(ZLista, Len(ZLista) - PozTockaZarez)
             LISTETDOD4 = ImeString1
             ZLista = ImeString2
         Else
@@ -148,10 +148,10 @@ Partial Module Funkcije
             ZLista = ""
         End If
 
-        ii = InStr(ZLista, ";")
-        If ii <> 0 Then
-            ImeString1 = Left(ZLista, ii - 1)
-            ImeString2 = Right(ZLista, Len(ZLista) - ii)
+        PozTockaZarez = InStr(ZLista, ";")
+        If PozTockaZarez <> 0 Then
+            ImeString1 = Left(ZLista, PozTockaZarez - 1)
+            ImeString2 = Right(ZLista, Len(ZLista) - PozTockaZarez)
             LISTETDOD5 = ImeString1
             ZLista = ImeString2
         Else
@@ -159,10 +159,10 @@ Partial Module Funkcije
             ZLista = ""
         End If
 
-        ii = InStr(ZLista, ";")
-        If ii <> 0 Then
-            ImeString1 = Left(ZLista, ii - 1)
-            ImeString2 = Right(ZLista, Len(ZLista) - ii)
+        PozTockaZarez = InStr(ZLista, ";")
+        If PozTockaZarez <> 0 Then
+            ImeString1 = Left(ZLista, PozTockaZarez - 1)
+            ImeString2 = Right(ZLista, Len(ZLista) - PozTockaZarez)
             LISTETDOD6 = ImeString1
             ZLista = ImeString2
         Else
@@ -170,10 +170,10 @@ Partial Module Funkcije
             ZLista = ""
         End If
 
-        ii = InStr(ZLista, ";")
-        If ii <> 0 Then
-            ImeString1 = Left(ZLista, ii - 1)
-            ImeString2 = Right(ZLista, Len(ZLista) - ii)
+        PozTockaZarez = InStr(ZLista, ";")
+        If PozTockaZarez <> 0 Then
+            ImeString1 = Left(ZLista, PozTockaZarez - 1)
+            ImeString2 = Right(ZLista, Len(ZLista) - PozTockaZarez)
             LISTETDOD7 = ImeString1
             ZLista = ImeString2
         Else

@@ -27,8 +27,8 @@ Partial Module Funkcije
         Dim rpt As ReportDocument
         Dim DiskOpcije As DiskFileDestinationOptions
         Dim ExpOpcije As ExportOptions
-        Dim TackaZarez As Object
-        Dim TBaza As Object
+        Dim Nastavak As Object
+        Dim Staza As Object
         ApplicationPath = System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase
         ' The demo check runs before the status form is created, so no form is left open on this
         ' exit.
@@ -52,21 +52,21 @@ Partial Module Funkcije
         rpt.RecordSelectionFormula = ReportFormula
         ExpOpcije = New ExportOptions
         DiskOpcije = ExportOptions.CreateDiskFileDestinationOptions()
-        TackaZarez = "doc"
+        Nastavak = "doc"
         ' Only 1 (Word) and 2 (PDF) set an export format type. Any other value keeps the "doc"
         ' extension and sets no format type.
         If format = 1 Then
             ExpOpcije.ExportFormatType = CrystalDecisions.Shared.ExportFormatType.WordForWindows
-            TackaZarez = "doc"
+            Nastavak = "doc"
         End If
         If format = 2 Then
             ExpOpcije.ExportFormatType = CrystalDecisions.Shared.ExportFormatType.PortableDocFormat
-            TackaZarez = "pdf"
+            Nastavak = "pdf"
         End If
         ExpOpcije.ExportDestinationType = CrystalDecisions.Shared.ExportDestinationType.DiskFile
-        TBaza = ApplicationPath + "Log"
-        If Not Directory.Exists(TBaza) Then Directory.CreateDirectory(TBaza)
-        DiskOpcije.DiskFileName = TBaza + "\" + TFajl + "." + TackaZarez
+        Staza = ApplicationPath + "Log"
+        If Not Directory.Exists(Staza) Then Directory.CreateDirectory(Staza)
+        DiskOpcije.DiskFileName = Staza + "\" + TFajl + "." + Nastavak
         ' The mail attachment path is overwritten with each export's file name.
         Mail_AttachPath = DiskOpcije.DiskFileName
         ExpOpcije.ExportDestinationOptions = DiskOpcije

@@ -20,20 +20,20 @@ Partial Module Funkcije
    Sub spremiPostavuUBazu(ByVal tform As Object, ByVal tds As Object)
 
       Dim novi
-      Dim drvjdjelu As DataView = New DataView
-      drvjdjelu.Table = tds.Tables("Postava")
-      Dim currencyManagerJedinica As CurrencyManager = CType(tform.BindingContext(tds.Tables("Postava")), CurrencyManager)
+      Dim PostavaDV As DataView = New DataView
+      PostavaDV.Table = tds.Tables("Postava")
+      Dim PostavaCM As CurrencyManager = CType(tform.BindingContext(tds.Tables("Postava")), CurrencyManager)
 
       Dim dr As System.Data.DataRow
       Dim drv As System.Data.DataRowView
       ' An empty table gets a fresh row. Otherwise the row currently selected through the form's
       ' binding is overwritten, which need not be the first row.
-      If drvjdjelu.Count = 0 Then
+      If PostavaDV.Count = 0 Then
          novi = True
          dr = tds.Tables("Postava").NewRow
       Else
          novi = False
-         drv = CType(currencyManagerJedinica.Current, System.Data.DataRowView)
+         drv = CType(PostavaCM.Current, System.Data.DataRowView)
          dr = drv.Row
       End If
       dr.Item("ImeFirme") = ZDekl.ime_firme
@@ -91,13 +91,13 @@ Partial Module Funkcije
       dr.EndEdit()
       ' The surplus row is removed only when exactly two rows exist. Three or more are left as
       ' they are.
-      If drvjdjelu.Count = 2 Then
-         If CType(currencyManagerJedinica.List(1), System.Data.DataRowView).Row Is dr Then
-            currencyManagerJedinica.Position = 0
+      If PostavaDV.Count = 2 Then
+         If CType(PostavaCM.List(1), System.Data.DataRowView).Row Is dr Then
+            PostavaCM.Position = 0
          Else
-            currencyManagerJedinica.Position = 1
+            PostavaCM.Position = 1
          End If
-         drv = CType(currencyManagerJedinica.Current, System.Data.DataRowView)
+         drv = CType(PostavaCM.Current, System.Data.DataRowView)
          drv.Delete()
          ' This commits every pending change in the data set, so the rows no longer carry Added,
          ' Modified or Deleted states.

@@ -123,27 +123,27 @@ Partial Module Funkcije
 
     Public Function NadjiPozLikeZaBrisati(ByVal TDs, ByVal TTbl, ByVal TCol, ByVal Rijec)
 
-        Dim fand As Boolean
+        Dim Nadjen As Boolean
         Dim c As Integer
         Dim r As String
-        Dim DCou As String
+        Dim SadrzajPolja As String
         Try
 
-            fand = False
+            Nadjen = False
             r = Rijec
 
             For c = 0 To TTbl.Rows.Count - 1
                 If IsDBNull(TTbl.Rows(c).Item(TCol)) Then Continue For
-                DCou = TTbl.Rows(c).Item(TCol)
+                SadrzajPolja = TTbl.Rows(c).Item(TCol)
                 ' This is a case-sensitive prefix match in Rows order, and an empty Rijec matches
                 ' the first row. DBNull cells are skipped.
-                If Left(DCou, Len(r)) = r Then
-                    fand = True
+                If Left(SadrzajPolja, Len(r)) = r Then
+                    Nadjen = True
                     Exit For
                 End If
 
             Next c
-            If fand Then NadjiPozLikeZaBrisati = c Else NadjiPozLikeZaBrisati = -1
+            If Nadjen Then NadjiPozLikeZaBrisati = c Else NadjiPozLikeZaBrisati = -1
             Exit Function
 
         Catch Err As Exception
@@ -154,27 +154,27 @@ Partial Module Funkcije
     End Function
     Public Function NadjiPozDVLike(ByVal TDv, ByVal TField, ByVal Rijec)
         Try
-            Dim fand As Boolean
-            Dim DCou As String
+            Dim Nadjen As Boolean
+            Dim SadrzajPolja As String
             Dim r As String
             Dim c As Integer
-            fand = False
+            Nadjen = False
             ' A missing view gives -1, and so does any later error, through the Catch.
             If TDv Is Nothing Then NadjiPozDVLike = -1 : Exit Function
             r = Rijec
             For c = 0 To TDv.Count - 1
                 If Not IsDBNull(TDv(c).Item(TField)) Then
-                    DCou = TDv(c).Item(TField)
-                Else : DCou = "xxyyxx"
+                    SadrzajPolja = TDv(c).Item(TField)
+                Else : SadrzajPolja = "xxyyxx"
                 End If
                 ' This is a case-insensitive prefix match. DBNull cells are compared as a fixed
                 ' placeholder text.
-                If UCase(Left(DCou, Len(r))) = UCase(r) Then
-                    fand = True
+                If UCase(Left(SadrzajPolja, Len(r))) = UCase(r) Then
+                    Nadjen = True
                     Exit For
                 End If
             Next c
-            If fand Then NadjiPozDVLike = c Else NadjiPozDVLike = -1
+            If Nadjen Then NadjiPozDVLike = c Else NadjiPozDVLike = -1
             Exit Function
 
         Catch Err As Exception

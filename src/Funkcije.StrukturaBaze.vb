@@ -97,16 +97,16 @@ Partial Module Funkcije
 
 
         Dim PUTANJA As String = "C:\ProgramData\Microsoft\Windows\Start Menu\Programs\Microsoft SQL Server 2012"
-        Dim rett
+        Dim returnValue
 
-        rett = -1
+        returnValue = -1
         Dim folderExists As Boolean
         folderExists = Directory.Exists(PUTANJA)
         If folderExists Then
-            rett = 1
+            returnValue = 1
         End If
 
-        If rett = -1 Then
+        If returnValue = -1 Then
             SQL2012Postoji = False
         Else
             SQL2012Postoji = True
@@ -212,7 +212,7 @@ Partial Module Funkcije
         Try
             Dim LoginID As String = "sa"
             Dim NazivBaze = TImeBaze
-            Dim Cursorr = "Server=" + DeKriptiraj(":6157=5=7<<@") + "; DataBase=" + ";User Id=" + LoginID + ";" + "Password=" + DeKriptiraj("nLnw}t_O,s<") + ";"
+            Dim KonStr = "Server=" + DeKriptiraj(":6157=5=7<<@") + "; DataBase=" + ";User Id=" + LoginID + ";" + "Password=" + DeKriptiraj("nLnw}t_O,s<") + ";"
 
             Dim sql As String
 
@@ -221,7 +221,7 @@ Partial Module Funkcije
             sql = sql & " WHERE DB_NAME(database_id) = @NazivBaze"
 
 
-            Dim sqlConnection2 As New SqlConnection(Cursorr)
+            Dim sqlConnection2 As New SqlConnection(KonStr)
 
 
             Dim cmd As New SqlCommand
@@ -253,9 +253,9 @@ Partial Module Funkcije
 
             Dim targs As String
 
-            Dim Cursorr = "Server=" + DeKriptiraj(":6157=5=7<<@") + "; DataBase=" + NazivBaze + ";User Id=" + LoginID + ";" + "Password=" + DeKriptiraj("nLnw}t_O,s<") + ";"
+            Dim KonStr = "Server=" + DeKriptiraj(":6157=5=7<<@") + "; DataBase=" + NazivBaze + ";User Id=" + LoginID + ";" + "Password=" + DeKriptiraj("nLnw}t_O,s<") + ";"
 
-            sqlConnection1 = New SqlConnection(Cursorr)
+            sqlConnection1 = New SqlConnection(KonStr)
             sqlConnection1.Open()
             cmd = New SqlCommand
             cmd.Connection = sqlConnection1

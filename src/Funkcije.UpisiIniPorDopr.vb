@@ -9,8 +9,8 @@ Partial Module Funkcije
         Dim MtrString(2), NzvTbls(2) As String
         Dim KonStrListe As Object
         Dim red1, red2 As DataRow
-        Dim ddd1, ddd2 As DataView
-        Dim dReg1, dReg2 As CurrencyManager
+        Dim PorDoprDV, PlaKonstanteDV As DataView
+        Dim PorDoprCM, PlaKonstanteCM As CurrencyManager
         Dim ovaKorisIme As NetworkCredential
 
         If TImeKrsnk <> "Extol" Then
@@ -45,27 +45,27 @@ Partial Module Funkcije
             tDs.Merge(DAcc.XMLDataSetLok(2, MtrString, NzvTbls, IMELISTMDB, KonStrListe))
         End If
 
-        ddd1 = New DataView
-        With ddd1
+        PorDoprDV = New DataView
+        With PorDoprDV
             .Table = tDs.Tables("PorDopr")
             .AllowDelete = True
             .AllowEdit = True
             .AllowNew = True
             .RowFilter = ""
         End With
-        dReg1 = CType(TFrm.BindingContext(ddd1), CurrencyManager)
+        PorDoprCM = CType(TFrm.BindingContext(PorDoprDV), CurrencyManager)
 
-        ddd2 = New DataView
-        With ddd2
+        PlaKonstanteDV = New DataView
+        With PlaKonstanteDV
             .Table = tDs.Tables("PlaKonstante")
             .AllowDelete = True
             .AllowEdit = True
             .AllowNew = True
             .RowFilter = ""
         End With
-        dReg2 = CType(TFrm.BindingContext(ddd2), CurrencyManager)
+        PlaKonstanteCM = CType(TFrm.BindingContext(PlaKonstanteDV), CurrencyManager)
 
-        If ddd1.Count = 0 Then
+        If PorDoprDV.Count = 0 Then
 
             red1 = tDs.Tables("PorDopr").NewRow()
             red1.Item("ID") = 1
@@ -252,7 +252,7 @@ Partial Module Funkcije
             red1.EndEdit()
         End If
 
-        If ddd2.Count = 0 Then
+        If PlaKonstanteDV.Count = 0 Then
             red2 = tDs.Tables("PlaKonstante").NewRow()
             red2.Item("Red_br") = 1
             red2.Item("Sifra") = "FOsn1"
@@ -352,11 +352,11 @@ Partial Module Funkcije
             tDs.Tables("PlaKonstante").Rows.Add(red2)
             red2.EndEdit()
         End If
-        Dim TTT As Object
+        Dim PozKoefEU As Object
         'za konstantu KoefEU
 
-        TTT = _findRowJedanPoJedan0("KoefEU", "Sifra", dReg2, ddd2)
-        If TTT = -1 Then
+        PozKoefEU = _findRowJedanPoJedan0("KoefEU", "Sifra", PlaKonstanteCM, PlaKonstanteDV)
+        If PozKoefEU = -1 Then
             G_KoefEU = 20
             red2 = tDs.Tables("PlaKonstante").NewRow()
             red2.Item("Red_br") = 14
