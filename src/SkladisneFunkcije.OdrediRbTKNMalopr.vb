@@ -20,8 +20,8 @@ Partial Module SkladisneFunkcije
     Public Function OdrediRbTKNMalopr(ByVal TDatum As Object, ByVal TkDV As Object, ByVal TkCM As Object, _
                                       ByVal TIDB As Object, ByVal TIP As Object) As Object
         Dim TRbTK, TRbTK1, mfilter, mSort As Object
-        Dim Trbtkstodze As Double, Trbtkizdze As Double
-        Dim rdvTablice As DataRowView, TRbtknpoz, Tidbnadi, Tdatumstodze, TidbPrije As Object
+        Dim TRbTKNadjeni As Double, TRbTKSusjedni As Double
+        Dim rdvTablice As DataRowView, TRbtknpoz, TIdbNadjeni, TekPoz, TidbPrije As Object
 
         Try
 
@@ -64,20 +64,20 @@ Partial Module SkladisneFunkcije
                 ' with half its number, e.g. 10 gives 5.
                 If TkDV.Count <= 0 Then
                     TkDV.RowFilter = "RbTK>0 AND Tip <>3 And Tip<>19"
-                    Tdatumstodze = TkCM.Position
+                    TekPoz = TkCM.Position
                     TkCM.Position = 0
                     rdvTablice = TkCM.Current
-                    Trbtkstodze = rdvTablice.Item("RbTK")
-                    RbTK = Trbtkstodze / 2
+                    TRbTKNadjeni = rdvTablice.Item("RbTK")
+                    RbTK = TRbTKNadjeni / 2
                     RbtkZpc = 0.25
 
-                    TkCM.Position = Tdatumstodze
+                    TkCM.Position = TekPoz
                 Else
                     TkDV.Sort = "RBTK"
 
                     rdvTablice = TkDV(TkDV.Count - 1)
-                    Trbtkstodze = rdvTablice.Item("RbTK")
-                    Tidbnadi = rdvTablice.Item("Idb")
+                    TRbTKNadjeni = rdvTablice.Item("RbTK")
+                    TIdbNadjeni = rdvTablice.Item("Idb")
 
                     TkDV.RowFilter = "RbTK>0 AND Tip <>3 And Tip<>19"
                     TRbtknpoz = TkCM.Position
@@ -85,41 +85,41 @@ Partial Module SkladisneFunkcije
 
                     ' The index found in TkDV is used as a TkCM position, so TkCM must show TkDV's
                     ' rows in the same order.
-                    TRbTK1 = TkDV.Find(Tidbnadi)
+                    TRbTK1 = TkDV.Find(TIdbNadjeni)
 
                     If TRbTK1 > -1 Then
                         TRbTK = TkDV
                         ' The dated neighbour is the last row, so the entry follows it: 9 gives
                         ' RbTK 10 and RbtkZpc 9.5.
                         If TRbTK1 = TkCM.Count - 1 Then
-                            RbTK = Trbtkstodze + 1
-                            RbtkZpc = Trbtkstodze + 0.5
+                            RbTK = TRbTKNadjeni + 1
+                            RbtkZpc = TRbTKNadjeni + 0.5
                         Else
 
                             TkCM.Position = TRbTK1
                             rdvTablice = TkCM.Current
-                            Trbtkstodze = rdvTablice.Item("RbTK")
+                            TRbTKNadjeni = rdvTablice.Item("RbTK")
                             TidbPrije = rdvTablice.Item("Idb")
                             If TRbTK1 = 0 Then
                                 ' When the neighbour is the first row, its number is cut to a
                                 ' fifth: 10 with next 14 gives 2, so RbTK 8 and RbtkZpc 5.
-                                Trbtkstodze = Trbtkstodze / 5.0#
+                                TRbTKNadjeni = TRbTKNadjeni / 5.0#
                             Else
                                 ' If the neighbour is the entry being placed, the row before it
                                 ' becomes the lower bound instead.
                                 If TidbPrije = TIDB Then
                                     TkCM.Position = TRbTK1 - 1
                                     rdvTablice = TkCM.Current
-                                    Trbtkstodze = rdvTablice.Item("RbTK")
+                                    TRbTKNadjeni = rdvTablice.Item("RbTK")
                                 End If
                             End If
                             TkCM.Position = TRbTK1 + 1
                             rdvTablice = TkCM.Current
-                            Trbtkizdze = rdvTablice.Item("RbTK")
+                            TRbTKSusjedni = rdvTablice.Item("RbTK")
 
                             ' Midpoint of the gap, e.g. 4 and 6 give RbTK 5 and RbtkZpc 4.5.
-                            RbTK = Trbtkstodze + (Trbtkizdze - Trbtkstodze) / 2
-                            RbtkZpc = Trbtkstodze + (Trbtkizdze - Trbtkstodze) / 4
+                            RbTK = TRbTKNadjeni + (TRbTKSusjedni - TRbTKNadjeni) / 2
+                            RbtkZpc = TRbTKNadjeni + (TRbTKSusjedni - TRbTKNadjeni) / 4
                         End If
                     End If
                     ' Restores the caller's current row.
@@ -140,21 +140,21 @@ Partial Module SkladisneFunkcije
                     If TRbTK1 = 0 Then
                         TkCM.Position = TRbTK1
                         rdvTablice = TkCM.Current
-                        Trbtkstodze = rdvTablice.Item("RbTK")
-                        RbTK = Trbtkstodze / 2
-                        RbtkZpc = Trbtkstodze / 4
+                        TRbTKNadjeni = rdvTablice.Item("RbTK")
+                        RbTK = TRbTKNadjeni / 2
+                        RbtkZpc = TRbTKNadjeni / 4
                     Else
                         TkCM.Position = TRbTK1
                         rdvTablice = TkCM.Current
-                        Trbtkstodze = rdvTablice.Item("RbTK")
+                        TRbTKNadjeni = rdvTablice.Item("RbTK")
                         TkCM.Position = TRbTK1 - 1
                         rdvTablice = TkCM.Current
-                        Trbtkizdze = rdvTablice.Item("RbTK")
+                        TRbTKSusjedni = rdvTablice.Item("RbTK")
 
                         ' Midpoint between the previous row and TIDB, e.g. 8 and 12 give 10 and
                         ' RbtkZpc 9.
-                        RbTK = Trbtkizdze + (Trbtkstodze - Trbtkizdze) / 2
-                        RbtkZpc = Trbtkizdze + (Trbtkstodze - Trbtkizdze) / 4
+                        RbTK = TRbTKSusjedni + (TRbTKNadjeni - TRbTKSusjedni) / 2
+                        RbtkZpc = TRbTKSusjedni + (TRbTKNadjeni - TRbTKSusjedni) / 4
                     End If
                 End If
             End If

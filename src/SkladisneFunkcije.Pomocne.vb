@@ -4,14 +4,14 @@ Option Explicit On
 Imports System.Data.OleDb
 Imports C1.Win.C1TrueDBGrid
 Partial Module SkladisneFunkcije
-	Public Sub BrisiTabluNivelacija(ByVal TTTableNiv As Object, ByVal TSifra As Object, ByVal TF As Object)
+	Public Sub BrisiTabluNivelacija(ByVal TTableNiv As Object, ByVal TSifra As Object, ByVal TF As Object)
 		On Error Resume Next
 		Dim MCBr As CurrencyManager
 		Dim oDvBrNiv As Object = New DataView
 		Dim i, X
 
 
-		oDvBrNiv.Table = TTTableNiv
+		oDvBrNiv.Table = TTableNiv
 		oDvBrNiv.RowFilter = "Sifra='" + TSifra + "'"
 
 		MCBr = TF.BindingContext(oDvBrNiv)
@@ -28,7 +28,7 @@ Partial Module SkladisneFunkcije
 		Next i
 		' This commits the deletions, so the removed rows leave the table and carry no pending
 		' change.
-		TTTableNiv.AcceptChanges()
+		TTableNiv.AcceptChanges()
 	End Sub
 
 	Public Sub IzracunajIUpisiNV(ByVal TTKDV As Object, ByVal TDSDV As Object)

@@ -218,16 +218,16 @@ Partial Module SkladisneFunkcije
 
         Dim PozTK As Object = TTKDV.Find(TIDB)
         If PozTK > -1 Then
-            Dim TTTras As DataRowView
-            TTTras = TTKDV.Item(PozTK)
+            Dim RowTK As DataRowView
+            RowTK = TTKDV.Item(PozTK)
             If Dekl.IDBNivelacijeZaRn = Nothing Then
                 Dekl.IDBNivelacijeZaRn = 0
             End If
             ' The value is written only when it differs, so unchanged rows are not marked as
             ' modified.
-            If TTTras("IDBZPC") <> Dekl.IDBNivelacijeZaRn Then
-                TTTras("IDBZPC") = Dekl.IDBNivelacijeZaRn
-                TTTras.EndEdit()
+            If RowTK("IDBZPC") <> Dekl.IDBNivelacijeZaRn Then
+                RowTK("IDBZPC") = Dekl.IDBNivelacijeZaRn
+                RowTK.EndEdit()
             End If
         End If
         TDSDV.Sort = Tsort
