@@ -599,7 +599,7 @@ Public Class frmPocetak
 
 
 
-            Dim prekoSansa
+            Dim varPostoji
             Dim PostojiMDB
 
 
@@ -719,11 +719,11 @@ Public Class frmPocetak
             End If
 
             If PREKO_WEB_SERVISA = True Then
-                prekoSansa = ws.BazaPostoji(IMEUIMDB, TConnStr)
+                varPostoji = ws.BazaPostoji(IMEUIMDB, TConnStr)
             Else
-                prekoSansa = DAcc.BazaPostojiLok(IMEUIMDB, TConnStr)
+                varPostoji = DAcc.BazaPostojiLok(IMEUIMDB, TConnStr)
             End If
-            If prekoSansa = 0 Or prekoSansa = 1 Then
+            If varPostoji = 0 Or varPostoji = 1 Then
                 fSTATUS.Show("Formiram bazu podataka " & IMEUIMDB)
                 FormirajBazuUraIra(IMEUIMDB)
             End If
@@ -1734,12 +1734,12 @@ Public Class frmPocetak
 
 
     Private Sub lblJezik_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblJezik.Click
-        Dim xx = JEZIK
+        Dim StariJezik = JEZIK
         Dim fJezici As New frmJezici
         fJezici.ShowDialog()
         fJezici.Dispose()
-        If JEZIK <> xx Then
-            Prevedi(Me, xx, JEZIK)
+        If JEZIK <> StariJezik Then
+            Prevedi(Me, StariJezik, JEZIK)
         End If
 
     End Sub
