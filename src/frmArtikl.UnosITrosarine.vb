@@ -408,10 +408,10 @@ Partial Public Class frmArtikl
     ''' </summary>
     Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
         ZDekl.PRESLIKAJ = True
-        Dim frm4 As New frmGrupe
-        frm4.ShowDialog()
+        Dim frm As New frmGrupe
+        frm.ShowDialog()
         ' A form shown with ShowDialog is not disposed when it closes, hence the explicit Dispose.
-        frm4.Dispose()
+        frm.Dispose()
         ' On cancel the group box is cleared rather than left with its old value.
         If ZDekl.PONISTI = False Then
             txtGrupa.Text = Dekl.PreslSifraGrupe
@@ -599,9 +599,9 @@ Partial Public Class frmArtikl
     Private Sub Button11_Click(sender As System.Object, e As System.EventArgs) Handles Button11.Click
         ZDekl.PRESLIKAJ = True
         ZDekl.PreslTIPTBL = 1
-        Dim frm4 As New frmStopeTrošarina
-        frm4.ShowDialog()
-        frm4.Dispose()
+        Dim frm As New frmStopeTrošarina
+        frm.ShowDialog()
+        frm.Dispose()
         If ZDekl.PONISTI = False Then
             TextBox1.Text = ZDekl.preslStopaPPotr
             TextBox1.Focus()
@@ -617,9 +617,9 @@ Partial Public Class frmArtikl
         ' The current CO2 text is put into ZDekl before ShowDialog so it is in place while the
         ' dialog runs.
         ZDekl.TCO2 = txtCO2.Text
-        Dim frm4 As New frmStopeTrošarina
-        frm4.ShowDialog()
-        frm4.Dispose()
+        Dim frm As New frmStopeTrošarina
+        frm.ShowDialog()
+        frm.Dispose()
 
         If ZDekl.PONISTI = False Then
             ' tTipTros3 = 1 returns a percentage rate in preslStopaPPotr and shows lblP3. A value
@@ -652,9 +652,9 @@ Partial Public Class frmArtikl
         ZDekl.PRESLIKAJ = True
         ZDekl.PreslTIPTBL = 2
         ZDekl.TCO2 = txtCO2.Text
-        Dim frm4 As New frmStopeTrošarina
-        frm4.ShowDialog()
-        frm4.Dispose()
+        Dim frm As New frmStopeTrošarina
+        frm.ShowDialog()
+        frm.Dispose()
         If ZDekl.PONISTI = False Then
             If ZDekl.tTipTros2 = 1 Then
                 TextBox2.Text = ZDekl.preslStopaPPotr
@@ -684,9 +684,9 @@ Partial Public Class frmArtikl
     Private Sub Button8_Click(sender As System.Object, e As System.EventArgs) Handles Button8.Click
         ZDekl.PRESLIKAJ = True
         ZDekl.PreslTIPTBL = 4
-        Dim frm4 As New frmStopeTrošarina
-        frm4.ShowDialog()
-        frm4.Dispose()
+        Dim frm As New frmStopeTrošarina
+        frm.ShowDialog()
+        frm.Dispose()
         If ZDekl.PONISTI = False Then
             TextBox4.Text = ZDekl.preslStopaPPotr
             TextBox4.Focus()
@@ -698,9 +698,9 @@ Partial Public Class frmArtikl
     Private Sub Button7_Click(sender As System.Object, e As System.EventArgs) Handles Button7.Click
         ZDekl.PRESLIKAJ = True
         ZDekl.PreslTIPTBL = 5
-        Dim frm4 As New frmStopeTrošarina
-        frm4.ShowDialog()
-        frm4.Dispose()
+        Dim frm As New frmStopeTrošarina
+        frm.ShowDialog()
+        frm.Dispose()
         If ZDekl.PONISTI = False Then
             TextBox5.Text = ZDekl.preslStopaPPotr
             TextBox5.Focus()
