@@ -117,12 +117,12 @@ Partial Class frmRobListN
     ''' <summary>frmUcitListArt writes into the list database, so the list is saved first and Roba reloaded after.</summary>
     Private Sub btnUcitaj_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUcitaj.Click
         SpremiDataSet()
-        Dim Ss = RobaDV.Sort
+        Dim OldSort = RobaDV.Sort
         Dim F As New frmUcitListArt
         F.ShowDialog()
         F.Dispose()
         RefreshTable(dsRobList, "Roba", TConnStr3, ZDekl.IMELISTMDB, StrSQLListe(1))
-        RobaDV.Sort = Ss
+        RobaDV.Sort = OldSort
         C1TrueDBGrid1.Focus()
     End Sub
 
