@@ -77,7 +77,7 @@ Partial Public Class frmRadniNalog
 	End Sub
 	Private Sub btnBrisi_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBrisi.Click
 		Try
-			Dim olda As DataRowView
+			Dim tDRV As DataRowView
 			Dim drv As DataRowView
 			Dim dRow As DataRow
 			Dim TPP
@@ -99,8 +99,8 @@ Partial Public Class frmRadniNalog
 			MOZEDODAJ = False
 			drv.Delete()
 			TPP = 1
-			For Each olda In RadniNaloziDV
-				dRow = olda.Row
+			For Each tDRV In RadniNaloziDV
+				dRow = tDRV.Row
 				dRow("Rb") = TPP
 				dRow.EndEdit()
 				TPP = TPP + 1

@@ -161,34 +161,34 @@ Partial Public Class frmRadniNalog
         ' compute the change.
         PrevKol = drv("Kolicina")
         Dim M
-        Dim xxx
+        Dim NazivPolja
         Dim xPoz
 
         M = Me.C1TrueDBGrid1.Col
-        xxx = Me.C1TrueDBGrid1.Splits(0).DisplayColumns.Item(M).DataColumn.DataField
+        NazivPolja = Me.C1TrueDBGrid1.Splits(0).DisplayColumns.Item(M).DataColumn.DataField
 
-        If xxx = "Sifra" Then
+        If NazivPolja = "Sifra" Then
             xPoz = Me.C1TrueDBGrid1.Left + Me.C1TrueDBGrid1.RecordSelectorWidth + 2 + Me.C1TrueDBGrid1.Splits(0).DisplayColumns("Rb").Width
         End If
-        If xxx = "Naziv" Then
+        If NazivPolja = "Naziv" Then
             xPoz = Me.C1TrueDBGrid1.Left + Me.C1TrueDBGrid1.RecordSelectorWidth + Me.C1TrueDBGrid1.Splits(0).DisplayColumns(0).Width + 5 + Me.C1TrueDBGrid1.Splits(0).DisplayColumns("Rb").Width + 30
         End If
 
         ' The lookup table is placed one row height plus 4 below the top of the current row, just
         ' under the edited cell.
-        Dim yyy = Me.C1TrueDBGrid1.Top + Me.C1TrueDBGrid1.RowTop(C1TrueDBGrid1.Row) + 1 * Me.C1TrueDBGrid1.RowHeight + 4
+        Dim yPoz = Me.C1TrueDBGrid1.Top + Me.C1TrueDBGrid1.RowTop(C1TrueDBGrid1.Row) + 1 * Me.C1TrueDBGrid1.RowHeight + 4
 
-        Me.Table3.Location = New Point(xPoz, yyy)
+        Me.Table3.Location = New Point(xPoz, yPoz)
     End Sub
 
     Private Sub C1TrueDBGrid1_BeforeColUpdate(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.BeforeColUpdateEventArgs) Handles C1TrueDBGrid1.BeforeColUpdate
         If Me.Table3.Visible = True Then Exit Sub
         Dim N
-        Dim xxx
+        Dim NazivPolja
         N = C1TrueDBGrid1.Col
-        xxx = Me.C1TrueDBGrid1.Splits(0).DisplayColumns.Item(N).DataColumn.DataField
+        NazivPolja = Me.C1TrueDBGrid1.Splits(0).DisplayColumns.Item(N).DataColumn.DataField
 
-        If xxx = "Sifra" Then
+        If NazivPolja = "Sifra" Then
             Dim Pozicija = RadniNaloziCM.Position
             Dim tSifra = Me.C1TrueDBGrid1.Columns("Sifra").Text
             ' KontrolaSifre reports failure through ZDekl.PONISTI. Cancelling keeps the cell in
@@ -217,13 +217,13 @@ Partial Public Class frmRadniNalog
 
         Dim X
         Dim c
-        Dim xxx
+        Dim Pozicija
         Dim frmListN As frmRobListN
         Dim drv As DataRowView
         Dim drB As DataRow
         Dim RBTABELE
 
-        xxx = RadniNaloziCM.Position
+        Pozicija = RadniNaloziCM.Position
 
         ' When the grid's add-new row is current, a real row is created first. It takes its Rb
         ' from the ZadRedBr field as last set.
@@ -237,7 +237,7 @@ Partial Public Class frmRadniNalog
             End If
             DodajPrazanRed()
             RadniNaloziCM.Position = RadniNaloziDV.Count
-            xxx = RadniNaloziCM.Position
+            Pozicija = RadniNaloziCM.Position
         End If
 
         X = Me.C1TrueDBGrid1.Col
@@ -261,7 +261,7 @@ Partial Public Class frmRadniNalog
                     'ovdje treba popuniti ćelije
                     If Dekl.TIPPRESLIKAVANJA = 1 Then
                         'TIPPRESLIKAVANJA = 1 samo ispod šifre
-                        RadniNaloziCM.Position = xxx
+                        RadniNaloziCM.Position = Pozicija
                         drv = RadniNaloziCM.Current
                         drv("Sifra") = Dekl.preslSifra
                         drv("Naziv") = Dekl.preslNaziv
@@ -355,13 +355,13 @@ Partial Public Class frmRadniNalog
 
     Private Sub C1TrueDBGrid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles C1TrueDBGrid1.KeyPress
         Dim N
-        Dim xxx
+        Dim NazivPolja
         Dim TD, TR
 
         N = Me.C1TrueDBGrid1.Col
 
-        xxx = Me.C1TrueDBGrid1.Columns.Item(N).datafield
-        If xxx = "Sifra" Then
+        NazivPolja = Me.C1TrueDBGrid1.Columns.Item(N).datafield
+        If NazivPolja = "Sifra" Then
             If Me.C1TrueDBGrid1.Splits(0, 0).DisplayColumns("Sifra").Locked = True Then
                 e.Handled = True
             End If
