@@ -171,16 +171,16 @@ Partial Public Class frmRadniNalogVise
         Dim kol
         Try
             kol = C1TrueDBGrid2.Col
-            Dim PreslikajURed As Object
-            PreslikajURed = C1TrueDBGrid2.Columns(kol).datafield
+            Dim NazivPolja As Object
+            NazivPolja = C1TrueDBGrid2.Columns(kol).datafield
 
-            Dim Red2, vrati2
-            Red2 = RadNalProizvDV.Count
+            Dim BrRedova, TRow
+            BrRedova = RadNalProizvDV.Count
             With C1TrueDBGrid2
-                vrati2 = .Row
+                TRow = .Row
             End With
             ' Row equal to Count is the add-new line past the last data row.
-            If vrati2 = Red2 Then
+            If TRow = BrRedova Then
                 btnDodProizv_Click(sender, e)
                 C1TrueDBGrid2.LeftCol = 0
                 Exit Sub
@@ -196,7 +196,7 @@ Partial Public Class frmRadniNalogVise
                 C1TrueDBGrid2.Splits(0, 0).DisplayColumns("SifProiz").Locked = False
                 Exit Sub
             Else
-                If PreslikajURed = "SifProiz" Then
+                If NazivPolja = "SifProiz" Then
                     Dim provjera2
                     provjera2 = C1TrueDBGrid2.Columns("SifProiz").Text
                     If C1TrueDBGrid2.AddNewMode = C1.Win.C1TrueDBGrid.AddNewModeEnum.AddNewCurrent Then
@@ -213,7 +213,7 @@ Partial Public Class frmRadniNalogVise
                             C1TrueDBGrid2.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.SolidCellBorder
                         End If
                     End If
-                ElseIf PreslikajURed = "Naziv" Then
+                ElseIf NazivPolja = "Naziv" Then
                     C1TrueDBGrid2.Splits(0, 0).DisplayColumns("Naziv").Locked = False
                 Else
                     Dim provjera3
@@ -230,7 +230,7 @@ Partial Public Class frmRadniNalogVise
             End If
             ' Adding rows is only allowed once at least one row exists.
             If RadNalProizvDV.Count > 0 Then
-                If C1TrueDBGrid2.Splits(0, 0).DisplayColumns.Item(PreslikajURed).locked = True Then
+                If C1TrueDBGrid2.Splits(0, 0).DisplayColumns.Item(NazivPolja).locked = True Then
                     C1TrueDBGrid2.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.HighlightCell
                 Else
                     C1TrueDBGrid2.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.SolidCellBorder
@@ -301,12 +301,12 @@ Partial Public Class frmRadniNalogVise
             RedRadNalProizv.EndEdit()
         End If
         If DodSif = True Then
-            Dim Datu2 As DataRow
+            Dim dRow As DataRow
             ' Every material line in the view is stamped with this product code.
             For Each RedRadniNalog2 As DataRowView In RadniNaloziDV
-                Datu2 = RedRadniNalog2.Row
-                Datu2("SifProiz") = txtSifraProizvoda.Text
-                Datu2.EndEdit()
+                dRow = RedRadniNalog2.Row
+                dRow("SifProiz") = txtSifraProizvoda.Text
+                dRow.EndEdit()
             Next RedRadniNalog2
         End If
     End Sub

@@ -32,8 +32,8 @@ Partial Public Class frmRadniNalogVise
                 TZapamtiRedak = RadniNaloziCM.Position
             End If
             Dim TCol As Object = C1TrueDBGrid1.Col
-            Dim ttt As Object = C1TrueDBGrid1.Columns.Item(TCol).DataField
-            If ttt = "Sifra" Then
+            Dim NazivPolja As Object = C1TrueDBGrid1.Columns.Item(TCol).DataField
+            If NazivPolja = "Sifra" Then
                 ' These shared flags must be set before the dialog opens; LISTROBUSL is set to 1
                 ' here, so the test after the dialog only fails if the dialog changed it.
                 PRESLIKAJ = True
@@ -74,7 +74,7 @@ Partial Public Class frmRadniNalogVise
                                 If IsDBNull(oznakroba.Item("Oznaka")) = False Then TOznaka = oznakroba.Item("Oznaka")
                                 If TOznaka = 1 Then
                                     Dim MaxId As Object = RadniNaloziDV.Count + 1
-                                    Dim ss As Object = ""
+                                    Dim IdsStavke As Object = ""
                                     Dim pomocna As DataRow
                                     ' The first copied item overwrites the blank last row;
                                     ' every later item gets a new row.
@@ -89,7 +89,7 @@ Partial Public Class frmRadniNalogVise
                                     pomocna.Item("Naziv") = oznakroba.Item("Naziv")
                                     pomocna.Item("Tip") = 1
                                     pomocna.Item("Idb") = IDB
-                                    pomocna.Item("Ids") = ss
+                                    pomocna.Item("Ids") = IdsStavke
                                     pomocna.Item("BrSkl") = SklBroj
                                     pomocna.Item("Naziv") = oznakroba.Item("Naziv")
                                     ' Numbering continues from the last line: with Zadnji 4 the
@@ -183,12 +183,12 @@ Partial Public Class frmRadniNalogVise
             If Table3.Visible = True Then Table3.Visible = False : UpisiPraznineURed()
 
             Dim TCol As Object = C1TrueDBGrid1.Col
-            Dim ttt As Object = C1TrueDBGrid1.Columns.Item(TCol).DataField
+            Dim NazivPolja As Object = C1TrueDBGrid1.Columns.Item(TCol).DataField
             Dim T4 As Object = RadniNaloziDV.Count
-            Dim lll As Object = C1TrueDBGrid1.Row
+            Dim TRow As Object = C1TrueDBGrid1.Row
             ' Moving onto the row just past the last one adds a row, but only while MOZEDODAJ
             ' allows it.
-            If lll = T4 And MOZEDODAJ = True Then
+            If TRow = T4 And MOZEDODAJ = True Then
                 btnDodaj_Click(sender, e)
                 C1TrueDBGrid1.LeftCol = 0
                 Exit Sub
@@ -203,7 +203,7 @@ Partial Public Class frmRadniNalogVise
             End If
             ' Sifra stays editable while empty and locks once it holds a code; the marquee style
             ' shows which state applies.
-            If ttt = "Sifra" Then
+            If NazivPolja = "Sifra" Then
                 Dim T1 As Object = C1TrueDBGrid1.Columns.Item("Sifra").Text
                 If C1TrueDBGrid1.AddNewMode = C1.Win.C1TrueDBGrid.AddNewModeEnum.AddNewCurrent Then
                     C1TrueDBGrid1.Splits.Item(0, 0).DisplayColumns("Sifra").Locked = False
@@ -215,7 +215,7 @@ Partial Public Class frmRadniNalogVise
                     C1TrueDBGrid1.Splits.Item(0, 0).DisplayColumns("Sifra").Locked = False
                     C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.SolidCellBorder
                 End If
-            ElseIf ttt = "Naziv" Then
+            ElseIf NazivPolja = "Naziv" Then
                 C1TrueDBGrid1.Splits.Item(0, 0).DisplayColumns("Naziv").Locked = False
             Else
                 Dim TSifra As Object = C1TrueDBGrid1.Columns.Item("Sifra").Text
@@ -230,7 +230,7 @@ Partial Public Class frmRadniNalogVise
 
             ' With no rows, adding through the grid is switched off.
             If RadniNaloziDV.Count > 0 Then
-                If C1TrueDBGrid1.Splits.Item(0, 0).DisplayColumns.Item(ttt).Locked = True Then
+                If C1TrueDBGrid1.Splits.Item(0, 0).DisplayColumns.Item(NazivPolja).Locked = True Then
                     C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.HighlightCell
                 Else
                     C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.SolidCellBorder
@@ -242,7 +242,7 @@ Partial Public Class frmRadniNalogVise
             End If
 
             ' SifProiz is always locked, whatever the row holds.
-            If ttt = "SifProiz" Then
+            If NazivPolja = "SifProiz" Then
                 C1TrueDBGrid1.Splits.Item(0, 0).DisplayColumns("SifProiz").Locked = True
                 C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.HighlightCell
             End If
@@ -277,9 +277,9 @@ Partial Public Class frmRadniNalogVise
 
             Dim RedniBroj As Object = 1
             For Each tDRV As DataRowView In RadniNaloziDV
-                Dim oznakroba As DataRow = tDRV.Row
-                oznakroba.Item("Rb") = RedniBroj
-                oznakroba.EndEdit()
+                Dim dRow As DataRow = tDRV.Row
+                dRow.Item("Rb") = RedniBroj
+                dRow.EndEdit()
                 RedniBroj = RedniBroj + 1
             Next
 

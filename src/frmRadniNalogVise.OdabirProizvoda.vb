@@ -9,7 +9,7 @@ Partial Public Class frmRadniNalogVise
 
         Try
 
-            Dim BrojKomada, ProsCijena, ZadnjaCij, NormaKol, RedBr, BrRedova As Object
+            Dim BrojKomada, ProsCijena, ZadnjaCij, NormaKol, RedBr, Pozicija As Object
             Dim NarKol As Object
 
             ProsCijena = 0
@@ -53,26 +53,26 @@ Partial Public Class frmRadniNalogVise
                     NormaKol = RedakN("Kolicina")
                     NarKol = BrojKomada * RedakN("Kolicina")
 
-                    BrRedova = -1
+                    Pozicija = -1
                     ZadnjaCij = 0
                     Dekl.preslJed_mj = ""
-                    BrRedova = RobaDV.Find(Dekl.preslSifra)
+                    Pozicija = RobaDV.Find(Dekl.preslSifra)
 
-                    If BrRedova > -1 Then
+                    If Pozicija > -1 Then
 
-                        Dekl.preslNaziv = RobaDV(BrRedova)!Naziv
-                        Dekl.preslArtikl = RobaDV(BrRedova)!Artikl
-                        Dekl.preslSpec = RobaDV(BrRedova)!Spec
-                        Dekl.preslJed_mj = RobaDV(BrRedova)!Jed_mj
+                        Dekl.preslNaziv = RobaDV(Pozicija)!Naziv
+                        Dekl.preslArtikl = RobaDV(Pozicija)!Artikl
+                        Dekl.preslSpec = RobaDV(Pozicija)!Spec
+                        Dekl.preslJed_mj = RobaDV(Pozicija)!Jed_mj
 
-                        If (Not IsDBNull(RobaDV(BrRedova).Item(ZDekl.GTekKol))) Then
-                            ZDekl.PreslStanje = RobaDV(BrRedova).Item(ZDekl.GTekKol)
+                        If (Not IsDBNull(RobaDV(Pozicija).Item(ZDekl.GTekKol))) Then
+                            ZDekl.PreslStanje = RobaDV(Pozicija).Item(ZDekl.GTekKol)
                         Else
                             ZDekl.PreslStanje = 0
                         End If
 
-                        If (Not IsDBNull(RobaDV(BrRedova).Item(ZDekl.GTekSaldN))) Then
-                            Dekl.preslSaldoN = RobaDV(BrRedova).Item(ZDekl.GTekSaldN)
+                        If (Not IsDBNull(RobaDV(Pozicija).Item(ZDekl.GTekSaldN))) Then
+                            Dekl.preslSaldoN = RobaDV(Pozicija).Item(ZDekl.GTekSaldN)
                         Else
                             Dekl.preslSaldoN = 0
                         End If
@@ -89,8 +89,8 @@ Partial Public Class frmRadniNalogVise
                         Zapis = True
                     Else
                         Dim r As DataRowView = RadniNaloziCM.Current
-                        Dim AJ = r("Sifra")
-                        If IsDBNull(AJ) OrElse Trim(AJ) = "" Then
+                        Dim TSifra = r("Sifra")
+                        If IsDBNull(TSifra) OrElse Trim(TSifra) = "" Then
                             Zapis = False
                         Else
                             Zapis = True
@@ -243,15 +243,15 @@ Partial Public Class frmRadniNalogVise
             BindingContext(dsRadniNalog.Tables("RadniNalozi")).EndCurrentEdit()
             If (dsRadniNalog.HasChanges()) Then
                 Cursor.Current = Cursors.WaitCursor
-                Dim evvetia As New RensaVia.FenmeFen
+                Dim WebServis As New RensaVia.FenmeFen
 
                 If ZDekl.PREKO_WEB_SERVISA = True Then
 
                     Dim cre As System.Net.NetworkCredential = New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
-                    evvetia.PreAuthenticate = True
-                    evvetia.Credentials = cre
-                    evvetia.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
-                    evvetia.UpdateDst(StrSQLP(2), ZDekl.IMEMDB, "RadniNalozi", dsRadniNalog, TConnStr2)
+                    WebServis.PreAuthenticate = True
+                    WebServis.Credentials = cre
+                    WebServis.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
+                    WebServis.UpdateDst(StrSQLP(2), ZDekl.IMEMDB, "RadniNalozi", dsRadniNalog, TConnStr2)
                 Else
                     DAcc.UpdateDstLok(StrSQLP(2), ZDekl.IMEMDB, "RadniNalozi", dsRadniNalog, TConnStr2)
 

@@ -22,8 +22,8 @@ Partial Public Class frmRadniNalogVise
             'SADA BRISEMO I U RADNI1 TABELI GORNJEM GRIDU
             '...brisemo i u drugoj tabeli
             ' EDIT 21.09.2007
-            Dim RadNal12DV As New DataView
-            With RadNal12DV
+            Dim MaterijaliProizvDV As New DataView
+            With MaterijaliProizvDV
                 .Table = dsRadniNalog.Tables("RadniNalozi")
                 .AllowDelete = True
                 .AllowEdit = True
@@ -33,14 +33,14 @@ Partial Public Class frmRadniNalogVise
                 ' document, so only those lines are removed.
                 .RowFilter = "Idb=" + Str(ZDekl.IDB) + " AND SifProiz='" + TSifProizv + "'"
             End With
-            Dim rm0
-            rm0 = CType(Me.BindingContext(RadNal12DV), CurrencyManager)
+            Dim MaterijaliProizvCM
+            MaterijaliProizvCM = CType(Me.BindingContext(MaterijaliProizvDV), CurrencyManager)
             Dim i
             ' The bound is fixed once before deleting. Each Delete drops the row from the filtered
             ' view, so Current then moves to the next remaining material line of this product.
-            For i = 0 To RadNal12DV.Count - 1
+            For i = 0 To MaterijaliProizvDV.Count - 1
                 Dim TSifB As DataRowView
-                TSifB = rm0.Current
+                TSifB = MaterijaliProizvCM.Current
                 TSifB.Delete()
             Next
             ' EDIT 21.09.2007
@@ -70,15 +70,15 @@ Partial Public Class frmRadniNalogVise
     Private Sub C1TrueDBGrid2_BeforeColUpdate(ByVal sender As System.Object, ByVal e As C1.Win.C1TrueDBGrid.BeforeColUpdateEventArgs) Handles C1TrueDBGrid2.BeforeColUpdate
         'NA PROIZVODU
         Dim COL = C1TrueDBGrid2.Col
-        Dim slkj = C1TrueDBGrid2.Splits(0).DisplayColumns.Item(COL).DataColumn.DataField
-        If slkj = "SifProiz" Then
-            Dim pp = RadNalProizvCM.Position
-            Dim lkj = C1TrueDBGrid2.Columns(("SifProiz")).Text
+        Dim NazivPolja = C1TrueDBGrid2.Splits(0).DisplayColumns.Item(COL).DataColumn.DataField
+        If NazivPolja = "SifProiz" Then
+            Dim Pozicija = RadNalProizvCM.Position
+            Dim TSifProiz = C1TrueDBGrid2.Columns(("SifProiz")).Text
             ' provjerimo jel proizvod vec postoji u radnom nalogu
-            If KontrolaDuplogProizvoda(lkj) = True Then
-                MsgBox("Proizvod sa šifrom " + lkj + " već postoji" + Chr(13) + "u ovom radnom nalogu.")
+            If KontrolaDuplogProizvoda(TSifProiz) = True Then
+                MsgBox("Proizvod sa šifrom " + TSifProiz + " već postoji" + Chr(13) + "u ovom radnom nalogu.")
                 ' vrati na prethodni red kojeg si editirao
-                RadNalProizvCM.Position = pp
+                RadNalProizvCM.Position = Pozicija
                 dc = C1TrueDBGrid2.Splits(0).DisplayColumns("SifProiz")
                 ind = C1TrueDBGrid2.Splits(0).DisplayColumns.IndexOf(dc)
                 C1TrueDBGrid2.Col = ind - 1
@@ -89,7 +89,7 @@ Partial Public Class frmRadniNalogVise
                 Exit Sub
             End If
 
-            Call KontrolaSifreProiz(lkj)
+            Call KontrolaSifreProiz(TSifProiz)
 
             ' PONISTI is set by KontrolaSifreProiz. It is true when the code is not in the product
             ' list, and then the edit is cancelled.
@@ -101,7 +101,7 @@ Partial Public Class frmRadniNalogVise
             End If
 
             ' An empty code is accepted as a cleared choice, with no name lookup and no materials.
-            If Trim(lkj) = "" Then
+            If Trim(TSifProiz) = "" Then
                 e.Cancel = False
                 PRONADJENASIFRA = False
             End If
@@ -112,11 +112,11 @@ Partial Public Class frmRadniNalogVise
         'NA PROIZVODU
         Try
             Dim COL = C1TrueDBGrid2.Col
-            Dim slkj = C1TrueDBGrid2.Splits(0).DisplayColumns.Item(COL).DataColumn.DataField
+            Dim NazivPolja = C1TrueDBGrid2.Splits(0).DisplayColumns.Item(COL).DataColumn.DataField
             Dim CurSif As DataRowView
             CurSif = RadNalProizvCM.Current
 
-            If slkj = "SifProiz" Then
+            If NazivPolja = "SifProiz" Then
                 If PRONADJENASIFRA = True Then
                     CurSif.Item("Naziv") = Dekl.preslNaziv
                     ' A newly chosen product starts at quantity 1, and its materials are added at
@@ -130,7 +130,7 @@ Partial Public Class frmRadniNalogVise
                 End If
             End If
 
-            If slkj = "Kolicina" Then
+            If NazivPolja = "Kolicina" Then
                 'Napravljeno 05.02.2013
                 If IsDBNull(CurSif.Item("Kolicina")) = True Then CurSif.Item("Kolicina") = 0
                 Dim nov_kol = CurSif.Item("Kolicina")
@@ -183,7 +183,7 @@ Partial Public Class frmRadniNalogVise
         If C1TrueDBGrid2.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.HighlightCell Then
         ElseIf C1TrueDBGrid2.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.HighlightRow Then
         Else
-            Dim ppp = RadNalProizvCM.Position
+            Dim Pozicija = RadNalProizvCM.Position
             ' On the add-new row, a real blank row is added first so the chosen product has a row
             ' to go into.
             If C1TrueDBGrid2.AddNewMode = C1.Win.C1TrueDBGrid.AddNewModeEnum.AddNewCurrent Then
@@ -197,13 +197,13 @@ Partial Public Class frmRadniNalogVise
                 DodajPrazanRedProizv()
                 ' CurrencyManager clamps a position past the end to the last row.
                 RadNalProizvCM.Position = RadNalProizvDV.Count
-                ppp = RadNalProizvCM.Position
+                Pozicija = RadNalProizvCM.Position
             End If
 
             'u kojem stupcu sam onda???
             Dim COL = C1TrueDBGrid2.Col
-            Dim slkj = C1TrueDBGrid2.Columns.Item(COL).datafield
-            If slkj = "SifProiz" Then
+            Dim NazivPolja = C1TrueDBGrid2.Columns.Item(COL).datafield
+            If NazivPolja = "SifProiz" Then
                 'SAMO AKO JE U KOLONI ARTIKL
                 PRESLIKAJ = True
                 PRIKAZUJ_USLUGE = False
@@ -221,7 +221,7 @@ Partial Public Class frmRadniNalogVise
                     If KontrolaDuplogProizvoda(preslSifraProizvoda) = True Then
                         MsgBox("Proizvod sa šifrom " + preslSifraProizvoda + " već postoji" + Chr(13) + "u ovom radnom nalogu.")
                         ' vrati na prethodni red kojeg si editirao
-                        RadNalProizvCM.Position = ppp
+                        RadNalProizvCM.Position = Pozicija
                         Exit Sub
                     End If
                     'EDIT 19.06.2006
@@ -231,7 +231,7 @@ Partial Public Class frmRadniNalogVise
                     'NAPRAVILI 22.01.2007
                     'Ovo je za singl click
                     If TIPPRESLIKAVANJA = 1 Then
-                        RadNalProizvCM.Position = ppp
+                        RadNalProizvCM.Position = Pozicija
                         Dim CurRnP As DataRowView
                         CurRnP = RadNalProizvCM.Current
 
@@ -290,36 +290,36 @@ Partial Public Class frmRadniNalogVise
             If Trim(TValue) <> "" Then
                 'ako je sifra upisana u grid onda provjeravamo dal postoji u bazi ( EDIT radi 19.06.2006 )
                 Try
-                    Dim jjj = -1
+                    Dim Pozicija = -1
                     ' Find searches on RobaDV4's sort key, so that view must stay sorted by the
                     ' product code.
-                    jjj = RobaDV4.Find(TValue)
-                    If jjj > -1 Then
+                    Pozicija = RobaDV4.Find(TValue)
+                    If Pozicija > -1 Then
                         'pronasao je sifru u bazi
-                        preslSifraProizvoda = RobaDV4.Item(jjj).Item("Sifra")
-                        preslNazivProizvoda = RobaDV4.Item(jjj).Item("Naziv")
-                        preslSifra = RobaDV4.Item(jjj).Item("Sifra")
-                        preslNaziv = RobaDV4.Item(jjj).Item("Naziv")
-                        preslArtikl = RobaDV4.Item(jjj).Item("Artikl")
-                        preslSpec = RobaDV4.Item(jjj).Item("Spec")
-                        preslJed_mj = RobaDV4.Item(jjj).Item("Jed_mj")
-                        preslBarKod = RobaDV4.Item(jjj).Item("BarKod")
-                        preslPC = RobaDV4.Item(jjj).Item("PC")
-                        preslPCVal = RobaDV4.Item(jjj).Item("PCval")
-                        preslProizvodac = RobaDV4.Item(jjj).Item("Proizvodac")
+                        preslSifraProizvoda = RobaDV4.Item(Pozicija).Item("Sifra")
+                        preslNazivProizvoda = RobaDV4.Item(Pozicija).Item("Naziv")
+                        preslSifra = RobaDV4.Item(Pozicija).Item("Sifra")
+                        preslNaziv = RobaDV4.Item(Pozicija).Item("Naziv")
+                        preslArtikl = RobaDV4.Item(Pozicija).Item("Artikl")
+                        preslSpec = RobaDV4.Item(Pozicija).Item("Spec")
+                        preslJed_mj = RobaDV4.Item(Pozicija).Item("Jed_mj")
+                        preslBarKod = RobaDV4.Item(Pozicija).Item("BarKod")
+                        preslPC = RobaDV4.Item(Pozicija).Item("PC")
+                        preslPCVal = RobaDV4.Item(Pozicija).Item("PCval")
+                        preslProizvodac = RobaDV4.Item(Pozicija).Item("Proizvodac")
 
-                        preslMjera = RobaDV4.Item(jjj).Item("Mjera")
+                        preslMjera = RobaDV4.Item(Pozicija).Item("Mjera")
 
                         If preslMjera = 0 Then preslMjera = 1
 
-                        preslTipPoreza = RobaDV4.Item(jjj).Item("TipPoreza")
-                        preslPCsaPDV = RobaDV4.Item(jjj).Item("PCsaPDV")
-                        preslStopaPDV = RobaDV4.Item(jjj).Item("StopaPDV")
-                        preslMinKol = RobaDV4.Item(jjj).Item("MinKol")
-                        PreslSifraGrupe = RobaDV4.Item(jjj).Item("SifraGrupe")
+                        preslTipPoreza = RobaDV4.Item(Pozicija).Item("TipPoreza")
+                        preslPCsaPDV = RobaDV4.Item(Pozicija).Item("PCsaPDV")
+                        preslStopaPDV = RobaDV4.Item(Pozicija).Item("StopaPDV")
+                        preslMinKol = RobaDV4.Item(Pozicija).Item("MinKol")
+                        PreslSifraGrupe = RobaDV4.Item(Pozicija).Item("SifraGrupe")
 
-                        preslRobUsl = RobaDV4.Item(jjj).Item("RobUsl")
-                        preslNormativ = RobaDV4.Item(jjj).Item("Normativ")
+                        preslRobUsl = RobaDV4.Item(Pozicija).Item("RobUsl")
+                        preslNormativ = RobaDV4.Item(Pozicija).Item("Normativ")
                         PONISTI = False
                     Else
                         MsgBox("Šifre " + TValue + " nema u listi proizvoda.")

@@ -279,7 +279,7 @@ Partial Public Class frmRadniNalogVise
     End Sub
     Private Sub C1TrueDBGrid1_AfterColUpdate(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.ColEventArgs) Handles C1TrueDBGrid1.AfterColUpdate
         Dim rv As DataRowView
-        Dim o3, o4, o4a, kl, IzdKol, PretvKol, Jed_mjUslov As Object
+        Dim TCol, o4, NazivPolja, kl, IzdKol, PretvKol, Jed_mjUslov As Object
 
         Try
 
@@ -288,12 +288,12 @@ Partial Public Class frmRadniNalogVise
             If Table3.Visible Then
                 Exit Sub
             End If
-            o3 = C1TrueDBGrid1.Col
-            o4a = C1TrueDBGrid1.Splits(0).DisplayColumns(o3).DataColumn.DataField
+            TCol = C1TrueDBGrid1.Col
+            NazivPolja = C1TrueDBGrid1.Splits(0).DisplayColumns(TCol).DataColumn.DataField
             Dim pravRed, pozic, indek As Object
             rv = RadniNaloziCM.Current
 
-            If o4a = "Sifra" Then
+            If NazivPolja = "Sifra" Then
                 ' Name and unit are copied only when BeforeColUpdate accepted the code.
                 If PRONADJENASIFRA = True Then
                     rv("Naziv") = preslNaziv
@@ -307,7 +307,7 @@ Partial Public Class frmRadniNalogVise
                 End If
             End If
 
-            If o4a = "Kolicina" Then
+            If NazivPolja = "Kolicina" Then
                 If IsDBNull(rv("Kolicina")) = True Then
                     rv("Kolicina") = 0
                 End If
@@ -323,7 +323,7 @@ Partial Public Class frmRadniNalogVise
                 rv.EndEdit()
 
             End If
-            If o4a = "IzdKolN" Then
+            If NazivPolja = "IzdKolN" Then
                 If IsDBNull(rv.Item("IzdKolN")) = True Then
                     rv.Item("IzdKolN") = 0
                 End If
@@ -343,35 +343,35 @@ Partial Public Class frmRadniNalogVise
 
     Private Sub C1TrueDBGrid1_BeforeColEdit(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.BeforeColEditEventArgs) Handles C1TrueDBGrid1.BeforeColEdit
         Dim rv As DataRowView
-        Dim o3, o4a, t As Object
+        Dim TCol, NazivPolja, xPoz As Object
         rv = RadniNaloziCM.Current
         ' Kept so AfterColUpdate can work out how much the quantity changed.
         PrevKol = rv("Kolicina")
-        o3 = C1TrueDBGrid1.Col
-        o4a = C1TrueDBGrid1.Splits(0).DisplayColumns(o3).DataColumn.DataField
-        If o4a = "Sifra" Then
-            t = C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + 2 + C1TrueDBGrid1.Splits(0).DisplayColumns("Rb").Width + C1TrueDBGrid1.Splits(0).DisplayColumns("SifProiz").Width
-        ElseIf o4a = "Naziv" Then
-            t = C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + C1TrueDBGrid1.Splits(0).DisplayColumns(0).Width + 5 + C1TrueDBGrid1.Splits(0).DisplayColumns("Rb").Width + C1TrueDBGrid1.Splits(0).DisplayColumns("SifProiz").Width + 30
+        TCol = C1TrueDBGrid1.Col
+        NazivPolja = C1TrueDBGrid1.Splits(0).DisplayColumns(TCol).DataColumn.DataField
+        If NazivPolja = "Sifra" Then
+            xPoz = C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + 2 + C1TrueDBGrid1.Splits(0).DisplayColumns("Rb").Width + C1TrueDBGrid1.Splits(0).DisplayColumns("SifProiz").Width
+        ElseIf NazivPolja = "Naziv" Then
+            xPoz = C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + C1TrueDBGrid1.Splits(0).DisplayColumns(0).Width + 5 + C1TrueDBGrid1.Splits(0).DisplayColumns("Rb").Width + C1TrueDBGrid1.Splits(0).DisplayColumns("SifProiz").Width + 30
         End If
 
-        Dim gg As Object
+        Dim yPoz As Object
         ' Table3 is placed one row height plus 4 pixels below the top of the edited row, lined up
         ' with the Sifra or Naziv column.
-        gg = Me.C1TrueDBGrid1.Top + Me.C1TrueDBGrid1.RowTop(Me.C1TrueDBGrid1.Row) + (1 * C1TrueDBGrid1.RowHeight) + 4
-        Me.Table3.Location = New System.Drawing.Point(t, gg)
+        yPoz = Me.C1TrueDBGrid1.Top + Me.C1TrueDBGrid1.RowTop(Me.C1TrueDBGrid1.Row) + (1 * C1TrueDBGrid1.RowHeight) + 4
+        Me.Table3.Location = New System.Drawing.Point(xPoz, yPoz)
     End Sub
     Private Sub C1TrueDBGrid1_BeforeColUpdate(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.BeforeColUpdateEventArgs) Handles C1TrueDBGrid1.BeforeColUpdate
-        Dim o3, o4a, o4, o5, ipr As Object
+        Dim TCol, NazivPolja, tSifra, o5, ipr As Object
         If Table3.Visible Then
             Exit Sub
         End If
-        o3 = C1TrueDBGrid1.Col
-        o4a = C1TrueDBGrid1.Splits(0).DisplayColumns(o3).DataColumn.DataField
-        If o4a = "Sifra" Then
+        TCol = C1TrueDBGrid1.Col
+        NazivPolja = C1TrueDBGrid1.Splits(0).DisplayColumns(TCol).DataColumn.DataField
+        If NazivPolja = "Sifra" Then
             o5 = RadniNaloziCM.Position
-            o4 = C1TrueDBGrid1.Columns("Sifra").Text
-            KontrolaSifre(o4)
+            tSifra = C1TrueDBGrid1.Columns("Sifra").Text
+            KontrolaSifre(tSifra)
             ' KontrolaSifre sets PONISTI when the code is refused, and the edit is then cancelled.
             If PONISTI = True Then 'ista šifra u istom radnom nalogu
                 e.Cancel = True
@@ -382,7 +382,7 @@ Partial Public Class frmRadniNalogVise
 
             ' A blank code is always accepted and fills in no name or unit, even when the check
             ' above cancelled the edit.
-            If Trim(o4) = "" Then
+            If Trim(tSifra) = "" Then
                 e.Cancel = False
                 PRONADJENASIFRA = False
             End If
