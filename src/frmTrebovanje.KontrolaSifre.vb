@@ -353,7 +353,7 @@ afterlt:
     End Sub
     Public Sub SrediObrisaneStavke()
         Dim i As Object
-        Dim TStr, TJOŠ
+        Dim TStr, Pozicija
         ' ObrisaneStavke is 1-based up to UkBrojObrisanih. Column 1 holds Idb and column 2 holds
         ' the article code.
         For i = 1 To Dekl.UkBrojObrisanih
@@ -362,12 +362,12 @@ afterlt:
             ' written below are the ZDekl.Presl* fields as they stand after this call, so the call
             ' must come first.
             ObračunajKarticu(DokStavkeDV, DokStavkeCM, Dekl.ObrisaneStavke(i, 2), dsTrebovanje.Tables("DokStavkeZpc"), Me) 'uprosječivanje
-            TJOŠ = RobaDV.Find(Dekl.ObrisaneStavke(i, 2))
+            Pozicija = RobaDV.Find(Dekl.ObrisaneStavke(i, 2))
             ' If the code is no longer in the catalogue, nothing is restored for that line.
-            If TJOŠ > -1 Then
+            If Pozicija > -1 Then
                 ' Find returns a view index, and the position is set so that Current is that
                 ' article row.
-                RobaCM.Position = TJOŠ
+                RobaCM.Position = Pozicija
                 Dim TekDV As DataRowView
                 TekDV = RobaCM.Current
                 Dim TekDR As DataRow

@@ -10,7 +10,7 @@ Partial Public Class frmTrebovanje
     ''' or "" if there is none. A null Oznaka counts as not marked.
     ''' </summary>
     Public Function KontrolaDuplogArtikla() As Object
-        Dim kom0 As Object = False
+        Dim OznDuplog As Object = False
         Dim br, sifra, naziv As Object
         Dim dr As DataRow
         Dim drv As DataRowView
@@ -28,12 +28,12 @@ Partial Public Class frmTrebovanje
                 ' A result above -1 means the code was found among the lines, and the search stops
                 ' there.
                 If br > -1 Then
-                    kom0 = True
+                    OznDuplog = True
                     Exit For
                 End If
             End If
         Next
-        If kom0 = True Then
+        If OznDuplog = True Then
             Return sifra + "-" + naziv
         Else
             Return ""

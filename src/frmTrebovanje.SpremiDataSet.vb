@@ -142,9 +142,9 @@ Partial Public Class frmTrebovanje
 
                 Dim a As New RensaVia.FenmeFen
                 If ZDekl.PREKO_WEB_SERVISA = True Then
-                    Dim ccc As New Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
+                    Dim Credentials As New Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
                     a.PreAuthenticate = True
-                    a.Credentials = ccc
+                    a.Credentials = Credentials
                     a.Url = "http://" & ZDekl.IP_webservisa & "/RensaVia/FenmeFen.asmx"
 
                     a.UpdateDst(StrSQLP(1), ZDekl.IMEMDB, "TrgKnj", dsTrebovanje, TConnStr2)
@@ -175,9 +175,9 @@ Partial Public Class frmTrebovanje
                 Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
                 Dim b As New RensaVia.FenmeFen
                 If ZDekl.PREKO_WEB_SERVISA = True Then
-                    Dim ccc As New Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
+                    Dim Credentials As New Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
                     b.PreAuthenticate = True
-                    b.Credentials = ccc
+                    b.Credentials = Credentials
                     b.Url = "http://" & ZDekl.IP_webservisa & "/RensaVia/FenmeFen.asmx"
 
                     b.UpdateDst(StrSQLListe(1), ZDekl.IMELISTMDB, "Roba", dsListe, TConnStr3)

@@ -26,7 +26,7 @@ Partial Public Class frmTrebovanje
 
             End If
 
-            Dim pozcol, pozcol1, NazivPolja, broj, rowwww, pozicija, skl, nabcij
+            Dim pozcol, pozcol1, NazivPolja, broj, TRow, pozicija, skl, nabcij
             pozcol = C1TrueDBGrid1.Col
             pozcol1 = C1TrueDBGrid1.Splits(0).DisplayColumns(pozcol).DataColumn.DataField
             ' The grid row index equals this count only on the add-new row below the last line.
@@ -36,8 +36,8 @@ Partial Public Class frmTrebovanje
                 C1TrueDBGrid1.Col = 1
             End If
 
-            rowwww = C1TrueDBGrid1.Row
-            If (rowwww = broj) Then
+            TRow = C1TrueDBGrid1.Row
+            If (TRow = broj) Then
 
                 ' No blank line is appended while the code on the add-new row is still empty.
                 If Trim(C1TrueDBGrid1.Columns("Sifra").Text) = "" Then
@@ -375,8 +375,8 @@ Partial Public Class frmTrebovanje
         app = AppDomain.CurrentDomain.SetupInformation.ApplicationBase
 
         Dim strParentFolder As String = Directory.GetParent(app).FullName
-        Dim strParentFolder12 As String = Directory.GetParent(strParentFolder).FullName
-        app = strParentFolder12 & "\Knjig"
+        Dim strGrandParentFolder As String = Directory.GetParent(strParentFolder).FullName
+        app = strGrandParentFolder & "\Knjig"
 
         Cursor.Current = Cursors.WaitCursor
 
