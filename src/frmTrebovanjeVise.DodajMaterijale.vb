@@ -35,7 +35,7 @@ Partial Public Class frmTrebovanjeVise
             If Me.C1TrueDBGrid2.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.HighlightRow Then
                 Exit Sub
             End If
-            Dim poz2 = TrebProizvCM.Position
+            Dim Pozicija = TrebProizvCM.Position
 
             If Me.C1TrueDBGrid2.AddNewMode = C1.Win.C1TrueDBGrid.AddNewModeEnum.AddNewCurrent Then
                 If ZDekl.DEMO = True Then
@@ -53,7 +53,7 @@ Partial Public Class frmTrebovanjeVise
                 ' Count is one past the last index. The currency manager keeps the position in
                 ' range, so it ends on the row just added.
                 Me.TrebProizvCM.Position = TrebProizvDV.Count
-                poz2 = TrebProizvCM.Position
+                Pozicija = TrebProizvCM.Position
             End If
 
             Dim kol = Me.C1TrueDBGrid2.Col
@@ -69,10 +69,10 @@ Partial Public Class frmTrebovanjeVise
                 If ZDekl.PONISTI = False Then
                     ' A product already on this document is refused before any row is filled, and
                     ' the position goes back to where it was.
-                    Dim ind2 = KontrolaDuplogProizvoda(ZDekl.preslSifraProizvoda)
-                    If ind2 = True Then
+                    Dim PostojiProizvod = KontrolaDuplogProizvoda(ZDekl.preslSifraProizvoda)
+                    If PostojiProizvod = True Then
                         MsgBox("Proizvod sa šifrom " + ZDekl.preslSifraProizvoda + " već postoji" + Chr(13) + "u ovoj izdatnici.")
-                        TrebProizvCM.Position = poz2
+                        TrebProizvCM.Position = Pozicija
                         Exit Sub
                     End If
                     ' Roba is reloaded so that the stock and names read by DodajMaterijale are
@@ -80,7 +80,7 @@ Partial Public Class frmTrebovanjeVise
                     Funkcije.RefreshTable(dsListe, "Roba", TConnStr3, ZDekl.IMELISTMDB, StrSQLListe(1))
 
                     If Dekl.TIPPRESLIKAVANJA = 1 Then
-                        TrebProizvCM.Position = poz2
+                        TrebProizvCM.Position = Pozicija
 
                         Dim drvRI As DataRowView = CType(TrebProizvCM.Current, DataRowView)
                         drvRI("SifProiz") = ZDekl.preslSifraProizvoda
@@ -128,8 +128,8 @@ Partial Public Class frmTrebovanjeVise
         End With
         TrebProizvKontrolaCM = CType(Me.BindingContext(TrebProizvKontrolaDV), CurrencyManager)
 
-        Dim ind4 As Object = Funkcije._findRowJedanPoJedan0(TSifProiz, "SifProiz", TrebProizvKontrolaCM, TrebProizvKontrolaDV)
-        If ind4 > -1 Then
+        Dim Pozicija As Object = Funkcije._findRowJedanPoJedan0(TSifProiz, "SifProiz", TrebProizvKontrolaCM, TrebProizvKontrolaDV)
+        If Pozicija > -1 Then
             ind = True
         End If
         If ind = True Then
@@ -141,7 +141,7 @@ Partial Public Class frmTrebovanjeVise
 
     Sub DodajMaterijale()
         Dim ind = 0
-        Dim sal
+        Dim IzdKol
         Dim val = 0
         Call Funkcije.RefreshTable(dsListe, "Normativ", TConnStr3, ZDekl.IMELISTMDB, StrSQLListe(2))
         Dim tkol = 1
@@ -155,34 +155,34 @@ Partial Public Class frmTrebovanjeVise
             Dekl.preslSifra = Trim(drNorm.Item("Sifra"))
             Dekl.preslNaziv = Trim(drNorm.Item("Naziv"))
             Dim kol = drNorm.Item("Kolicina")
-            ' tkol stays 1, so sal is the norm quantity for a single product. For example, a norm
+            ' tkol stays 1, so IzdKol is the norm quantity for a single product. For example, a norm
             ' of 2.5 gives a Kolicina and Izlaz of 2.5.
-            sal = tkol * drNorm("Kolicina")
+            IzdKol = tkol * drNorm("Kolicina")
             ZDekl.PreslStanje = 0 '  0 -  1
             ZDekl.preslRobUsl = 0
-            Dim ind3 As Object = -1
+            Dim Pozicija As Object = -1
             Dekl.preslJed_mj = ""
             ' Find matches against RobaDV's sort key, so the material code must match that key
             ' column.
-            ind3 = RobaDV.Find(Dekl.preslSifra)
-            If ind3 > -1 Then
+            Pozicija = RobaDV.Find(Dekl.preslSifra)
+            If Pozicija > -1 Then
                 ' Ova petlja je preuzeta iz prodajnog dela
-                Dekl.preslNaziv = RobaDV(ind3).Item("Naziv")
-                Dekl.preslArtikl = RobaDV(ind3).Item("Artikl")
-                Dekl.preslSpec = RobaDV(ind3).Item("Spec")
-                Dekl.preslJed_mj = RobaDV(ind3).Item("Jed_mj")
-                If Not IsDBNull(RobaDV(ind3).Item(ZDekl.GTekKol)) Then
-                    ZDekl.PreslStanje = RobaDV(ind3).Item(ZDekl.GTekKol)
+                Dekl.preslNaziv = RobaDV(Pozicija).Item("Naziv")
+                Dekl.preslArtikl = RobaDV(Pozicija).Item("Artikl")
+                Dekl.preslSpec = RobaDV(Pozicija).Item("Spec")
+                Dekl.preslJed_mj = RobaDV(Pozicija).Item("Jed_mj")
+                If Not IsDBNull(RobaDV(Pozicija).Item(ZDekl.GTekKol)) Then
+                    ZDekl.PreslStanje = RobaDV(Pozicija).Item(ZDekl.GTekKol)
                 Else
                     ZDekl.PreslStanje = 0
                 End If
-                If Not IsDBNull(RobaDV(ind3).Item(ZDekl.GTekSaldN)) Then
-                    Dekl.preslSaldoN = RobaDV(ind3).Item(ZDekl.GTekSaldN)
+                If Not IsDBNull(RobaDV(Pozicija).Item(ZDekl.GTekSaldN)) Then
+                    Dekl.preslSaldoN = RobaDV(Pozicija).Item(ZDekl.GTekSaldN)
                 Else
                     Dekl.preslSaldoN = 0
                 End If
 
-                ZDekl.preslRobUsl = RobaDV(ind3).Item("RobUsl")
+                ZDekl.preslRobUsl = RobaDV(Pozicija).Item("RobUsl")
                 val = NadjiZadnjuCijenu(Dekl.preslSifra, txtDatum.Text)
                 If ZDekl.PreslStanje <> 0 Then
                     '... ako fiktivni saldo iznosi 7 kg, a trebamo (proizvod) 5 kom...
@@ -273,9 +273,9 @@ Partial Public Class frmTrebovanjeVise
             drIz("NormKol") = kol
 
             drIz("NarKol") = kol  ' NARUCENO =  za jedan broj proizvoda takva kolicina
-            drIz("Kolicina") = sal ' ovo je kolicina izdata za toliki broj proizvoda - popusta se za normativ
+            drIz("Kolicina") = IzdKol ' ovo je kolicina izdata za toliki broj proizvoda - popusta se za normativ
 
-            drIz("IzdKolN") = sal ' ovo je kolicina izdata za toliki broj proizvoda - popusta se za normativ
+            drIz("IzdKolN") = IzdKol ' ovo je kolicina izdata za toliki broj proizvoda - popusta se za normativ
             If ZDekl.preslRobUsl = 1 Then
                 ' Only items with RobUsl = 1 get a projected stock: the current stock less one
                 ' product's norm quantity.

@@ -8,7 +8,7 @@ Partial Public Class frmTrebovanjeVise
     ''' is empty or nothing matches.
     ''' </summary>
     Private Sub C1TrueDBGrid1_Change(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim tekKol, PreslNaz_Row3
+        Dim tekKol, pozicija3
 
         tekKol = C1TrueDBGrid1.Col
 
@@ -19,14 +19,14 @@ Partial Public Class frmTrebovanjeVise
             ' The view is sorted by the column being typed before the search runs.
             RobaDV3.Sort = "Sifra"
             Dim Value3 = Me.C1TrueDBGrid1.Columns("Sifra").Text
-            PreslNaz_Row3 = -1
-            PreslNaz_Row3 = Funkcije.NadjiPozDVLike(RobaDV3, NazivKolone, Value3)
-            If PreslNaz_Row3 > -1 Then
+            pozicija3 = -1
+            pozicija3 = Funkcije.NadjiPozDVLike(RobaDV3, NazivKolone, Value3)
+            If pozicija3 > -1 Then
                 If Value3 = "" Then
                     Me.Table3.Visible = False
                 Else
                     Me.Table3.Visible = True
-                    Me.RobaCM3.Position = PreslNaz_Row3
+                    Me.RobaCM3.Position = pozicija3
                 End If
             Else
                 Me.Table3.Visible = False
@@ -38,14 +38,14 @@ Partial Public Class frmTrebovanjeVise
             RobaDV3.Sort = "Naziv"
             Dim Value3 = Me.C1TrueDBGrid1.Columns("Naziv").Text
 
-            PreslNaz_Row3 = -1
-            PreslNaz_Row3 = Funkcije.NadjiPozDVLike(RobaDV3, NazivKolone, Value3)
-            If PreslNaz_Row3 > -1 Then
+            pozicija3 = -1
+            pozicija3 = Funkcije.NadjiPozDVLike(RobaDV3, NazivKolone, Value3)
+            If pozicija3 > -1 Then
                 If Value3 = "" Then
                     Me.Table3.Visible = False
                 Else
                     Me.Table3.Visible = True
-                    Me.RobaCM3.Position = PreslNaz_Row3
+                    Me.RobaCM3.Position = pozicija3
                 End If
             Else
                 Me.Table3.Visible = False
@@ -100,7 +100,7 @@ Partial Public Class frmTrebovanjeVise
     ''' Copies the item selected in the pop-up list into the current document line.
     ''' </summary>
     Private Sub PreslikajartiklIzTable3()
-        Dim des As DataTable = dsTrebovanje.Tables("DokStavke").Copy
+        Dim DokStavkeKopija As DataTable = dsTrebovanje.Tables("DokStavke").Copy
         Dim TekRed As DataRowView = DokStavkeCM.Current
         Dim Rrv As DataRowView = RobaCM3.Current
         Dim TekPoz
@@ -113,7 +113,7 @@ Partial Public Class frmTrebovanjeVise
             Dim DokStavkeDV1 As DataView
             DokStavkeDV1 = New DataView()
             DokStavkeDV1 = New DataView()
-            DokStavkeDV1.Table = des
+            DokStavkeDV1.Table = DokStavkeKopija
             DokStavkeDV1.RowFilter = DokStavkeDV.RowFilter
             Dim DokStavkeCM1 As CurrencyManager
             DokStavkeCM1 = BindingContext(DokStavkeDV1)
@@ -232,7 +232,7 @@ Partial Public Class frmTrebovanjeVise
         Dim Row1 As DataRow
         Dim DummyDV As DataView
         Dim DummyCM As CurrencyManager
-        Dim Row333 As DataRowView
+        Dim DrugiRed As DataRowView
 
         DummyDV = New DataView
         DummyDV.Table = dsTrebovanje.Tables("Dummy")
@@ -329,8 +329,8 @@ Partial Public Class frmTrebovanjeVise
         ' the report reads a single header row.
         If DummyDV.Count = 2 Then
             DummyCM.Position = 1
-            Row333 = DummyCM.Current
-            Row333.Delete()
+            DrugiRed = DummyCM.Current
+            DrugiRed.Delete()
             ' AcceptChanges commits only Dummy, so document lines edited since the last save stay
             ' pending here.
             dsTrebovanje.Tables("Dummy").AcceptChanges()

@@ -215,11 +215,11 @@ Partial Public Class frmTrebovanjeVise
 
                     Dim RobaFilter = RobaDV3.RowFilter
 
-                    Dim pom234 = "RobUsl=1"
-                    Dim pomz11 = " AND Normativ=1"
+                    Dim FilterRobUsl = "RobUsl=1"
+                    Dim FilterNormativ = " AND Normativ=1"
                     ' Only rows with RobUsl 1 and Normativ 1 are walked, and among them only those
                     ' with Oznaka 1 are expanded.
-                    RobaDV3.RowFilter = pom234 + pomz11
+                    RobaDV3.RowFilter = FilterRobUsl + FilterNormativ
 
                     Dim pomRed = 1
 
@@ -231,11 +231,11 @@ Partial Public Class frmTrebovanjeVise
                             If dr2.Item("Oznaka") = 1 Then
                                 Dim pomRB = DokStavkeDV.Count + 1
                                 Dim pomRB4 = pomRed.ToString + ZDekl.IDB.ToString + pomRB.ToString
-                                Dim pomSif12 = dr2.Item("Sifra")
+                                Dim SifProiz = dr2.Item("Sifra")
 
                                 ' This code feeds the normative filter below and is set before the
                                 ' piece-count dialog for each flagged product.
-                                ZDekl.preslSifraProizvoda = pomSif12
+                                ZDekl.preslSifraProizvoda = SifProiz
                                 ZDekl.preslNazivProizvoda = dr2.Item("Naziv")
 
                                 Dekl.TipProzora = 2

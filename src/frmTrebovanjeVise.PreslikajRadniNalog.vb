@@ -312,8 +312,8 @@ Partial Public Class frmTrebovanjeVise
                         If DokStavkeDV.Count = 0 Then
                             DodajNovi = True
                         Else
-                            Dim BBB As DataRowView = DokStavkeCM.Current
-                            Dim PomSifra = BBB("Sifra")
+                            Dim TekRed As DataRowView = DokStavkeCM.Current
+                            Dim PomSifra = TekRed("Sifra")
                             If IsDBNull(PomSifra) OrElse Trim(PomSifra) = "" Then
                                 DodajNovi = False
                             Else
