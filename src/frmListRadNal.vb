@@ -446,7 +446,7 @@ Public Class frmListRadNal
                 DRV.Delete()
 
                 UkBrojObrisanih = 0
-                Dim Sort1 = RadniNaloziDV.RowFilter
+                Dim StariFilter = RadniNaloziDV.RowFilter
                 RadniNaloziDV.RowFilter = "Idb = " & Str(IDB)
                 For cuj As Long = 0 To RadniNaloziDV.Count - 1
                     Dim DRVR As DataRowView = RadniNaloziCM.Current
@@ -462,7 +462,7 @@ Public Class frmListRadNal
                     DRVR.Delete()
                 Next
 
-                Dim Sort1RP = RadNalProizvDV.RowFilter
+                Dim StariFilterRP = RadNalProizvDV.RowFilter
                 RadNalProizvDV.RowFilter = "Idb = " & Str(IDB)
                 For cuj As Long = 0 To RadNalProizvDV.Count - 1
                     Dim DRVR As DataRowView = RadNalProizvCM.Current
@@ -470,7 +470,7 @@ Public Class frmListRadNal
                     DRVR.Delete()
                 Next
 
-                RadNalProizvDV.RowFilter = Sort1RP
+                RadNalProizvDV.RowFilter = StariFilterRP
 
                 RedNo = 1
                 For Each DRVk As DataRowView In ListRadNalDV
@@ -515,11 +515,11 @@ Public Class frmListRadNal
                         UkBrojObrisanih = 0
                         Dim DRVkuj As DataRowView = ListRadNalCM.Current
 
-                        Dim BrPonudeUL As Object = DRVkuj("Idb")
+                        Dim IdbNaloga As Object = DRVkuj("Idb")
                         DRVkuj.Delete()
 
-                        Dim Sort1 = RadniNaloziDV.RowFilter
-                        RadniNaloziDV.RowFilter = "Idb = " & Str(BrPonudeUL)
+                        Dim StariFilter = RadniNaloziDV.RowFilter
+                        RadniNaloziDV.RowFilter = "Idb = " & Str(IdbNaloga)
 
                         For ik3 As Object = 0 To RadniNaloziDV.Count - 1
                             Dim DRV2 As DataRowView = RadniNaloziCM.Current
@@ -534,16 +534,16 @@ Public Class frmListRadNal
                             DRV2.Delete()
                         Next
 
-                        RadniNaloziDV.RowFilter = Sort1
+                        RadniNaloziDV.RowFilter = StariFilter
 
-                        Dim Sort1RP = RadNalProizvDV.RowFilter
-                        RadNalProizvDV.RowFilter = "Idb = " & Str(BrPonudeUL)
+                        Dim StariFilterRP = RadNalProizvDV.RowFilter
+                        RadNalProizvDV.RowFilter = "Idb = " & Str(IdbNaloga)
                         For cuj As Integer = 0 To RadNalProizvDV.Count - 1
                             Dim DRVr As DataRowView = RadNalProizvCM.Current
                             DRVr.Delete()
                         Next
 
-                        RadNalProizvDV.RowFilter = Sort1RP
+                        RadNalProizvDV.RowFilter = StariFilterRP
                     End If
                 Next
 
@@ -551,12 +551,12 @@ Public Class frmListRadNal
 
                 For Each DRVk As DataRowView In ListRadNalDV
                     Dim DRowDk As DataRow = DRVk.Row
-                    Dim CBR = DRowDk("Idb")
+                    Dim ZIDB = DRowDk("Idb")
 
                     DRowDk("Red_br") = RedNo
                     DRowDk.EndEdit()
 
-                    RadniNaloziDV.RowFilter = "Idb = " & Str(CBR)
+                    RadniNaloziDV.RowFilter = "Idb = " & Str(ZIDB)
                     For Each DRVn As DataRowView In RadniNaloziDV
                         Dim DRown As DataRow = DRVn.Row
                         DRown("Red_br") = RedNo
@@ -568,9 +568,9 @@ Public Class frmListRadNal
             End If
 
             Dim o1 = ListRadNalDV.RowFilter
-            Dim ps1 = ListRadNalDV.Sort
+            Dim StariSort = ListRadNalDV.Sort
             ListRadNalDV.Sort = "RbTK"
-            ListRadNalDV.Sort = ps1
+            ListRadNalDV.Sort = StariSort
             C1TrueDBGrid1.SelectedRows.Clear()
 
             C1TrueDBGrid1.Focus()
