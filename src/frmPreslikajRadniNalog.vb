@@ -40,12 +40,12 @@ Public Class frmPreslikajRadniNalog
         For Each dc As Object In C1TrueDBGrid1.SelectedRows
             Dim drv As DataRowView = RadniNaloziDV.Item(dc)
             rowData = drv.Row
-            Dim Z, Z2 As Object
-            Z = rowData("Sifra")
-            Z2 = rowData("Naziv")
+            Dim Sifra, Naziv As Object
+            Sifra = rowData("Sifra")
+            Naziv = rowData("Naziv")
 
             If rowData("Preslikano") = "x" Then
-                preslOpis = "Artikal " + Z + " " + Z2 + " je već preslikan"
+                preslOpis = "Artikal " + Sifra + " " + Naziv + " je već preslikan"
                 Dim frmNPI As frmNastaviPrekiniIgnorisi = New frmNastaviPrekiniIgnorisi
                 frmNPI.ShowDialog()
                 frmNPI.Dispose()
