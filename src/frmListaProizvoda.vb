@@ -728,7 +728,7 @@ Public Class frmListaProizvoda
         Dim zadnjiR = C1TrueDBGrid1.Row
         Dim Stupac = C1TrueDBGrid1.Splits(0).DisplayColumns(Pomak).DataColumn.DataField
         Dim dc As C1.Win.C1TrueDBGrid.C1DataColumn
-        Dim ziro
+        Dim TekTxt
 
         If e.KeyChar <> Chr(13) Then
             If Stupac = "TipPoreza" Then
@@ -738,8 +738,8 @@ Public Class frmListaProizvoda
 
         If e.KeyChar = "," Then
             dc = C1TrueDBGrid1.Splits(0).DisplayColumns(C1TrueDBGrid1.Col).datacolumn
-            ziro = dc.Text
-            dc.Text = ziro + "."
+            TekTxt = dc.Text
+            dc.Text = TekTxt + "."
             C1TrueDBGrid1.SelectionStart = Len(dc.Text)
             e.Handled = True
         End If
