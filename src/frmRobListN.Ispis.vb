@@ -37,10 +37,10 @@ Partial Public Class frmRobListN
         Dim rw As DataRowView
         For Each rw In RobaDV
 
-            Dim rrr As DataRow = rw.Row
-            rrr("TekKol0") = rrr(GTekKol)
-            rrr("TekSaldN0") = rrr(GTekSaldN)
-            rrr("TekSaldP0") = rrr(GTekSaldP)
+            Dim RedRobe As DataRow = rw.Row
+            RedRobe("TekKol0") = RedRobe(GTekKol)
+            RedRobe("TekSaldN0") = RedRobe(GTekSaldN)
+            RedRobe("TekSaldP0") = RedRobe(GTekSaldP)
 
             Dim TekKolN, TekSaldNN, TekSaldPN
             Dim i As Integer
@@ -54,14 +54,14 @@ Partial Public Class frmRobListN
                 TekKolN = "TekKol" & i.ToString
                 TekSaldNN = "TekSaldN" & i.ToString
                 TekSaldPN = "TekSaldP" & i.ToString
-                sTekKol = sTekKol + rrr(TekKolN)
-                ssaldon = ssaldon + rrr(TekSaldNN)
-                ssaldop = ssaldop + rrr(TekSaldPN)
+                sTekKol = sTekKol + RedRobe(TekKolN)
+                ssaldon = ssaldon + RedRobe(TekSaldNN)
+                ssaldop = ssaldop + RedRobe(TekSaldPN)
             Next
 
-            rrr("TekKolUk") = sTekKol
+            RedRobe("TekKolUk") = sTekKol
 
-            rrr.EndEdit()
+            RedRobe.EndEdit()
 
         Next
     End Sub
@@ -73,7 +73,7 @@ Partial Public Class frmRobListN
         ' database right after it closes.
         SpremiDataSet()
 
-        Dim tRow As DataRowView, Pos, kor, fff
+        Dim tRow As DataRowView, Pos, stariSort, PozSifre
         Pos = RobaCM.Position
         tRow = RobaCM.Current
         Dekl.preslSifra = tRow("Sifra")
@@ -95,15 +95,15 @@ Partial Public Class frmRobListN
         ' Reloading rebuilds the rows, so the current row has to be located again by Sifra.
         RefreshTable(dsRobList, "Roba", TConnStr3, ZDekl.IMELISTMDB, StrSQLListe(1))
 
-        kor = RobaDV.Sort
+        stariSort = RobaDV.Sort
         ' Find searches on the sort key, so the sort is switched to Sifra temporarily and restored
         ' below.
         RobaDV.Sort = "Sifra"
-        fff = RobaDV.Find(ZDekl.preslSifraNorm)
+        PozSifre = RobaDV.Find(ZDekl.preslSifraNorm)
         ' Find returns -1 when the code is no longer in the view, for example when the current
         ' filter hides it. In that case nothing is written back.
-        If fff > -1 Then
-            RobaCM.Position = fff
+        If PozSifre > -1 Then
+            RobaCM.Position = PozSifre
             tRow = RobaCM.Current
             tRow("Normativ") = ZDekl.preslNormativ
             ' An item that is not composite is never stored as a finished product.
@@ -111,7 +111,7 @@ Partial Public Class frmRobListN
             tRow("GotProizv") = ZDekl.preslGotProizv
             tRow.EndEdit()
         End If
-        RobaDV.Sort = kor
+        RobaDV.Sort = stariSort
 
         SpremiDataSet()
 
@@ -225,14 +225,14 @@ Partial Public Class frmRobListN
         ' Str puts a leading space before positive numbers, hence the Trim.
         ImeFajlReport = ImeReporta + Trim(Str(OBLIK)) + ".rpt"
 
-        Dim pp = TekPath
-        If MREZNIREPORTI = True Then pp = MrezniReportiDir
+        Dim RepPath = TekPath
+        If MREZNIREPORTI = True Then RepPath = MrezniReportiDir
 
         ' PunoImeReporta is set only for modules 4, 11, 5 and 6. Any other module keeps its
         ' previous value.
-        If TMODUL = 4 Or TMODUL = 11 Then PunoImeReporta = pp + "\MatReporti\" + ImeReporta + Trim(Str(OBLIK)) + ".rpt"
-        If TMODUL = 5 Then PunoImeReporta = pp + "\RobReporti\" + ImeReporta + Trim(Str(OBLIK)) + ".rpt"
-        If TMODUL = 6 Then PunoImeReporta = pp + "\MaloprReporti\" + ImeReporta + Trim(Str(OBLIK)) + ".rpt"
+        If TMODUL = 4 Or TMODUL = 11 Then PunoImeReporta = RepPath + "\MatReporti\" + ImeReporta + Trim(Str(OBLIK)) + ".rpt"
+        If TMODUL = 5 Then PunoImeReporta = RepPath + "\RobReporti\" + ImeReporta + Trim(Str(OBLIK)) + ".rpt"
+        If TMODUL = 6 Then PunoImeReporta = RepPath + "\MaloprReporti\" + ImeReporta + Trim(Str(OBLIK)) + ".rpt"
 
         RPTSortTableIme = "Roba"
         If SPECSORTLA = 1 Then RPTSortField1 = "Sifra" : RPTSortField2 = "" : RPTSortField3 = ""
@@ -270,15 +270,15 @@ Partial Public Class frmRobListN
 
     Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim pozc As Object, drv As DataRowView
-        Dim rrr As DataRow
+        Dim RedRobe As DataRow
 
         pozc = _findRowJedanPoJedan0("3", "Sifra", RobaCM, RobaDV)
         If pozc > -1 Then
             RobaCM.Position = pozc
 
             drv = RobaCM.Current
-            rrr = drv.Row
-            MsgBox(rrr("Naziv"))
+            RedRobe = drv.Row
+            MsgBox(RedRobe("Naziv"))
         End If
     End Sub
 

@@ -397,25 +397,25 @@ Greska:
         BrRdk = i - 1
 
     End Sub
-    Public Sub uzmitext(ByVal tlpk)
+    Public Sub uzmitext(ByVal PutanjaFajla)
 
         Dim poruka As String = ""
         Dim frma As New frmStatus
         frma.Show("Uzimam tekst ...")
 
-        If File.Exists(tlpk) Then
+        If File.Exists(PutanjaFajla) Then
             ' The first read only checks that the file can be read; the text shown comes from the
             ' second read.
-            Dim sideContents = GetFileContents(tlpk, poruka)
+            Dim sideContents = GetFileContents(PutanjaFajla, poruka)
             If poruka = "" Then
-                tPathFajlZaStampu = tlpk
-                RichTextBox1.Text = GetFileContents(tlpk, poruka)
+                tPathFajlZaStampu = PutanjaFajla
+                RichTextBox1.Text = GetFileContents(PutanjaFajla, poruka)
                 RichTextBox1.Font = FFONT
             Else
                 MsgBox("Error retrieving file: " & poruka)
             End If
         Else
-            MsgBox("Nema fajla " + tlpk)
+            MsgBox("Nema fajla " + PutanjaFajla)
         End If
 
         frma.Close()

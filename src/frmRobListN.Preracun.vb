@@ -196,7 +196,7 @@ Partial Public Class frmRobListN
 
     Private Sub btnSlikaArtikla_Click(sender As System.Object, e As System.EventArgs) Handles btnSlikaArtikla.Click
         If RobaDV.Count = 0 Then Exit Sub
-        Dim ppz = RobaCM.Position
+        Dim Pozicija = RobaCM.Position
         Dim drv As DataRowView = RobaCM.Current
         If IsDBNull(drv.Item("SlikaArtiklaPath")) = False Then
             preslSlikaArtiklaPath = drv.Item("SlikaArtiklaPath")
@@ -210,13 +210,13 @@ Partial Public Class frmRobListN
         If File.Exists(preslSlikaArtiklaPath) Then
             ' Restores the row that was current when the dialog opened, so the path goes onto that
             ' item.
-            RobaCM.Position = ppz
+            RobaCM.Position = Pozicija
             drv = RobaCM.Current
             drv.Item("SlikaArtiklaPath") = preslSlikaArtiklaPath
             drv.EndEdit()
             SpremiDataSet()
             ' Set again after saving so the same item stays selected.
-            RobaCM.Position = ppz
+            RobaCM.Position = Pozicija
         End If
     End Sub
 

@@ -261,10 +261,10 @@ Partial Public Class frmRobListN
                     row.EndEdit()
                 Next
                 'za selektirane oznacavamo da ih pamtimo u promjenama
-                For Each var As Object In Me.C1TrueDBGrid1.SelectedRows
+                For Each IndexReda As Object In Me.C1TrueDBGrid1.SelectedRows
                     ' Each entry of SelectedRows is used as a position in RobaDV, so the grid rows
                     ' must follow the view's order.
-                    itm = RobaDV(var)
+                    itm = RobaDV(IndexReda)
                     Dim row As DataRow = itm.Row
                     row("Oznaka") = 1
                     row.EndEdit()

@@ -196,7 +196,7 @@ Partial Public Class frmRobListN
 
                 End If
 
-                Dim s2 As Object = RobaDV.Sort
+                Dim stariSort As Object = RobaDV.Sort
 
 
                 If SPECSORTLA = 0 Then
@@ -256,9 +256,9 @@ Partial Public Class frmRobListN
 
                 Next
 
-                RobaDV.Sort = s2
+                RobaDV.Sort = stariSort
 
-                s2 = RobaDV.Sort
+                stariSort = RobaDV.Sort
 
                 If SPECSORTLA = 0 Then
                     RobaDV.Sort = "Sifra"
@@ -287,7 +287,7 @@ Partial Public Class frmRobListN
 
                 Next
 
-                RobaDV.Sort = s2
+                RobaDV.Sort = stariSort
 
             End If
 

@@ -72,8 +72,8 @@ Partial Public Class frmRobListN
         If SPECSORTLA = 6 Then RobaDV.Sort = "SifraGrupe, Sifra"
         If SPECSORTLA = 7 Then RobaDV.Sort = "SifraGrupe, Gramaza"
         If SPECSORTLA = 2 Then
-            Dim SSS As New frmStatus
-            SSS.Show("Sortiram numerički..." & Chr(13) & "Pričekajte... ")
+            Dim frmStat As New frmStatus
+            frmStat.Show("Sortiram numerički..." & Chr(13) & "Pričekajte... ")
 
             Dim ColumnaL, KolonaN, PraznoPoljeBr, ss
             ColumnaL = C1TrueDBGrid1.Col
@@ -115,13 +115,13 @@ Partial Public Class frmRobListN
                     End If
                 End If
                 ss = brojac.ToString & "/ " & stavki.ToString
-                SSS.Show("Sortiram ..." & Chr(13) + ss)
+                frmStat.Show("Sortiram ..." & Chr(13) + ss)
                 brojac = brojac + 1
             Next
             RobaDV.Sort = "NumKol"
             HeadClickField = "NumKol"
             Preskoci = 0
-            SSS.Close()
+            frmStat.Close()
         End If
     End Sub
     Public Sub PrekopirajPodatkeIzModela()
@@ -174,61 +174,61 @@ Partial Public Class frmRobListN
         ' A result of -1 means no model row matched, and then nothing is copied.
         If FRet <> -1 Then
             TRTData.Position = FRet
-            Dim rddv2 As DataRowView = TRTData.Current
-            RBTIP = rddv2.Item("Red_br")
-            PreslIme = rddv2.Item("Naziv")
-            PreslIdbModela = rddv2.Item("Idb")
+            Dim rddvModel As DataRowView = TRTData.Current
+            RBTIP = rddvModel.Item("Red_br")
+            PreslIme = rddvModel.Item("Naziv")
+            PreslIdbModela = rddvModel.Item("Idb")
             Dim rddvR As DataRowView = RobaCM.Current
             ' Both branches copy the model value, including a NULL.
             If IsDBNull(rddvR.Item("OblikKaroserije")) Then
-                rddvR.Item("OblikKaroserije") = rddv2.Item("OblikKaroserije")
+                rddvR.Item("OblikKaroserije") = rddvModel.Item("OblikKaroserije")
             Else
-                rddvR.Item("OblikKaroserije") = rddv2.Item("OblikKaroserije")
+                rddvR.Item("OblikKaroserije") = rddvModel.Item("OblikKaroserije")
             End If
             ' Rule for the numeric fields: an empty article field takes Val of the model value when
             ' the model has one. A filled field is overwritten only when the model has a value, so
             ' model values win whenever present.
             If IsDBNull(rddvR.Item("BrojVrata")) Then
-                If Not IsDBNull(rddv2.Item("BrojVrata")) Then rddvR.Item("BrojVrata") = Val(rddv2.Item("BrojVrata"))
+                If Not IsDBNull(rddvModel.Item("BrojVrata")) Then rddvR.Item("BrojVrata") = Val(rddvModel.Item("BrojVrata"))
             Else
-                If Not IsDBNull(rddv2.Item("BrojVrata")) Then rddvR.Item("BrojVrata") = Val(rddv2.Item("BrojVrata"))
+                If Not IsDBNull(rddvModel.Item("BrojVrata")) Then rddvR.Item("BrojVrata") = Val(rddvModel.Item("BrojVrata"))
             End If
 
             If IsDBNull(rddvR.Item("MjestaZaSjedenje")) Then
-                If Not IsDBNull(rddv2.Item("MjestaZaSjedenje")) Then rddvR.Item("MjestaZaSjedenje") = Val(rddv2.Item("MjestaZaSjedenje"))
+                If Not IsDBNull(rddvModel.Item("MjestaZaSjedenje")) Then rddvR.Item("MjestaZaSjedenje") = Val(rddvModel.Item("MjestaZaSjedenje"))
             Else
-                If Not IsDBNull(rddv2.Item("MjestaZaSjedenje")) Then rddvR.Item("MjestaZaSjedenje") = Val(rddv2.Item("MjestaZaSjedenje"))
+                If Not IsDBNull(rddvModel.Item("MjestaZaSjedenje")) Then rddvR.Item("MjestaZaSjedenje") = Val(rddvModel.Item("MjestaZaSjedenje"))
             End If
 
             If IsDBNull(rddvR.Item("Masa")) Then
-                If Not IsDBNull(rddv2.Item("Tezina")) Then rddvR.Item("Masa") = Val(rddv2.Item("Tezina"))
+                If Not IsDBNull(rddvModel.Item("Tezina")) Then rddvR.Item("Masa") = Val(rddvModel.Item("Tezina"))
             Else
-                If Not IsDBNull(rddv2.Item("Tezina")) Then rddvR.Item("Masa") = Val(rddv2.Item("Tezina"))
+                If Not IsDBNull(rddvModel.Item("Tezina")) Then rddvR.Item("Masa") = Val(rddvModel.Item("Tezina"))
             End If
 
             If IsDBNull(rddvR.Item("Snaga")) Then
-                If Not IsDBNull(rddv2.Item("Snaga")) Then rddvR.Item("Snaga") = Val(rddv2.Item("Snaga"))
+                If Not IsDBNull(rddvModel.Item("Snaga")) Then rddvR.Item("Snaga") = Val(rddvModel.Item("Snaga"))
             Else
-                If Not IsDBNull(rddv2.Item("Snaga")) Then rddvR.Item("Snaga") = Val(rddv2.Item("Snaga"))
+                If Not IsDBNull(rddvModel.Item("Snaga")) Then rddvR.Item("Snaga") = Val(rddvModel.Item("Snaga"))
             End If
 
             If IsDBNull(rddvR.Item("Obujam")) Then
-                If Not IsDBNull(rddv2.Item("Obujam")) Then rddvR.Item("Obujam") = Val(rddv2.Item("Obujam"))
+                If Not IsDBNull(rddvModel.Item("Obujam")) Then rddvR.Item("Obujam") = Val(rddvModel.Item("Obujam"))
             Else
-                If Not IsDBNull(rddv2.Item("Obujam")) Then rddvR.Item("Obujam") = Val(rddv2.Item("Obujam"))
+                If Not IsDBNull(rddvModel.Item("Obujam")) Then rddvR.Item("Obujam") = Val(rddvModel.Item("Obujam"))
             End If
             If IsDBNull(rddvR.Item("CO2")) Then
-                If Not IsDBNull(rddv2.Item("CO2")) Then rddvR.Item("CO2") = rddv2.Item("CO2")
+                If Not IsDBNull(rddvModel.Item("CO2")) Then rddvR.Item("CO2") = rddvModel.Item("CO2")
             Else
-                If Not IsDBNull(rddv2.Item("CO2")) Then rddvR.Item("CO2") = rddv2.Item("CO2")
+                If Not IsDBNull(rddvModel.Item("CO2")) Then rddvR.Item("CO2") = rddvModel.Item("CO2")
             End If
-            If Not IsDBNull(rddv2.Item("Oprema")) Then rddvR.Item("Oprema") = rddv2.Item("Oprema")
-            If Not IsDBNull(rddv2.Item("Opcija")) Then rddvR.Item("Opcija") = rddv2.Item("Opcija")
+            If Not IsDBNull(rddvModel.Item("Oprema")) Then rddvR.Item("Oprema") = rddvModel.Item("Oprema")
+            If Not IsDBNull(rddvModel.Item("Opcija")) Then rddvR.Item("Opcija") = rddvModel.Item("Opcija")
             If VRZ_AUTOSERVIS = True Then
                 PreslGramaza = 0
                 ' Gramaza is always overwritten: with M49_31 when it is numeric, otherwise with 0.
-                If Not IsDBNull(rddv2.Item("M49_31")) Then
-                    If IsNumeric(rddv2.Item("M49_31")) Then PreslGramaza = Val(rddv2.Item("M49_31")) Else PreslGramaza = 0
+                If Not IsDBNull(rddvModel.Item("M49_31")) Then
+                    If IsNumeric(rddvModel.Item("M49_31")) Then PreslGramaza = Val(rddvModel.Item("M49_31")) Else PreslGramaza = 0
                 Else
                     PreslGramaza = 0
                 End If
@@ -237,9 +237,9 @@ Partial Public Class frmRobListN
             ' This runs after the CO2 copy above, so a present M49_31 value replaces any CO2 taken
             ' from the model.
             If IsDBNull(rddvR.Item("CO2")) Then
-                If Not IsDBNull(rddv2.Item("M49_31")) Then rddvR.Item("CO2") = Val(rddv2.Item("M49_31"))
+                If Not IsDBNull(rddvModel.Item("M49_31")) Then rddvR.Item("CO2") = Val(rddvModel.Item("M49_31"))
             Else
-                If Not IsDBNull(rddv2.Item("M49_31")) Then rddvR.Item("CO2") = Val(rddv2.Item("M49_31"))
+                If Not IsDBNull(rddvModel.Item("M49_31")) Then rddvR.Item("CO2") = Val(rddvModel.Item("M49_31"))
             End If
 
 
@@ -262,18 +262,18 @@ Partial Public Class frmRobListN
     ''' Only rows in the current view, after its filter, have a NULL StopaPDV set to 0.
     ''' </summary>
     Public Sub Kontrola()
-        Dim br As DataRowView
-        Dim brr As DataRow
-        Dim SSS As New frmStatus
-        SSS.Show("Kontrola ..." & Chr(13) & "Pričekajte... ")
-        For Each br In RobaDV
-            brr = br.Row
-            If IsDBNull(brr.Item("StopaPDV")) Then
-                brr.Item("StopaPDV") = 0
-                brr.EndEdit()
+        Dim drv As DataRowView
+        Dim dr As DataRow
+        Dim frmStat As New frmStatus
+        frmStat.Show("Kontrola ..." & Chr(13) & "Pričekajte... ")
+        For Each drv In RobaDV
+            dr = drv.Row
+            If IsDBNull(dr.Item("StopaPDV")) Then
+                dr.Item("StopaPDV") = 0
+                dr.EndEdit()
             End If
         Next
-        SSS.Close()
+        frmStat.Close()
     End Sub
 #End Region
 

@@ -210,12 +210,12 @@ Partial Public Class frmRobListN
                 If nađen = -1 Then
                     Rrow("Tbr") = 3
                 Else
-                    Dim Kpred As DataRowView
+                    Dim rowViewTbr As DataRowView
                     Dim trow As DataRow
                     Dim tTbr
                     ListTbrCM.Position = CInt(nađen)
-                    Kpred = ListTbrCM.Current
-                    trow = Kpred.Row
+                    rowViewTbr = ListTbrCM.Current
+                    trow = rowViewTbr.Row
                     tTbr = trow("Tbr")
                     Rrow("Tbr") = tTbr
                 End If
@@ -266,12 +266,12 @@ Partial Public Class frmRobListN
                 If nađen = -1 Then
                     Rrow("Tbr") = 3
                 Else
-                    Dim kPred As DataRowView
+                    Dim rowViewTbr As DataRowView
                     Dim trow As DataRow
                     Dim tTbr
                     ListTbrCM.Position = CInt(nađen)
-                    kPred = ListTbrCM.Current
-                    trow = kPred.Row
+                    rowViewTbr = ListTbrCM.Current
+                    trow = rowViewTbr.Row
                     tTbr = trow("Tbr")
                     Rrow("Tbr") = tTbr
                 End If
@@ -326,9 +326,9 @@ Partial Public Class frmRobListN
                 ' recomputed, e.g. Kolicina 4 at MPC 2.50 gives 10. The filter stays set
                 ' afterwards.
                 NormativDV.RowFilter = "Sifra='" + Replace(Convert.ToString(PreslSifra), "'", "''") + "'"
-                For Each my As DataRowView In NormativDV
+                For Each NormativDRV As DataRowView In NormativDV
                     Dim p As DataRow
-                    p = my.Row
+                    p = NormativDRV.Row
                     p.Item("MPC") = MPC
                     p.Item("UkMPC") = p.Item("Kolicina") * MPC
                     p.EndEdit()

@@ -402,9 +402,9 @@ Partial Public Class frmRobListN
                 Zbrojka = Zbrojka + C1TrueDBGrid1.Splits(0).DisplayColumns.Item(i).Width + 1
             End If
         Next
-        Dim ekranXX As Drawing.Point = Me.Location 'razmak od l. ruba ekrana formi
+        Dim PolozajForme As Drawing.Point = Me.Location 'razmak od l. ruba ekrana formi
         ' Scrolling right moves the box left by HorizontalOffset so it follows the visible column.
-        Me.TextBox1.Left = ekranXX.X + Me.C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + Zbrojka - C1TrueDBGrid1.Splits(0).HorizontalOffset - 45
+        Me.TextBox1.Left = PolozajForme.X + Me.C1TrueDBGrid1.Left + C1TrueDBGrid1.RecordSelectorWidth + Zbrojka - C1TrueDBGrid1.Splits(0).HorizontalOffset - 45
         Me.TextBox1.Width = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(NewCol).Width
     End Sub
 

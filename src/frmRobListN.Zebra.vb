@@ -173,13 +173,13 @@ err1:
         ' After the loop RBTRAZI equals RobaDV.Count + 1, not the number of selected rows. Slots
         ' past the selection stay "".
         ZDekl.UkRbSif = RBTRAZI
-        Dim rbmm As Object
+        Dim IndexReda As Object
         Dim rw As DataRowView
         Dim ro As DataRow
         RBTRAZI = 0
-        For Each rbmm In C1TrueDBGrid1.SelectedRows
+        For Each IndexReda In C1TrueDBGrid1.SelectedRows
             ' The selected row indexes point into RobaDV. The codes are stored in selection order.
-            rw = RobaDV(rbmm)
+            rw = RobaDV(IndexReda)
             ro = rw.Row
             ZDekl.SSifre(RBTRAZI) = ro("Sifra")
             RBTRAZI = RBTRAZI + 1
@@ -192,9 +192,9 @@ err1:
             C1TrueDBGrid1.Focus()
             Exit Sub
         End If
-        Dim CCFAG As New frmPronArt
-        CCFAG.ShowDialog()
-        CCFAG.Dispose()
+        Dim frmPA As New frmPronArt
+        frmPA.ShowDialog()
+        frmPA.Dispose()
 
 
     End Sub
@@ -238,12 +238,12 @@ err1:
         For Each rw As DataRowView In RobaDV
             Dim ro As DataRow
             ro = rw.Row
-            Dim sfr2
-            sfr2 = ""
-            If Not IsDBNull(ro("Sifra")) Then sfr2 = ro("Sifra")
+            Dim sfr
+            sfr = ""
+            If Not IsDBNull(ro("Sifra")) Then sfr = ro("Sifra")
             ' This counts the document lines for the article. An article with a null code is
             ' matched against ''.
-            Kartica.RowFilter = "Sifra='" + Replace(sfr2, "'", "''") + "'"
+            Kartica.RowFilter = "Sifra='" + Replace(sfr, "'", "''") + "'"
 
             If Kartica.Count = 0 Then
                 ' The Gramaza column is overwritten in the underlying rows to mark articles with
