@@ -15,7 +15,7 @@ Partial Public Class frmTFirma
     ''' </summary>
     Private Sub dodajBazuListe()
         Dim TestBroja
-        Dim test1
+        Dim StatusBaze
         Dim frmSta As New frmStatus
         Dim StatusPostojanjaBazeNaServeru
         If TImeKrsnk <> "Jalnedor" Then
@@ -37,16 +37,16 @@ Partial Public Class frmTFirma
             ' Any service status other than "5" counts as missing, so the database gets created
             ' below.
             If StatusPostojanjaBazeNaServeru <> "5" Then
-                test1 = 0
+                StatusBaze = 0
             Else
-                test1 = 5
+                StatusBaze = 5
             End If
         Else
-            test1 = DAcc.BazaPostojiLok(IMELISTMDB, CStr(TConnStr))
+            StatusBaze = DAcc.BazaPostojiLok(IMELISTMDB, CStr(TConnStr))
         End If
         ' Only 0 and 1 lead to creation. A fresh database resets the current warehouse to the
         ' first one, so the old warehouse selection is not carried over.
-        If test1 = 0 Or test1 = 1 Then
+        If StatusBaze = 0 Or StatusBaze = 1 Then
             frmSta.Show("Formiram bazu " + IMELISTMDB)
             FormirajBazuListe(IMELISTMDB)
             frmSta.Close()

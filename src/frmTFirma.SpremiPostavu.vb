@@ -209,7 +209,7 @@ Partial Public Class frmTFirma
     End If
 
     BindingContext(FirmeDV).EndCurrentEdit()
-    Dim conssstr2 = TConnStr2
+    Dim KonStr = TConnStr2
     If dsFirme.HasChanges Then
       Cursor.Current = Cursors.WaitCursor
       If PREKO_WEB_SERVISA = True Then 'konekcija preko web servisa
@@ -218,7 +218,7 @@ Partial Public Class frmTFirma
         ws.Credentials = nc
         ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
-        ws.UpdateDst(StrSQLP(1), ImeBaze, "Firme", dsFirme, conssstr2)
+        ws.UpdateDst(StrSQLP(1), ImeBaze, "Firme", dsFirme, KonStr)
       Else
         DAcc.UpdateDstLok(StrSQLP(1), ImeBaze, "Firme", dsFirme, TConnStr2)
       End If
