@@ -21,11 +21,11 @@ Public Class frmAmbalaza
         txtKolicina.Text = Dekl.AMBJCJ
         ' Reset so a flag left by an earlier showing does not carry over.
         ZDekl.PONISTI = False
-        Dim bokic, bodici As Bitmap
-        bokic = btnOK.Image
-        bokic.MakeTransparent()
-        bodici = btnOdustani.Image
-        bodici.MakeTransparent()
+        Dim SlikaOK, SlikaOdustani As Bitmap
+        SlikaOK = btnOK.Image
+        SlikaOK.MakeTransparent()
+        SlikaOdustani = btnOdustani.Image
+        SlikaOdustani.MakeTransparent()
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
