@@ -111,28 +111,28 @@ Public Class frmGrupe
             End If
             Dim NewRow As DataRow
             Dim br As Integer
-            Dim sifra
-            Dim evSfr
+            Dim TekNaziv
+            Dim ZadnjiNaziv
 
             ListGrpDV.Sort = ""
 
-            evSfr = "xxyy"
+            ZadnjiNaziv = "xxyy"
             If ListGrpDV.Count > 0 Then   'ima li već redaka u gridu
                 Dim rv As DataRowView
                 rv = ListGrpCM.Current
-                sifra = rv.Item("Naziv")
-                If sifra = "" Then
+                TekNaziv = rv.Item("Naziv")
+                If TekNaziv = "" Then
                     Me.C1TrueDBGrid1.Focus()
                     ZDekl.PONISTI = True
                     Exit Sub
                 End If
                 rv = ListGrpDV.Item(ListGrpDV.Count - 1)
-                evSfr = rv.Item("Naziv")
+                ZadnjiNaziv = rv.Item("Naziv")
                 br += 1
             Else 'nema redaka
                 br = 1
             End If
-            If evSfr = "" Then
+            If ZadnjiNaziv = "" Then
                 Me.C1TrueDBGrid1.Focus()
                 ZDekl.PONISTI = True
                 Exit Sub
