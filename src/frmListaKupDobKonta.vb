@@ -95,13 +95,13 @@ Public Class frmListaKupDobKonta
                 Exit Sub
             End If
 
-            Dim znd, broj, opis
+            Dim TekOpis, broj, opis
             broj = 0
             opis = "xxyy"
             If ListaKupDobKontaDV.Count > 0 Then
                 Dim red As DataRowView = ListaKupDobKontaCM.Current
-                znd = red("Opis")
-                If znd = "" Then
+                TekOpis = red("Opis")
+                If TekOpis = "" Then
                     C1TrueDBGrid1.Focus()
                     PONISTI = True
                     Exit Sub
@@ -249,7 +249,7 @@ Public Class frmListaKupDobKonta
 
             Next
             If TRed_br > 0 Then
-                Dim idtek = ListaKupDobKontaDV.Find(TRed_br)
+                Dim PozReda = ListaKupDobKontaDV.Find(TRed_br)
                 If KONTR = 1 Then
                     MsgBox("Niste upisali Opis." + Chr(13) & "Obrišite red ili upišite opis pridodanog tekućeg računa.")
                     C1TrueDBGrid1.Col = 1
@@ -259,7 +259,7 @@ Public Class frmListaKupDobKonta
                     C1TrueDBGrid1.Col = 2
                 End If
 
-                ListaKupDobKontaCM.Position = idtek
+                ListaKupDobKontaCM.Position = PozReda
 
                 C1TrueDBGrid1.Select()
                 Return False
