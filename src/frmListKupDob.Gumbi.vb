@@ -71,7 +71,7 @@ Partial Public Class frmListKupDob
     ''' </summary>
     Private Sub btnDodaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDodaj.Click
         Try
-            Dim varijabla, filterPom As Object
+            Dim PozNovogReda, filterPom As Object
             Dim filterDV As DataView
 
             If STATDOZV = 3 Then Exit Sub
@@ -93,7 +93,7 @@ Partial Public Class frmListKupDob
             Cursor.Current = Cursors.WaitCursor
             If ListPartDV.Count > 0 Then
                 red = ListPartDV.Item(ListPartDV.Count - 1)
-                varijabla = ListPartDV.Count
+                PozNovogReda = ListPartDV.Count
                 RBPartnera = red.Item("Broj")
                 RBPartnera = RBPartnera + 1
             Else
@@ -110,9 +110,9 @@ Partial Public Class frmListKupDob
             End With
             If filterDV.Count > 0 Then
                 rd = filterDV.Item(filterDV.Count - 1)
-                ' varijabla holds the row count before the add, which is the index the new row
+                ' PozNovogReda holds the row count before the add, which is the index the new row
                 ' takes when it sorts last. With 5 rows it moves to position 5, the sixth row.
-                varijabla = filterDV.Count
+                PozNovogReda = filterDV.Count
                 IDPartnPartnera = rd.Item("Idb")
                 IDPartnPartnera = IDPartnPartnera + 1
             Else
@@ -157,7 +157,7 @@ Partial Public Class frmListKupDob
                         dsPartneri.Merge(Me.DAcc.XMLDataSetLok(1, StrSQLP, ImenaTablica, IMELISTMDB, StrKonekcije))
                     End If
 
-                    Me.C1TrueDBGrid1.BindingContext(ListPartDV).Position = varijabla
+                    Me.C1TrueDBGrid1.BindingContext(ListPartDV).Position = PozNovogReda
                 End If
                 C1TrueDBGrid1.Focus()
             Else
