@@ -681,7 +681,7 @@ Public Class frmListPartN
             Dim Broj_let_postava, Broj_let As Object
             Dim drv As DataRowView, drowv As DataRowView
             Dim dr As DataRow
-            Dim dist As Integer
+            Dim PozReda As Integer
             TRed_br = 0
             Broj_let = 0
             For Broj_let_postava = 1 To 2
@@ -734,7 +734,7 @@ Public Class frmListPartN
                         Me.rdbDob.Checked = True
                     End If
                 End If
-                dist = Me.ListPartDV.Find(TRed_br)
+                PozReda = Me.ListPartDV.Find(TRed_br)
                 If Broj_let = 1 Then
                     MsgBox("Niste upisali naziv partnera")
                     dc = C1TrueDBGrid1.Splits(0).DisplayColumns("Ime_partnera")
@@ -751,7 +751,7 @@ Public Class frmListPartN
                     dc = C1TrueDBGrid1.Splits(0).DisplayColumns("OIB")
                     Me.CheckBox1.Checked = True
                 End If
-                Me.ListPartCM.Position = dist
+                Me.ListPartCM.Position = PozReda
                 Me.C1TrueDBGrid1.Focus()
 
 
