@@ -178,8 +178,8 @@ Public Class frmPojKonto
                 End If
 
                 If NOVI = True Then
-                    Dim aks = KonPlanDV2.Find(txtKonto.Text)
-                    If aks > -1 Then
+                    Dim PozKonta = KonPlanDV2.Find(txtKonto.Text)
+                    If PozKonta > -1 Then
                         MsgBox("Konto " + txtKonto.Text + " je već upisan.")
                         e.Cancel = True
                         Exit Sub
