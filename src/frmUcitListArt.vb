@@ -251,7 +251,7 @@ Public Class frmUcitListArt
         '21.08
         Dim col As DataColumn
         Dim row As DataRow
-        Dim us As Object
+        Dim ImeKolone As Object
 
         BR = 0
         For Each rowView In RobaTDV
@@ -264,10 +264,10 @@ Public Class frmUcitListArt
                 'prvo idu sva d.polja koja imam u svakoj tabeli u takvim bazama
                 'saldo-sve zadnje polje + fields
                 For Each col In dsRobListTemp.Tables("Roba").Columns
-                    us = ""
-                    us = col.ColumnName
-                    If ColumnExists(dsRobList.Tables("Roba"), us) = True And us <> "Counter" Then
-                        row(us) = rowX.Item(us)
+                    ImeKolone = ""
+                    ImeKolone = col.ColumnName
+                    If ColumnExists(dsRobList.Tables("Roba"), ImeKolone) = True And ImeKolone <> "Counter" Then
+                        row(ImeKolone) = rowX.Item(ImeKolone)
                     End If
                 Next
                 row.Item("Sifra") = Sif
