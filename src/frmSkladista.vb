@@ -428,17 +428,17 @@ Public Class frmSkladista
             RadnaJedinica = tRowDV("Tip")
             SklBr = tRowDV("Red_br")
 
-            Dim nMX1 As Object
+            Dim ImeKolone As Object
             Dim NemaRobe As Object
-            nMX1 = "TekKol" + SklBr.ToString
+            ImeKolone = "TekKol" + SklBr.ToString
             NemaRobe = True
             Dim Itm1 As DataRowView
             Dim TekKol, UItm1 As Object
             For Each Itm1 In RobaDV
                 UItm1 = Itm1.Row
                 TekKol = 0
-                If Not IsDBNull(UItm1.Item(nMX1)) Then
-                    TekKol = UItm1.Item(nMX1)
+                If Not IsDBNull(UItm1.Item(ImeKolone)) Then
+                    TekKol = UItm1.Item(ImeKolone)
                 End If
                 If TekKol > 0 Then
                     NemaRobe = False
