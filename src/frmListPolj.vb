@@ -107,12 +107,12 @@ Public Class frmListPolj
             Dim StringLijeveZnam As Object = 0
             For ii As Integer = 0 To C1TrueDBGrid1.Columns.Count - 1
 
-                Dim ob
-                ob = C1TrueDBGrid1.Columns.Item(ii).DataField
+                Dim ImePolja
+                ImePolja = C1TrueDBGrid1.Columns.Item(ii).DataField
                 Dim row As System.Data.DataRow = dsKnjig.Tables("UredTab").NewRow
 
                 row.Item("Red_br") = ii + 1
-                row.Item("Ime") = ob
+                row.Item("Ime") = ImePolja
                 row.Item("Naslov") = C1TrueDBGrid1.Columns.Item(ii).Caption
                 If POM <> "" Then
                     StringLijeveZnam = Microsoft.VisualBasic.Left(POM, 1)
@@ -125,7 +125,7 @@ Public Class frmListPolj
 
                 Dim redakKojiNedostaje As Object = True
                 If VRZ_AUTOSERVIS = False Then
-                    Select Case ob
+                    Select Case ImePolja
                         Case "UCDbroj", "Marka", "TipAuta", "Model", "BojaG", "BrojSasije", "RegistBroj", "BrojVrata", "GodinaProizvodnje", "MjestaZaSjedenje", "DatumReg", "DatumUCD", _
                     "RegistBroj", "Masa"
                             redakKojiNedostaje = False
