@@ -237,9 +237,9 @@ Public Class frmBrisiFirmu
 
         Dim ImeBazeFinaZ
 
-        Dim proba As Object
-        For proba = 2000 To 2050 Step 1
-            ImeBazeFinaZ = PrefiksBaza & "FinZ" & BrisiRBFirmme.ToString & "_" & proba.ToString
+        Dim godina1 As Object
+        For godina1 = 2000 To 2050 Step 1
+            ImeBazeFinaZ = PrefiksBaza & "FinZ" & BrisiRBFirmme.ToString & "_" & godina1.ToString
             If BazaPostoji(ImeBazeFinaZ) = True Then
                 Dim DRow As DataRow = dsFirme.Tables("TBaze").NewRow()
                 DRow("Red_br") = 7
