@@ -286,7 +286,7 @@ Public Class frmListaPredatnica
 
             Dim row As DataRow
             Dim TRw As DataRowView
-            Dim TIDB, nnn, TDat As Object
+            Dim TIDB, PostojiDok, TDat As Object
             Dim TRowFilter, TSort As Object
             TRowFilter = ListaPredatnicaDV.RowFilter
             TSort = ListaPredatnicaDV.Sort
@@ -306,17 +306,17 @@ Public Class frmListaPredatnica
 
             ListaPredatnicaDV.Sort = "Red_br"
 
-            nnn = False
+            PostojiDok = False
 
             If ListaPredatnicaDV.Count > 0 Then
                 TRw = ListaPredatnicaDV(ListaPredatnicaDV.Count - 1)
                 RedBrDok = TRw.Item("Red_br")
                 TDat = TRw.Item("Datum")
-                nnn = True
+                PostojiDok = True
                 RedBrDok = RedBrDok + 1
             Else
                 RedBrDok = 1
-                nnn = False
+                PostojiDok = False
             End If
 
             row = dsListaPredatnica.Tables("ListaPredatnica").NewRow
@@ -328,7 +328,7 @@ Public Class frmListaPredatnica
             row.Item("Red_br") = RedBrDok
             row.Item("RbSort") = RedBrDok
             row.Item("IdbZPC") = -1
-            If nnn = True Then
+            If PostojiDok = True Then
                 row.Item("Datum") = (Microsoft.VisualBasic.DateValue(CStr(TDat))).ToShortDateString
             Else
                 row.Item("Datum") = (New Date(GODINA, 1, 1)).ToShortDateString
@@ -447,16 +447,16 @@ Public Class frmListaPredatnica
                 Dim k As Long = 1
                 Dim jj As DataRowView
                 Dim PomRw As DataRow
-                Dim ttt, PPP, PPPpp As Object
+                Dim IDBDok, PPP, TRbr As Object
 
                 For Each jj In ListaPredatnicaDV
                     PomRw = jj.Row
-                    ttt = PomRw("Idb")
+                    IDBDok = PomRw("Idb")
                     PomRw("Red_br") = k
                     PomRw("Opis") = "Predatn.br." & Str(k)
                     PomRw.EndEdit()
                     '---------
-                    PredatniceDV.RowFilter = "Idb = " & Str(ttt)
+                    PredatniceDV.RowFilter = "Idb = " & Str(IDBDok)
                     Dim jj2 As DataRowView
                     Dim PomRw2 As DataRow
                     For Each jj2 In PredatniceDV
@@ -567,17 +567,17 @@ Public Class frmListaPredatnica
                 Dim jj As DataRowView
 
                 Dim PomRw2 As DataRow
-                Dim ttt, PPoom, PPPpp As Object
+                Dim IDBDok, PPoom, TRbr As Object
 
                 For Each jj In ListaPredatnicaDV
                     PomRw2 = jj.Row
                     '-----------------------
-                    ttt = PomRw2("Idb")
+                    IDBDok = PomRw2("Idb")
                     PomRw2("Red_br") = k
                     PomRw2("Opis") = "Predatn.br." & Str(k)
                     PomRw2.EndEdit()
                     '---------
-                    PredatniceDV.RowFilter = "Idb = " & Str(ttt)
+                    PredatniceDV.RowFilter = "Idb = " & Str(IDBDok)
 
                     Dim jj2 As DataRowView
                     Dim PomRw3 As DataRow
@@ -694,7 +694,7 @@ Public Class frmListaPredatnica
             ListaPredatnicaDV.RowFilter = TFilter
 
             Dim PomRw As DataRow
-            Dim ttt, PPoom, PPPpp As Object
+            Dim IDBDok, PPoom, TRbr As Object
             Dim jj As DataRowView
 
             Dim k As Long = 1
@@ -704,22 +704,22 @@ Public Class frmListaPredatnica
             For Each jj In ListaPredatnicaDV
                 PomRw = jj.Row
                 '-----------------
-                ttt = PomRw("Idb")
-                PPPpp = PomRw("Red_br") + 1
+                IDBDok = PomRw("Idb")
+                TRbr = PomRw("Red_br") + 1
                 PomRw("Red_br") = k
                 PomRw("Opis") = "Predatn.br." & Str(k)
-                PPPpp = k
+                TRbr = k
                 PomRw.EndEdit()
                 '-----------------
                 '-----------------
-                PredatniceDV.RowFilter = "Idb = " & Str(ttt)
+                PredatniceDV.RowFilter = "Idb = " & Str(IDBDok)
 
                 Dim jj2 As DataRowView
                 Dim PomRw2 As DataRow
                 For Each jj2 In PredatniceDV
                     PomRw2 = jj2.Row
-                    PomRw2("Red_br") = PPPpp
-                    PomRw2("Sadrzaj") = Microsoft.VisualBasic.Left(("Predatn.br." & PPPpp.ToString & " ") + PomRw2("NazivPartnera"), 100)
+                    PomRw2("Red_br") = TRbr
+                    PomRw2("Sadrzaj") = Microsoft.VisualBasic.Left(("Predatn.br." & TRbr.ToString & " ") + PomRw2("NazivPartnera"), 100)
                     PomRw2.EndEdit()
                 Next
 
@@ -1099,7 +1099,7 @@ Public Class frmListaPredatnica
 
 
         Dim TSAVERowFilter, TSAVESort, TSAVEDokRowFilter, TSAVEDokSort, TIDBZaBrisatiPrim As Object
-        Dim ttti As Long
+        Dim BrReda As Long
         Dim jj As DataRowView
 
         TSAVERowFilter = TrgKnjDV2.RowFilter
@@ -1117,7 +1117,7 @@ Public Class frmListaPredatnica
             If TIDBZaBrisatiPrim > -1 Then
                 TrgKnjDV2.RowFilter = "NivIdbRacuna = " & Str(TIDBPRIM) & " And Tip=" & Str(3)
                 '-----
-                For ttti = 0 To TrgKnjDV2.Count - 1
+                For BrReda = 0 To TrgKnjDV2.Count - 1
                     Dim row As DataRowView
                     row = TrgKnjCM_Prim.Current
                     row.Delete()
@@ -1131,9 +1131,9 @@ Public Class frmListaPredatnica
         DokStavkeDV_Prim.RowFilter = TSAVEDokRowFilter
         DokStavkeDV_Prim.Sort = TSAVEDokSort
 
-        Dim IIII As Object
+        Dim RbSifre As Object
 
-        For IIII = 1 To Kol1IDB
+        For RbSifre = 1 To Kol1IDB
             Dim TRbSkl2Tek, GTekKOl2Pom, GTekSaldP2Pom, GTekSaldN2Pom As Object
             TRbSkl2Tek = SklBroj
 
@@ -1147,7 +1147,7 @@ Public Class frmListaPredatnica
             GTekSaldN = GTekSaldN2
             GTekSaldP = GTekSaldP2
 
-            ObračunajKarticu(DokStavkeDV_Prim, DokStavkeCM_Prim, marked(IIII, 2), dsListaPrimki.Tables("DokStavkeZpc"), Me)
+            ObračunajKarticu(DokStavkeDV_Prim, DokStavkeCM_Prim, marked(RbSifre, 2), dsListaPrimki.Tables("DokStavkeZpc"), Me)
 
             SklBroj = TRbSkl2Tek
 
@@ -1155,7 +1155,7 @@ Public Class frmListaPredatnica
             GTekSaldN = GTekSaldN2Pom
             GTekSaldP = GTekSaldP2Pom
 
-            Dim pozicijaRoba As Object = RobaDV.Find(marked(IIII, 2))
+            Dim pozicijaRoba As Object = RobaDV.Find(marked(RbSifre, 2))
 
             If pozicijaRoba > -1 Then
                 RobaCM.Position = pozicijaRoba
