@@ -74,7 +74,7 @@ Partial Public Class frmPredatnica
             Dim CmZPC As CurrencyManager
             CmZPC = CType(Me.BindingContext(DVZPC), CurrencyManager)
 
-            Dim Sifra, StariRBTKN, RbSort As Object
+            Dim Sifra, IDBZPC, RbSort As Object
             RbSort = -1
             Dim NovaPrijemnica As Boolean = (Dekl.NOVIDOK = True) Or (IsDBNull(Dekl.IDBPRIM) = True)
             If Not NovaPrijemnica Then
@@ -89,8 +89,8 @@ Partial Public Class frmPredatnica
                     Dim ROWD As DataRow
                     ROWDVD = CmTrgKnj2.Current
                     ROWD = ROWDVD.Row
-                    StariRBTKN = -1
-                    If Not ROWD.IsNull("IdbZPC") Then StariRBTKN = ROWD("IdbZPC")
+                    IDBZPC = -1
+                    If Not ROWD.IsNull("IdbZPC") Then IDBZPC = ROWD("IdbZPC")
                     RED_BR_PRIM = ROWD("Red_br")
                     ROWDVD.Delete()
                     'briši prijašnje unose
@@ -117,14 +117,14 @@ Partial Public Class frmPredatnica
 
                     DVStavke.RowFilter = RowFilterkdvs
 
-                    Dim IzraDB, ERazFltrtrgknj, TDVSTVRSORT, TDVSTVRDSORT As Object
-                    ERazFltrtrgknj = DVTrgKnj2.RowFilter
-                    TDVSTVRDSORT = DVTrgKnj2.Sort
+                    Dim IzraDB, RowFiltertrgknj, TDVSTVRSORT, Sorttrgknj As Object
+                    RowFiltertrgknj = DVTrgKnj2.RowFilter
+                    Sorttrgknj = DVTrgKnj2.Sort
                     RowFilterkdvs = DVStavke.RowFilter
                     TDVSTVRSORT = DVStavke.Sort
-                    If StariRBTKN > -1 Then
+                    If IDBZPC > -1 Then
                         DVTrgKnj2.RowFilter = "Tip=" + Str(3)
-                        IzraDB = Funkcije._findRowJedanPoJedan0(StariRBTKN.ToString, "Idb", CmTrgKnj2, DVTrgKnj2)
+                        IzraDB = Funkcije._findRowJedanPoJedan0(IDBZPC.ToString, "Idb", CmTrgKnj2, DVTrgKnj2)
                         If IzraDB > -1 Then
                             DVTrgKnj2.RowFilter = "NivIdbRacuna = " + Str(Dekl.IDBPRIM) + " And Tip=" + Str(3)
                             For jj As Long = 0 To DVTrgKnj2.Count - 1
@@ -135,8 +135,8 @@ Partial Public Class frmPredatnica
                         End If
                     End If
 
-                    DVTrgKnj2.RowFilter = ERazFltrtrgknj
-                    DVTrgKnj2.Sort = TDVSTVRDSORT
+                    DVTrgKnj2.RowFilter = RowFiltertrgknj
+                    DVTrgKnj2.Sort = Sorttrgknj
 
                     DVStavke.RowFilter = RowFilterkdvs
                     DVStavke.Sort = TDVSTVRSORT

@@ -19,7 +19,7 @@ Partial Public Class frmPredatnica
     Private Sub ObracunajOdredisnoSkladisteStaro()
         Dim BrStavki As Object, IT As Object
         Dim TD1 As DataView, TD2 As DataView, TD3 As DataView
-        Dim TCM1 As CurrencyManager, TCM2 As CurrencyManager, TCM3 As CurrencyManager, RedBrTK As Object
+        Dim TCM1 As CurrencyManager, TCM2 As CurrencyManager, TCM3 As CurrencyManager, TD1Filter As Object
         Dim Row As DataRow, RbArtPrim As Object, RBTK As Object
         Dim RBArtTC As Long, RbSifre As Object, BrSifri As Object
 
@@ -42,11 +42,11 @@ Partial Public Class frmPredatnica
                 TConnStrPrim = "Server=" + ZDekl.ImeServera + "; DataBase=" + IMEMDBODR + ";User Id=" + ZDekl.LoginID + ";" + "Password=" + ZDekl.Password + ";"
             End If
             DAcc = New DataAccess
-            Dim ccc As Net.NetworkCredential
+            Dim oCredentials As Net.NetworkCredential
             If ZDekl.PREKO_WEB_SERVISA = True Then
-                ccc = New Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
+                oCredentials = New Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka)
                 ws.PreAuthenticate = True
-                ws.Credentials = ccc
+                ws.Credentials = oCredentials
                 ws.Url = "http://" + ZDekl.IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 dsPrimka.Merge(ws.XMLDataSet(3, StrSQLPPrim, ImenaTablicaPrim, IMEMDBODR, TConnStrPrim))
             Else
@@ -81,10 +81,10 @@ Partial Public Class frmPredatnica
             TCM3 = BindingContext(TD3)
 
             If Dekl.NOVIDOK = True Or IsDBNull(Dekl.IDBPRIM) Then
-                Dim TD As Object
+                Dim TD1Sort As Object
                 Dim RowTMP As DataRowView
-                RedBrTK = TD1.RowFilter
-                TD = TD1.Sort
+                TD1Filter = TD1.RowFilter
+                TD1Sort = TD1.Sort
 
                 ' The filter is cleared so the next Idb and Red_br are taken over all TrgKnj rows
                 ' of the warehouse, whatever their Tip. For example, a highest Idb of 57 gives 58,
@@ -110,8 +110,8 @@ Partial Public Class frmPredatnica
                 Else
                     rbTrgKnj = 1
                 End If
-                TD1.RowFilter = RedBrTK
-                TD1.Sort = TD
+                TD1.RowFilter = TD1Filter
+                TD1.Sort = TD1Sort
 
             Else
                 'brisanje stavke starog dokumenta
@@ -149,15 +149,15 @@ Partial Public Class frmPredatnica
                         Tekrw.Delete()
                     Next
                     TD2.RowFilter = TD2Filter
-                    Dim KarticeSifriL As Object, TDC2 As Object
-                    Dim RbArtC2 As Object
+                    Dim TD1FilterNiv As Object, TD1SortNiv As Object
+                    Dim TD2Sort As Object
                     Dim RBNal As Object
 
-                    KarticeSifriL = TD1.RowFilter
-                    TDC2 = TD1.Sort
+                    TD1FilterNiv = TD1.RowFilter
+                    TD1SortNiv = TD1.Sort
 
                     TD2Filter = TD2.RowFilter
-                    RbArtC2 = TD2.Sort
+                    TD2Sort = TD2.Sort
                     ' IDBZPC stays -1 when the old header had no IdbZPC. Revaluation rows tied to
                     ' this receipt are deleted only when their linked revaluation header is found.
                     If IDBZPC > -1 Then
@@ -171,11 +171,11 @@ Partial Public Class frmPredatnica
                             Next
                         End If
                     End If
-                    TD1.RowFilter = KarticeSifriL
-                    TD1.Sort = TDC2
+                    TD1.RowFilter = TD1FilterNiv
+                    TD1.Sort = TD1SortNiv
 
                     TD2.RowFilter = TD2Filter
-                    TD2.Sort = RbArtC2
+                    TD2.Sort = TD2Sort
                     'za svaku brisanu šifru:
                     For RbSifre = 1 To BrSifri
                         ObračunajKarticu(TD2, TCM2, ArtikliPrimZPC(RbSifre, 2), dsPrimka.Tables("DokStavkeZpc"), Me)
