@@ -88,7 +88,7 @@ Partial Public Class frmMedjuskladisnica
             End With
             PrimkeCM = BindingContext.Item(PrimkeDV)
 
-            Dim X As Object
+            Dim BrSifri As Object
 
             PrimDV.Sort = "RbSort"
             If PrimDV.Count > 0 Then
@@ -170,42 +170,42 @@ Partial Public Class frmMedjuskladisnica
                     PrimCm.Position = A1
                     PrimkeRowView = PrimCm.Current
                     PrimRDR = PrimkeRowView.Row
-                    Dim Struj2
-                    Struj2 = -1
+                    Dim IDBZPC
+                    IDBZPC = -1
                     If Not PrimRDR.IsNull("IdbZPC") Then
-                        Struj2 = PrimRDR.Item("IdbZPC")
+                        IDBZPC = PrimRDR.Item("IdbZPC")
                     End If
                     TekRedBrPrim = PrimRDR.Item("Red_br")
                     PrimkeRowView.Delete()
 
-                    X = 0
+                    BrSifri = 0
 
-                    Dim A11, A21, A2
+                    Dim DokStavkeFilter, DokStavkeSort, A2
 
-                    A11 = DokStavkeZPCDV.RowFilter
+                    DokStavkeFilter = DokStavkeZPCDV.RowFilter
                     DokStavkeZPCDV.RowFilter = "Idb = " + Str(Dekl.IDBPRIM) + " And Tip=" + Str(1)    'Stavke od tekuće primke i to od tekućeg skladišta
                     Dim K As Long
                     For K = 0 To DokStavkeZPCDV.Count - 1
                         DokStavkeRowView = DokStavkeZPCCm.Current
                         Sifra = DokStavkeRowView.Item("Sifra")
                         If Trim(DokStavkeRowView.Item("Sifra")) <> "" Then
-                            X = X + 1
-                            BrSklNiz(X, 1) = DokStavkeRowView.Item("Idb")
-                            BrSklNiz(X, 2) = DokStavkeRowView.Item("Sifra")
+                            BrSifri = BrSifri + 1
+                            BrSklNiz(BrSifri, 1) = DokStavkeRowView.Item("Idb")
+                            BrSklNiz(BrSifri, 2) = DokStavkeRowView.Item("Sifra")
                         End If
                         DokStavkeRowView.Delete()    'Ovim se briše svaki slog, čime se "eliminiše" posljednji slog 
                     Next
 
                     Dim DVZPCIdb2
-                    DokStavkeZPCDV.RowFilter = A11
+                    DokStavkeZPCDV.RowFilter = DokStavkeFilter
                     A1 = PrimDV.RowFilter
                     A2 = PrimDV.Sort
-                    A11 = DokStavkeZPCDV.RowFilter
-                    A21 = DokStavkeZPCDV.Sort
+                    DokStavkeFilter = DokStavkeZPCDV.RowFilter
+                    DokStavkeSort = DokStavkeZPCDV.Sort
 
-                    If Struj2 > -1 Then
+                    If IDBZPC > -1 Then
                         PrimDV.RowFilter = "Tip=" + Str(3)
-                        DVZPCIdb2 = Funkcije._findRowJedanPoJedan0(Struj2.ToString, "Idb", PrimCm, PrimDV)
+                        DVZPCIdb2 = Funkcije._findRowJedanPoJedan0(IDBZPC.ToString, "Idb", PrimCm, PrimDV)
                         If DVZPCIdb2 > -1 Then
                             PrimDV.RowFilter = "NivIdbRacuna = " + Str(Dekl.IDBPRIM) + " And Tip=" + Str(3)
 
@@ -220,10 +220,10 @@ Partial Public Class frmMedjuskladisnica
 
                     PrimDV.RowFilter = A1
                     PrimDV.Sort = A2
-                    DokStavkeZPCDV.RowFilter = A11
-                    DokStavkeZPCDV.Sort = A21
+                    DokStavkeZPCDV.RowFilter = DokStavkeFilter
+                    DokStavkeZPCDV.Sort = DokStavkeSort
 
-                    For I = 1 To X
+                    For I = 1 To BrSifri
                         Call SkladisneFunkcije.ObračunajKarticu(DokStavkeZPCDV, DokStavkeZPCCm, BrSklNiz(I, 2), dsPrimka.Tables("DokStavkeZpc"), Me)
                     Next
 

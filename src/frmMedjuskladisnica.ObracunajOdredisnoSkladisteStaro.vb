@@ -15,16 +15,16 @@ Partial Public Class frmMedjuskladisnica
 #Region "sastavi dokument medjuskladisnice u komisionu (Vlasnistvo robe pripada primatelju ) - može i obratno"
 
     Private Sub ObracunajOdredisnoSkladiste_STARO()
-        Dim DVTrgKnjPrim, DVDokStavkePrim, DVDokStavkeZpcPrim, DVTrgKnjIdbPrim As CurrencyManager
+        Dim CMTrgKnjPrim, CMDokStavkePrim, CMDokStavkeZpcPrim, CMTrgKnjIdbPrim As CurrencyManager
         Dim DVPomocniPrim, DVDokStavkePomocniPrim, DVDokStavkeZpcPomocniPrim, DVPomocniIdbPrim As DataView
-        Dim GRPom, Kolicina As Object
+        Dim GRPom, vGTekSaldP As Object
         Dim Idb, Sifra, RbSortPrim, RedBrKalkPrim As Object
-        Dim Red_brPrim, vGTekSaldN, vGTekSaldP, TekSifNadIDBDer As Object
+        Dim Red_brPrim, vGTekSaldN, TrgKnjFilter, TekSifNadIDBDer As Object
         Dim rwTrgKnjPrim, rwDokStavkePrim As DataRowView
         Dim rTrgKnjPrim, rDokStavkePrim As DataRow
-        Dim Bvr, rtmp As Object
-        Dim IdbNovi, IdbZPCNovi, IzlazZaDER As Object
-        Dim X As System.Net.NetworkCredential
+        Dim BrSifri, rtmp As Object
+        Dim DokStavkeFilter, IdbZPCNovi, DokStavkeSort As Object
+        Dim oCredentials As System.Net.NetworkCredential
         Dim VrDatum As Object
         Dim I, L As Long
         Dim K As Object
@@ -46,9 +46,9 @@ Partial Public Class frmMedjuskladisnica
             End If
             DAcc = New DataAccessLayer.DataAccess
             If ZDekl.PREKO_WEB_SERVISA = True Then
-                X = New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka) ' Web.Services.Protocols.SoapHttpClientProtocol
+                oCredentials = New System.Net.NetworkCredential(ZDekl.CrdntKorisnIme, ZDekl.CrdntLozinka) ' Web.Services.Protocols.SoapHttpClientProtocol
                 ws.PreAuthenticate = True
-                ws.Credentials = X
+                ws.Credentials = oCredentials
                 ws.Url = "http://" & ZDekl.IP_webservisa & "/RensaVia/FenmeFen.asmx"
                 dsPrimka.Merge(ws.XMLDataSet(3, StrSQLPPrim, ImenaTablicaPrim, IMEMDBODR, TConnStrPrim))
             Else
@@ -56,12 +56,12 @@ Partial Public Class frmMedjuskladisnica
             End If
 
             DVPomocniPrim = New DataView : With DVPomocniPrim : .Table = dsPrimka.Tables("TrgKnj") : .Sort = "RbTK" : .RowFilter = "Tip=" & Str(1) : End With
-            DVTrgKnjPrim = BindingContext.Item(DVPomocniPrim) 'ovo je trgovačka knjiga na primljeno
+            CMTrgKnjPrim = BindingContext.Item(DVPomocniPrim) 'ovo je trgovačka knjiga na primljeno
             DVDokStavkePomocniPrim = New DataView : With DVDokStavkePomocniPrim : .Table = dsPrimka.Tables("DokStavke") : .AllowDelete = True : .AllowEdit = True : .AllowNew = True : End With
-            DVDokStavkePrim = Me.BindingContext.Item(DVDokStavkePomocniPrim)
+            CMDokStavkePrim = Me.BindingContext.Item(DVDokStavkePomocniPrim)
             RedBrKalkPrim = DVDokStavkePomocniPrim.Count 'ovo je za primku kod nas je Red_br ul. partije dok je primljeno opet sa Idb
             DVDokStavkeZpcPomocniPrim = New DataView : With DVDokStavkeZpcPomocniPrim : .Table = dsPrimka.Tables("DokStavkeZpc") : .AllowDelete = True : .AllowEdit = True : .AllowNew = True : End With
-            DVDokStavkeZpcPrim = Me.BindingContext.Item(DVDokStavkeZpcPomocniPrim)
+            CMDokStavkeZpcPrim = Me.BindingContext.Item(DVDokStavkeZpcPomocniPrim)
             RbSortPrim = -1 'postoji mogučnost da prvo Idb bude medjuskladišnica i da se racuni onda preskaču....tada bi Sort mjenjao raspored
             If Dekl.NOVIDOK = True Or IsDBNull(Dekl.IDBPRIM) Then
                 GRPom = DVPomocniPrim.RowFilter
@@ -103,7 +103,7 @@ Partial Public Class frmMedjuskladisnica
                 DVPomocniPrim.RowFilter = (GRPom)
                 DVPomocniPrim.Sort = TekSifNadIDBDer
             Else
-                TekSifNadIDBDer = Funkcije._findRowJedanPoJedan0(Dekl.IDBPRIM, "Idb", DVTrgKnjPrim, DVPomocniPrim) 'sve za brisanje zaglavlja i obračun kartice
+                TekSifNadIDBDer = Funkcije._findRowJedanPoJedan0(Dekl.IDBPRIM, "Idb", CMTrgKnjPrim, DVPomocniPrim) 'sve za brisanje zaglavlja i obračun kartice
                 If TekSifNadIDBDer = -1 Then
                     MsgBox("1454 Ne mogu naći primku " & Dekl.IDBPRIM.ToString)
                     GRPom = DVPomocniPrim.RowFilter
@@ -121,43 +121,43 @@ Partial Public Class frmMedjuskladisnica
                     DVPomocniPrim.RowFilter = (GRPom)
                     DVPomocniPrim.Sort = TekSifNadIDBDer
                 Else
-                    DVTrgKnjPrim.Position = TekSifNadIDBDer
-                    rwTrgKnjPrim = DVTrgKnjPrim.Current
+                    CMTrgKnjPrim.Position = TekSifNadIDBDer
+                    rwTrgKnjPrim = CMTrgKnjPrim.Current
                     rTrgKnjPrim = rwTrgKnjPrim.Row
                     IdbZPCNovi = -1
                     If rTrgKnjPrim.IsNull("IdbZPC") = False Then IdbZPCNovi = rTrgKnjPrim("IdbZPC")
                     Red_brPrim = rTrgKnjPrim("Red_br")
                     rwTrgKnjPrim.Delete()
-                    Bvr = 0
+                    BrSifri = 0
                     GRPom = DVDokStavkePomocniPrim.RowFilter
                     DVDokStavkePomocniPrim.RowFilter = "Idb = " & Str(Dekl.IDBPRIM) & " And Tip=" & Str(1)
                     For I = 0 To DVDokStavkePomocniPrim.Count - 1
-                        rwDokStavkePrim = DVDokStavkePrim.Current
+                        rwDokStavkePrim = CMDokStavkePrim.Current
                         Sifra = rwDokStavkePrim.Item("Sifra")
                         If Trim(rwDokStavkePrim("Sifra")) <> "" Then
-                            Bvr = Bvr + 1
-                            MatrKIsz(Bvr, 1) = rwDokStavkePrim("Idb")
-                            MatrKIsz(Bvr, 2) = rwDokStavkePrim("Sifra")
+                            BrSifri = BrSifri + 1
+                            MatrKIsz(BrSifri, 1) = rwDokStavkePrim("Idb")
+                            MatrKIsz(BrSifri, 2) = rwDokStavkePrim("Sifra")
                         End If
                         rwDokStavkePrim.Delete()
                     Next
                     DVDokStavkePomocniPrim.RowFilter = (GRPom)
                     GRPom = DVPomocniPrim.RowFilter : TekSifNadIDBDer = DVPomocniPrim.Sort
-                    IdbNovi = DVDokStavkePomocniPrim.RowFilter : IzlazZaDER = DVDokStavkePomocniPrim.Sort
+                    DokStavkeFilter = DVDokStavkePomocniPrim.RowFilter : DokStavkeSort = DVDokStavkePomocniPrim.Sort
                     If IdbZPCNovi > -1 Then
-                        DVPomocniPrim.RowFilter = "Tip=" & Str(3) : rtmp = Funkcije._findRowJedanPoJedan0((IdbZPCNovi).ToString, "Idb", DVTrgKnjPrim, DVPomocniPrim) 'sad moramo videti da li ga vec ima
+                        DVPomocniPrim.RowFilter = "Tip=" & Str(3) : rtmp = Funkcije._findRowJedanPoJedan0((IdbZPCNovi).ToString, "Idb", CMTrgKnjPrim, DVPomocniPrim) 'sad moramo videti da li ga vec ima
                         If rtmp > -1 Then
                             DVPomocniPrim.RowFilter = "NivIdbRacuna = " & Str(Dekl.IDBPRIM) & " And Tip=" & Str(3)
                             For L = 0 To DVPomocniPrim.Count - 1
-                                rwDokStavkePrim = DVTrgKnjPrim.Current
+                                rwDokStavkePrim = CMTrgKnjPrim.Current
                                 rwDokStavkePrim.Delete()
                             Next
                         End If
                     End If
                     DVPomocniPrim.RowFilter = (GRPom) : DVPomocniPrim.Sort = TekSifNadIDBDer
-                    DVDokStavkePomocniPrim.RowFilter = (IdbNovi) : DVDokStavkePomocniPrim.Sort = (IzlazZaDER)
-                    For K = 1 To Bvr
-                        ObračunajKarticu(DVDokStavkePomocniPrim, DVDokStavkePrim, MatrKIsz(K, 2), dsPrimka.Tables("DokStavkeZpc"), Me)
+                    DVDokStavkePomocniPrim.RowFilter = (DokStavkeFilter) : DVDokStavkePomocniPrim.Sort = (DokStavkeSort)
+                    For K = 1 To BrSifri
+                        ObračunajKarticu(DVDokStavkePomocniPrim, CMDokStavkePrim, MatrKIsz(K, 2), dsPrimka.Tables("DokStavkeZpc"), Me)
                     Next
                 End If
             End If
@@ -242,26 +242,26 @@ Partial Public Class frmMedjuskladisnica
                 rDokStavkePrim.EndEdit()
             Next
             DVPomocniIdbPrim = New DataView : DVPomocniIdbPrim.Table = dsPrimka.Tables("TrgKnj") : DVPomocniIdbPrim.RowFilter = "" : DVPomocniIdbPrim.Sort = "Idb"
-            DVTrgKnjIdbPrim = BindingContext.Item(DVPomocniIdbPrim) 'ovo je trgovačka knjiga na primljeno
+            CMTrgKnjIdbPrim = BindingContext.Item(DVPomocniIdbPrim) 'ovo je trgovačka knjiga na primljeno
             If Dekl.NOVIDOK = False Then
                 TekPozTrgKnjPrim = DVPomocniIdbPrim.Find(Dekl.IDBPRIM.ToString) 'nadji u tabeli dobavljača fakturu sa idb
-                DVTrgKnjIdbPrim.Position = TekPozTrgKnjPrim
-                rwTrgKnjPrim = DVTrgKnjIdbPrim.Current : rTrgKnjPrim = rwTrgKnjPrim.Row
+                CMTrgKnjIdbPrim.Position = TekPozTrgKnjPrim
+                rwTrgKnjPrim = CMTrgKnjIdbPrim.Current : rTrgKnjPrim = rwTrgKnjPrim.Row
                 TekIDBZPCPrim = rTrgKnjPrim("IdbZPC") : RbTKPrim = rTrgKnjPrim("RbTK") : PocetniDatum = rTrgKnjPrim("datum")
             Else
                 TekPozTrgKnjPrim = DVPomocniIdbPrim.Find(Dekl.IDBPRIM.ToString) 'nadji u tabeli dobavljača fakturu sa idb
-                DVTrgKnjIdbPrim.Position = TekPozTrgKnjPrim : TekIDBZPCPrim = 0
+                CMTrgKnjIdbPrim.Position = TekPozTrgKnjPrim : TekIDBZPCPrim = 0
             End If
-            vGTekSaldP = DVPomocniPrim.RowFilter
-            RbTKPrim = OdrediRbTKN(TDatum, DVPomocniPrim, DVTrgKnjPrim, Dekl.IDBPRIM, 2) 'sredi sve rbtk i vrati zadnji
-            DVPomocniPrim.RowFilter = vGTekSaldP
+            TrgKnjFilter = DVPomocniPrim.RowFilter
+            RbTKPrim = OdrediRbTKN(TDatum, DVPomocniPrim, CMTrgKnjPrim, Dekl.IDBPRIM, 2) 'sredi sve rbtk i vrati zadnji
+            DVPomocniPrim.RowFilter = TrgKnjFilter
             IzrUkPrim(DVDokStavkePomocniPrim) 'a onda spremi 2 dataview-a
-            SpremiPrim(DVTrgKnjIdbPrim, DVPomocniIdbPrim, DVDokStavkePomocniPrim)
+            SpremiPrim(CMTrgKnjIdbPrim, DVPomocniIdbPrim, DVDokStavkePomocniPrim)
             VrDatum = Dekl.SklBroj : Dekl.SklBroj = Red_brSkl2 'Karticu za loco....
-            GRPom = ZDekl.GTekKol : vGTekSaldN = ZDekl.GTekSaldN : Kolicina = ZDekl.GTekSaldP 'držimo vrijednosti globalnih varijabli
+            GRPom = ZDekl.GTekKol : vGTekSaldN = ZDekl.GTekSaldN : vGTekSaldP = ZDekl.GTekSaldP 'držimo vrijednosti globalnih varijabli
             ZDekl.GTekKol = GTekKOl2 : ZDekl.GTekSaldN = GTekSaldN2 : ZDekl.GTekSaldP = GTekSaldP2
-            ObračunajPrometDokumenta(1, Me, dsPrimka.Tables("DokStavke"), DVDokStavkePomocniPrim, DVDokStavkePrim, RobaDV, RobaCM, dsPrimka.Tables("DokStavkeZpc"), Dekl.IDBPRIM)
-            Dekl.SklBroj = VrDatum : ZDekl.GTekKol = GRPom : ZDekl.GTekSaldN = vGTekSaldN : ZDekl.GTekSaldP = Kolicina
+            ObračunajPrometDokumenta(1, Me, dsPrimka.Tables("DokStavke"), DVDokStavkePomocniPrim, CMDokStavkePrim, RobaDV, RobaCM, dsPrimka.Tables("DokStavkeZpc"), Dekl.IDBPRIM)
+            Dekl.SklBroj = VrDatum : ZDekl.GTekKol = GRPom : ZDekl.GTekSaldN = vGTekSaldN : ZDekl.GTekSaldP = vGTekSaldP
 
             GRPom = DVPomocniPrim.RowFilter
             If TipSkl2 = 3 Then DVPomocniPrim.RowFilter = "Tip=" & Str(1) & " AND SlobVez=1"
