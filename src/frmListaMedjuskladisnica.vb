@@ -353,7 +353,7 @@ Public Class frmListaMedjuskladisnica
     End Sub
     Private Sub lblBriši_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBriši.Click
         Dim dRow As DataRow
-        Dim TrgKnjDVR, TrgKnjDVR11 As DataRowView
+        Dim TrgKnjDVR, TrgKnjNivDVR As DataRowView
         Dim pom1, IDBZPC, pomTMku, IDBPRIMZA_SNDS, TipSkl2ZA_SNDS, BrSkl2ZA_SNDS As Object
         Dim TRowFilter2 As Object, TSort2 As Object, TRowFilter As Object, TSort As Object
         Dim PomociID As Object
@@ -559,16 +559,16 @@ Public Class frmListaMedjuskladisnica
             TrgKnjDV.Sort = "RbTK"
             TrgKnjDV.RowFilter = "Tip=" + Str(3)
             TRowFilter = DokStavkeDV.RowFilter
-            For Each TrgKnjDVR11 In TrgKnjDV
-                dRow = TrgKnjDVR11.Row
+            For Each TrgKnjNivDVR In TrgKnjDV
+                dRow = TrgKnjNivDVR.Row
                 PomociID = dRow("Idb")
                 DokStavkeDV.RowFilter = "Idb = " + Str(PomociID) + " And Tip=" + Str(3)
             Next
             DokStavkeDV.RowFilter = TRowFilter
 
             RedBrNiv = 1
-            For Each TrgKnjDVR11 In TrgKnjDV
-                dRow = TrgKnjDVR11.Row
+            For Each TrgKnjNivDVR In TrgKnjDV
+                dRow = TrgKnjNivDVR.Row
                 PomociID = dRow("Idb")
                 dRow("Red_br") = RedBrNiv
                 dRow("Opis") = "Nivelacija br." + Str(RedBrNiv)
@@ -613,7 +613,7 @@ Public Class frmListaMedjuskladisnica
         lblBriši.ForeColor = Color.Blue
     End Sub
     Private Sub lblUbaci_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblUbaci.Click
-        Dim RBTEK, REDBRDOK, DATUMTK, RBSORTPomi, Pom6, IDBVeci, TPoz, TRowFilter, TSort, pom1, PomociID As Object
+        Dim RBTEK, REDBRDOK, DATUMTK, RBSORTPomi, TRbr, IDBDok, TPoz, TRowFilter, TSort, pom1, PomociID As Object
         Dim TrgKnjDVR As DataRowView, dRow As DataRow
 
         Try
@@ -675,24 +675,24 @@ Public Class frmListaMedjuskladisnica
             dRow.EndEdit()
 
             TrgKnjDV.RowFilter = TRowFilter
-            Dim POz24 = 1
+            Dim novaRB = 1
             TrgKnjDV.Sort = "RBSort"
             For Each TrgKnjDVR In TrgKnjDV
                 dRow = TrgKnjDVR.Row
-                IDBVeci = dRow("Idb")
-                Pom6 = dRow("Red_br") + 1
-                dRow("Red_br") = POz24
-                dRow("Opis") = "Medj.br." + Str(POz24)
-                Pom6 = POz24
+                IDBDok = dRow("Idb")
+                TRbr = dRow("Red_br") + 1
+                dRow("Red_br") = novaRB
+                dRow("Opis") = "Medj.br." + Str(novaRB)
+                TRbr = novaRB
                 dRow.EndEdit()
-                DokStavkeDV.RowFilter = "Idb = " + Str(IDBVeci) + " AND Tip=" + Str(2)
+                DokStavkeDV.RowFilter = "Idb = " + Str(IDBDok) + " AND Tip=" + Str(2)
                 For Each DokStavkeDVR As DataRowView In DokStavkeDV
                     Dim dRow2 As DataRow = DokStavkeDVR.Row
-                    dRow2("Red_br") = Pom6
-                    dRow2("Sadrzaj") = Strings.Left("Medj.br." + Pom6.ToString + " " + dRow2("NazivPartnera"), 100)
+                    dRow2("Red_br") = TRbr
+                    dRow2("Sadrzaj") = Strings.Left("Medj.br." + TRbr.ToString + " " + dRow2("NazivPartnera"), 100)
                     dRow2.EndEdit()
                 Next
-                POz24 = POz24 + 1
+                novaRB = novaRB + 1
             Next
             SpremiDataSet()
             RefreshTable(dsListaMedjuskladisnica, "TrgKnj", TConnStr2, ZDekl.IMEMDB, StrSQLP(1))
