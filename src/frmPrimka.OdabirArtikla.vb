@@ -11,36 +11,36 @@ Partial Public Class frmPrimka
 
     Private Sub C1TrueDBGrid1_BeforeInsert(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.CancelEventArgs) Handles C1TrueDBGrid1.BeforeInsert
         'prvi redak je -1
-        Dim vc, polje, p, n, pnaz As Object
+        Dim vc, polje, TSifra, ZadnjaSifra, Pozicija As Object
         vc = Me.C1TrueDBGrid1.Col
         polje = C1TrueDBGrid1.Splits(0).DisplayColumns(vc).DataColumn.DataField
-        n = "xxyy"
+        ZadnjaSifra = "xxyy"
         If DokStavkeDV.Count > 0 Then
             'ima podataka
             Dim dr3 As DataRowView
             dr3 = DokStavkeCM.Current
-            p = dr3("Sifra")
-            If Not IsDBNull(p) Then
+            TSifra = dr3("Sifra")
+            If Not IsDBNull(TSifra) Then
                 'if p="" then pozicionira se na C1TB.col="Sifra" za unijeti podatke
                 'inače dobija se šifra iz prethodnog retka
-                If Trim(p) = "" Then
+                If Trim(TSifra) = "" Then
                     Me.C1TrueDBGrid1.Focus()
                     e.Cancel = True
-                    pnaz = Me.DokStavkeCM.Position
-                    n = ""
+                    Pozicija = Me.DokStavkeCM.Position
+                    ZadnjaSifra = ""
                 Else
                     dr3 = DokStavkeDV(DokStavkeDV.Count - 1)
-                    pnaz = DokStavkeDV.Count - 1
-                    n = dr3("Sifra")
-                    If IsDBNull(n) Then n = ""
+                    Pozicija = DokStavkeDV.Count - 1
+                    ZadnjaSifra = dr3("Sifra")
+                    If IsDBNull(ZadnjaSifra) Then ZadnjaSifra = ""
                 End If
             End If
         End If
-        If Trim(n) = "" Then
+        If Trim(ZadnjaSifra) = "" Then
             Me.C1TrueDBGrid1.Focus()
             MsgBox("Niste upisali šifru u  prethodnom retku.")
             e.Cancel = True
-            Me.DokStavkeCM.Position = pnaz
+            Me.DokStavkeCM.Position = Pozicija
             dc = Me.C1TrueDBGrid1.Splits(0).DisplayColumns("Sifra")  'indeks kolone Sifra
             ind = Me.C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
             C1TrueDBGrid1.Col = ind

@@ -12,16 +12,16 @@ Partial Public Class frmPrimka
             If STATDOZV = 3 Then 'AKO JE STORNO...
                 Exit Sub
             End If
-            Dim TTT, SIFRR, IDS As Object
-            Dim RRR As DataRowView
+            Dim ZadnjaSifra, TSifra, IDS As Object
+            Dim drv As DataRowView
             ' This placeholder is non-blank, so the check below passes when there are no lines yet
             ' or the current code is DBNull.
-            TTT = "xxyy"
+            ZadnjaSifra = "xxyy"
             If DokStavkeDV.Count > 0 Then
-                RRR = DokStavkeCM.Current
-                SIFRR = RRR.Item("Sifra")
-                If Not IsDBNull(SIFRR) Then
-                    If SIFRR = " " Then
+                drv = DokStavkeCM.Current
+                TSifra = drv.Item("Sifra")
+                If Not IsDBNull(TSifra) Then
+                    If TSifra = " " Then
                         C1TrueDBGrid1.Focus()
                         PONISTI = True
                         MsgBox("Niste upisali šifru artikla u prethodnom retku.")
@@ -31,13 +31,13 @@ Partial Public Class frmPrimka
                         ' The current row was checked above, but the value tested below comes from
                         ' the last row in the view. A last line whose code is "" is caught only by
                         ' the Trim there.
-                        RRR = DokStavkeDV.Item(DokStavkeDV.Count - 1)
-                        TTT = RRR.Item("Sifra")
+                        drv = DokStavkeDV.Item(DokStavkeDV.Count - 1)
+                        ZadnjaSifra = drv.Item("Sifra")
                     End If
                 End If
             End If
 
-            If Trim(TTT) = "" Then
+            If Trim(ZadnjaSifra) = "" Then
                 C1TrueDBGrid1.Focus()
                 PONISTI = True
                 MsgBox("Niste upisali šifru artikla u prethodnom retku.")
@@ -104,17 +104,17 @@ Partial Public Class frmPrimka
                 Exit Sub
             End If
 
-            Dim RRR As DataRowView
+            Dim drv As DataRowView
 
-            RRR = Me.DokStavkeCM.Current
+            drv = Me.DokStavkeCM.Current
             ' Only lines that have a code are recorded. The counter is incremented first, so the
             ' list is filled from index 1, with column 1 holding Idb and column 2 holding Sifra.
-            If Trim(RRR("Sifra")) <> "" Then
+            If Trim(drv("Sifra")) <> "" Then
                 Dekl.UkBrojObrisanih = Dekl.UkBrojObrisanih + 1
-                Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 1) = RRR("Idb")
-                Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 2) = RRR("Sifra")
+                Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 1) = drv("Idb")
+                Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 2) = drv("Sifra")
             End If
-            RRR.Delete()
+            drv.Delete()
 
             If DokStavkeDV.Count = 0 Then
             End If
@@ -172,10 +172,10 @@ Partial Public Class frmPrimka
         ' In every column except Sifra and Naziv, keystrokes are swallowed until the line has an
         ' article code.
         If NazivPolje <> "Sifra" And NazivPolje <> "Naziv" Then
-            Dim RRR As DataRowView
+            Dim drv As DataRowView
             If DokStavkeCM.Count = 0 Then e.Handled = True : Exit Sub
-            RRR = Me.DokStavkeCM.Current
-            If IsDBNull(RRR("Sifra")) OrElse Trim(RRR("Sifra")) = "" Then
+            drv = Me.DokStavkeCM.Current
+            If IsDBNull(drv("Sifra")) OrElse Trim(drv("Sifra")) = "" Then
                 e.Handled = True
             End If
         End If
