@@ -319,14 +319,14 @@ Partial Public Class frmPovratnicaNab
         Try
             If STATDOZV = 3 Then Exit Sub
 
-            Dim Pozicija, PomTin, Sifra
+            Dim Pozicija, ZadnjaSifra, TSifra
             Dim drv As DataRowView
-            PomTin = "xxyy"
+            ZadnjaSifra = "xxyy"
             If DokStavkeDV.Count > 0 Then
                 drv = DokStavkeCM.Current
-                Sifra = drv.Item("Sifra")
-                If IsDBNull(Sifra) = False Then
-                    If Sifra = " " Then
+                TSifra = drv.Item("Sifra")
+                If IsDBNull(TSifra) = False Then
+                    If TSifra = " " Then
                         Me.C1TrueDBGrid1.Focus()
                         PONISTI = True
                         MsgBox("Niste upisali šifru artikla u prethodnom retku.")
@@ -335,10 +335,10 @@ Partial Public Class frmPovratnicaNab
                     Else
                         drv = DokStavkeDV.Item(DokStavkeDV.Count - 1)
                     End If
-                    PomTin = drv.Item("Sifra")
+                    ZadnjaSifra = drv.Item("Sifra")
                 End If
             End If
-            If Trim(PomTin) = "" Then
+            If Trim(ZadnjaSifra) = "" Then
                 Me.C1TrueDBGrid1.Focus()
                 PONISTI = True
                 MsgBox("Niste upisali šifru artikla u prethodnom retku.")

@@ -205,27 +205,27 @@ Partial Public Class frmPovratnicaNab
 
         Dim Colum As Object = C1TrueDBGrid1.Col
         Dim Nazi As Object = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(Colum).DataColumn.DataField
-        Dim Sifra, Rednidok, TrenSifra As Object
+        Dim ZadnjaSifra, Pozicija, TSifra As Object
         ' Non-empty starting value, so a new row is allowed when the grid is empty or the current
         ' code is null.
-        Sifra = "xxyy"
+        ZadnjaSifra = "xxyy"
 
         If DokStavkeDV.Count > 0 Then
             Dim dr As DataRowView = DokStavkeCM.Current
-            TrenSifra = dr("Sifra")
+            TSifra = dr("Sifra")
 
-            If IsDBNull(TrenSifra) = False Then
+            If IsDBNull(TSifra) = False Then
                 ' A blank current row keeps the cursor on itself; otherwise the last row's code
                 ' decides.
-                If Trim(TrenSifra) = "" Then
+                If Trim(TSifra) = "" Then
                     C1TrueDBGrid1.Focus()
                     e.Cancel = True
-                    Rednidok = DokStavkeCM.Position
-                    Sifra = ""
+                    Pozicija = DokStavkeCM.Position
+                    ZadnjaSifra = ""
                 Else
                     dr = DokStavkeDV.Item(DokStavkeDV.Count - 1)
-                    Rednidok = DokStavkeDV.Count - 1
-                    If IsDBNull(dr("Sifra")) Then Sifra = "" Else Sifra = dr("Sifra")
+                    Pozicija = DokStavkeDV.Count - 1
+                    If IsDBNull(dr("Sifra")) Then ZadnjaSifra = "" Else ZadnjaSifra = dr("Sifra")
                 End If
             End If
 
@@ -233,12 +233,12 @@ Partial Public Class frmPovratnicaNab
 
         ' A new row is refused while the previous one has no code, and the cursor returns to its
         ' Sifra column.
-        If Trim(Sifra) = "" Then
+        If Trim(ZadnjaSifra) = "" Then
 
             C1TrueDBGrid1.Focus()
             MsgBox("Niste upisali šifru u  prethodnom retku.")
             e.Cancel = True
-            DokStavkeCM.Position = Rednidok
+            DokStavkeCM.Position = Pozicija
             dc = C1TrueDBGrid1.Splits(0).DisplayColumns("Sifra")
             ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
             C1TrueDBGrid1.Col = ind
