@@ -348,20 +348,20 @@ Partial Public Class frmPovratnicaProd
         Try
             If STATDOZV = 3 Then Exit Sub
 
-            Dim kljucni, kljucni0
+            Dim TSifra, ZadnjaSifra
             Dim stavka As DataRowView
             Dim brdok, u2
 
             ' The seed value lets an empty grid, or a current row with a DBNull code, pass the
             ' blank-code check.
-            kljucni0 = "xxyy"
+            ZadnjaSifra = "xxyy"
             If DokStavkeDV.Count > 0 Then
                 stavka = DokStavkeCM.Current
-                kljucni = stavka("Sifra")
-                If Not IsDBNull(kljucni) Then
+                TSifra = stavka("Sifra")
+                If Not IsDBNull(TSifra) Then
                     ' A single space is the code an unfilled new row carries, so the current row
                     ' must get a real code before another is added.
-                    If kljucni = " " Then
+                    If TSifra = " " Then
                         C1TrueDBGrid1.Focus()
                         PONISTI = True
                         MsgBox("Niste upisali šifru artikla u prethodnom retku.", , )
@@ -370,10 +370,10 @@ Partial Public Class frmPovratnicaProd
                     End If
                     ' The last row must also hold a non-blank code.
                     stavka = DokStavkeDV(DokStavkeDV.Count - 1)
-                    kljucni0 = stavka("Sifra")
+                    ZadnjaSifra = stavka("Sifra")
                 End If
             End If
-            If Trim(kljucni0) = "" Then
+            If Trim(ZadnjaSifra) = "" Then
                 C1TrueDBGrid1.Focus()
                 PONISTI = True
                 MsgBox("Niste upisali šifru artikla u prethodnom retku.", , )

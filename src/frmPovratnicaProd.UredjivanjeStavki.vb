@@ -20,25 +20,25 @@ Partial Public Class frmPovratnicaProd
             Dim RowS = C1TrueDBGrid1.Col
             Kolona = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(RowS).DataColumn.DataField
 
-            Dim Kol0, Kol1 As Object
+            Dim Mjera, RabatFaktor As Object
 
-            Dim Kol25 As Object
+            Dim StopaPDV As Object
             DRV = DokStavkeCM.Current
-            Kol0 = DRV.Item("Mjera")
+            Mjera = DRV.Item("Mjera")
             ' Mjera divides every value below, so zero is treated as 1 to avoid dividing by zero.
-            If IsDBNull(Kol0) Then Kol0 = 1
-            If Kol0 = 0 Then Kol0 = 1
+            If IsDBNull(Mjera) Then Mjera = 1
+            If Mjera = 0 Then Mjera = 1
             If Not IsDBNull(DRV.Item("RabatPost")) Then
-                Kol1 = DRV.Item("RabatPost")
-                ' Kol1 is the share left after the supplier discount, so 20 gives 0.8.
-                Kol1 = Kol1 / 100
-                Kol1 = 1 - Kol1
-            Else : Kol1 = 1
+                RabatFaktor = DRV.Item("RabatPost")
+                ' RabatFaktor is the share left after the supplier discount, so 20 gives 0.8.
+                RabatFaktor = RabatFaktor / 100
+                RabatFaktor = 1 - RabatFaktor
+            Else : RabatFaktor = 1
             End If
             If Not IsDBNull(DRV.Item("StopaPDV")) Then
-                ' Kol25 holds the tax rate as a percentage, and 0 when the line has none.
-                Kol25 = Round(CDbl(DRV.Item("StopaPDV")), 2, MidpointRounding.AwayFromZero)
-            Else : Kol25 = 0
+                ' StopaPDV holds the tax rate as a percentage, and 0 when the line has none.
+                StopaPDV = Round(CDbl(DRV.Item("StopaPDV")), 2, MidpointRounding.AwayFromZero)
+            Else : StopaPDV = 0
             End If
             If Kolona = "Sifra" Then
                 ' PRONADJENASIFRA is set in BeforeColUpdate only when KontrolaSifre accepted a
@@ -65,14 +65,14 @@ Partial Public Class frmPovratnicaProd
             End If
             If Kolona = "Kolicina" Then
                 If IsDBNull(DRV.Item("Kolicina")) Then DRV.Item("Kolicina") = 0
-                ' Example: Jed_cj 10, RabatPost 20 (Kol1 0.8), Kolicina 5 and Mjera 1 give
+                ' Example: Jed_cj 10, RabatPost 20 (RabatFaktor 0.8), Kolicina 5 and Mjera 1 give
                 ' Vrednost 40 and NV 40.
-                DRV.Item("Vrednost") = DRV.Item("Jed_cj") * Kol1 * DRV.Item("Kolicina") / Kol0
-                DRV.Item("PV") = DRV.Item("Kolicina") * DRV.Item("PC") / Kol0
+                DRV.Item("Vrednost") = DRV.Item("Jed_cj") * RabatFaktor * DRV.Item("Kolicina") / Mjera
+                DRV.Item("PV") = DRV.Item("Kolicina") * DRV.Item("PC") / Mjera
                 ' With PC 12 and StopaPDV 25 on the same line, PV is 60, PDV 15 and PVSaPDV 75.
-                DRV.Item("PVSaPDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Kol0) * (1 + (Kol25 / 100))
-                DRV.Item("PDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Kol0) * (Kol25 / 100)
-                DRV.Item("NV") = DRV.Item("Kolicina") * DRV.Item("Jed_cj") * Kol1 / Kol0
+                DRV.Item("PVSaPDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Mjera) * (1 + (StopaPDV / 100))
+                DRV.Item("PDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Mjera) * (StopaPDV / 100)
+                DRV.Item("NV") = DRV.Item("Kolicina") * DRV.Item("Jed_cj") * RabatFaktor / Mjera
                 '========================================
                 DRV.Item("Ulaz") = DRV.Item("Kolicina")
                 DRV.Item("Izlaz") = 0
@@ -81,50 +81,50 @@ Partial Public Class frmPovratnicaProd
             End If
             If Kolona = "Jed_cj" Then
                 If IsDBNull(DRV.Item("Jed_cj")) Then DRV.Item("Jed_cj") = 0
-                DRV.Item("Vrednost") = DRV.Item("Jed_cj") * Kol1 * DRV.Item("Kolicina") / Kol0
-                DRV.Item("PV") = DRV.Item("Kolicina") * DRV.Item("PC") / Kol0
-                DRV.Item("PVSaPDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Kol0) * (1 + (Kol25 / 100))
-                DRV.Item("PDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Kol0) * (Kol25 / 100)
-                DRV.Item("NV") = DRV.Item("Kolicina") * DRV.Item("Jed_cj") * Kol1 / Kol0
-                DRV.Item("NC") = DRV.Item("Jed_cj") * Kol1
+                DRV.Item("Vrednost") = DRV.Item("Jed_cj") * RabatFaktor * DRV.Item("Kolicina") / Mjera
+                DRV.Item("PV") = DRV.Item("Kolicina") * DRV.Item("PC") / Mjera
+                DRV.Item("PVSaPDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Mjera) * (1 + (StopaPDV / 100))
+                DRV.Item("PDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Mjera) * (StopaPDV / 100)
+                DRV.Item("NV") = DRV.Item("Kolicina") * DRV.Item("Jed_cj") * RabatFaktor / Mjera
+                DRV.Item("NC") = DRV.Item("Jed_cj") * RabatFaktor
                 DRV.EndEdit()
             End If
             If Kolona = "RabatPost" Then
                 If IsDBNull(DRV.Item("RabatPost")) Then DRV.Item("RabatPost") = 0
-                DRV.Item("Vrednost") = DRV.Item("Jed_cj") * Kol1 * DRV.Item("Kolicina") / Kol0
-                DRV.Item("PV") = DRV.Item("Kolicina") * DRV.Item("PC") / Kol0
-                DRV.Item("PVSaPDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Kol0) * (1 + (Kol25 / 100))
-                DRV.Item("PDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Kol0) * (Kol25 / 100)
-                DRV.Item("NV") = DRV.Item("Kolicina") * DRV.Item("Jed_cj") * Kol1 / Kol0
-                DRV.Item("NC") = DRV.Item("Jed_cj") * Kol1
+                DRV.Item("Vrednost") = DRV.Item("Jed_cj") * RabatFaktor * DRV.Item("Kolicina") / Mjera
+                DRV.Item("PV") = DRV.Item("Kolicina") * DRV.Item("PC") / Mjera
+                DRV.Item("PVSaPDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Mjera) * (1 + (StopaPDV / 100))
+                DRV.Item("PDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Mjera) * (StopaPDV / 100)
+                DRV.Item("NV") = DRV.Item("Kolicina") * DRV.Item("Jed_cj") * RabatFaktor / Mjera
+                DRV.Item("NC") = DRV.Item("Jed_cj") * RabatFaktor
                 DRV.EndEdit()
             End If
             If Kolona = "Vrednost" Then
                 If IsDBNull(DRV.Item("Vrednost")) Then DRV.Item("Vrednost") = 0
                 If DRV.Item("Kolicina") <> 0 Then
-                    ' Reverses the value formula. Vrednost 40, Kolicina 5, Mjera 1 and Kol1 0.8
+                    ' Reverses the value formula. Vrednost 40, Kolicina 5, Mjera 1 and RabatFaktor 0.8
                     ' give NC 8 and Jed_cj 10. With zero quantity the unit prices keep their old
                     ' values.
-                    If Kol1 <> 0 Then DRV.Item("Jed_cj") = (DRV.Item("Vrednost") * Kol0 / DRV.Item("Kolicina")) / Kol1
-                    DRV.Item("NC") = (DRV.Item("Vrednost") * Kol0 / DRV.Item("Kolicina"))
+                    If RabatFaktor <> 0 Then DRV.Item("Jed_cj") = (DRV.Item("Vrednost") * Mjera / DRV.Item("Kolicina")) / RabatFaktor
+                    DRV.Item("NC") = (DRV.Item("Vrednost") * Mjera / DRV.Item("Kolicina"))
                 End If
-                DRV.Item("PV") = DRV.Item("Kolicina") * DRV.Item("PC") / Kol0
-                DRV.Item("PVSaPDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Kol0) * (1 + (Kol25 / 100))
-                DRV.Item("PDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Kol0) * (Kol25 / 100)
+                DRV.Item("PV") = DRV.Item("Kolicina") * DRV.Item("PC") / Mjera
+                DRV.Item("PVSaPDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Mjera) * (1 + (StopaPDV / 100))
+                DRV.Item("PDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Mjera) * (StopaPDV / 100)
                 If DRV.Item("Kolicina") > 0 Then
-                    DRV.Item("NV") = DRV.Item("Kolicina") * DRV.Item("Jed_cj") * Kol1 / Kol0
+                    DRV.Item("NV") = DRV.Item("Kolicina") * DRV.Item("Jed_cj") * RabatFaktor / Mjera
                 Else
                     ' With no positive quantity, NV follows the typed value instead of the unit
                     ' price.
-                    DRV.Item("NV") = DRV.Item("Vrednost") / Kol0
+                    DRV.Item("NV") = DRV.Item("Vrednost") / Mjera
                 End If
                 DRV.EndEdit()
             End If
             If Kolona = "PC" Then
                 If IsDBNull(DRV.Item("PC")) Then DRV.Item("PC") = 0
-                DRV.Item("PV") = DRV.Item("Kolicina") * DRV.Item("PC") / Kol0
-                DRV.Item("PVSaPDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Kol0) * (1 + (Kol25 / 100))
-                DRV.Item("PDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Kol0) * (Kol25 / 100)
+                DRV.Item("PV") = DRV.Item("Kolicina") * DRV.Item("PC") / Mjera
+                DRV.Item("PVSaPDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Mjera) * (1 + (StopaPDV / 100))
+                DRV.Item("PDV") = ((DRV.Item("Kolicina") * DRV.Item("PC")) / Mjera) * (StopaPDV / 100)
                 DRV.EndEdit()
             End If
             If Kolona = "PV" Then
@@ -132,9 +132,9 @@ Partial Public Class frmPovratnicaProd
                 ' Nothing is recalculated when the quantity is zero, so PC, PDV and PVSaPDV keep
                 ' their old values.
                 If DRV.Item("Kolicina") <> 0 Then
-                    DRV.Item("PC") = DRV.Item("PV") * Kol0 / DRV.Item("Kolicina")
-                    DRV.Item("PVSaPDV") = DRV.Item("PV") * (1 + (Kol25 / 100))
-                    DRV.Item("PDV") = DRV.Item("PV") * (Kol25 / 100)
+                    DRV.Item("PC") = DRV.Item("PV") * Mjera / DRV.Item("Kolicina")
+                    DRV.Item("PVSaPDV") = DRV.Item("PV") * (1 + (StopaPDV / 100))
+                    DRV.Item("PDV") = DRV.Item("PV") * (StopaPDV / 100)
                     DRV.EndEdit()
                 End If
             End If
@@ -203,32 +203,32 @@ Partial Public Class frmPovratnicaProd
         Dim RowS = C1TrueDBGrid1.Col
         kolona = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(RowS).DataColumn.DataField
 
-        Dim zastitna
+        Dim ZadnjaSifra
         ' Non-blank marker, so an insert is allowed when the grid is empty or the current code is
         ' DBNull.
-        zastitna = "xxyy"
+        ZadnjaSifra = "xxyy"
         If DokStavkeDV.Count > 0 Then
             Dim drv As System.Data.DataRowView
             drv = DokStavkeCM.Current
-            Dim POSTOJISIFRA As Object
-            POSTOJISIFRA = drv.Item("Sifra")
-            If Not IsDBNull(POSTOJISIFRA) Then
+            Dim TSifra As Object
+            TSifra = drv.Item("Sifra")
+            If Not IsDBNull(TSifra) Then
                 ' A blank code on the current row blocks the insert outright.
-                If Trim(POSTOJISIFRA) = "" Then
+                If Trim(TSifra) = "" Then
                     C1TrueDBGrid1.Focus()
                     e.Cancel = True
                     pozicija = DokStavkeCM.Position
-                    zastitna = ""
+                    ZadnjaSifra = ""
                 Else
                     ' Otherwise the last row in the view decides whether a new line may be added.
                     drv = DokStavkeDV.Item(DokStavkeDV.Count - 1)
                     pozicija = DokStavkeDV.Count - 1
-                    zastitna = drv.Item("Sifra")
-                    If IsDBNull(zastitna) Then zastitna = ""
+                    ZadnjaSifra = drv.Item("Sifra")
+                    If IsDBNull(ZadnjaSifra) Then ZadnjaSifra = ""
                 End If
             End If
         End If
-        If Trim(zastitna) = "" Then
+        If Trim(ZadnjaSifra) = "" Then
             C1TrueDBGrid1.Focus()
             MsgBox("Niste upisali šifru u  prethodnom retku.")
             e.Cancel = True
