@@ -84,34 +84,34 @@ Partial Public Class frmOtpis
             Kolona = .Col
             VrijKomp = .Splits(0).DisplayColumns(Kolona).DataColumn.DataField
         End With
-        ' Z starts non-empty so that an empty list or a DBNull code lets the insert through; only
-        ' an empty code blocks it.
-        Dim X, Sifra As Object, RedDS As DataRowView, Z = "xxyy"
+        ' ZadnjaSifra starts non-empty so that an empty list or a DBNull code lets the insert
+        ' through; only an empty code blocks it.
+        Dim Pozicija, TSifra As Object, RedDS As DataRowView, ZadnjaSifra = "xxyy"
         If DokStavkeDV.Count > 0 Then
             RedDS = DokStavkeCM.Current
-            Sifra = RedDS.Item("Sifra")
-            If Not IsDBNull(Sifra) Then
-                If Trim(Sifra) = "" Then
+            TSifra = RedDS.Item("Sifra")
+            If Not IsDBNull(TSifra) Then
+                If Trim(TSifra) = "" Then
                     C1TrueDBGrid1.Focus()
                     e.Cancel = True
-                    X = DokStavkeCM.Position
-                    Z = ""
+                    Pozicija = DokStavkeCM.Position
+                    ZadnjaSifra = ""
                 Else
                     ' The current row has a code, but the last row of the view may still be blank,
                     ' so that row is checked too.
                     RedDS = DokStavkeDV(DokStavkeDV.Count - 1)
-                    X = DokStavkeDV.Count - 1
-                    If IsDBNull(RedDS.Item("Sifra")) Then Z = "" Else Z = RedDS.Item("Sifra")
+                    Pozicija = DokStavkeDV.Count - 1
+                    If IsDBNull(RedDS.Item("Sifra")) Then ZadnjaSifra = "" Else ZadnjaSifra = RedDS.Item("Sifra")
                 End If
             End If
         End If
-        If Trim(Z) = "" Then
+        If Trim(ZadnjaSifra) = "" Then
             C1TrueDBGrid1.Focus()
             MsgBox("Niste upisali šifru u  prethodnom retku.")
             e.Cancel = True
             ' The grid goes back to the row without a code, in the Sifra column, so the user can
             ' fill it in.
-            DokStavkeCM.Position = X
+            DokStavkeCM.Position = Pozicija
             dc = C1TrueDBGrid1.Splits(0).DisplayColumns("Sifra")
             ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
             C1TrueDBGrid1.Col = ind

@@ -125,12 +125,12 @@ Partial Public Class frmOtpis
 
             ' The placeholder lets an empty grid pass the blank-code check below, and it stays
             ' when the current code is DBNull.
-            Dim z As Object = "xxyy"
+            Dim ZadnjaSifra As Object = "xxyy"
             If DokStavkeDV.Count > 0 Then
                 Dim DRV As DataRowView = CType(DokStavkeCM.Current, DataRowView)
-                Dim zs As Object = DRV.Item("Sifra")
-                If Not IsDBNull(zs) Then
-                    If zs = " " Then
+                Dim TSifra As Object = DRV.Item("Sifra")
+                If Not IsDBNull(TSifra) Then
+                    If TSifra = " " Then
                         C1TrueDBGrid1.Focus()
                         PONISTI = True
                         MsgBox("Niste upisali šifru artikla u prethodnom retku.")
@@ -140,11 +140,11 @@ Partial Public Class frmOtpis
                     ' After the current row, the last row is checked, since DodajPrazanRed leaves
                     ' a new row with an empty Sifra.
                     DRV = CType(DokStavkeDV.Item(DokStavkeDV.Count - 1), DataRowView)
-                    z = DRV.Item("Sifra")
+                    ZadnjaSifra = DRV.Item("Sifra")
 
                 End If
             End If
-            If Trim(z) = "" Then
+            If Trim(ZadnjaSifra) = "" Then
                 C1TrueDBGrid1.Focus()
                 PONISTI = True
                 MsgBox("Niste upisali šifru artikla u prethodnom retku.")
