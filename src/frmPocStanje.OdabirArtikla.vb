@@ -283,15 +283,15 @@ Partial Public Class frmPocStanje
 
             If STATDOZV = 3 Then Exit Sub
 
-            Dim SIFRAROBE, CUV, Cpos As Object, rr As DataRowView
+            Dim TSifra, ZadnjaSifra, Cpos As Object, rr As DataRowView
 
-            CUV = "xxyy"
+            ZadnjaSifra = "xxyy"
             If DokStavkeDV.Count > 0 Then
                 rr = DokStavkeCM.Current
 
-                SIFRAROBE = rr("Sifra")
-                If Not IsDBNull(SIFRAROBE) Then
-                    If SIFRAROBE = " " Then
+                TSifra = rr("Sifra")
+                If Not IsDBNull(TSifra) Then
+                    If TSifra = " " Then
                         C1TrueDBGrid1.Focus()
                         PONISTI = True
                         MsgBox("Niste upisali šifru artikla u prethodnom retku.")
@@ -299,11 +299,11 @@ Partial Public Class frmPocStanje
                         Exit Sub
                     End If
                     rr = DokStavkeDV(DokStavkeDV.Count - 1)
-                    CUV = rr("Sifra")
+                    ZadnjaSifra = rr("Sifra")
                 End If
             End If
 
-            If Trim(CUV) = "" Then
+            If Trim(ZadnjaSifra) = "" Then
                 C1TrueDBGrid1.Focus()
                 PONISTI = True
                 MsgBox("Niste upisali šifru artikla u prethodnom retku.")

@@ -220,37 +220,37 @@ Partial Public Class frmPocStanje
     End Sub
 
     Private Sub C1TrueDBGrid1_BeforeInsert(ByVal sender As Object, ByVal e As C1.Win.C1TrueDBGrid.CancelEventArgs) Handles C1TrueDBGrid1.BeforeInsert
-        Dim Napomena, Naziv, Sifra, Pozicija, tmpSifra As Object
-        Dim xx, CMRow As DataRowView
+        Dim Napomena, Naziv, TSifra, Pozicija, ZadnjaSifra As Object
+        Dim drv, ZadnjiRed As DataRowView
         Dim ColName, ColCaption As Object
         'ovo je bila prva reakcija klikom na tipku insert na dodavanju sloga
         ColName = C1TrueDBGrid1.Col
         ColName = C1TrueDBGrid1.Splits(0).DisplayColumns(ColName).DataColumn.DataField
         ' A non-empty starting value lets the insert go ahead when the grid is empty or the
         ' current row's code is null.
-        tmpSifra = "xxyy"
+        ZadnjaSifra = "xxyy"
         If DokStavkeDV.Count > 0 Then
-            xx = DokStavkeCM.Current
-            Sifra = xx("Sifra")
-            If Not IsDBNull(Sifra) = True Then
+            drv = DokStavkeCM.Current
+            TSifra = drv("Sifra")
+            If Not IsDBNull(TSifra) = True Then
                 'ovo je kontrola sifra slijed. 
-                If Trim(Sifra) = "" Then 'ako je šifra zadnjeg sloga prazna
+                If Trim(TSifra) = "" Then 'ako je šifra zadnjeg sloga prazna
                     C1TrueDBGrid1.Focus()
                     e.Cancel = True 'insert nece biti obavljen 
                     Pozicija = DokStavkeCM.Position 'ovo da bi se mogo navigirat na zadn stavku
-                    tmpSifra = ""
+                    ZadnjaSifra = ""
                 Else 'ako je sifra nastavi dalje
                     ' When the current row has a code, the check moves on to the last row of the
                     ' view, which need not be the current one.
-                    CMRow = DokStavkeDV(DokStavkeDV.Count - 1)
+                    ZadnjiRed = DokStavkeDV(DokStavkeDV.Count - 1)
                     Pozicija = DokStavkeDV.Count - 1
-                    tmpSifra = CMRow("Sifra").ToString()
+                    ZadnjaSifra = ZadnjiRed("Sifra").ToString()
                 End If
             End If
         End If
         ' The insert is refused and the grid returns to the row with the empty code, in the Sifra
         ' column.
-        If Trim(tmpSifra) = "" Then
+        If Trim(ZadnjaSifra) = "" Then
             C1TrueDBGrid1.Focus()
             MsgBox("Niste upisali šifru u  prethodnom retku.")
             e.Cancel = True
