@@ -56,35 +56,35 @@ Partial Public Class frmPredatnica
         Dim kol As Object = C1TrueDBGrid1.Col
         Dim br_poz As Object = C1TrueDBGrid1.Splits.Item(0).DisplayColumns.Item(kol).DataColumn.DataField
         Dim red As DataRowView
-        Dim zad_red_br, sifra, sprijecine As Object
-        zad_red_br = 0
+        Dim Pozicija, TSifra, ZadnjaSifra As Object
+        Pozicija = 0
         ' Non-empty start value lets the insert through when the view is empty or the current code
         ' is DBNull.
-        sprijecine = "xxyy"
+        ZadnjaSifra = "xxyy"
         If PredatniceDV.Count > 0 Then
             red = PredatniceCM.Current
-            sifra = red.Item("Sifra")
-            If Not IsDBNull(sifra) Then
-                If Trim(sifra) = "" Then
+            TSifra = red.Item("Sifra")
+            If Not IsDBNull(TSifra) Then
+                If Trim(TSifra) = "" Then
                     C1TrueDBGrid1.Focus()
                     e.Cancel = True
-                    zad_red_br = PredatniceCM.Position
-                    sprijecine = ""
+                    Pozicija = PredatniceCM.Position
+                    ZadnjaSifra = ""
                 Else
                     ' Otherwise the last row of the view decides, not the current one.
                     red = PredatniceDV.Item(PredatniceDV.Count - 1)
-                    zad_red_br = PredatniceDV.Count - 1
-                    sprijecine = red.Item("Sifra")
-                    If IsDBNull(sprijecine) Then sprijecine = ""
+                    Pozicija = PredatniceDV.Count - 1
+                    ZadnjaSifra = red.Item("Sifra")
+                    If IsDBNull(ZadnjaSifra) Then ZadnjaSifra = ""
                 End If
             End If
         End If
         ' A blank code blocks the new row and returns the cursor to that row's Sifra cell.
-        If Trim(sprijecine) = "" Then
+        If Trim(ZadnjaSifra) = "" Then
             C1TrueDBGrid1.Focus()
             MsgBox("Niste upisali šifru u  prethodnom retku.")
             e.Cancel = True
-            PredatniceCM.Position() = zad_red_br
+            PredatniceCM.Position() = Pozicija
             dc = C1TrueDBGrid1.Splits.Item(0).DisplayColumns.Item("Sifra")
             ind = C1TrueDBGrid1.Splits.Item(0).DisplayColumns.IndexOf(dc)
             C1TrueDBGrid1.Col = ind

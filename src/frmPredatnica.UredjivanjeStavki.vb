@@ -165,17 +165,17 @@ Partial Public Class frmPredatnica
     Private Sub btnDodaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDodaj.Click
         Try
             If STATDOZV = 3 Then Exit Sub
-            Dim p, SifrA
+            Dim TSifra, ZadnjaSifra
             ' Starts with a non-empty value so that an empty grid passes the empty-code check
             ' below.
-            SifrA = "xxyy"
+            ZadnjaSifra = "xxyy"
             If PredatniceDV.Count > 0 Then
                 Dim ZADNJI As DataRowView
                 ZADNJI = CType(PredatniceCM.Current, DataRowView)
-                p = ZADNJI("Sifra")
-                If IsDBNull(p) = False Then
+                TSifra = ZADNJI("Sifra")
+                If IsDBNull(TSifra) = False Then
                     ' A current row whose code is a single space counts as having no code entered.
-                    If p = " " Then
+                    If TSifra = " " Then
                         Me.C1TrueDBGrid1.Focus()
                         PONISTI = True
                         MsgBox("Niste upisali šifru artikla u prethodnom retku.", MsgBoxStyle.OkOnly)
@@ -183,12 +183,12 @@ Partial Public Class frmPredatnica
                         Exit Sub
                     Else
                         ZADNJI = PredatniceDV(PredatniceDV.Count - 1)
-                        SifrA = ZADNJI("Sifra")
+                        ZadnjaSifra = ZADNJI("Sifra")
                     End If
                 End If
             End If
             ' A new row is refused while the last row still has no article code.
-            If Trim(SifrA) = "" Then
+            If Trim(ZadnjaSifra) = "" Then
                 Me.C1TrueDBGrid1.Focus()
                 PONISTI = True
                 MsgBox("Niste upisali šifru artikla u prethodnom retku.", MsgBoxStyle.OkOnly)
