@@ -120,36 +120,36 @@ Partial Public Class frmMedjuskladisnica
 
         Dim Col = C1TrueDBGrid1.Col
         Dim item = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(Col).DataColumn.DataField
-        Dim pos, filtSif, dr As Object
+        Dim Pozicija, ZadnjaSifra, TSifra As Object
         Dim dv As DataRowView
         ' This starts as a non-empty value, so the insert goes ahead when there are no rows or the
         ' current Sifra is DBNull. It is refused only when a blank code is found.
-        filtSif = "xxyy"
+        ZadnjaSifra = "xxyy"
         If DokStavkeDV.Count >= 1 Then
             dv = DokStavkeCM.Current
-            dr = dv("Sifra")
-            If Not IsDBNull(dr) Then
-                If Trim(dr) = "" Then
+            TSifra = dv("Sifra")
+            If Not IsDBNull(TSifra) Then
+                If Trim(TSifra) = "" Then
                     C1TrueDBGrid1.Focus()
                     e.Cancel = True
-                    pos = DokStavkeCM.Position
-                    filtSif = ""
+                    Pozicija = DokStavkeCM.Position
+                    ZadnjaSifra = ""
                 Else
                     ' When the current row has a code, the last row of the view is checked
-                    ' instead, and pos points at it for the refusal below.
+                    ' instead, and Pozicija points at it for the refusal below.
                     dv = DokStavkeDV.Item(DokStavkeDV.Count - 1)
-                    pos = DokStavkeDV.Count - 1
-                    filtSif = dv("Sifra")
-                    If IsDBNull(filtSif) Then filtSif = ""
+                    Pozicija = DokStavkeDV.Count - 1
+                    ZadnjaSifra = dv("Sifra")
+                    If IsDBNull(ZadnjaSifra) Then ZadnjaSifra = ""
                 End If
             End If
         End If
 
-        If Trim(filtSif) = "" Then
+        If Trim(ZadnjaSifra) = "" Then
             C1TrueDBGrid1.Focus()
             MsgBox("Niste upisali šifru u  prethodnom retku.")
             e.Cancel = True
-            DokStavkeCM.Position = pos
+            DokStavkeCM.Position = Pozicija
             dc = C1TrueDBGrid1.Splits(0).DisplayColumns.Item("Sifra")
             ind = C1TrueDBGrid1.Splits(0).DisplayColumns.IndexOf(dc)
             C1TrueDBGrid1.Col = ind

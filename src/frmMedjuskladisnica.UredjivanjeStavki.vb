@@ -283,16 +283,16 @@ Partial Public Class frmMedjuskladisnica
 
             If STATDOZV = 3 Then Exit Sub
             Dim posled, drv As DataRowView
-            Dim pozSif As Object
-            Dim x As Object
+            Dim TSifra As Object
+            Dim ZadnjaSifra As Object
             ' This placeholder lets the first row be added to an empty grid. If the current Sifra
             ' is null, it also skips the check on the last row.
-            x = "xxyy"
+            ZadnjaSifra = "xxyy"
             If DokStavkeDV.Count > 0 Then
                 drv = Me.DokStavkeCM.Current
-                pozSif = drv("Sifra")
-                If IsDBNull(pozSif) = False Then
-                    If (pozSif = " ") Then
+                TSifra = drv("Sifra")
+                If IsDBNull(TSifra) = False Then
+                    If (TSifra = " ") Then
                         C1TrueDBGrid1.Focus()
                         PONISTI = True
                         MsgBox("Niste upisali šifru artikla u prethodnom retku.")
@@ -300,12 +300,12 @@ Partial Public Class frmMedjuskladisnica
                         Exit Sub
                     Else
                         posled = DokStavkeDV.Item(DokStavkeDV.Count - 1)
-                        x = posled("Sifra")
+                        ZadnjaSifra = posled("Sifra")
                     End If
                 End If
             End If
             ' Trim catches both the "" of a new row and the " " of an emptied code.
-            If Trim(x) = "" Then
+            If Trim(ZadnjaSifra) = "" Then
                 C1TrueDBGrid1.Focus()
                 PONISTI = True
                 MsgBox("Niste upisali šifru artikla u prethodnom retku.")
