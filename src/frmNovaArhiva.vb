@@ -1206,12 +1206,12 @@ Public Class frmNovaArhiva
             Exit Sub
         End If
 
-        Dim kxt = ".kompres"
+        Dim Nastavak = ".kompres"
 
 
         Using sIn As System.IO.FileStream = New System.IO.FileStream(pFileName, System.IO.FileMode.Open)
 
-        Using fs As System.IO.FileStream = New System.IO.FileStream(pFileName + kxt, System.IO.FileMode.Create)
+        Using fs As System.IO.FileStream = New System.IO.FileStream(pFileName + Nastavak, System.IO.FileMode.Create)
         Using sOut As System.IO.Stream = New System.IO.Compression.DeflateStream(fs, System.IO.Compression.CompressionMode.Compress)
 
         Dim buffer(4095) As Byte
