@@ -616,7 +616,7 @@ Public Class frmObracunavanje
                 IDBKLJUC = dr.Item("Idb")
                 TipBK = dr.Item("Tip")
                 If GTIDB > -1 Then
-                    If GTIDB <> IDBKLJUC Then GoTo DDDSSS
+                    If GTIDB <> IDBKLJUC Then GoTo SljedeciDokument
                 End If
                 If IDBKLJUC = 33 Then
                     Dim PPP = 7
@@ -767,7 +767,7 @@ Public Class frmObracunavanje
                     ProgressBar1.Value = (b / e) * 100
                 End If
                 ProgressBar1.Refresh()
-DDDSSS:
+SljedeciDokument:
 26:
             Next
             TrgKnjDV.RowFilter = tfilterIzvTK
