@@ -206,13 +206,13 @@ Public Class frmSpremiSaljiBaze
         npath2 = IO.Directory.GetParent(npath).FullName
         npath = IO.Directory.GetParent(npath2).FullName
         fullpath = IO.Path.Combine(npath, "Alati")
-        Dim Tadrzaj2 As Object = IO.Path.Combine(radniDir, "Zip")
-        If System.IO.Directory.Exists(Tadrzaj2) = False Then
-            System.IO.Directory.CreateDirectory(Tadrzaj2)
+        Dim ZipDir As Object = IO.Path.Combine(radniDir, "Zip")
+        If System.IO.Directory.Exists(ZipDir) = False Then
+            System.IO.Directory.CreateDirectory(ZipDir)
         End If
-        System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "PKZIP.EXE"), IO.Path.Combine(Tadrzaj2, "PKZIP.EXE"), True)
-        System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "PKUNZIP.EXE"), IO.Path.Combine(Tadrzaj2, "PKUNZIP.EXE"), True)
-        System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "ZIP2EXE.EXE"), IO.Path.Combine(Tadrzaj2, "ZIP2EXE.EXE"), True)
+        System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "PKZIP.EXE"), IO.Path.Combine(ZipDir, "PKZIP.EXE"), True)
+        System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "PKUNZIP.EXE"), IO.Path.Combine(ZipDir, "PKUNZIP.EXE"), True)
+        System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "ZIP2EXE.EXE"), IO.Path.Combine(ZipDir, "ZIP2EXE.EXE"), True)
         grpSacekaj.Visible = True
         grpSacekaj.Refresh()
         Dim FullPathZIP As Object = radniDir
@@ -437,7 +437,7 @@ Public Class frmSpremiSaljiBaze
                 lblGodina.Text = ""
 
                 'Na kraju snimam promenljive imena baza
-                Dim ImeFajlaG, Tadrzaj2 As Object
+                Dim ImeFajlaG, ZipDir As Object
                 Dim npath, npath2, fullpath As String
 
                 ImeFajlaG = radniDir + "\" + IMEMDB_2 + ".XML"
@@ -455,14 +455,14 @@ Public Class frmSpremiSaljiBaze
 
                 npath2 = IO.Directory.GetParent(npath).FullName
                 fullpath = IO.Path.Combine(npath2, "Alati")
-                Tadrzaj2 = IO.Path.Combine(radniDir, "Zip")
-                If System.IO.Directory.Exists(Tadrzaj2) = False Then
-                    System.IO.Directory.CreateDirectory(Tadrzaj2)
+                ZipDir = IO.Path.Combine(radniDir, "Zip")
+                If System.IO.Directory.Exists(ZipDir) = False Then
+                    System.IO.Directory.CreateDirectory(ZipDir)
                 End If
 
-                System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "PKZIP.EXE"), IO.Path.Combine(Tadrzaj2, "PKZIP.EXE"), True)
-                System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "PKUNZIP.EXE"), IO.Path.Combine(Tadrzaj2, "PKUNZIP.EXE"), True)
-                System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "ZIP2EXE.EXE"), IO.Path.Combine(Tadrzaj2, "ZIP2EXE.EXE"), True)
+                System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "PKZIP.EXE"), IO.Path.Combine(ZipDir, "PKZIP.EXE"), True)
+                System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "PKUNZIP.EXE"), IO.Path.Combine(ZipDir, "PKUNZIP.EXE"), True)
+                System.IO.File.Copy(IO.Path.Combine(fullpath, "Zip", "ZIP2EXE.EXE"), IO.Path.Combine(ZipDir, "ZIP2EXE.EXE"), True)
                 '-------------------------------------------------
 
                 'Raspakiravam zip fajl
@@ -754,7 +754,7 @@ Public Class frmSpremiSaljiBaze
 
             'Potvrdi izbor
 
-            Dim jjj As Object
+            Dim RbBaze As Object
             Dim FName As Object
             'All DB names
             Dim DBnames(5) As Object
@@ -765,9 +765,9 @@ Public Class frmSpremiSaljiBaze
             '----------------------
 
 
-            For jjj = 1 To 4
-                FName = IO.Path.Combine(radniDir, DBnames(jjj) + ".XML")
-                ImeBazeG = DBnames(jjj)
+            For RbBaze = 1 To 4
+                FName = IO.Path.Combine(radniDir, DBnames(RbBaze) + ".XML")
+                ImeBazeG = DBnames(RbBaze)
                 If System.IO.File.Exists(FName) = False Then
                     MsgBox("Fajl " + FName + " ne postoji.")
                     Exit Sub
