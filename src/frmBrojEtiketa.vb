@@ -40,10 +40,10 @@ Public Class frmBrojEtiketa
         Dim Oozn As Object
         Dim DRow As System.Data.DataRowView
         Dim DDRow As System.Data.DataRow
-        Dim TR8 As Object
-        Dim Ulaz As Object
-        Dim Ime3 As Object
-        Dim s8 As Object
+        Dim NadjenaKol As Object
+        Dim PoljeKolone As Object
+        Dim ImeTipa As Object
+        Dim IndKol As Object
         Dim DRow2 As System.Data.DataRowView
         Dim Povratna As Object
         Try
@@ -310,22 +310,22 @@ Public Class frmBrojEtiketa
                         Pripadnost = DDRow("Oznaka")
                         TXNaslov = DDRow("Naslov")
                         TXTip = DDRow("Ime")
-                        TR8 = -1
-                        Ulaz = ""
-                        For s8 = 0 To C1TrueDBGrid1.Columns.Count - 1
+                        NadjenaKol = -1
+                        PoljeKolone = ""
+                        For IndKol = 0 To C1TrueDBGrid1.Columns.Count - 1
 
-                            If C1TrueDBGrid1.Columns(s8).Caption = TXNaslov Then
-                                TR8 = s8
-                                Ulaz = C1TrueDBGrid1.Columns(s8).DataField
+                            If C1TrueDBGrid1.Columns(IndKol).Caption = TXNaslov Then
+                                NadjenaKol = IndKol
+                                PoljeKolone = C1TrueDBGrid1.Columns(IndKol).DataField
                             End If
                         Next
                         If Pripadnost = 1 Then
-                            If TR8 > -1 Then
-                                Ime3 = DRowK(TXTip).GetType.Name
-                                If Ime3 = "Double" Then
-                                    DRowR(Ulaz) = Format(DRowK(TXTip), "Standard")
+                            If NadjenaKol > -1 Then
+                                ImeTipa = DRowK(TXTip).GetType.Name
+                                If ImeTipa = "Double" Then
+                                    DRowR(PoljeKolone) = Format(DRowK(TXTip), "Standard")
                                 Else
-                                    DRowR(Ulaz) = DRowK(TXTip)
+                                    DRowR(PoljeKolone) = DRowK(TXTip)
                                 End If
 
                             End If
