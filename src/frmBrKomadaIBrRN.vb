@@ -14,12 +14,12 @@ Public Class frmBrKomadaIBrRN
 
     Private Sub txtBrojKomada_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBrojKomada.KeyPress
         ' ChrW(8) is Backspace, let through so digits can be erased.
-        If Not IsNumeric(e.KeyChar) And e.KeyChar <> ChrW(8) And e.KeyChar <> ChrW(13) Then
+        If Not IsNumeric(e.KeyChar) And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Enter) Then
             Beep()
             e.Handled = True
         End If
         ' Enter moves on to the work order box instead of confirming.
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             txtBrojRN.Focus()
             e.Handled = True
         End If
@@ -42,11 +42,11 @@ Public Class frmBrKomadaIBrRN
     End Sub
 
     Private Sub txtBrojRN_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBrojRN.KeyPress
-        If Not IsNumeric(e.KeyChar) And e.KeyChar <> ChrW(8) And e.KeyChar <> ChrW(13) Then
+        If Not IsNumeric(e.KeyChar) And e.KeyChar <> ChrW(Keys.Back) And e.KeyChar <> ChrW(Keys.Enter) Then
             Beep()
             e.Handled = True
         End If
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             btnOK.Focus()
             e.Handled = True
         End If

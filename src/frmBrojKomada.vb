@@ -78,12 +78,12 @@ Public Class frmBrojKomada
 
     Private Sub txtBrojKomada_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBrojKomada.KeyPress
         ' Lets only digits and backspace (8) through; pasted text does not pass this handler.
-        If Not IsNumeric(e.KeyChar) And AscW(e.KeyChar) <> 8 Then
+        If Not IsNumeric(e.KeyChar) And AscW(e.KeyChar) <> Keys.Back Then
             Beep()
             e.Handled = True
         End If
         ' Enter moves focus to OK instead of confirming.
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             btnOK.Focus()
             e.Handled = True
         End If

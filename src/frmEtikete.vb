@@ -445,7 +445,7 @@ Public Class frmEtikete
 
     Private Sub txtBroj_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBroj.KeyPress
         ' Only digits and Backspace (Chr(8)) are accepted from the keyboard.
-        If Not IsNumeric(e.KeyChar) And e.KeyChar <> Chr(8) Then
+        If Not IsNumeric(e.KeyChar) And e.KeyChar <> ChrW(Keys.Back) Then
             e.Handled = True
         End If
     End Sub

@@ -47,11 +47,11 @@ Public Class frmGodina
 
   Private Sub txtGodina_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtGodina.KeyPress
     ' Only digits and backspace reach the box; anything else beeps and is dropped.
-    If Not IsNumeric(e.KeyChar) And Not e.KeyChar = Chr(8) Then
+    If Not IsNumeric(e.KeyChar) And Not e.KeyChar = ChrW(Keys.Back) Then
       Beep()
       e.Handled = True
     End If
-    If e.KeyChar = Chr(13) Then e.Handled = True
+    If e.KeyChar = ChrW(Keys.Enter) Then e.Handled = True
   End Sub
 
   Private Sub txtGodina2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtGodina2.TextChanged

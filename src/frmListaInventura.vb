@@ -874,7 +874,7 @@ Public Class frmListaInventura
     Dim _searchString As String = String.Empty
     Private Sub C1TrueDBGrid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles C1TrueDBGrid1.KeyPress
         e.Handled = True
-        If ZDekl.c1keykod = Keys.Back Or ZDekl.c1keykod = Keys.Delete Or e.KeyChar = Chr(13) Then Exit Sub
+        If ZDekl.c1keykod = Keys.Back Or ZDekl.c1keykod = Keys.Delete Or e.KeyChar = ChrW(Keys.Enter) Then Exit Sub
         _searchString += e.KeyChar
         TextBox1.Text = _searchString
 

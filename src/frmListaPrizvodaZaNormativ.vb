@@ -720,7 +720,7 @@ Public Class frmListaPrizvodaZaNormativ
         c = C1TrueDBGrid1.Splits(0).DisplayColumns.Item(t_c).DataColumn.DataField
         Dim wCurrent As DataRowView
 
-        If e.KeyChar <> Chr(13) Then
+        If e.KeyChar <> ChrW(Keys.Enter) Then
             If c = "TipPoreza" Then
                 e.Handled = True
             End If
@@ -742,7 +742,7 @@ Public Class frmListaPrizvodaZaNormativ
             End If
         End If
 
-        If c = "RobUsl" And e.KeyChar <> Chr(13) Then
+        If c = "RobUsl" And e.KeyChar <> ChrW(Keys.Enter) Then
             e.Handled = True
         End If
 

@@ -730,7 +730,7 @@ Public Class frmListaProizvoda
         Dim dc As C1.Win.C1TrueDBGrid.C1DataColumn
         Dim TekTxt
 
-        If e.KeyChar <> Chr(13) Then
+        If e.KeyChar <> ChrW(Keys.Enter) Then
             If Stupac = "TipPoreza" Then
                 e.Handled = True
             End If
@@ -752,7 +752,7 @@ Public Class frmListaProizvoda
             End If
         End If
 
-        If Stupac = "RobUsl" And e.KeyChar <> Chr(13) Then
+        If Stupac = "RobUsl" And e.KeyChar <> ChrW(Keys.Enter) Then
             e.Handled = True
         End If
     End Sub

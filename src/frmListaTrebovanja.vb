@@ -1017,7 +1017,7 @@ Public Class frmListaTrebovanja
     Private Sub C1TrueDBGrid1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles C1TrueDBGrid1.KeyPress
         e.Handled = True
         ' Don't process BACKSPACE or DELETE Keys
-        If ZDekl.c1keykod = Keys.Back Or ZDekl.c1keykod = Keys.Delete Or e.KeyChar = Chr(13) Then
+        If ZDekl.c1keykod = Keys.Back Or ZDekl.c1keykod = Keys.Delete Or e.KeyChar = ChrW(Keys.Enter) Then
             Return
         End If
 

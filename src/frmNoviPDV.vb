@@ -18,7 +18,7 @@ Public Class frmNoviPDV
         ' period.
         If e.KeyChar = "," Or e.KeyChar = "." Then
             e.KeyChar = "."
-        ElseIf Not IsNumeric(e.KeyChar) And AscW(e.KeyChar) <> 8 Then 'AscW(e.KeyChar) <> 8 omogućava brisanje pomoću tastera backspace
+        ElseIf Not IsNumeric(e.KeyChar) And AscW(e.KeyChar) <> Keys.Back Then 'AscW(e.KeyChar) <> Keys.Back omogućava brisanje pomoću tastera backspace
             e.Handled = True
         End If
     End Sub
@@ -28,7 +28,7 @@ Public Class frmNoviPDV
     Private Sub txtStopaPdvN_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStopaPdvN.KeyPress
         If e.KeyChar = "," Or e.KeyChar = "." Then
             e.KeyChar = "."
-        ElseIf Not IsNumeric(e.KeyChar) And AscW(e.KeyChar) <> 8 Then 'AscW(e.KeyChar) <> 8 omogućava brisanje pomoću tastera backspace
+        ElseIf Not IsNumeric(e.KeyChar) And AscW(e.KeyChar) <> Keys.Back Then 'AscW(e.KeyChar) <> Keys.Back omogućava brisanje pomoću tastera backspace
             e.Handled = True
         End If
     End Sub
@@ -38,7 +38,7 @@ Public Class frmNoviPDV
     Private Sub txtStopaPPdv_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStopaPPdv.KeyPress
         If e.KeyChar = "," Or e.KeyChar = "." Then
             e.KeyChar = "."
-        ElseIf Not IsNumeric(e.KeyChar) And AscW(e.KeyChar) <> 8 Then 'AscW(e.KeyChar) <> 8 omogućava brisanje pomoću tastera backspace
+        ElseIf Not IsNumeric(e.KeyChar) And AscW(e.KeyChar) <> Keys.Back Then 'AscW(e.KeyChar) <> Keys.Back omogućava brisanje pomoću tastera backspace
             e.Handled = True
         End If
     End Sub
@@ -48,7 +48,7 @@ Public Class frmNoviPDV
     Private Sub txtStopaPPdvN_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStopaPPdvN.KeyPress
         If e.KeyChar = "," Or e.KeyChar = "." Then
             e.KeyChar = "."
-        ElseIf Not IsNumeric(e.KeyChar) And AscW(e.KeyChar) <> 8 Then 'AscW(e.KeyChar) <> 8 omogućava brisanje pomoću tastera backspace
+        ElseIf Not IsNumeric(e.KeyChar) And AscW(e.KeyChar) <> Keys.Back Then 'AscW(e.KeyChar) <> Keys.Back omogućava brisanje pomoću tastera backspace
             e.Handled = True
         End If
     End Sub

@@ -151,7 +151,7 @@ Public Class frmPreslikajRadniNalog
         e.Handled = True
 
 
-        If c1keykod = Keys.Back Or c1keykod = Keys.Delete Or e.KeyChar = Chr(13) Then Exit Sub
+        If c1keykod = Keys.Back Or c1keykod = Keys.Delete Or e.KeyChar = ChrW(Keys.Enter) Then Exit Sub
 
         _searchString &= e.KeyChar
 

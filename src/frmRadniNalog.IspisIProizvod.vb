@@ -57,10 +57,10 @@ Partial Public Class frmRadniNalog
         ' Every key is swallowed so typing can't edit the lookup grid. Enter (13) takes the item,
         ' and Escape (27) clears the line.
         e.Handled = True
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             PreslikajartiklIzTable3()
         Else
-            If e.KeyChar = ChrW(27) Then
+            If e.KeyChar = ChrW(Keys.Escape) Then
                 UpisiPraznineURed()
             End If
         End If
@@ -559,7 +559,7 @@ Partial Public Class frmRadniNalog
 
     Private Sub txtBrojKomada_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtBrojKomada.KeyPress
         ' Only digits and Backspace are accepted from the keyboard.
-        If Not IsNumeric(e.KeyChar) And Not e.KeyChar = ChrW(8) Then
+        If Not IsNumeric(e.KeyChar) And Not e.KeyChar = ChrW(Keys.Back) Then
             Beep()
             e.Handled = True
         End If

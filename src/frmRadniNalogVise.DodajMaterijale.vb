@@ -318,9 +318,9 @@ Partial Public Class frmRadniNalogVise
     Private Sub Table3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Table3.KeyPress
         ' All keys are swallowed, so typing never edits Table3. Only Enter and Escape act.
         e.Handled = True
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             PreslikajartiklIzTable3()
-        ElseIf e.KeyChar = Chr(27) Then
+        ElseIf e.KeyChar = ChrW(Keys.Escape) Then
             UpisiPraznineURed()
         End If
     End Sub

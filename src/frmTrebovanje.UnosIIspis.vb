@@ -241,9 +241,9 @@ Partial Public Class frmTrebovanje
         ' Every key is swallowed so typing cannot edit the pop-up list; only Enter and Esc act.
         e.Handled = True
 
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             PreslikajartiklIzTable3()
-        ElseIf e.KeyChar = Chr(27) Then
+        ElseIf e.KeyChar = ChrW(Keys.Escape) Then
             UpisiPraznineURed()
         End If
 

@@ -362,8 +362,8 @@ Partial Public Class frmTrebovanjeVise
         ' Every key is swallowed by the list. Enter copies the selected product and Esc calls
         ' UpisiPraznineURed.
         e.Handled = True
-        If e.KeyChar = Chr(13) Then PreslikajartiklIzTable3()
-        If e.KeyChar = Chr(27) Then UpisiPraznineURed()
+        If e.KeyChar = ChrW(Keys.Enter) Then PreslikajartiklIzTable3()
+        If e.KeyChar = ChrW(Keys.Escape) Then UpisiPraznineURed()
     End Sub
 
     Private Sub Table3_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Table3.LostFocus
