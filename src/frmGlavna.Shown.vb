@@ -174,8 +174,8 @@ Partial Public Class frmGlavna
       If ZDekl.TVERZIJA = 4 Then lblVerzija.Text = "FULL paket" : lblDemo.Text = "DEMO FULL paket"
       If ZDekl.TVERZIJA = 5 Then lblVerzija.Text = "EXPERT paket" : lblDemo.Text = "DEMO EXPERT paket"
       If ZDekl.TVERZIJA = 7 Then
-        lblVerzija.Text = PrevediRijec("A-RENT paket " + ZDekl.trent, 0, ZDekl.JEZIK)
-        lblDemo.Text = PrevediRijec("DEMO verzija A-RENT paket " + ZDekl.trent, 0, ZDekl.JEZIK)
+        lblVerzija.Text = PrevediRijec("A-RENT paket " + ZDekl.trent, HRV, ZDekl.JEZIK)
+        lblDemo.Text = PrevediRijec("DEMO verzija A-RENT paket " + ZDekl.trent, HRV, ZDekl.JEZIK)
         If ZDekl.DEMORENT = True Then lblVerzija.Visible = False : lblDemo.Visible = True : lblDemo.Left = lblVerzija.Left : pnlKorisnik.Visible = False Else ZDekl.DemoTekst = ""
         If ZDekl.DEMO = True Then lblDemo.Text = "DEMO - verzija"
       End If

@@ -228,11 +228,11 @@ Partial Public Class frmListKupDob
             C1TrueDBGrid1.Splits(0).DisplayColumns("Tip").Locked = True
             ZDekl.SQLSPOJEN = True
 
-            ListBox1.Items.Add(Funkcije.PrevediRijec("1.oblik", 0, ZDekl.JEZIK))
-            ListBox1.Items.Add(Funkcije.PrevediRijec("2.oblik", 0, ZDekl.JEZIK))
-            ListBox1.Items.Add(Funkcije.PrevediRijec("3.oblik", 0, ZDekl.JEZIK))
-            ListBox1.Items.Add(Funkcije.PrevediRijec("4.oblik", 0, ZDekl.JEZIK))
-            ListBox1.Items.Add(Funkcije.PrevediRijec("5.oblik", 0, ZDekl.JEZIK))
+            ListBox1.Items.Add(Funkcije.PrevediRijec("1.oblik", HRV, ZDekl.JEZIK))
+            ListBox1.Items.Add(Funkcije.PrevediRijec("2.oblik", HRV, ZDekl.JEZIK))
+            ListBox1.Items.Add(Funkcije.PrevediRijec("3.oblik", HRV, ZDekl.JEZIK))
+            ListBox1.Items.Add(Funkcije.PrevediRijec("4.oblik", HRV, ZDekl.JEZIK))
+            ListBox1.Items.Add(Funkcije.PrevediRijec("5.oblik", HRV, ZDekl.JEZIK))
 
             ListBox1.SetSelected(0, True)
 
