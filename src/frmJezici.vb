@@ -49,13 +49,13 @@ Public Class frmJezici
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
         ' If the text matches no name, ZDekl.JEZIK keeps its old value.
-        If ComboBox1.Text = "Croatian" Then ZDekl.JEZIK = 0
-        If ComboBox1.Text = "English" Then ZDekl.JEZIK = 1
-        If ComboBox1.Text = "German" Then ZDekl.JEZIK = 2
-        If ComboBox1.Text = "Italian" Then ZDekl.JEZIK = 3
-        If ComboBox1.Text = "Spanish" Then ZDekl.JEZIK = 4
-        If ComboBox1.Text = "Slovenian" Then ZDekl.JEZIK = 5
-        If ComboBox1.Text = "Albanian" Then ZDekl.JEZIK = 6
+        If ComboBox1.Text = "Croatian" Then ZDekl.JEZIK = HRV
+        If ComboBox1.Text = "English" Then ZDekl.JEZIK = ENG
+        If ComboBox1.Text = "German" Then ZDekl.JEZIK = GER
+        If ComboBox1.Text = "Italian" Then ZDekl.JEZIK = ITA
+        If ComboBox1.Text = "Spanish" Then ZDekl.JEZIK = ESP
+        If ComboBox1.Text = "Slovenian" Then ZDekl.JEZIK = SLO
+        If ComboBox1.Text = "Albanian" Then ZDekl.JEZIK = ALB
 
         Me.Close()
 

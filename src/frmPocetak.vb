@@ -447,7 +447,7 @@ Public Class frmPocetak
                     BRPROIZPODOK = stavka.InnerText
                 End If
             End If
-            JEZIK = 0
+            JEZIK = HRV
             node = doc.SelectSingleNode("//Stavka[@type='Jezik']")
             If Not node Is Nothing Then
                 stavka = DirectCast(node, XmlElement)
