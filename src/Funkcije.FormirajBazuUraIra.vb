@@ -34,8 +34,7 @@ Partial Module Funkcije
             ' The proxy is built on both paths, but its calls are made only when PREKO_WEB_SERVISA
             ' is True.
             Dim Servis As New RensaVia.FenmeFen()
-            ' One credential object is shared by every request below. CStr turns the two module
-            ' values into the strings that NetworkCredential takes.
+            ' One credential object is shared by every request below.
             Dim CrdntLokDB As New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
             With Servis
                 ' PreAuthenticate makes the proxy send the credentials with the first request,
