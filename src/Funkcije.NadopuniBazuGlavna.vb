@@ -68,8 +68,8 @@ Partial Module Funkcije
 
         ' One credential object, built once from CrdntKorisnIme and CrdntLozinka and reused for
         ' every web-service call below.
-        Dim Kredencijali As System.Net.NetworkCredential
-        Kredencijali = New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
+        Dim Credentials As System.Net.NetworkCredential
+        Credentials = New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
         Dim UpitBanke As String
         ' Each CREATE batch switches to the named database with USE, then creates the table only
         ' if sysobjects has no user table (type 'u') with that name, so running it again does
@@ -85,7 +85,7 @@ Partial Module Funkcije
                 ' With PreAuthenticate on, once a request has been authenticated, later requests
                 ' send the credentials without waiting for the server to challenge first.
                 ws.PreAuthenticate = True
-                ws.Credentials = Kredencijali
+                ws.Credentials = Credentials
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 ' The web service reports success as the string "5". Any other result shows a
                 ' message box and the method carries on with the next step; it does not stop.
@@ -271,7 +271,7 @@ Partial Module Funkcije
         If BazaPostoji(IMELISTMDB) = True Then
             If PREKO_WEB_SERVISA = True Then
                 ws.PreAuthenticate = True
-                ws.Credentials = Kredencijali
+                ws.Credentials = Credentials
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If ws.obaviSQLkomandu(UpitListaKupDobKonta, TConnStr) <> "5" Then MsgBox("ListaKupDobKonta Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
@@ -283,7 +283,7 @@ Partial Module Funkcije
         If BazaPostoji(IMELISTMDB) = True Then
             If PREKO_WEB_SERVISA = True Then
                 ws.PreAuthenticate = True
-                ws.Credentials = Kredencijali
+                ws.Credentials = Credentials
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If ws.obaviSQLkomandu(UpitBlagajne, TConnStr) <> "5" Then MsgBox("Blagajne Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
@@ -299,7 +299,7 @@ Partial Module Funkcije
         If BazaPostoji(IMELISTMDB) = True Then
             If PREKO_WEB_SERVISA = True Then
                 ws.PreAuthenticate = True
-                ws.Credentials = Kredencijali
+                ws.Credentials = Credentials
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If ws.obaviSQLkomandu(UpitEtikete, TConnStr) <> "5" Then MsgBox("Etikete Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
@@ -313,7 +313,7 @@ Partial Module Funkcije
         UpitKamStope = "USE " + BazaFirme + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + BazaFirme + ".dbo.sysobjects " & "WHERE Name = 'KamStope' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE KamStope (" & "Counter bigint IDENTITY," & "Red_br int," & "TipStopa int," & "PocDat smalldatetime," & "ZavDat smalldatetime," & "BrDan int," & "Objava NVarChar(20)," & "GodSt double precision," & "MjSt double precision," & "DnSt double precision," & "CONSTRAINT [KAMST_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If PREKO_WEB_SERVISA = True Then
             ws.PreAuthenticate = True
-            ws.Credentials = Kredencijali
+            ws.Credentials = Credentials
             ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
             If ws.obaviSQLkomandu(UpitKamStope, TConnStr) <> "5" Then MsgBox("KamStope Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
@@ -326,7 +326,7 @@ Partial Module Funkcije
             UpitVlasnik = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'Vlasnik' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE Vlasnik (" & "Counter bigint IDENTITY," & "Red_br int," & "IdArt bigint," & "IdPartn bigint," & "Sifra NVarChar(30)," & "Naziv NVarChar(100)," & "BarKod NVarChar(15)," & "Artikl NVarChar(50)," & "Spec NVarChar(50)," & "SifraGrupe NVarChar(15)," & "Ime_partnera NVarChar(100)," & "UCDbroj NVarChar(15)," & "Marka NVarChar(20)," & "TipAuta NVarChar(20)," & "Model NVarChar(20)," & "Boja NVarChar(20)," & "BojaG NVarChar(40)," & "SifraBoje NVarChar(10)," & "BrojSasije NVarChar(20)," & "OblikKaroserije Int," & "BrojVrata Int," & "GodinaProizvodnje Int," & "MjestaZaSjedenje Int," & "Masa Int," & "Snaga Int," & "Obujam Int," & "RegistBroj NVarChar(10)," & "DatumReg NVarChar(60)," & "DatumUCD NVarChar(20)," & "CONSTRAINT [Vlasnik_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
             If PREKO_WEB_SERVISA = True Then
                 ws.PreAuthenticate = True
-                ws.Credentials = Kredencijali
+                ws.Credentials = Credentials
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If ws.obaviSQLkomandu(UpitVlasnik, TConnStr) <> "5" Then MsgBox("Vlasnik Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else
@@ -338,7 +338,7 @@ Partial Module Funkcije
         UpitGenVirm = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'GenVirm' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE GenVirm (" & "Counter bigint IDENTITY," & "VirmText NVarChar(100)," & "Iznos NVarChar(20)," & "VirmanBroj Int," & "ZiroRn NVarChar(100)," & "UKorist NVarChar(100)," & "PNB1 NVarChar(100)," & "PNB2 NVarChar(100)," & "CONSTRAINT [GV_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If PREKO_WEB_SERVISA = True Then
             ws.PreAuthenticate = True
-            ws.Credentials = Kredencijali
+            ws.Credentials = Credentials
             ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
             If ws.obaviSQLkomandu(UpitGenVirm, TConnStr) <> "5" Then MsgBox("GenVirmNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
@@ -348,7 +348,7 @@ Partial Module Funkcije
         UpitZiroRacuniFirme = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'ZiroRacuniFirme' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE ZiroRacuniFirme (" & "Counter bigint IDENTITY," & "ID bigint," & "RbFirme Int," & "Red_br Int," & "NazivBanke NVarChar(50)," & "SwiftCode NVarChar(30)," & "Iban NVarChar(30)," & "ZirRacun NVarChar(30)," & "CONSTRAINT [ZRNFRM_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If PREKO_WEB_SERVISA = True Then
             ws.PreAuthenticate = True
-            ws.Credentials = Kredencijali
+            ws.Credentials = Credentials
             ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
             If ws.obaviSQLkomandu(UpitZiroRacuniFirme, TConnStr) <> "5" Then MsgBox("ZiroRacuniFirme Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
@@ -617,7 +617,7 @@ Partial Module Funkcije
         UpitListFiskSklad = "USE " + ZDekl.IMELISTMDB + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + ZDekl.IMELISTMDB + ".dbo.sysobjects " & "WHERE Name = 'ListFiskSklad' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE ListFiskSklad (" & "Counter bigint IDENTITY," & "ID bigint," & "RedBrSkl Int," & "ImeSkl NVarChar(100)," & "Datum smalldatetime," & "Red_br Int," & "OIBSkl NVarChar(11)," & "OznPoslProst NVarChar(20)," & "Ulica NVarChar(100)," & "KucBroj NVarChar(4)," & "DodKucBroj NVarChar(4)," & "BrojPoste NVarChar(12)," & "Naselje NVarChar(35)," & "Opcina NVarChar(35)," & "RadVr NVarChar(1000)," & "DatPoc NVarChar(30)," & "UUID NVarChar(36)," & "CONSTRAINT [LFSKL_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If PREKO_WEB_SERVISA = True Then
             ws.PreAuthenticate = True
-            ws.Credentials = Kredencijali
+            ws.Credentials = Credentials
             ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
             If ws.obaviSQLkomandu(UpitListFiskSklad, TConnStr) <> "5" Then MsgBox("ListFiskSklad Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
@@ -628,7 +628,7 @@ Partial Module Funkcije
         UpitMailPodaci = "USE " + BazaFirme + "" & vbNewLine & "IF NOT EXISTS (SELECT * FROM " + BazaFirme + ".dbo.sysobjects " & "WHERE Name = 'MailPodaci' " & "AND TYPE = 'u')" & vbNewLine & "BEGIN" & vbNewLine & "CREATE TABLE MailPodaci (" & "Counter bigint IDENTITY," & "ID bigint," & "SMTPServer NVarChar(200)," & "AccountName NVarChar(200)," & "Password NVarChar(200)," & "FromMail NVarChar(200)," & "CONSTRAINT [MLPDC_Counter] PRIMARY KEY CLUSTERED" & "(Counter))" & "END"
         If PREKO_WEB_SERVISA = True Then
             ws.PreAuthenticate = True
-            ws.Credentials = Kredencijali
+            ws.Credentials = Credentials
             ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
             If ws.obaviSQLkomandu(UpitMailPodaci, TConnStr) <> "5" Then MsgBox("MailPodaci Ne  mogu otvoriti tu bazu na SQL Server ili MSDE")
         Else
@@ -647,7 +647,7 @@ Partial Module Funkcije
         If BazaPostoji(IMEUIMDB) = True Then
             If PREKO_WEB_SERVISA = True Then
                 ws.PreAuthenticate = True
-                ws.Credentials = Kredencijali
+                ws.Credentials = Credentials
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
                 If ws.obaviSQLkomandu(UpitZDummy, TConnStr) <> "5" Then MsgBox("ZDummyNe  mogu otvoriti tu bazu na SQL Server ili MSDE")
             Else

@@ -76,10 +76,10 @@ Public Class frmBrojEtiketa
 
             If PREKO_WEB_SERVISA = True Then
 
-                Dim Kredencijali As New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
+                Dim Credentials As New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
 
                 ws.PreAuthenticate = True
-                ws.Credentials = Kredencijali
+                ws.Credentials = Credentials
                 ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                 dsKnjig.Merge(ws.XMLDataSet(1, StrSQLP, ImenaTablica, NazivKat, TConnStr2))
@@ -369,10 +369,10 @@ Public Class frmBrojEtiketa
                 Dim ws As New RensaVia.FenmeFen
                 If PREKO_WEB_SERVISA = True Then
 
-                    Dim Kredencijali As New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
+                    Dim Credentials As New System.Net.NetworkCredential(CrdntKorisnIme, CrdntLozinka)
 
                     ws.PreAuthenticate = True
-                    ws.Credentials = Kredencijali
+                    ws.Credentials = Credentials
                     ws.Url = "http://" + IP_webservisa + "/RensaVia/FenmeFen.asmx"
 
                     ws.UpdateDst(StrSQLListe(2), IMELISTMDB, "Etikete", dsRobList, TConnStr3)
