@@ -30,10 +30,10 @@ Partial Public Class frmListKupDob
                 = DialogResult.No Then Exit Sub
                 Cursor.Current = Cursors.WaitCursor
                 pronadjen = ListPartCM.Current
-                ' BrišiKontaKupDob runs only when the row has a StrBroj. A DBNull StrBroj skips it
-                ' and deletes only the row.
-                nemaDec = IsDBNull(pronadjen.Item("StrBroj"))
-                If Not nemaDec Then BrišiKontaKupDob(pronadjen.Item("StrBroj"))
+                ' BrišiKontaKupDob finds the accounts by the partner's Idb and runs only when the
+                ' row has one. A DBNull Idb skips it and deletes only the row.
+                nemaDec = IsDBNull(pronadjen.Item("Idb"))
+                If Not nemaDec Then BrišiKontaKupDob(pronadjen.Item("Idb"))
                 ' Delete only marks the row. The removal reaches storage through SpremiDataSet, so
                 ' that call must come before RefreshTable reloads the table.
                 pronadjen.Delete()

@@ -359,6 +359,21 @@ Public Class Artikli
         Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT * FROM KonPlan WHERE Konto='1200902'").Rows.Count, [Is].EqualTo(0))
     End Sub
 
+    ''' <summary>A partner whose StrBroj is another partner's Idb (numbered per type, as an imported list is) takes its own accounts along, not the other's.</summary>
+    <Test>
+    Public Sub DeletedPartnerTakesItsOwnAccountsNotThoseOfItsStrBroj()
+        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO ListPart (Idb,Broj,StrBroj,Ime_partnera,Tip) VALUES (903,4,'904','Kamen d.o.o.',1);" &
+                    "INSERT INTO ListPart (Idb,Broj,StrBroj,Ime_partnera,Tip) VALUES (904,5,'905','Pijesak d.o.o.',1);" &
+                    "INSERT INTO ListaKupDobKonta (Idb,Broj,Konto,Opis) VALUES (903,1,'1200903','Kamen d.o.o.');" &
+                    "INSERT INTO ListaKupDobKonta (Idb,Broj,Konto,Opis) VALUES (904,1,'1200904','Pijesak d.o.o.');" &
+                    "INSERT INTO KonPlan (Konto,Opis) VALUES ('1200903','Kamen d.o.o.');" &
+                    "INSERT INTO KonPlan (Konto,Opis) VALUES ('1200904','Pijesak d.o.o.')")
+        ListaPartnera(Sub(f) f.btnBrisi.PerformClick(), 903)
+        Assert.That(Partneri("Idb IN (903,904)").Rows.Cast(Of DataRow).Select(Function(r) CLng(r("Idb"))), [Is].EqualTo({904L}), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT Idb FROM ListaKupDobKonta WHERE Idb IN (903,904)").Rows.Cast(Of DataRow).Select(Function(r) CLng(r(0))), [Is].EqualTo({904L}))
+        Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT Konto FROM KonPlan WHERE Konto IN ('1200903','1200904')").Rows.Cast(Of DataRow).Select(Function(r) r(0)), [Is].EqualTo({"1200904"}))
+    End Sub
+
     ''' <summary>Učitaj listu artikala: every article of the user's XML list that the list lacks is added.</summary>
     <Test>
     Public Sub ArticlesOfAnXmlListAreAllAdded()
