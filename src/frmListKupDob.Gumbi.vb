@@ -128,7 +128,9 @@ Partial Public Class frmListKupDob
 
                 If PROMJENA = True Then
                     ' The table is emptied before the merge, so rows no longer returned by the
-                    ' query don't stay behind.
+                    ' query don't stay behind. Edits not yet saved are saved first, or the
+                    ' emptying would drop them.
+                    SpremiDataSet()
                     dsPartneri.Tables(0).Clear()
 
                     Dim StrKonekcije As Object

@@ -317,6 +317,27 @@ Public Class Artikli
         Assert.That(t.Rows(1)("StrBroj"), [Is].EqualTo(Format(broj + 1, "000")))
     End Sub
 
+    ''' <summary>An address changed in the wide grid stays changed when a partner is then added through frmKupDob in the narrow one.</summary>
+    <Test>
+    Public Sub PartnerEditedInTheGridIsKeptWhenAnotherIsAddedThroughTheCard()
+        Dim idb = CInt(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT ISNULL(MAX(Idb),0)+1 FROM ListPart").Rows(0)(0))
+        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO ListPart (Idb,Broj,StrBroj,Ime_partnera,Tip,Adresa) VALUES (" & idb & "," & idb & ",'" & idb & "','Cigla d.o.o.',1,'Ilica 2')")
+        Na(Of frmKupDob)(Sub(k)
+            Ekran.Tipkaj(k.txtNaziv, "Crijep d.o.o.")
+            k.btnSpremi.PerformClick()
+        End Sub)
+        ListaPartnera(Sub(f)
+            f.Button2.PerformClick()
+            f.CheckBox1.Checked = True
+            ' The edit as the grid writes it into the current row, the partner the list opened on.
+            CType(f.BindingContext(f.C1TrueDBGrid1.DataSource).Current, DataRowView)("Adresa") = "Savska 7"
+            f.Button3.PerformClick()
+            f.btnDodaj.PerformClick()
+        End Sub, idb)
+        Assert.That(Partneri("Ime_partnera='Crijep d.o.o.'").Rows.Count, [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Partneri("Idb=" & idb).Rows(0)("Adresa"), [Is].EqualTo("Savska 7"))
+    End Sub
+
     <Test>
     Public Sub PartnerWithoutANameIsNotSaved()
         Dim broj = Partneri("1=1").Rows.Count
