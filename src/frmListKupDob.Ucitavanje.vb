@@ -21,6 +21,8 @@ Partial Public Class frmListKupDob
         Dim TRN As DataRowView
         Try
             If ListPartDV Is Nothing OrElse ListPartDV.Count = 0 Then
+                ' A list filtered down to no rows may still hold edits not yet saved.
+                If ListPartDV IsNot Nothing Then SpremiDataSet()
                 ZDekl.PONISTI = True
                 Exit Sub
             Else

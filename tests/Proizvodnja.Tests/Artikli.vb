@@ -338,6 +338,25 @@ Public Class Artikli
         Assert.That(Partneri("Idb=" & idb).Rows(0)("Adresa"), [Is].EqualTo("Savska 7"))
     End Sub
 
+    ''' <summary>An address changed in the grid is saved on Izlaz also when the list was then filtered down to no rows.</summary>
+    <Test>
+    Public Sub PartnerEditIsSavedWhenTheListIsClosedOnAnEmptyFilter()
+        Dim idb = CInt(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT ISNULL(MAX(Idb),0)+1 FROM ListPart").Rows(0)(0))
+        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO ListPart (Idb,Broj,StrBroj,Ime_partnera,Tip,Adresa) VALUES (" & idb & "," & idb & ",'" & idb & "','Beton d.o.o.',1,'Ilica 3')")
+        Dim prazno = False
+        ListaPartnera(Sub(f)
+            f.Button2.PerformClick()
+            f.CheckBox1.Checked = True
+            ' The edit as the grid writes it into the current row, the partner the list opened on.
+            CType(f.BindingContext(f.C1TrueDBGrid1.DataSource).Current, DataRowView)("Adresa") = "Savska 9"
+            ' Customers-and-suppliers (Tip 3), of whom the list has none.
+            f.rbtKupDob.Checked = True
+            prazno = CType(f.C1TrueDBGrid1.DataSource, DataView).Count = 0
+        End Sub, idb)
+        Assert.That(prazno, String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Partneri("Idb=" & idb).Rows(0)("Adresa"), [Is].EqualTo("Savska 9"))
+    End Sub
+
     <Test>
     Public Sub PartnerWithoutANameIsNotSaved()
         Dim broj = Partneri("1=1").Rows.Count
