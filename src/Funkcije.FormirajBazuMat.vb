@@ -575,7 +575,7 @@ Partial Module Funkcije
                 "Tip int," & _
                 "RbTK double precision," & _
                 "Status  NVarChar(5)," & _
-                "Opis NVarChar(30)," & _
+                "Opis NVarChar(100)," & _
                 "Dok NVarChar(30)," & _
                 "BrSkl int," & _
                 "Datum smalldatetime," & _

@@ -39,7 +39,7 @@ Public Class RadniNalozi
     End Sub
 
     ''' <summary>A product added in the products list gets a norm, and a work order for 3 of it lists the norm's material at
-    ''' 3 times its norm.</summary>
+    ''' 3 times its norm, and keeps a description longer than 30 characters, as its box takes up to 100.</summary>
     <Test>
     Public Sub WorkOrderTakesTheMaterialsOfTheProductsNorm()
         Artikl("RN-M1", "Lim", 0)
@@ -63,7 +63,10 @@ Public Class RadniNalozi
             f.btnDodProizv.PerformClick()
             Upisi(f.C1TrueDBGrid2, "SifProiz", "RN-P1")
             Upisi(f.C1TrueDBGrid2, "Kolicina", "3")
+            f.txtOpis.Focus()
+            Ekran.Tipkaj(f.txtOpis, "Ormari za skladiste u drugoj hali, hitno")
             f.btnOK.PerformClick()
+            If f.Visible Then f.btnOdustani.PerformClick()
         End Sub)
         Ekran.KadSeOtvori(Of frmListRadNal)(Sub(f)
             f.btnNova.PerformClick()
@@ -72,6 +75,7 @@ Public Class RadniNalozi
         Sesija.Glavna.mnuRadniNalozi.PerformClick()
         Dim sql = "SELECT r.Sifra, r.NarKol FROM RadniNalozi r, RadNalProizv p WHERE r.Idb=p.Idb AND p.SifProiz='RN-P1' AND p.Kolicina=3"
         Assert.That(Redovi(ZDekl.IMEMDB, sql), [Is].EqualTo({"RN-M1 6"}), Poruke)
+        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT l.Opis FROM ListRadNal l, RadNalProizv p WHERE l.Idb=p.Idb AND p.SifProiz='RN-P1'"), [Is].EqualTo({"Ormari za skladiste u drugoj hali, hitno"}), Poruke)
     End Sub
 
     ''' <summary>A hand-over note of a work order's product to a sales warehouse takes its pieces into that warehouse's stock,
