@@ -56,6 +56,7 @@ Public Class frmInvRazlike
                 .RowFilter = "Tip=" & Str(16)
             End With
             TrgKnjCM = Me.BindingContext(TrgKnjDV)
+            TrgKnjCM.Position = _findRowJedanPoJedan0(ZDekl.IDB.ToString, "Idb", TrgKnjCM, TrgKnjDV)
 
             DokStavkeDV = New DataView
             With DokStavkeDV

@@ -187,6 +187,29 @@ Public Class RadniNalozi
         Assert.That(Redovi(ZDekl.IMEMDB, "SELECT InvStanje FROM InvListe WHERE Sifra='RN-M7'"), [Is].EqualTo({"4"}), Poruke)
     End Sub
 
+    ''' <summary>The differences of a later inventory in the list show that inventory's ID number, not the first one's.</summary>
+    <Test>
+    Public Sub InventoryDifferencesShowTheirOwnInventory()
+        Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(Idb), 0) + 1 FROM TrgKnj").Rows(0)(0))
+        Dim rbtk = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(RbTK), 0) + 1 FROM TrgKnj").Rows(0)(0))
+        For i = 0 To 1
+            Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO TrgKnj (Idb, VezniIdb, Tip, Opis, BrSkl, Red_br, RbSort, RbTK, IdbZPC, RucnaNiv, Datum) VALUES (@p0, 0, 16, 'Inventura', @p1, @p0, @p0, @p2, -1, 1, @p3)",
+                          idb + i, Skl, rbtk + i, New Date(CInt(ZDekl.GODINA), 6, 1))
+        Next
+        Dim prikazan = ""
+        Ekran.KadSeOtvori(Of frmInvRazlike)(Sub(f)
+            prikazan = f.lblIDB.Text
+            f.btnIzlaz.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListaInventura)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Idb", idb + 1)
+            f.btnRazlike.PerformClick()
+            f.Close()
+        End Sub)
+        Sesija.Glavna.mnuInvent.PerformClick()
+        Assert.That(prikazan, [Is].EqualTo((idb + 1).ToString()), Poruke)
+    End Sub
+
     ''' <summary>A material's code is refused as a work order's product, and the order given up on entry leaves nothing.</summary>
     <Test>
     Public Sub WorkOrderRefusesAMaterialAsProductAndLeavesNothingWhenGivenUp()
