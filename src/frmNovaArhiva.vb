@@ -1328,7 +1328,8 @@ Public Class frmNovaArhiva
             Case "Sve"
                 PRbrFirme = -1
             Case Else
-                Dim i = _findRowLike(cmbFirma.Text, "Naziv", ListaFirmiCM)
+                Dim i = cmbFirma.Items.IndexOf(cmbFirma.Text) - 1
+                If i < 0 Then i = _findRowLike(cmbFirma.Text, "Naziv", ListaFirmiCM)
                 If i > -1 Then
                     ListaFirmiCM.Position = i
                     Dim rdv As DataRowView = ListaFirmiCM.Current

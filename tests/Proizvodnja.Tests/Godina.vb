@@ -220,6 +220,38 @@ Public Class Godina
         Assert.That(Vrijednost(ZDekl.IMEMDB, "SELECT COUNT(*) FROM TrgKnj WHERE Idb=99990"), [Is].EqualTo(0))
     End Sub
 
+    ''' <summary>The company picked for archiving is the one archived, also when another company's name begins with its name.</summary>
+    <Test>
+    Public Sub ArchivingThePickedCompanyArchivesThatCompany()
+        Dim postava = ZDekl.PostavaPath, veza = ZDekl.TConnStr, arhivirane As Object() = Nothing
+        Sesija.Izvrsi("KnjigZ", "INSERT INTO Firme (Rbr, Naziv) VALUES (41, 'Drvo Export')")
+        Sesija.Izvrsi("KnjigZ", "INSERT INTO Firme (Rbr, Naziv) VALUES (42, 'Drvo')")
+        For Each b In {"ListeZ41", "ListeZ42"}
+            Sesija.Izvrsi("master", "CREATE DATABASE " & b)
+        Next
+        Ekran.KadSeOtvori(Of frmNovaArhiva)(Sub(f)
+                                                f.cmbFirma.Text = "Drvo"
+                                                f.btnArhiviraj.PerformClick() : f.btnNatrag.PerformClick()
+                                            End Sub)
+        Ekran.KadSeOtvori(Of frmIzborArhive)(Sub(f)
+                                                 f.btnSpremiN.PerformClick() : f.btnIzlaz.PerformClick()
+                                             End Sub)
+        Try
+            Sesija.Glavna.mnuArhiviranje.PerformClick()
+            Dim dan = Vrijednost("Arhiva", "SELECT MAX(IDDnArh) FROM Arhive")
+            arhivirane = Stupac("Arhiva", "SELECT BrFirme FROM Arhive WHERE BrFirme<>0 AND IDDnArh=" & dan)
+            Sesija.Izvrsi("Arhiva", "DELETE FROM Arhive WHERE IDDnArh=@p0", dan)
+            Sesija.Izvrsi("Arhiva", "DELETE FROM DnevneArhive WHERE ID=@p0", dan)
+        Finally
+            ZDekl.PostavaPath = postava : ZDekl.TConnStr = veza
+            Sesija.Izvrsi("KnjigZ", "DELETE FROM Firme WHERE Rbr IN (41, 42)")
+            For Each b In {"ListeZ41", "ListeZ42"}
+                Sesija.Izvrsi("master", "DROP DATABASE " & b)
+            Next
+        End Try
+        Assert.That(arhivirane, [Is].EqualTo({42}), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     ''' <summary>
     ''' A database saved as an XML data file and loaded back is dropped, made again and refilled from
     ''' the file: an article renamed after the save has its old name back, and no row is lost.
