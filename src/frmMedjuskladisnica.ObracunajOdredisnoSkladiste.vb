@@ -290,7 +290,7 @@ Partial Public Class frmMedjuskladisnica
                     PC = DokStavkeRowView.Item("MPC")
 
                 Else
-                    If ZDekl.TMODUL = 5 Then
+                    If ZDekl.TMODUL = 5 Or ZDekl.TMODUL = 11 Then
                         DokStavkeRowClon.Item("PC") = DokStavkeRowView.Item("PC")
                         DokStavkeRowClon.Item("PocPC") = DokStavkeRowView.Item("PC")
                         PC = DokStavkeRowView.Item("PC")

@@ -291,6 +291,8 @@ Public Class Dokumenti
         Assert.That(Liste("SELECT TekKol9 FROM Roba WHERE Sifra='DOK3'").Rows(0)(0), [Is].EqualTo(3))
         ' The other warehouse receives the goods on a receipt.
         Assert.That(Baza("SELECT Kolicina FROM DokStavke WHERE Sifra='DOK3' AND BrSkl=9 AND Tip=1").Rows(0)(0), [Is].EqualTo(3))
+        ' At the article's sale price, as the transfer's own line: 3 * 2.
+        Assert.That(Baza("SELECT PV FROM DokStavke WHERE Sifra='DOK3' AND BrSkl=9 AND Tip=1").Rows(0)(0), [Is].EqualTo(6))
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 
