@@ -225,6 +225,15 @@ Partial Public Class frmMedjuskladisnica
 
                     For I = 1 To BrSifri
                         Call SkladisneFunkcije.ObračunajKarticu(DokStavkeZPCDV, DokStavkeZPCCm, BrSklNiz(I, 2), dsPrimka.Tables("DokStavkeZpc"), Me)
+                        Dim RobaPoz As Object = RobaDV.Find(BrSklNiz(I, 2))
+                        If RobaPoz > -1 Then
+                            RobaCM.Position = RobaPoz
+                            Dim RobaRow As DataRow = CType(RobaCM.Current, DataRowView).Row
+                            RobaRow.Item(GTekKOl2) = ZDekl.PreslStanje
+                            RobaRow.Item(GTekSaldP2) = ZDekl.PreslPSaldo
+                            RobaRow.Item(GTekSaldN2) = ZDekl.PreslNSaldo
+                            RobaRow.EndEdit()
+                        End If
                     Next
 
                     SkladisneFunkcije.IzracunajIUpisiNV(PrimDV, DokStavkeZPCDV)

@@ -296,6 +296,38 @@ Public Class Dokumenti
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 
+    ''' <summary>A line deleted from a saved transfer, changes allowed, leaves the other warehouse's stock of that article.</summary>
+    <Test>
+    Public Sub LineDeletedFromATransferLeavesTheOtherWarehouse()
+        Artikl("DOK15") : Artikl("DOK16")
+        Primka("DOK15", "5", "2")
+        Primka("DOK16", "5", "2")
+        DrugoSkladiste(11)
+        Dokument(Of frmListaMedjuskladisnica, frmMedjuskladisnica)(Sesija.Glavna.mnuMedjuskl, Sub(f)
+                                                                                                  f.Button1.PerformClick()
+                                                                                                  Stavka(f, "DOK15", "Kolicina", "3")
+                                                                                                  Stavka(f, "DOK16", "Kolicina", "2")
+                                                                                              End Sub)
+        Assert.That(Liste("SELECT TekKol11 FROM Roba WHERE Sifra='DOK16'").Rows(0)(0), [Is].EqualTo(2))
+        Dim idb = Baza("SELECT Idb FROM DokStavke WHERE Sifra='DOK15' AND Tip=2").Rows(0)(0)
+        Kad(Of frmMedjuskladisnica)(Sub(f)
+                                        f.chkOmogIzm.Checked = True
+                                        Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                        f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) dv(i)("Sifra").Equals("DOK16"))
+                                        f.btnBrisi.PerformClick()
+                                        f.btnOK.PerformClick()
+                                    End Sub)
+        Kad(Of frmListaMedjuskladisnica)(Sub(f)
+                                             Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                             f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) dv(i)("Idb").Equals(idb))
+                                             f.btnOtvori.PerformClick()
+                                             f.Close()
+                                         End Sub)
+        Sesija.Glavna.mnuMedjuskl.PerformClick()
+        Assert.That(Liste("SELECT TekKol11 FROM Roba WHERE Sifra='DOK16'").Rows(0)(0), [Is].EqualTo(0), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Liste("SELECT TekKol11 FROM Roba WHERE Sifra='DOK15'").Rows(0)(0), [Is].EqualTo(3))
+    End Sub
+
     ''' <summary>Articles picked together from the list behind a new line's code fill that line and new ones after it; the transfer's lines already there stay.</summary>
     <Test>
     Public Sub ArticlesPickedIntoATransferKeepItsLines()
