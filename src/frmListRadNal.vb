@@ -389,6 +389,11 @@ Public Class frmListRadNal
             End If
 
             DRow("Status") = " "
+            DRow("UkVr") = 0
+            DRow("UkNormVr") = 0
+            DRow("UkIzdNormVr") = 0
+            DRow("OdstPlus") = 0
+            DRow("OdstMinus") = 0
 
 
             dsListRadNal.Tables("ListRadNal").Rows.Add(DRow)
@@ -651,6 +656,11 @@ Public Class frmListRadNal
             DRow("BrSkl") = SklBroj
             DRow("Datum") = DateValue(DATUM).ToShortDateString
             DRow("Status") = " "
+            DRow("UkVr") = 0
+            DRow("UkNormVr") = 0
+            DRow("UkIzdNormVr") = 0
+            DRow("OdstPlus") = 0
+            DRow("OdstMinus") = 0
 
             dsListRadNal.Tables("ListRadNal").Rows.Add(DRow)
             DRow.EndEdit()

@@ -231,6 +231,25 @@ Public Class RadniNalozi
         Assert.That(Redovi(ZDekl.IMEMDB, "SELECT Idb FROM RadNalProizv WHERE SifProiz='RN-M4'"), [Is].Empty)
     End Sub
 
+    ''' <summary>A line added to the work orders' list with Dodaj redak, not yet opened, leaves the list opening again
+    ''' without an error and with the totals of its orders.</summary>
+    <Test>
+    Public Sub LineAddedToTheWorkOrdersListLeavesItsTotals()
+        Ekran.KadSeOtvori(Of frmListRadNal)(Sub(f)
+            f.mnuDodaj.PerformClick()
+            f.Close()
+        End Sub)
+        Sesija.Glavna.mnuRadniNalozi.PerformClick()
+        Dim ukupno = ""
+        Ekran.KadSeOtvori(Of frmListRadNal)(Sub(f)
+            ukupno = f.lblVr.Text
+            f.Close()
+        End Sub)
+        Sesija.Glavna.mnuRadniNalozi.PerformClick()
+        Assert.That(Ekran.Poruke, [Is].Empty)
+        Assert.That(ukupno, [Is].EqualTo(Format(CDbl(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(SUM(UkVr), 0) FROM ListRadNal").Rows(0)(0)), "Standard")))
+    End Sub
+
     ''' <summary>A product still in stock is not removed from the products list.</summary>
     <Test>
     Public Sub ProductInStockIsNotRemovedFromTheList()
