@@ -1036,6 +1036,7 @@ Public Class frmListRadNal
             Dim frmlistapro As New frmListaProizvoda
             frmlistapro.ShowDialog()
             frmlistapro.Dispose()
+            ZDekl.PRESLIKAJ = False
             If ZDekl.PONISTI = False Then
                 sqlProizvod = " AND SifraProizvoda='" & Replace(ZDekl.preslSifraProizvoda, "'", "''") & "'"
                 sqlRPProizvod = " AND {ListRadNal.SifraProizvoda}='" & Replace(ZDekl.preslSifraProizvoda, "'", "''") & "'"

@@ -250,6 +250,42 @@ Public Class RadniNalozi
         Assert.That(ukupno, [Is].EqualTo(Format(CDbl(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(SUM(UkVr), 0) FROM ListRadNal").Rows(0)(0)), "Standard")))
     End Sub
 
+    ''' <summary>In the work orders' list filtered by a product, Otvori opens the work order, not the window that copies
+    ''' an order's materials.</summary>
+    <Test>
+    Public Sub ListFilteredByProductOpensTheWorkOrder()
+        Artikl("RN-P9", "Vitrina", 1)
+        Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0))
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, SifraProizvoda, NazivProizvoda, Kolicina, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
+               "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 'RN-P9', 'Vitrina', 1, 0, 0, 0, 0, 0, 0, 0)", idb, New Date(CInt(ZDekl.GODINA), 3, 1))
+        Dim otvoreno As New List(Of String), brproiz = Dekl.BRPROIZPODOK
+        Ekran.KadSeOtvori(Of frmListaProizvoda)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Sifra", "RN-P9")
+            f.btnPreslikaj.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmRadniNalog)(Sub(f)
+            otvoreno.Add(f.Name)
+            f.btnOK.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmPreslikajRadniNalog)(Sub(f)
+            otvoreno.Add(f.Name)
+            f.btnOdustani.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListRadNal)(Sub(f)
+            f.btnProizvod.PerformClick()
+            Redak(f.C1TrueDBGrid1, "Idb", idb)
+            f.btnOtvori.PerformClick()
+            If f.Visible Then f.Close()
+        End Sub)
+        Try
+            Dekl.BRPROIZPODOK = 1
+            Sesija.Glavna.mnuRadniNalozi.PerformClick()
+        Finally
+            Dekl.BRPROIZPODOK = brproiz
+        End Try
+        Assert.That(otvoreno, [Is].EqualTo({"frmRadniNalog"}), Poruke)
+    End Sub
+
     ''' <summary>A product still in stock is not removed from the products list.</summary>
     <Test>
     Public Sub ProductInStockIsNotRemovedFromTheList()
