@@ -142,6 +142,15 @@ Partial Public Class frmPredatnica
                     DVStavke.Sort = TDVSTVRSORT
                     For ExstingID = 1 To br
                         SkladisneFunkcije.ObračunajKarticu(DVStavke, Cm, ExtingSifra(ExstingID, 2), dsPrimka.Tables("DokStavkeZpc"), Me)
+                        Dim i3 As Object = RobaDV.Find(ExtingSifra(ExstingID, 2))
+                        If i3 > -1 Then
+                            RobaCM.Position = i3
+                            Dim dRowC As DataRow = CType(RobaCM.Current, DataRowView).Row
+                            dRowC(GTekKOl2) = ZDekl.PreslStanje
+                            dRowC(GTekSaldP2) = ZDekl.PreslPSaldo
+                            dRowC(GTekSaldN2) = ZDekl.PreslNSaldo
+                            dRowC.EndEdit()
+                        End If
                     Next
                     SkladisneFunkcije.IzracunajIUpisiNV(DVTrgKnj2, DVStavke)
                     SpremiDataSetPrim()

@@ -80,10 +80,11 @@ Public Class RadniNalozi
 
     ''' <summary>A hand-over note of a work order's product to a sales warehouse takes its pieces into that warehouse's stock,
     ''' as a receipt in the wholesale books at the order's cost, and marks them delivered on the order, once even when the note
-    ''' is saved again.</summary>
+    ''' is saved again; a line deleted then takes its pieces back out of that warehouse's stock.</summary>
     <Test>
     Public Sub HandOverNotePutsTheWorkOrdersProductIntoStock()
         Artikl("RN-P2", "Stolica", 1, 0, 80)
+        Artikl("RN-P11", "Ormaric", 1, 0, 30)
         ' The program's settings, saved as when its window is left, tell the wholesale program's stand-in the open company
         ' and year; it makes the wholesale warehouse and books.
         Dim postava As New frmPostava
@@ -95,6 +96,7 @@ Public Class RadniNalozi
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
                "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 0, 0, 0, 0, 0, 0, 0)", idb, New Date(CInt(ZDekl.GODINA), 3, 1))
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadNalProizv (Idb, Red_br, SifProiz, Naziv, Kolicina, BrKomIzd, BrKomSkl, UkRNPVr) VALUES (@p0, 1, 'RN-P2', 'Stolica', 4, 0, 0, 200)", idb)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadNalProizv (Idb, Red_br, SifProiz, Naziv, Kolicina, BrKomIzd, BrKomSkl, UkRNPVr) VALUES (@p0, 2, 'RN-P11', 'Ormaric', 2, 0, 0, 60)", idb)
         Ekran.KadSeOtvori(Of frmSkladista)(Sub(f)
             Redak(f.C1TrueDBGrid1, "Red_br", prodaja)
             f.btnPreslikaj.PerformClick()
@@ -113,12 +115,15 @@ Public Class RadniNalozi
             f.Close()
         End Sub)
         Sesija.Glavna.mnuPredatnice.PerformClick()
-        Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT TekKol" & prodaja & " FROM Roba WHERE Sifra='RN-P2'"), [Is].EqualTo({"4"}), Poruke)
+        Dim stanje = "SELECT Sifra, TekKol" & prodaja & " FROM Roba WHERE Sifra IN ('RN-P2', 'RN-P11') ORDER BY Sifra"
+        Assert.That(Redovi(ZDekl.IMELISTMDB, stanje), [Is].EqualTo({"RN-P11 2", "RN-P2 4"}), Poruke)
         Assert.That(Redovi("ROBZ" & ZDekl.RbFirme & "_" & ZDekl.GODINA, "SELECT Ulaz, NV FROM DokStavke WHERE Sifra='RN-P2'"), [Is].EqualTo({"4 200"}))
-        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT l.Status, p.BrKomSkl FROM ListRadNal l, RadNalProizv p WHERE l.Idb=p.Idb AND p.Idb=" & idb), [Is].EqualTo({"x 4"}))
-        ' Saved again, the note leaves the pieces delivered as they were.
+        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT l.Status, p.BrKomSkl FROM ListRadNal l, RadNalProizv p WHERE l.Idb=p.Idb AND p.Idb=" & idb & " AND p.SifProiz='RN-P2'"), [Is].EqualTo({"x 4"}))
+        ' Saved again without one line, the note leaves the other's pieces delivered as they were.
         Ekran.KadSeOtvori(Of frmPredatnica)(Sub(f)
             f.chkOmogIzm.Checked = True
+            Redak(f.C1TrueDBGrid1, "Sifra", "RN-P11")
+            f.btnBrisi.PerformClick()
             f.btnOK.PerformClick()
         End Sub)
         Ekran.KadSeOtvori(Of frmListaPredatnica)(Sub(f)
@@ -126,7 +131,8 @@ Public Class RadniNalozi
             f.Close()
         End Sub)
         Sesija.Glavna.mnuPredatnice.PerformClick()
-        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT BrKomSkl FROM RadNalProizv WHERE Idb=" & idb), [Is].EqualTo({"4"}), Poruke)
+        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT BrKomSkl FROM RadNalProizv WHERE SifProiz='RN-P2' AND Idb=" & idb), [Is].EqualTo({"4"}), Poruke)
+        Assert.That(Redovi(ZDekl.IMELISTMDB, stanje), [Is].EqualTo({"RN-P11 0", "RN-P2 4"}), Poruke)
     End Sub
 
     ''' <summary>Opening stock of 10 at 2 shows in the warehouse's stock; an inventory that counts 7 gives a shortage of 3 in
