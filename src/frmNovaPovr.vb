@@ -201,6 +201,8 @@ Public Class frmNovaPovr
         If Not IsNumeric(e.KeyChar) And e.KeyChar <> ControlChars.Back Then
             Beep()
             e.Handled = True
+        Else
+            txtIDPr.Text = "" ' the typed number stands, not the ID offered beside it, which btnOK_Click looks up first
         End If
         If e.KeyChar = ChrW(Keys.Enter) Then
             btnOK_Click(sender, e)
@@ -256,6 +258,8 @@ Public Class frmNovaPovr
         If Not IsNumeric(e.KeyChar) And e.KeyChar <> ControlChars.Back Then
             Beep()
             e.Handled = True
+        Else
+            txtIDOtpr.Text = "" ' the typed number stands, not the ID offered beside it, which btnOK_Click looks up first
         End If
         If e.KeyChar = ChrW(Keys.Enter) Then
             btnOK_Click(sender, e)

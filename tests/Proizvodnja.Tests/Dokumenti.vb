@@ -758,4 +758,41 @@ Public Class Dokumenti
         Assert.That(Baza("SELECT Idb FROM DokStavke WHERE Sifra='DOKU'").Rows, [Is].Empty)
     End Sub
 
+    ''' <summary>A return tied to a document takes the lines of the receipt, or of the issue, whose number is typed, not of the last one, whose number and ID the window offers.</summary>
+    <Test>
+    Public Sub LinkedReturnTakesTheLinesOfTheDocumentWhoseNumberIsTyped()
+        Artikl("DOKV1") : Artikl("DOKV2")
+        Primka("DOKV1", "5", "2")
+        Dim prva = Baza("SELECT Red_br FROM TrgKnj WHERE Tip=1 AND Idb=(SELECT MAX(Idb) FROM DokStavke WHERE Sifra='DOKV1')").Rows(0)(0).ToString()
+        Primka("DOKV2", "5", "2")
+        Izdatnica("DOKV1", "1")
+        Dim prvaIzd = Baza("SELECT Red_br FROM TrgKnj WHERE Tip=23 AND Idb=(SELECT MAX(Idb) FROM DokStavke WHERE Sifra='DOKV1' AND Tip=23)").Rows(0)(0).ToString()
+        Izdatnica("DOKV2", "1")
+        Dim sifre As New List(Of String)
+        For Each tip In {8, 6}
+            Kad(Of frmNovaPovr)(Sub(f)
+                                    f.rbtVezana.Checked = True
+                                    Dim rb = If(tip = 8, f.txtRBPr, f.txtRBOtpr)
+                                    rb.Focus()
+                                    rb.SelectAll()
+                                    Ekran.Pritisni(f, If(tip = 8, prva, prvaIzd) & vbCr)
+                                End Sub)
+            Kad(Of frmPovratnicaNab)(Sub(f)
+                                         sifre.AddRange(CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("Sifra"))))
+                                         f.btnOdustani.PerformClick()
+                                     End Sub)
+            Kad(Of frmPovratnicaProd)(Sub(f)
+                                          sifre.AddRange(CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CStr(r("Sifra"))))
+                                          f.btnOdustani.PerformClick()
+                                      End Sub)
+            Kad(Of frmListaPovratnica)(Sub(f)
+                                           If tip = 6 Then f.rbtProdRobe.Checked = True
+                                           f.btnNova.PerformClick()
+                                           f.Close()
+                                       End Sub)
+            Sesija.Glavna.mnuPovratnice.PerformClick()
+        Next
+        Assert.That(sifre, [Is].EqualTo({"DOKV1", "DOKV1"}), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
 End Class
