@@ -361,7 +361,7 @@ Partial Public Class frmPredatnica
 
             End If
 
-            If Trim(txtImeSkl2.Text) <> "" Then Button1.Enabled = False
+            If Trim(ImeSkl2 & "") <> "" Then Button1.Enabled = False
             C1TrueDBGrid1.TabIndex = 0
 
         Else

@@ -119,11 +119,19 @@ Public Class RadniNalozi
         Assert.That(Redovi(ZDekl.IMELISTMDB, stanje), [Is].EqualTo({"RN-P11 2", "RN-P2 4"}), Poruke)
         Assert.That(Redovi("ROBZ" & ZDekl.RbFirme & "_" & ZDekl.GODINA, "SELECT Ulaz, NV FROM DokStavke WHERE Sifra='RN-P2'"), [Is].EqualTo({"4 200"}))
         Assert.That(Redovi(ZDekl.IMEMDB, "SELECT l.Status, p.BrKomSkl FROM ListRadNal l, RadNalProizv p WHERE l.Idb=p.Idb AND p.Idb=" & idb & " AND p.SifProiz='RN-P2'"), [Is].EqualTo({"x 4"}))
-        ' Saved again without one line, the note leaves the other's pieces delivered as they were.
+        ' Saved again without one line, the note leaves the other's pieces delivered as they were; another sales warehouse
+        ' cannot be picked for it then, so its goods stay in the warehouse it was saved to.
+        Dim druga = CInt(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT MAX(Red_br) + 1 FROM Skladista").Rows(0)(0))
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Skladista (Red_br, ImeSkl, Tip, ImeTipa) VALUES (@p0, 'Prodaja RN 2', 1, 'Veleprodaja')", druga)
         Ekran.KadSeOtvori(Of frmPredatnica)(Sub(f)
             f.chkOmogIzm.Checked = True
             Redak(f.C1TrueDBGrid1, "Sifra", "RN-P11")
             f.btnBrisi.PerformClick()
+            Ekran.KadSeOtvori(Of frmSkladista)(Sub(s)
+                Redak(s.C1TrueDBGrid1, "Red_br", druga)
+                s.btnPreslikaj.PerformClick()
+            End Sub)
+            f.Button1.PerformClick()
             f.btnOK.PerformClick()
         End Sub)
         Ekran.KadSeOtvori(Of frmListaPredatnica)(Sub(f)
@@ -133,6 +141,7 @@ Public Class RadniNalozi
         Sesija.Glavna.mnuPredatnice.PerformClick()
         Assert.That(Redovi(ZDekl.IMEMDB, "SELECT BrKomSkl FROM RadNalProizv WHERE SifProiz='RN-P2' AND Idb=" & idb), [Is].EqualTo({"4"}), Poruke)
         Assert.That(Redovi(ZDekl.IMELISTMDB, stanje), [Is].EqualTo({"RN-P11 0", "RN-P2 4"}), Poruke)
+        Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT COALESCE(TekKol" & druga & ", 0) FROM Roba WHERE Sifra='RN-P2'"), [Is].EqualTo({"0"}), Poruke)
     End Sub
 
     ''' <summary>Opening stock of 10 at 2 shows in the warehouse's stock; an inventory that counts 7 gives a shortage of 3 in
