@@ -236,6 +236,7 @@ Public Class frmSrediViseProizv
                 DR("Kolicina") = KolicinaProizvoda
                 DR("BrKomIzd") = BrKomIzd
                 DR("BrKomSkl") = BrKomSkl
+                DR("UkRNPVr") = Drow("UkVr")
                 If NoviZapis = True Then
                     dsSrediProizvode.Tables("RadNalProizv").Rows.Add(DR)
                 End If

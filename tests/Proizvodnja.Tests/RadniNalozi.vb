@@ -144,6 +144,50 @@ Public Class RadniNalozi
         Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT COALESCE(TekKol" & druga & ", 0) FROM Roba WHERE Sifra='RN-P2'"), [Is].EqualTo({"0"}), Poruke)
     End Sub
 
+    ''' <summary>A work order for one product, put into the list of its products by frmSrediViseProizv (which the main window
+    ''' opens on start with several products on a document), is handed over at the order's cost, 150 for its 5 pieces.</summary>
+    <Test>
+    Public Sub WorkOrderForOneProductHandedOverAfterItsProductIsListed()
+        Artikl("RN-P12", "Klupa", 1)
+        Dim postava As New frmPostava
+        postava.Show()
+        postava.Close()
+        Global.Veleprodaja.Main({ZDekl.PostavaPath})
+        Dim prodaja = Sesija.Upit(ZDekl.IMELISTMDB, "SELECT MIN(Red_br) FROM Skladista WHERE Tip=1").Rows(0)(0)
+        Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0))
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, SifraProizvoda, NazivProizvoda, Kolicina, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
+               "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 'RN-P12', 'Klupa', 5, 0, 0, 150, 0, 0, 0, 0)", idb, New Date(CInt(ZDekl.GODINA), 3, 1))
+        Ekran.KadSeOtvori(Of frmSrediViseProizv)(Sub(f) f.Button1.PerformClick())
+        Using sredi As New frmSrediViseProizv
+            sredi.ShowDialog()
+        End Using
+        Ekran.KadSeOtvori(Of frmSkladista)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Red_br", prodaja)
+            f.btnPreslikaj.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListRadNal)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Idb", idb)
+            f.btnPreslikaj.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmPredatnica)(Sub(f)
+            f.Button1.PerformClick()
+            Try
+                f.btnListaRN.PerformClick()
+                f.btnOK.PerformClick()
+            Catch ex As Exception
+                Ekran.Poruke.Add(ex.Message)
+                f.btnOdustani.PerformClick()
+            End Try
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListaPredatnica)(Sub(f)
+            f.btnNova.PerformClick()
+            f.Close()
+        End Sub)
+        Sesija.Glavna.mnuPredatnice.PerformClick()
+        Assert.That(Redovi("ROBZ" & ZDekl.RbFirme & "_" & ZDekl.GODINA, "SELECT Ulaz, NV FROM DokStavke WHERE Sifra='RN-P12'"), [Is].EqualTo({"5 150"}), Poruke)
+        Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT TekKol" & prodaja & " FROM Roba WHERE Sifra='RN-P12'"), [Is].EqualTo({"5"}), Poruke)
+    End Sub
+
     ''' <summary>Opening stock of 10 at 2 shows in the warehouse's stock; an inventory that counts 7 gives a shortage of 3 in
     ''' the differences and leaves 7 in stock.</summary>
     <Test>
