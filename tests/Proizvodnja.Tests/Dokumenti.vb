@@ -485,14 +485,18 @@ Public Class Dokumenti
         Assert.That(filtri(1), [Is].EqualTo(filtri(0)))
     End Sub
 
-    ''' <summary>An issue made from a work order shows the order's product above its lines.</summary>
+    ''' <summary>An issue made from a work order shows the order's product above its lines; a material of the order missing
+    ''' from the article list takes no unit, article, spec, price or VAT rate of the material before it.</summary>
     <Test>
     Public Sub IssueFromAWorkOrderShowsItsProduct()
-        Artikl("DOQP2", normativ:=1)
+        Artikl("DOQP2", normativ:=1) : Artikl("DOQM2")
         Dim idb = CInt(Baza("SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0)), vidljiv = False
+        Dim redovi As New List(Of String)
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
                       "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 0, 0, 0, 0, 0, 0, 0)", idb, Today)
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadNalProizv (Idb, Red_br, SifProiz, Naziv, Kolicina, BrKomIzd, BrKomSkl, UkRNPVr) VALUES (@p0, 1, 'DOQP2', 'Stol', 2, 0, 0, 0)", idb)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadniNalozi (Idb, Rb, SifProiz, Sifra, Naziv, NarKol, NormKol, Kolicina, Oznaka) VALUES (@p0, 1, 'DOQP2', 'DOQM2', 'Vijak DOQM2', 6, 3, 0, '1')", idb)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadniNalozi (Idb, Rb, SifProiz, Sifra, Naziv, NarKol, NormKol, Kolicina, Oznaka) VALUES (@p0, 2, 'DOQP2', 'DOQX2', 'Matica', 2, 1, 0, '1')", idb)
         Kad(Of frmTipTrebovanja)(Sub(f)
                                      f.RadioButton1.Checked = True
                                      f.btnNastavi.PerformClick()
@@ -504,9 +508,48 @@ Public Class Dokumenti
                               End Sub)
         Dokument(Of frmListaTrebovanja, frmTrebovanjeVise)(Sesija.Glavna.mnuIntIzd, Sub(f)
                                                                                        vidljiv = f.grpProizvod.Visible
+                                                                                       redovi.AddRange(CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) $"{r("Sifra")} {r("Kolicina")} {r("Jed_mj")} {r("Artikl")} {r("Spec")} {r("PC")} {r("StopaPDV")}"))
                                                                                        f.btnOdustani.PerformClick()
                                                                                    End Sub)
         Assert.That(vidljiv, String.Join(vbLf, Ekran.Poruke))
+        Assert.That(redovi, [Is].EqualTo({"DOQM2 6 kom Vijak M8 2 25", "DOQX2 2    0 0"}))
+    End Sub
+
+    ''' <summary>An issue for one product made from a work order takes its materials at the pieces asked for; a material of
+    ''' the order missing from the article list takes no unit, article, spec, price or VAT rate of the material before it.</summary>
+    <Test>
+    Public Sub IssueForOneProductFromAWorkOrderTakesItsMaterials()
+        Artikl("DOJM3")
+        Dim idb = CInt(Baza("SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0))
+        Dim redovi As New List(Of String)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, SifraProizvoda, NazivProizvoda, Kolicina, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
+                      "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 'DOJP3', 'Stol', 4, 0, 0, 0, 0, 0, 0, 0)", idb, Today)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadniNalozi (Idb, Rb, Sifra, Naziv, NarKol, NormKol, Kolicina, Oznaka) VALUES (@p0, 1, 'DOJM3', 'Vijak DOJM3', 8, 2, 0, '1')", idb)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadniNalozi (Idb, Rb, Sifra, Naziv, NarKol, NormKol, Kolicina, Oznaka) VALUES (@p0, 2, 'DOJX3', 'Matica', 4, 1, 0, '1')", idb)
+        Kad(Of frmTipTrebovanja)(Sub(f)
+                                     f.RadioButton1.Checked = True
+                                     f.btnNastavi.PerformClick()
+                                 End Sub)
+        Kad(Of frmListRadNal)(Sub(f)
+                                  Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                  f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) CInt(dv(i)("Idb")) = idb)
+                                  f.btnPreslikaj.PerformClick()
+                              End Sub)
+        Kad(Of frmBrojKomada)(Sub(b)
+                                  b.txtBrojKomada.Text = "2"
+                                  b.btnOK.PerformClick()
+                              End Sub)
+        Dim staro = Dekl.BRPROIZPODOK
+        Dekl.BRPROIZPODOK = 1
+        Try
+            Dokument(Of frmListaTrebovanja, frmTrebovanje)(Sesija.Glavna.mnuIntIzd, Sub(f)
+                                                                                       redovi.AddRange(CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) $"{r("Sifra")} {r("Kolicina")} {r("Jed_mj")} {r("Artikl")} {r("Spec")} {r("PC")} {r("StopaPDV")}"))
+                                                                                       f.btnOdustani.PerformClick()
+                                                                                   End Sub)
+        Finally
+            Dekl.BRPROIZPODOK = staro
+        End Try
+        Assert.That(redovi, [Is].EqualTo({"DOJM3 4 kom Vijak M8 2 25", "DOJX3 2    0 0"}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
     <Test>
