@@ -391,6 +391,7 @@ Partial Public Class frmListKupDob
     End Sub
 
     Private Sub rbtKupDob_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles rbtKupDob.CheckedChanged
+        TIPP = 3
         ListPartDV.RowFilter = "Tip = 3"
         C1TrueDBGrid1.Focus()
         sqlRPTip = "{ListPart.Tip}=3"

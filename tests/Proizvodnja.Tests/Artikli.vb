@@ -357,6 +357,30 @@ Public Class Artikli
         Assert.That(Partneri("Idb=" & idb).Rows(0)("Adresa"), [Is].EqualTo("Savska 9"))
     End Sub
 
+    ''' <summary>Dodaj in the wide grid on Kupci+dobavljači adds a customer-and-supplier and makes it the current row, so the name typed goes into it.</summary>
+    <Test>
+    Public Sub PartnerAddedInTheGridOnCustomersAndSuppliersIsOneOfThem()
+        Dim idb = CInt(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT ISNULL(MAX(Idb),0)+1 FROM ListPart").Rows(0)(0))
+        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO ListPart (Idb,Broj,StrBroj,Ime_partnera,Tip,Sjediste,OIB) VALUES (" & idb & "," & idb & ",'" & idb & "','Žbuka d.o.o.',3,'Zagreb','11111111111')")
+        Try
+            ListaPartnera(Sub(f)
+                f.Button2.PerformClick()
+                f.rbtKupDob.Checked = True
+                f.btnDodaj.PerformClick()
+                Dokumenti.Upisi(f.C1TrueDBGrid1, "Ime_partnera", "Gips d.o.o.")
+                Dokumenti.Upisi(f.C1TrueDBGrid1, "Sjediste", "Split")
+                Dokumenti.Upisi(f.C1TrueDBGrid1, "OIB", "22222222222")
+            End Sub, idb)
+            Assert.That(Partneri("Idb=" & idb).Rows(0)("Ime_partnera"), [Is].EqualTo("Žbuka d.o.o."), String.Join(vbLf, Ekran.Poruke))
+            Dim t = Partneri("Idb=" & idb + 1)
+            Assert.That(t.Rows.Count, [Is].EqualTo(1))
+            Assert.That({t.Rows(0)("Ime_partnera"), t.Rows(0)("Tip")}, [Is].EqualTo({"Gips d.o.o.", 3}))
+        Finally
+            ' PartnerEditIsSavedWhenTheListIsClosedOnAnEmptyFilter needs a list with no customers-and-suppliers.
+            Sesija.Upit(ZDekl.IMELISTMDB, "DELETE FROM ListPart WHERE Idb IN (" & idb & "," & idb + 1 & ")")
+        End Try
+    End Sub
+
     <Test>
     Public Sub PartnerWithoutANameIsNotSaved()
         Dim broj = Partneri("1=1").Rows.Count
