@@ -182,6 +182,43 @@ Public Class Sifrarnici
         Assert.That(Stupac(ZDekl.IMELISTMDB, "SELECT Ime FROM Zaposleni WHERE Ime = '' OR Ime IS NULL"), [Is].Empty)
     End Sub
 
+    ''' <summary>
+    ''' Exchange rates: in the price recalculation's currency list, Prikaži opens the rates of the
+    ''' chosen currency; a rate row added with Dodaj and its three rates typed are saved, and Preslikaj
+    ''' on the cell of the first rate hands that rate and the currency to the recalculation.
+    ''' </summary>
+    <Test>
+    Public Sub ExchangeRatePickedInItsCellGoesToThePriceRecalculation()
+        Dim tecaj = "", valuta = ""
+        Kad(Of frmTecajevi)(Sub(f)
+                                f.btnDodaj.PerformClick()
+                                Upisi(f.C1TrueDBGrid1, "Tecaj2", "7.25")
+                                Upisi(f.C1TrueDBGrid1, "Tecaj3", "7.75")
+                                Upisi(f.C1TrueDBGrid1, "Tecaj1", "7.5")
+                                f.btnPreslikaj.PerformClick()
+                            End Sub)
+        Kad(Of frmValute)(Sub(f)
+                              Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                              f.BindingContext(dv).Position = dv.Cast(Of DataRowView).ToList().FindIndex(Function(r) CStr(r("Valuta")) = "EUR €")
+                              f.btnPrikazi.PerformClick()
+                          End Sub)
+        Kad(Of frmPreracunCena)(Sub(f)
+                                    f.btnNapred.PerformClick()
+                                    f.Button1.PerformClick()
+                                    tecaj = f.txtTecaj.Text : valuta = f.txtVal.Text
+                                    f.btnIzlaz.PerformClick()
+                                End Sub)
+        Using f As New frmPreracunCena
+            f.ShowDialog()
+        End Using
+        Provjeri()
+        Dim t = Sesija.Upit(ZDekl.PrefiksBaza & "KnjigZ", "SELECT Tecaj1, Tecaj2, Tecaj3 FROM Tecajevi WHERE Valuta = 'EUR €'")
+        Assert.That(t.Rows.Count, [Is].EqualTo(1), String.Join(vbLf, Ekran.Poruke))
+        Assert.That({t.Rows(0)(0), t.Rows(0)(1), t.Rows(0)(2)}, [Is].EqualTo({7.5, 7.25, 7.75}))
+        Assert.That(valuta, [Is].EqualTo("EUR €"))
+        Assert.That(CDbl(tecaj), [Is].EqualTo(7.5))
+    End Sub
+
     ''' <summary>A new company from the company list is saved under the next number and becomes the open one, with its own databases and its name in its lists' settings (Postava); the first one opens again.</summary>
     <Test>
     Public Sub NewCompanyIsSavedAndOpened()
