@@ -192,6 +192,7 @@ Public Class frmTecajevi
             If DUGME = 1 Then
                 ZDekl.PONISTI = False
                 If dv.Count = 0 Then
+                    ZDekl.PONISTI = True
                     C1TrueDBGrid1.Focus()
                     Exit Sub
                 End If

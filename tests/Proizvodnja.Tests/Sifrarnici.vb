@@ -185,27 +185,33 @@ Public Class Sifrarnici
     ''' <summary>
     ''' Exchange rates: in the price recalculation's currency list, Prikaži opens the rates of the
     ''' chosen currency; a rate row added with Dodaj and its three rates typed are saved, and Preslikaj
-    ''' on the cell of the first rate hands that rate and the currency to the recalculation.
+    ''' on the cell of the first rate hands that rate and the currency to the recalculation. Preslikaj
+    ''' on a currency without rates picks nothing: the currency and rate picked before stay.
     ''' </summary>
     <Test>
     Public Sub ExchangeRatePickedInItsCellGoesToThePriceRecalculation()
-        Dim tecaj = "", valuta = ""
+        Dim tecaj = "", valuta = "", tecaj2 = "", valuta2 = "", valute = {"EUR €", "USD $"}, otvorena = 0
         Kad(Of frmTecajevi)(Sub(f)
-                                f.btnDodaj.PerformClick()
-                                Upisi(f.C1TrueDBGrid1, "Tecaj2", "7.25")
-                                Upisi(f.C1TrueDBGrid1, "Tecaj3", "7.75")
-                                Upisi(f.C1TrueDBGrid1, "Tecaj1", "7.5")
+                                If CStr(ZDekl.VALUTA) = valute(0) Then
+                                    f.btnDodaj.PerformClick()
+                                    Upisi(f.C1TrueDBGrid1, "Tecaj2", "7.25")
+                                    Upisi(f.C1TrueDBGrid1, "Tecaj3", "7.75")
+                                    Upisi(f.C1TrueDBGrid1, "Tecaj1", "7.5")
+                                End If
                                 f.btnPreslikaj.PerformClick()
                             End Sub)
         Kad(Of frmValute)(Sub(f)
                               Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
-                              f.BindingContext(dv).Position = dv.Cast(Of DataRowView).ToList().FindIndex(Function(r) CStr(r("Valuta")) = "EUR €")
+                              f.BindingContext(dv).Position = dv.Cast(Of DataRowView).ToList().FindIndex(Function(r) CStr(r("Valuta")) = valute(otvorena))
+                              otvorena += 1
                               f.btnPrikazi.PerformClick()
                           End Sub)
         Kad(Of frmPreracunCena)(Sub(f)
                                     f.btnNapred.PerformClick()
                                     f.Button1.PerformClick()
                                     tecaj = f.txtTecaj.Text : valuta = f.txtVal.Text
+                                    f.Button1.PerformClick()
+                                    tecaj2 = f.txtTecaj.Text : valuta2 = f.txtVal.Text
                                     f.btnIzlaz.PerformClick()
                                 End Sub)
         Using f As New frmPreracunCena
@@ -217,6 +223,8 @@ Public Class Sifrarnici
         Assert.That({t.Rows(0)(0), t.Rows(0)(1), t.Rows(0)(2)}, [Is].EqualTo({7.5, 7.25, 7.75}))
         Assert.That(valuta, [Is].EqualTo("EUR €"))
         Assert.That(CDbl(tecaj), [Is].EqualTo(7.5))
+        Assert.That(otvorena, [Is].EqualTo(2))
+        Assert.That({valuta2, tecaj2}, [Is].EqualTo({valuta, tecaj}), "Preslikaj on a currency without rates")
     End Sub
 
     ''' <summary>A new company from the company list is saved under the next number and becomes the open one, with its own databases and its name in its lists' settings (Postava); the first one opens again.</summary>
