@@ -102,7 +102,8 @@ Public Class frmListaJedMj
             ListJedMjCM.Position = ListJedMjDV.Count
             C1TrueDBGrid1.Col = 0
             C1TrueDBGrid1.Focus()
-            ZDekl.PONISTI = False
+            ' A unit added is not one picked: PONISTI False goes back to the caller only from Preslikaj.
+            ZDekl.PONISTI = True
             C1TrueDBGrid1.Col = 0
         Catch Ex As Exception
             MessageBox.Show(Ex.Message)

@@ -195,6 +195,43 @@ Public Class Artikli
         Assert.That(Dekl.preslSifra, [Is].EqualTo("ARX1"))
     End Sub
 
+    ''' <summary>The list's Jed_mj button: the unit picked with Preslikaj goes into the article; a unit added in the
+    ''' unit list that is then closed with its X picks none, and the next article keeps its own unit.</summary>
+    <Test>
+    Public Sub UnitListClosedWithItsXLeavesTheArticlesUnit()
+        UpisiArtikl("ARJ1", "Matica M6", 0)
+        UpisiArtikl("ARJ2", "Matica M8", 0)
+        Dim dodaj = False
+        Na(Of frmListaJedMj)(Sub(j)
+            If dodaj Then
+                j.chkOmogIzmj.Checked = True
+                j.btnDodaj.PerformClick()
+                Dokumenti.Upisi(j.C1TrueDBGrid1, "Jed_mj", "kut")
+                j.Close()
+            Else
+                Dim dv = CType(j.C1TrueDBGrid1.DataSource, DataView)
+                j.BindingContext(dv).Position = dv.Cast(Of DataRowView).ToList().FindIndex(Function(r) CStr(r("Jed_mj")) = "kg")
+                j.btnPreslikaj.PerformClick()
+            End If
+        End Sub)
+        Lista(Sub(f)
+            Dim g = f.C1TrueDBGrid1
+            For Each sifra In {"ARJ1", "ARJ2"}
+                Dim dv = CType(g.DataSource, DataView)
+                g.Row = Enumerable.Range(0, dv.Count).First(Function(i) CStr(dv(i)("Sifra")) = sifra)
+                g.Col = g.Splits(0).DisplayColumns.IndexOf(g.Splits(0).DisplayColumns("Jed_mj"))
+                Dim k = g.Columns.Cast(Of C1.Win.C1TrueDBGrid.C1DataColumn).ToList().FindIndex(Function(c) c.DataField = "Jed_mj")
+                Dim r = CType(g, DataGridView).GetCellDisplayRectangle(k, g.Row, False)
+                Dim klik = GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                klik.Invoke(g, {New DataGridViewCellMouseEventArgs(k, g.Row, r.Width - 5, 5, New MouseEventArgs(MouseButtons.Left, 1, r.Right - 5, r.Top + 5, 0))})
+                dodaj = True
+            Next
+        End Sub)
+        Assert.That(Roba("ARJ1").Rows(0)("Jed_mj"), [Is].EqualTo("kg"), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(Roba("ARJ2").Rows(0)("Jed_mj"), [Is].EqualTo("kom"))
+        Assert.That(Sesija.Upit(ZDekl.IMEMDB, "SELECT Broj FROM ListJedMj WHERE Jed_mj = 'kut'").Rows.Count, [Is].EqualTo(1))
+    End Sub
+
     ''' <summary>Opened from a document, the list hides composites; an article added there by Novi or Dodaj redak is still
     ''' numbered (Rb) after all the rows of Roba, not after the rows shown.</summary>
     <Test>
