@@ -227,6 +227,8 @@ Public Class frmSkladista
 
             SQLSPOJEN = True : PROMJENA = False
             DUGME = False
+            ' Opens as given up (PONISTI True), which the window's X leaves as it is; Preslikaj answers the pick.
+            PONISTI = True
 
             Prevedi(Me, 0, JEZIK)
 

@@ -279,6 +279,27 @@ Public Class Sifrarnici
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The warehouse list opened by a transfer or a hand-over note to pick the target (Preslikaj) and closed
+    ''' with its X picks none: PONISTI, False from the pick before, turns True, so the document does not take
+    ''' the warehouse picked last (preslRedBrSkl) as its target.
+    ''' </summary>
+    <Test>
+    Public Sub WarehouseListClosedWithItsXPicksNone()
+        ZDekl.DODAVANJE = False : ZDekl.PRESLIKAJ = True : ZDekl.PONISTI = False
+        Dim otvoren = False
+        Kad(Of frmSkladista)(Sub(f)
+                                 otvoren = f.btnPreslikaj.Visible
+                                 f.Close()
+                             End Sub)
+        Using f As New frmSkladista
+            f.ShowDialog()
+        End Using
+        Provjeri()
+        Assert.That(otvoren)
+        Assert.That(ZDekl.PONISTI, [Is].EqualTo(True), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     ''' <summary>A new business year from the menu creates that year's module and URA/IRA databases; switching back keeps them.</summary>
     <Test>
     Public Sub NewBusinessYearCreatesItsDatabases()
