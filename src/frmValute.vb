@@ -144,6 +144,8 @@ Public Class frmValute
                 End If
             End If
             ZDekl.SQLSPOJEN = True
+            ' Opens as given up (PONISTI True), which the window's X leaves as it is; Prikaži and Preslikaj answer the pick.
+            ZDekl.PONISTI = True
 
             Prevedi(Me, 0, ZDekl.JEZIK)
 

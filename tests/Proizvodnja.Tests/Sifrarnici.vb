@@ -185,12 +185,13 @@ Public Class Sifrarnici
     ''' <summary>
     ''' Exchange rates: in the price recalculation's currency list, Prikaži opens the rates of the
     ''' chosen currency; a rate row added with Dodaj and its three rates typed are saved, and Preslikaj
-    ''' on the cell of the first rate hands that rate and the currency to the recalculation. Preslikaj
-    ''' on a currency without rates picks nothing: the currency and rate picked before stay.
+    ''' on the cell of the first rate hands that rate and the currency to the recalculation. The
+    ''' currency list closed with its X, and Preslikaj on a currency without rates, pick nothing: the
+    ''' currency and the rate typed since stay.
     ''' </summary>
     <Test>
     Public Sub ExchangeRatePickedInItsCellGoesToThePriceRecalculation()
-        Dim tecaj = "", valuta = "", tecaj2 = "", valuta2 = "", valute = {"EUR €", "USD $"}, otvorena = 0
+        Dim tecaj = "", valuta = "", tecaj2 = "", valuta2 = "", tecaj3 = "", valuta3 = "", valute = {"EUR €", "", "USD $"}, otvorena = 0
         Kad(Of frmTecajevi)(Sub(f)
                                 If CStr(ZDekl.VALUTA) = valute(0) Then
                                     f.btnDodaj.PerformClick()
@@ -201,17 +202,25 @@ Public Class Sifrarnici
                                 f.btnPreslikaj.PerformClick()
                             End Sub)
         Kad(Of frmValute)(Sub(f)
-                              Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
-                              f.BindingContext(dv).Position = dv.Cast(Of DataRowView).ToList().FindIndex(Function(r) CStr(r("Valuta")) = valute(otvorena))
                               otvorena += 1
+                              If valute(otvorena - 1) = "" Then
+                                  f.Close()
+                                  Return
+                              End If
+                              Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                              f.BindingContext(dv).Position = dv.Cast(Of DataRowView).ToList().FindIndex(Function(r) CStr(r("Valuta")) = valute(otvorena - 1))
                               f.btnPrikazi.PerformClick()
                           End Sub)
         Kad(Of frmPreracunCena)(Sub(f)
                                     f.btnNapred.PerformClick()
                                     f.Button1.PerformClick()
                                     tecaj = f.txtTecaj.Text : valuta = f.txtVal.Text
+                                    f.txtTecaj.Text = ""
+                                    Ekran.Tipkaj(f.txtTecaj, "7.6")
                                     f.Button1.PerformClick()
                                     tecaj2 = f.txtTecaj.Text : valuta2 = f.txtVal.Text
+                                    f.Button1.PerformClick()
+                                    tecaj3 = f.txtTecaj.Text : valuta3 = f.txtVal.Text
                                     f.btnIzlaz.PerformClick()
                                 End Sub)
         Using f As New frmPreracunCena
@@ -223,8 +232,9 @@ Public Class Sifrarnici
         Assert.That({t.Rows(0)(0), t.Rows(0)(1), t.Rows(0)(2)}, [Is].EqualTo({7.5, 7.25, 7.75}))
         Assert.That(valuta, [Is].EqualTo("EUR €"))
         Assert.That(CDbl(tecaj), [Is].EqualTo(7.5))
-        Assert.That(otvorena, [Is].EqualTo(2))
-        Assert.That({valuta2, tecaj2}, [Is].EqualTo({valuta, tecaj}), "Preslikaj on a currency without rates")
+        Assert.That(otvorena, [Is].EqualTo(3))
+        Assert.That({valuta2, tecaj2}, [Is].EqualTo({"EUR €", "7.6"}), "the currency list closed with its X")
+        Assert.That({valuta3, tecaj3}, [Is].EqualTo({"EUR €", "7.6"}), "Preslikaj on a currency without rates")
     End Sub
 
     ''' <summary>A new company from the company list is saved under the next number and becomes the open one, with its own databases and its name in its lists' settings (Postava); the first one opens again.</summary>
