@@ -319,6 +319,8 @@ Public Class frmNovaArhiva
     End Sub
 
     Private Sub btnArhiviraj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnArhiviraj.Click
+        ' UcitajTabliceIzBaze points ZDekl.TConnStr at each database it archives; the program's own is put back at the end.
+        Dim StariConnStr = ZDekl.TConnStr
         Try
 
             If chkXML.Checked = False And chkSQL.Checked = False Then
@@ -377,6 +379,8 @@ Public Class frmNovaArhiva
             MsgBox("Arhiviranje završeno.", MsgBoxStyle.OkOnly, "Arhiviranje - završetak")
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+        Finally
+            ZDekl.TConnStr = StariConnStr
         End Try
     End Sub
 

@@ -252,6 +252,38 @@ Public Class Godina
         Assert.That(arhivirane, [Is].EqualTo({42}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    ''' <summary>The year's database just archived from the module can then be deleted: archiving leaves no connection naming it.</summary>
+    <Test>
+    Public Sub YearArchivedFromTheModuleCanThenBeDeleted()
+        Dim baza = ZDekl.IMEMDB, postava = ZDekl.PostavaPath, veza = ZDekl.TConnStr, malopr = "MaloprZ1_" & ZDekl.GODINA
+        ' DeletingTheYearLeavesAnEmptyDatabase may have left it.
+        If Vrijednost("master", "SELECT COUNT(*) FROM sysdatabases WHERE name='" & malopr & "'") = 0 Then Sesija.Izvrsi("master", "CREATE DATABASE " & malopr)
+        Sesija.Izvrsi(malopr, "CREATE TABLE Stari (Broj int)")
+        Ekran.KadSeOtvori(Of frmNovaArhiva)(Sub(f)
+                                                f.btnArhiviraj.PerformClick() : f.btnNatrag.PerformClick()
+                                            End Sub)
+        Ekran.KadSeOtvori(Of frmIzborArhive)(Sub(f)
+                                                 f.btnSpremiN.PerformClick() : f.btnIzlaz.PerformClick()
+                                             End Sub)
+        ' A failed drop leaves the dialog open.
+        Ekran.KadSeOtvori(Of frmBrisiGodinu)(Sub(f)
+                                                 f.btnNastavi.PerformClick() : f.chkUraIra.Checked = False : f.btnBrisi.PerformClick() : f.Close()
+                                             End Sub)
+        Try
+            ' As after a start on databases that already exist, the connection names no database.
+            ZDekl.TConnStr = Text.RegularExpressions.Regex.Replace(veza, "DataBase=[^;]*", "DataBase=")
+            ZDekl.TMODUL = 6 : ZDekl.IMEMDB = malopr
+            Sesija.Glavna.mnuArhiviranje.PerformClick()
+            Sesija.Glavna.mnuBrisiGod.PerformClick()
+        Finally
+            ZDekl.IMEMDB = baza : ZDekl.PostavaPath = postava : ZDekl.TConnStr = veza
+            Dim dan = Vrijednost("Arhiva", "SELECT MAX(IDDnArh) FROM Arhive")
+            Sesija.Izvrsi("Arhiva", "DELETE FROM Arhive WHERE IDDnArh=@p0", dan)
+            Sesija.Izvrsi("Arhiva", "DELETE FROM DnevneArhive WHERE ID=@p0", dan)
+        End Try
+        Assert.That(Stupac(malopr, "SELECT name FROM sysobjects WHERE type='U'"), Has.Member("TrgKnj").And.No.Member("Stari"), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     ''' <summary>
     ''' A database saved as an XML data file and loaded back is dropped, made again and refilled from
     ''' the file: an article renamed after the save has its old name back, and no row is lost.
