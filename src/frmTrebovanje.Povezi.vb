@@ -5,12 +5,21 @@ Partial Public Class frmTrebovanje
     Private Sub NadjiSifruURobi(ByVal TValue As Object)
         Dim TRAZIM As Object
 
+        ' A code missing from the list (or blank) gets these empty, not those of the code looked up before it.
+        preslJed_mj = ""
+        preslArtikl = ""
+        preslSpec = ""
+        preslPC = 0
+        preslStopaPDV = 0
+        preslMjera = 1
+        PreslRobUsl = 0
+        PreslStanje = 0
         Try
-            ' A blank code changes nothing.
+            ' A blank code is not looked up.
             If Trim(TValue) <> "" Then
                 TRAZIM = -1
-                ' Find returns -1 when the key is missing, and then the presl values keep what
-                ' they held before.
+                ' Find returns -1 when the key is missing, and then the other presl values keep
+                ' what they held before.
                 TRAZIM = RobaDV.Find(TValue)
 
                 If TRAZIM > -1 Then

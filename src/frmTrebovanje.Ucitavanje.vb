@@ -330,17 +330,6 @@ Partial Public Class frmTrebovanje
                     If Dekl.TIPPRESLIKAVANJA = 1 Then oznaka = 1
                     '##################OZNAKA = 1 ############################
                     If oznaka = 1 Then 'Materijal stavljamo u stavke
-                        ' A material missing from the article list keeps only the code and name
-                        ' of the work order row; what the lookup would fill starts empty, so the
-                        ' line takes nothing from the material before it.
-                        Dekl.preslJed_mj = ""
-                        Dekl.preslArtikl = ""
-                        Dekl.preslSpec = ""
-                        Dekl.preslPC = 0
-                        Dekl.preslStopaPDV = 0
-                        Dekl.preslMjera = 1
-                        ZDekl.preslRobUsl = 0
-                        ZDekl.PreslStanje = 0
                         NadjiSifruURobi(Dekl.preslSifra)
 
                         Dim bvarBrStavke

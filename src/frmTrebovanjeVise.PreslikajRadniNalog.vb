@@ -304,17 +304,6 @@ Partial Public Class frmTrebovanjeVise
 
                     If oznaka = 1 Then
 
-                        ' A material missing from the article list keeps only the code and name
-                        ' of the work order row; what the lookup would fill starts empty, so the
-                        ' line takes nothing from the material before it.
-                        preslJed_mj = ""
-                        preslArtikl = ""
-                        preslSpec = ""
-                        preslPC = 0
-                        preslStopaPDV = 0
-                        preslMjera = 1
-                        preslRobUsl = 0
-                        PreslStanje = 0
                         NadjiSifruURobi(preslSifra)
 
                         Dim DodajNovi As Boolean = False
