@@ -143,10 +143,24 @@ Public Class Dokumenti
                                  End Sub)
     End Sub
 
-    ''' <summary>A new ordinary issue for one product (frmTrebovanje, BRPROIZPODOK 1), filled by popuni.</summary>
-    Private Shared Sub IzdatnicaZaJedanProizvod(popuni As Action(Of frmTrebovanje))
+    ''' <summary>A new issue made from the work order idb (the first type offered), the order picked in its list.</summary>
+    Private Shared Sub IzdatnicaIzRadnogNaloga(idb As Integer)
+        Kad(Of frmTipTrebovanja)(Sub(f)
+                                     f.RadioButton1.Checked = True
+                                     f.btnNastavi.PerformClick()
+                                 End Sub)
+        Kad(Of frmListRadNal)(Sub(f)
+                                  Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
+                                  f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) CInt(dv(i)("Idb")) = idb)
+                                  f.btnPreslikaj.PerformClick()
+                              End Sub)
+    End Sub
+
+    ''' <summary>A new issue for one product (frmTrebovanje, BRPROIZPODOK 1), ordinary or made from the work order
+    ''' radniNalog, filled by popuni.</summary>
+    Private Shared Sub IzdatnicaZaJedanProizvod(popuni As Action(Of frmTrebovanje), Optional radniNalog As Integer = 0)
         Dim staro = Dekl.BRPROIZPODOK
-        ObicnaIzdatnica()
+        If radniNalog = 0 Then ObicnaIzdatnica() Else IzdatnicaIzRadnogNaloga(radniNalog)
         Dekl.BRPROIZPODOK = 1
         Try
             Dokument(Of frmListaTrebovanja, frmTrebovanje)(Sesija.Glavna.mnuIntIzd, popuni)
@@ -497,15 +511,7 @@ Public Class Dokumenti
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadNalProizv (Idb, Red_br, SifProiz, Naziv, Kolicina, BrKomIzd, BrKomSkl, UkRNPVr) VALUES (@p0, 1, 'DOQP2', 'Stol', 2, 0, 0, 0)", idb)
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadniNalozi (Idb, Rb, SifProiz, Sifra, Naziv, NarKol, NormKol, Kolicina, Oznaka) VALUES (@p0, 1, 'DOQP2', 'DOQM2', 'Vijak DOQM2', 6, 3, 0, '1')", idb)
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadniNalozi (Idb, Rb, SifProiz, Sifra, Naziv, NarKol, NormKol, Kolicina, Oznaka) VALUES (@p0, 2, 'DOQP2', 'DOQX2', 'Matica', 2, 1, 0, '1')", idb)
-        Kad(Of frmTipTrebovanja)(Sub(f)
-                                     f.RadioButton1.Checked = True
-                                     f.btnNastavi.PerformClick()
-                                 End Sub)
-        Kad(Of frmListRadNal)(Sub(f)
-                                  Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
-                                  f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) CInt(dv(i)("Idb")) = idb)
-                                  f.btnPreslikaj.PerformClick()
-                              End Sub)
+        IzdatnicaIzRadnogNaloga(idb)
         Dokument(Of frmListaTrebovanja, frmTrebovanjeVise)(Sesija.Glavna.mnuIntIzd, Sub(f)
                                                                                        vidljiv = f.grpProizvod.Visible
                                                                                        redovi.AddRange(CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) $"{r("Sifra")} {r("Kolicina")} {r("Jed_mj")} {r("Artikl")} {r("Spec")} {r("PC")} {r("StopaPDV")}"))
@@ -526,29 +532,14 @@ Public Class Dokumenti
                       "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 'DOJP3', 'Stol', 4, 0, 0, 0, 0, 0, 0, 0)", idb, Today)
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadniNalozi (Idb, Rb, Sifra, Naziv, NarKol, NormKol, Kolicina, Oznaka) VALUES (@p0, 1, 'DOJM3', 'Vijak DOJM3', 8, 2, 0, '1')", idb)
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadniNalozi (Idb, Rb, Sifra, Naziv, NarKol, NormKol, Kolicina, Oznaka) VALUES (@p0, 2, 'DOJX3', 'Matica', 4, 1, 0, '1')", idb)
-        Kad(Of frmTipTrebovanja)(Sub(f)
-                                     f.RadioButton1.Checked = True
-                                     f.btnNastavi.PerformClick()
-                                 End Sub)
-        Kad(Of frmListRadNal)(Sub(f)
-                                  Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
-                                  f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) CInt(dv(i)("Idb")) = idb)
-                                  f.btnPreslikaj.PerformClick()
-                              End Sub)
         Kad(Of frmBrojKomada)(Sub(b)
                                   b.txtBrojKomada.Text = "2"
                                   b.btnOK.PerformClick()
                               End Sub)
-        Dim staro = Dekl.BRPROIZPODOK
-        Dekl.BRPROIZPODOK = 1
-        Try
-            Dokument(Of frmListaTrebovanja, frmTrebovanje)(Sesija.Glavna.mnuIntIzd, Sub(f)
-                                                                                       redovi.AddRange(CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) $"{r("Sifra")} {r("Kolicina")} {r("Jed_mj")} {r("Artikl")} {r("Spec")} {r("PC")} {r("StopaPDV")}"))
-                                                                                       f.btnOdustani.PerformClick()
-                                                                                   End Sub)
-        Finally
-            Dekl.BRPROIZPODOK = staro
-        End Try
+        IzdatnicaZaJedanProizvod(Sub(f)
+                                     redovi.AddRange(CType(f.C1TrueDBGrid1.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) $"{r("Sifra")} {r("Kolicina")} {r("Jed_mj")} {r("Artikl")} {r("Spec")} {r("PC")} {r("StopaPDV")}"))
+                                     f.btnOdustani.PerformClick()
+                                 End Sub, idb)
         Assert.That(redovi, [Is].EqualTo({"DOJM3 4 kom Vijak M8 2 25", "DOJX3 2    0 0"}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 

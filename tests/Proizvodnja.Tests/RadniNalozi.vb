@@ -85,36 +85,17 @@ Public Class RadniNalozi
     Public Sub HandOverNotePutsTheWorkOrdersProductIntoStock()
         Artikl("RN-P2", "Stolica", 1, 0, 80)
         Artikl("RN-P11", "Ormaric", 1, 0, 30)
-        ' The program's settings, saved as when its window is left, tell the wholesale program's stand-in the open company
-        ' and year; it makes the wholesale warehouse and books.
-        Dim postava As New frmPostava
-        postava.Show()
-        postava.Close()
-        Global.Veleprodaja.Main({ZDekl.PostavaPath})
-        Dim prodaja = Sesija.Upit(ZDekl.IMELISTMDB, "SELECT Red_br FROM Skladista WHERE Tip=1").Rows(0)(0)
+        Dim prodaja = ProdajnoSkladiste()
         Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0))
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
                "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 0, 0, 0, 0, 0, 0, 0)", idb, New Date(CInt(ZDekl.GODINA), 3, 1))
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadNalProizv (Idb, Red_br, SifProiz, Naziv, Kolicina, BrKomIzd, BrKomSkl, UkRNPVr) VALUES (@p0, 1, 'RN-P2', 'Stolica', 4, 0, 0, 200)", idb)
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadNalProizv (Idb, Red_br, SifProiz, Naziv, Kolicina, BrKomIzd, BrKomSkl, UkRNPVr) VALUES (@p0, 2, 'RN-P11', 'Ormaric', 2, 0, 0, 60)", idb)
-        Ekran.KadSeOtvori(Of frmSkladista)(Sub(f)
-            Redak(f.C1TrueDBGrid1, "Red_br", prodaja)
-            f.btnPreslikaj.PerformClick()
-        End Sub)
-        Ekran.KadSeOtvori(Of frmListRadNal)(Sub(f)
-            Redak(f.C1TrueDBGrid1, "Idb", idb)
-            f.btnPreslikaj.PerformClick()
-        End Sub)
-        Ekran.KadSeOtvori(Of frmPredatnica)(Sub(f)
+        NovaPredatnica(prodaja, idb, Sub(f)
             f.Button1.PerformClick()
             f.btnListaRN.PerformClick()
             f.btnOK.PerformClick()
         End Sub)
-        Ekran.KadSeOtvori(Of frmListaPredatnica)(Sub(f)
-            f.btnNova.PerformClick()
-            f.Close()
-        End Sub)
-        Sesija.Glavna.mnuPredatnice.PerformClick()
         Dim stanje = "SELECT Sifra, TekKol" & prodaja & " FROM Roba WHERE Sifra IN ('RN-P2', 'RN-P11') ORDER BY Sifra"
         Assert.That(Redovi(ZDekl.IMELISTMDB, stanje), [Is].EqualTo({"RN-P11 2", "RN-P2 4"}), Poruke)
         Assert.That(Redovi("ROBZ" & ZDekl.RbFirme & "_" & ZDekl.GODINA, "SELECT Ulaz, NV FROM DokStavke WHERE Sifra='RN-P2'"), [Is].EqualTo({"4 200"}))
@@ -149,11 +130,7 @@ Public Class RadniNalozi
     <Test>
     Public Sub WorkOrderForOneProductHandedOverAfterItsProductIsListed()
         Artikl("RN-P12", "Klupa", 1)
-        Dim postava As New frmPostava
-        postava.Show()
-        postava.Close()
-        Global.Veleprodaja.Main({ZDekl.PostavaPath})
-        Dim prodaja = Sesija.Upit(ZDekl.IMELISTMDB, "SELECT MIN(Red_br) FROM Skladista WHERE Tip=1").Rows(0)(0)
+        Dim prodaja = ProdajnoSkladiste()
         Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0))
         Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, SifraProizvoda, NazivProizvoda, Kolicina, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
                "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 'RN-P12', 'Klupa', 5, 0, 0, 150, 0, 0, 0, 0)", idb, New Date(CInt(ZDekl.GODINA), 3, 1))
@@ -161,15 +138,7 @@ Public Class RadniNalozi
         Using sredi As New frmSrediViseProizv
             sredi.ShowDialog()
         End Using
-        Ekran.KadSeOtvori(Of frmSkladista)(Sub(f)
-            Redak(f.C1TrueDBGrid1, "Red_br", prodaja)
-            f.btnPreslikaj.PerformClick()
-        End Sub)
-        Ekran.KadSeOtvori(Of frmListRadNal)(Sub(f)
-            Redak(f.C1TrueDBGrid1, "Idb", idb)
-            f.btnPreslikaj.PerformClick()
-        End Sub)
-        Ekran.KadSeOtvori(Of frmPredatnica)(Sub(f)
+        NovaPredatnica(prodaja, idb, Sub(f)
             f.Button1.PerformClick()
             Try
                 f.btnListaRN.PerformClick()
@@ -179,11 +148,6 @@ Public Class RadniNalozi
                 f.btnOdustani.PerformClick()
             End Try
         End Sub)
-        Ekran.KadSeOtvori(Of frmListaPredatnica)(Sub(f)
-            f.btnNova.PerformClick()
-            f.Close()
-        End Sub)
-        Sesija.Glavna.mnuPredatnice.PerformClick()
         Assert.That(Redovi("ROBZ" & ZDekl.RbFirme & "_" & ZDekl.GODINA, "SELECT Ulaz, NV FROM DokStavke WHERE Sifra='RN-P12'"), [Is].EqualTo({"5 150"}), Poruke)
         Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT TekKol" & prodaja & " FROM Roba WHERE Sifra='RN-P12'"), [Is].EqualTo({"5"}), Poruke)
     End Sub
@@ -403,6 +367,34 @@ Public Class RadniNalozi
 
     ''' <summary>Puts an article (a material when normativ is 0, a product when 1) into the list, with the columns the forms
     ''' read, and kol of it at cijena in warehouse Skl.</summary>
+    ''' <summary>The program's settings, saved as when its window is left, tell the wholesale program's stand-in the open
+    ''' company and year; it makes the wholesale warehouse and books. Returns that warehouse's number.</summary>
+    Private Shared Function ProdajnoSkladiste() As Object
+        Dim postava As New frmPostava
+        postava.Show()
+        postava.Close()
+        Global.Veleprodaja.Main({ZDekl.PostavaPath})
+        Return Sesija.Upit(ZDekl.IMELISTMDB, "SELECT MIN(Red_br) FROM Skladista WHERE Tip=1").Rows(0)(0)
+    End Function
+
+    ''' <summary>Obrada, Predatnice, Nova: the sales warehouse prodaja and the work order idb picked, then unos on the note.</summary>
+    Private Shared Sub NovaPredatnica(prodaja As Object, idb As Integer, unos As Action(Of frmPredatnica))
+        Ekran.KadSeOtvori(Of frmSkladista)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Red_br", prodaja)
+            f.btnPreslikaj.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListRadNal)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Idb", idb)
+            f.btnPreslikaj.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmPredatnica)(unos)
+        Ekran.KadSeOtvori(Of frmListaPredatnica)(Sub(f)
+            f.btnNova.PerformClick()
+            f.Close()
+        End Sub)
+        Sesija.Glavna.mnuPredatnice.PerformClick()
+    End Sub
+
     Private Shared Sub Artikl(sifra As String, naziv As String, normativ As Integer, Optional kol As Double = 0, Optional cijena As Double = 0)
         Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Rb, Sifra, Naziv, Artikl, Spec, SifraGrupe, Jed_mj, BarKod, PC, MPC, PCVal, PCsaPDV, StopaPDV, StopaPPotr, " &
                "TipPoreza, Proizvodac, Mjera, MinKol, Normativ, GotProizv, RobUsl, DodanArt, TekKol" & Skl & ", TekSaldN" & Skl & ", TekSaldP" & Skl & ") " &
