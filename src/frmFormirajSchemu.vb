@@ -17,7 +17,13 @@ Public Class frmFormirajSchemu
     Private Sub frmFormirajSchemu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ImeDirSch = "c:\NordazaSchemeZ\"
         Label2.Text = "c:\NordazaSchemeZ\" + ZDekl.ImeFajlaSch + ".XML"
-        UcitajSnimi()
+        ' UcitajTabliceIzBaze points ZDekl.TConnStr at the new database; the program's own is put back at the end.
+        Dim StariConnStr = ZDekl.TConnStr
+        Try
+            UcitajSnimi()
+        Finally
+            ZDekl.TConnStr = StariConnStr
+        End Try
     End Sub
 
     Sub UcitajTabliceIzBaze()

@@ -113,17 +113,20 @@ Public Class Godina
         Assert.That(Stupac(iduca, "SELECT Idb FROM DokStavke WHERE Tip=0 AND Sifra='GZH4'"), [Is].EqualTo({idb}))
     End Sub
 
-    ''' <summary>Deleting a year drops its database and makes it again, empty; for retail through FormirajBazuMalopr.</summary>
+    ''' <summary>Deleting a year drops its database and makes it again, empty; for retail through FormirajBazuMalopr. The database so made can be deleted again.</summary>
     <Test>
     Public Sub DeletingTheYearLeavesAnEmptyDatabase()
         Dim baza = ZDekl.IMEMDB, malopr = "MaloprZ1_" & ZDekl.GODINA
         Sesija.Izvrsi("master", "CREATE DATABASE " & malopr)
         Sesija.Izvrsi(malopr, "CREATE TABLE Stari (Broj int)")
+        ' A failed drop leaves the dialog open.
         Ekran.KadSeOtvori(Of frmBrisiGodinu)(Sub(f)
-                                                 f.btnNastavi.PerformClick() : f.chkUraIra.Checked = False : f.btnBrisi.PerformClick()
+                                                 f.btnNastavi.PerformClick() : f.chkUraIra.Checked = False : f.btnBrisi.PerformClick() : f.Close()
                                              End Sub)
         Try
             ZDekl.TMODUL = 6 : ZDekl.IMEMDB = malopr
+            Sesija.Glavna.mnuBrisiGod.PerformClick()
+            Sesija.Izvrsi(malopr, "CREATE TABLE Stari (Broj int)")
             Sesija.Glavna.mnuBrisiGod.PerformClick()
         Finally
             ZDekl.IMEMDB = baza
