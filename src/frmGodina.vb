@@ -37,6 +37,8 @@ Public Class frmGodina
         NEPROVERAVAJBAZE = False
       End If
       PreslGodina = Me.txtGodina.Text
+      ' Every close takes the year; the archive forms read PONISTI False as a pick.
+      PONISTI = False
       Prevedi(Me, 0, JEZIK)
     End If
   End Sub

@@ -223,6 +223,29 @@ Public Class Godina
         Assert.That(Vrijednost(ZDekl.IMEMDB, "SELECT COUNT(*) FROM TrgKnj WHERE Idb=99990"), [Is].EqualTo(0))
     End Sub
 
+    ''' <summary>The year picked in the archive list filters it, also when a dialog before was closed without a pick.</summary>
+    <Test>
+    Public Sub ArchiveListTakesThePickedYear()
+        Dim filtar = "", postava = ZDekl.PostavaPath
+        Ekran.KadSeOtvori(Of frmGodina)(Sub(f)
+                                            f.txtGodina.Value = 2020 : f.Button2.PerformClick()
+                                        End Sub)
+        Ekran.KadSeOtvori(Of frmArhive)(Sub(f)
+                                            f.btnGodina.PerformClick() : filtar = CType(f.C1TrueDBGrid1.DataSource, DataView).RowFilter : f.btnNatrag.PerformClick()
+                                        End Sub)
+        Ekran.KadSeOtvori(Of frmIzborArhive)(Sub(f)
+                                                 f.btnUzmiArhivuN.PerformClick() : f.btnIzlaz.PerformClick()
+                                             End Sub)
+        ' As the restore dialog left with Natrag leaves it.
+        ZDekl.PONISTI = True
+        Try
+            Sesija.Glavna.mnuArhiviranje.PerformClick()
+        Finally
+            ZDekl.PostavaPath = postava
+        End Try
+        StringAssert.Contains("Godina In (0,2020)", filtar, String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     ''' <summary>The company picked for archiving is the one archived, also when another company's name begins with its name.</summary>
     <Test>
     Public Sub ArchivingThePickedCompanyArchivesThatCompany()
