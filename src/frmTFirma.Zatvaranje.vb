@@ -796,12 +796,14 @@ Partial Public Class frmTFirma
                 Frm.Close()
             End If
             If DUGME = False Then
-                ' Answering No keeps the window open. Yes lets it close and restores the previous
-                ' list database name.
+                ' Answering No keeps the window open. Yes lets it close as given up (PONISTI True, as
+                ' Odustani sets it, also when closed with the X) and restores the previous list
+                ' database name.
                 If MessageBox.Show("Jeste li sigurni da želite odustati od nove firme?", "Nordaza", _
                 MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
                     e.Cancel = True
                 Else
+                    PONISTI = True
                     ' Restoring PrevImeListMdb makes the program use the list database that was
                     ' active before the new company was started.
                     IMELISTMDB = PrevImeListMdb        'New 4.12.2007

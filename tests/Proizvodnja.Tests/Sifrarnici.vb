@@ -237,10 +237,16 @@ Public Class Sifrarnici
         Assert.That({valuta3, tecaj3}, [Is].EqualTo({"EUR €", "7.6"}), "Preslikaj on a currency without rates")
     End Sub
 
-    ''' <summary>A new company from the company list is saved under the next number and becomes the open one, with its own databases and its name in its lists' settings (Postava); the first one opens again.</summary>
+    ''' <summary>A new company from the company list is saved under the next number and becomes the open one, with its own databases and its name in its lists' settings (Postava); the first one opens again. One given up with the window's X is not kept.</summary>
     <Test>
     Public Sub NewCompanyIsSavedAndOpened()
         Dim rb = CInt(ZDekl.RbFirme)
+        Kad(Of frmTFirma)(Sub(f) f.Close())
+        Kad(Of frmListaFirmi)(Sub(f)
+                                  f.btnNova.PerformClick() : f.Close()
+                              End Sub)
+        Sesija.Glavna.mnuFirme.PerformClick()
+        Assert.That({Stupac("KnjigZ", "SELECT Rbr FROM Firme WHERE Naziv = ''").Count, CInt(ZDekl.RbFirme)}, [Is].EqualTo({0, rb}), String.Join(vbLf, Ekran.Poruke))
         Kad(Of frmTFirma)(Sub(f)
                               f.txtNaziv.Text = "Druga firma"
                               f.btnOK.PerformClick()
