@@ -13,6 +13,8 @@ Public Class frmBrisiFirmu
     Dim ws As New Proizvodnja.RensaVia.FenmeFen
     Private Sub frmBrisiFirmu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblFirma.Text = BrisiImeFirme
+        ' Opens as not deleted, which Izlaz and the X leave as it is; only deleting the whole company sets it.
+        OBRISANACITAVAFIRMA = False
         Me.Left = (Screen.PrimaryScreen.WorkingArea.Width - Me.Width) / 2
         Me.Top = (Screen.PrimaryScreen.WorkingArea.Height - Me.Height) / 4
         Me.Height = 173

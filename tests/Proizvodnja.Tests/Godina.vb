@@ -164,27 +164,34 @@ Public Class Godina
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 
-    ''' <summary>Deleting a company from the company list drops all its databases and its row; the company in use is refused.</summary>
+    ''' <summary>Deleting a company from the company list drops all its databases and its row; the company in use is refused, and one whose deletion window is closed with its X is kept.</summary>
     <Test>
     Public Sub DeletingACompanyDropsItsDatabases()
-        Sesija.Izvrsi("KnjigZ", "INSERT INTO Firme (Rbr, Naziv) VALUES (7, 'Firma za brisanje')")
+        Sesija.Izvrsi("KnjigZ", "INSERT INTO Firme (Rbr, Naziv) VALUES (7, 'Firma za brisanje'), (6, 'Firma koja ostaje')")
         For Each b In {"ListeZ7", "MatZ7_" & ZDekl.GODINA, "UraIraZ7_" & ZDekl.GODINA}
             Sesija.Izvrsi("master", "CREATE DATABASE " & b)
         Next
+        Dim otvorena = 0, ostala = False
         Ekran.KadSeOtvori(Of frmBrisiFirmu)(Sub(f)
-                                                f.btnNastavi.PerformClick() : f.btnBrisi.PerformClick()
+                                                otvorena += 1
+                                                If otvorena = 2 Then f.Close() Else f.btnNastavi.PerformClick() : f.btnBrisi.PerformClick()
                                             End Sub)
         Ekran.KadSeOtvori(Of frmListaFirmi)(Sub(f)
                                                 Dim firme = CType(f.C1TrueDBGrid2.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CInt(r("Rbr"))).ToList()
                                                 f.BindingContext(f.C1TrueDBGrid2.DataSource).Position = firme.IndexOf(CInt(ZDekl.RbFirme)) : f.btnBrisi.PerformClick()
                                                 ' F3 in the grid refuses it too.
                                                 GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.C1TrueDBGrid2, {New KeyEventArgs(Keys.F3)})
-                                                f.BindingContext(f.C1TrueDBGrid2.DataSource).Position = firme.IndexOf(7) : f.btnBrisi.PerformClick() : f.Close()
+                                                f.BindingContext(f.C1TrueDBGrid2.DataSource).Position = firme.IndexOf(7) : f.btnBrisi.PerformClick()
+                                                ' Company 6's deletion closed with its X, then deleted for good.
+                                                f.BindingContext(f.C1TrueDBGrid2.DataSource).Position = firme.IndexOf(6) : f.btnBrisi.PerformClick()
+                                                ostala = CType(f.C1TrueDBGrid2.DataSource, DataView).Cast(Of DataRowView).Any(Function(r) r("Rbr") = 6)
+                                                f.btnBrisi.PerformClick() : f.Close()
                                             End Sub)
         Sesija.Glavna.mnuFirme.PerformClick()
         StringAssert.StartsWith("Ne možete obrisati firmu na kojoj trenutno radite.", Ekran.Poruke.FirstOrDefault())
         Assert.That(Stupac("master", "SELECT name FROM sysdatabases WHERE name LIKE '%Z7%' OR name = 'ListeZ1'"), [Is].EqualTo({"ListeZ1"}), String.Join(vbLf, Ekran.Poruke))
-        Assert.That(Stupac("KnjigZ", "SELECT Naziv FROM Firme"), Has.Member(ZDekl.ime_firme).And.No.Member("Firma za brisanje"))
+        Assert.That(Stupac("KnjigZ", "SELECT Naziv FROM Firme"), Has.Member(ZDekl.ime_firme).And.No.Member("Firma za brisanje").And.No.Member("Firma koja ostaje"))
+        Assert.That(ostala, [Is].True)
     End Sub
 
     ''' <summary>
