@@ -353,6 +353,13 @@ Partial Public Class frmMedjuskladisnica
             If MessageBox.Show("Brišete redak?" + Chr(13) + "Jeste li sigurni?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No Then Exit Sub
             Dim vrijednost As DataRowView
             vrijednost = Me.DokStavkeCM.Current
+            ' A line with a code is recorded, as btnBrisiretke records it, so SrediObrisaneStavke
+            ' recalculates that code's stock once the transfer is saved.
+            If Not IsDBNull(vrijednost("Sifra")) AndAlso Trim(vrijednost("Sifra")) <> "" Then
+                Dekl.UkBrojObrisanih = Dekl.UkBrojObrisanih + 1
+                Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 1) = vrijednost("Idb")
+                Dekl.ObrisaneStavke(Dekl.UkBrojObrisanih, 2) = vrijednost("Sifra")
+            End If
             ' The deletion stays pending and goes to the database at the next SpremiDataSet.
             vrijednost.Delete()
             C1TrueDBGrid1.Focus()

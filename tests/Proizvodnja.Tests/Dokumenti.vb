@@ -310,7 +310,7 @@ Public Class Dokumenti
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 
-    ''' <summary>A line deleted from a saved transfer, changes allowed, leaves the other warehouse's stock of that article.</summary>
+    ''' <summary>A line deleted from a saved transfer, changes allowed, leaves the other warehouse's stock of that article and gives it back to this one.</summary>
     <Test>
     Public Sub LineDeletedFromATransferLeavesTheOtherWarehouse()
         Artikl("DOK15") : Artikl("DOK16")
@@ -340,6 +340,7 @@ Public Class Dokumenti
         Sesija.Glavna.mnuMedjuskl.PerformClick()
         Assert.That(Liste("SELECT TekKol11 FROM Roba WHERE Sifra='DOK16'").Rows(0)(0), [Is].EqualTo(0), String.Join(vbLf, Ekran.Poruke))
         Assert.That(Liste("SELECT TekKol11 FROM Roba WHERE Sifra='DOK15'").Rows(0)(0), [Is].EqualTo(3))
+        Assert.That(Stanje("DOK16"), [Is].EqualTo(5))
     End Sub
 
     ''' <summary>Articles picked together from the list behind a new line's code fill that line and new ones after it; the transfer's lines already there stay.</summary>
