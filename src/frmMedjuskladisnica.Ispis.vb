@@ -231,7 +231,9 @@ Partial Public Class frmMedjuskladisnica
             btnDodaj.Enabled = True
             btnBrisi.Enabled = True
             btnBrisiretke.Enabled = True
-            Button1.Enabled = True
+            ' A destination already set stays, as ObracunajOdredisnoSkladiste looks up the
+            ' transfer's receipt in it.
+            Button1.Enabled = Trim(ImeSkl2 & "") = ""
             txtDatum.Enabled = True
             txtDokument.BackColor = Color.White
             txtDokument.Enabled = True

@@ -310,7 +310,8 @@ Public Class Dokumenti
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 
-    ''' <summary>A line deleted from a saved transfer, changes allowed, leaves the other warehouse's stock of that article and gives it back to this one.</summary>
+    ''' <summary>A line deleted from a saved transfer, changes allowed, leaves the other warehouse's stock of that article and gives it back to this one;
+    ''' another warehouse cannot be picked for it then, so its goods stay in the warehouse it was saved to.</summary>
     <Test>
     Public Sub LineDeletedFromATransferLeavesTheOtherWarehouse()
         Artikl("DOK15") : Artikl("DOK16")
@@ -324,11 +325,13 @@ Public Class Dokumenti
                                                                                               End Sub)
         Assert.That(Liste("SELECT TekKol11 FROM Roba WHERE Sifra='DOK16'").Rows(0)(0), [Is].EqualTo(2))
         Dim idb = Baza("SELECT Idb FROM DokStavke WHERE Sifra='DOK15' AND Tip=2").Rows(0)(0)
+        DrugoSkladiste(12)
         Kad(Of frmMedjuskladisnica)(Sub(f)
                                         f.chkOmogIzm.Checked = True
                                         Dim dv = CType(f.C1TrueDBGrid1.DataSource, DataView)
                                         f.C1TrueDBGrid1.Row = Enumerable.Range(0, dv.Count).First(Function(i) dv(i)("Sifra").Equals("DOK16"))
                                         f.btnBrisi.PerformClick()
+                                        f.Button1.PerformClick()
                                         f.btnOK.PerformClick()
                                     End Sub)
         Kad(Of frmListaMedjuskladisnica)(Sub(f)
@@ -341,6 +344,7 @@ Public Class Dokumenti
         Assert.That(Liste("SELECT TekKol11 FROM Roba WHERE Sifra='DOK16'").Rows(0)(0), [Is].EqualTo(0), String.Join(vbLf, Ekran.Poruke))
         Assert.That(Liste("SELECT TekKol11 FROM Roba WHERE Sifra='DOK15'").Rows(0)(0), [Is].EqualTo(3))
         Assert.That(Stanje("DOK16"), [Is].EqualTo(5))
+        Assert.That(Liste("SELECT COALESCE(TekKol12, 0) FROM Roba WHERE Sifra='DOK15'").Rows(0)(0), [Is].EqualTo(0))
     End Sub
 
     ''' <summary>Articles picked together from the list behind a new line's code fill that line and new ones after it; the transfer's lines already there stay.</summary>
