@@ -273,6 +273,11 @@ Partial Public Class frmTrebovanje
             End If
 
             Dim row As DataRowView = DokStavkeCM.Current
+            If Not IsDBNull(row("Sifra")) AndAlso Trim(row("Sifra")) <> "" Then
+                UkBrojObrisanih = UkBrojObrisanih + 1
+                ObrisaneStavke(UkBrojObrisanih, 1) = row("Idb")
+                ObrisaneStavke(UkBrojObrisanih, 2) = row("Sifra")
+            End If
             row.Delete()
 
             If DokStavkeDV.Count = 0 Then

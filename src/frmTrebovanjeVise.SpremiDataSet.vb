@@ -142,6 +142,11 @@ Partial Public Class frmTrebovanjeVise
             End If
 
             Dim DRV As DataRowView = DokStavkeCM.Current
+            If Not IsDBNull(DRV("Sifra")) AndAlso Trim(DRV("Sifra")) <> "" Then
+                UkBrojObrisanih += 1
+                ObrisaneStavke(UkBrojObrisanih, 1) = DRV("Idb")
+                ObrisaneStavke(UkBrojObrisanih, 2) = DRV("Sifra")
+            End If
             DRV.Delete()
             If DokStavkeDV.Count = 0 Then
             Else

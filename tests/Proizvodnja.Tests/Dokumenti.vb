@@ -178,6 +178,25 @@ Public Class Dokumenti
                                                                                    End Sub)
     End Sub
 
+    ''' <summary>Opens from list L the last saved document D of type tip with the article's line, changes allowed, deletes that line with Briši red and saves.</summary>
+    Private Shared Sub BrisiRedak(Of L As Form, D As Form)(meni As ToolStripMenuItem, tip As Integer, sifra As String)
+        Dim idb = Baza("SELECT MAX(Idb) FROM DokStavke WHERE Tip=" & tip & " AND Sifra='" & sifra & "'").Rows(0)(0)
+        Kad(Of D)(Sub(f)
+                      K(f, "chkOmogIzm").Checked = True
+                      Dim dv = CType(K(f, "C1TrueDBGrid1").DataSource, DataView)
+                      K(f, "C1TrueDBGrid1").Row = Enumerable.Range(0, dv.Count).First(Function(i) dv(i)("Sifra").Equals(sifra))
+                      K(f, "btnBrisi").PerformClick()
+                      K(f, "btnOK").PerformClick()
+                  End Sub)
+        Kad(Of L)(Sub(f)
+                      Dim dv = CType(K(f, "C1TrueDBGrid1").DataSource, DataView)
+                      K(f, "C1TrueDBGrid1").Row = Enumerable.Range(0, dv.Count).First(Function(i) dv(i)("Idb") = idb)
+                      K(f, "btnOtvori").PerformClick()
+                      f.Close()
+                  End Sub)
+        meni.PerformClick()
+    End Sub
+
     ''' <summary>The article's quantity on the stock list frmRoba.</summary>
     Private Shared Function Stanje(sifra As String) As Double
         Dim st As Double = Double.NaN
@@ -470,6 +489,26 @@ Public Class Dokumenti
                                  End Sub)
         Assert.That(sifre, [Is].EqualTo({"DOJ1 5"}))
         Assert.That(Ekran.Poruke, [Is].EqualTo({"Brišete redak?" & vbCr & "Jeste li sigurni?", "Jeste li sigurni da želite odustati od nove izdatnice?"}))
+    End Sub
+
+    ''' <summary>A line deleted with Briši red from a saved issue, ordinary or for one product, gives its stock back.</summary>
+    <Test>
+    Public Sub LineDeletedFromASavedIssueGivesItsStockBack()
+        Artikl("DOJD1")
+        Primka("DOJD1", "10", "2")
+        Izdatnica("DOJD1", "3")
+        IzdatnicaZaJedanProizvod(Sub(f) Stavka(f, "DOJD1", "Kolicina", "4"))
+        Assert.That(Stanje("DOJD1"), [Is].EqualTo(3))
+        Dim staro = Dekl.BRPROIZPODOK
+        Dekl.BRPROIZPODOK = 1
+        Try
+            BrisiRedak(Of frmListaTrebovanja, frmTrebovanje)(Sesija.Glavna.mnuIntIzd, 23, "DOJD1")
+        Finally
+            Dekl.BRPROIZPODOK = staro
+        End Try
+        Assert.That(Stanje("DOJD1"), [Is].EqualTo(7), String.Join(vbLf, Ekran.Poruke))
+        BrisiRedak(Of frmListaTrebovanja, frmTrebovanjeVise)(Sesija.Glavna.mnuIntIzd, 23, "DOJD1")
+        Assert.That(Stanje("DOJD1"), [Is].EqualTo(10), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
     ''' <summary>An issue for one product filled from the norm of a product marked in the products list: a material missing
