@@ -205,6 +205,11 @@ Partial Public Class frmOtpis
             End If
 
             Dim DRV As DataRowView = CType(DokStavkeCM.Current, DataRowView)
+            If Not IsDBNull(DRV("Sifra")) AndAlso Trim(DRV("Sifra")) <> "" Then
+                UkBrojObrisanih = UkBrojObrisanih + 1
+                ObrisaneStavke(UkBrojObrisanih, 1) = DRV("Idb")
+                ObrisaneStavke(UkBrojObrisanih, 2) = DRV("Sifra")
+            End If
             ' Delete hides the row from the view; a saved row is only marked deleted and goes to
             ' the database on the next save.
             DRV.Delete()

@@ -511,6 +511,15 @@ Public Class Dokumenti
         Assert.That(Stanje("DOJD1"), [Is].EqualTo(10), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    <Test>
+    Public Sub LineDeletedFromASavedWriteOffGivesItsStockBack()
+        Artikl("DOK17")
+        Primka("DOK17", "5", "2")
+        Dokument(Of frmListaOtpisa, frmOtpis)(Sesija.Glavna.mnuOtpis, Sub(f) Stavka(f, "DOK17", "Kolicina", "2"))
+        BrisiRedak(Of frmListaOtpisa, frmOtpis)(Sesija.Glavna.mnuOtpis, 14, "DOK17")
+        Assert.That(Stanje("DOK17"), [Is].EqualTo(5), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     ''' <summary>An issue for one product filled from the norm of a product marked in the products list: a material missing
     ''' from the article list takes no article name from the one before it, and the list of codes under a line keeps its filter.</summary>
     <Test>
