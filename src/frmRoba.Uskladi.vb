@@ -175,8 +175,8 @@ Partial Public Class frmRoba
                 End If
                 If PONISTI = 4 Then
                     active2.Close()
-                    ' Returns before SpremiDataSet, so corrections already made in this run are
-                    ' not saved here.
+                    ' The corrections already made in this run are saved before returning.
+                    SpremiDataSet()
                     Exit Sub
                 End If
             End If
@@ -206,6 +206,7 @@ Partial Public Class frmRoba
                 End If
                 If PONISTI = 4 Then
                     active2.Close()
+                    SpremiDataSet()
                     Exit Sub
                 End If
             End If
@@ -235,6 +236,7 @@ Partial Public Class frmRoba
                 End If
                 If PONISTI = 4 Then
                     active2.Close()
+                    SpremiDataSet()
                     Exit Sub
                 End If
             End If
@@ -245,7 +247,7 @@ Partial Public Class frmRoba
             brojac = brojac + 1
         Next
         active2.Close()
-        ' Saves once, only after every item has been checked.
+        ' Saves once every item has been checked.
         SpremiDataSet()
 
     End Sub

@@ -882,4 +882,24 @@ Public Class Dokumenti
         Assert.That(sifre, [Is].EqualTo({"DOKV1", "DOKV1"}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    ''' <summary>Uskladi on the stock list: a stock corrected there (Ispravi) is saved, also when the check is then stopped (Prekini).</summary>
+    <Test>
+    Public Sub StockCorrectedByUskladiIsSavedWhenTheCheckIsStopped()
+        Artikl("DOKS1") : Artikl("DOKS2")
+        Primka("DOKS1", "5", "1")
+        Primka("DOKS2", "5", "1")
+        Liste("UPDATE Roba SET " & ZDekl.GTekKol & "=9 WHERE Sifra IN ('DOKS1','DOKS2')")
+        Kad(Of frmUskladiStanja)(Sub(f)
+                                     Dim p = f.lblPoruka.Text
+                                     CType(If(p.Contains("DOKS1"), f.btnIspravi, If(p.Contains("DOKS2"), f.btnPrekini, f.btnPreskoci)), Button).PerformClick()
+                                 End Sub)
+        Kad(Of frmRoba)(Sub(f)
+                            f.btnUskladi.Visible = True ' as a click on lblDodatak shows it
+                            f.btnUskladi.PerformClick()
+                            f.Close()
+                        End Sub)
+        Sesija.Glavna.mnuSkladiste.PerformClick()
+        Assert.That(Stanje("DOKS1"), [Is].EqualTo(5), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
 End Class
