@@ -288,7 +288,7 @@ Partial Public Class frmRoba
 
     Private Sub rbtSvi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtSvi.Click
         RobaDV.RowFilter = psql + sqlDEMO_R
-        TReportFormula = psqlRP + RPFilterStr + sqlDEMO_RP
+        TReportFormula = psqlRP + sqlDEMO_RP
         PonistiFiltere()
         IzrUk()
 

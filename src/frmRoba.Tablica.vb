@@ -283,7 +283,7 @@ Partial Public Class frmRoba
       ' The current filter is applied again and rbtSvi is selected before the mode changes.
       rbtSvi.Checked = True
       RobaDV.RowFilter = psql + sqlDEMO_R + SUpit
-      TReportFormula = psqlRP + RPFilterStr + sqlDEMO_RP + SUpitRP
+      TReportFormula = psqlRP + sqlDEMO_RP + SUpitRP
       IzrUk()
 
       ' The button caption holds the mode. "Izdvajanje" switches to filter-bar mode, and any other

@@ -902,4 +902,30 @@ Public Class Dokumenti
         Assert.That(Stanje("DOKS1"), [Is].EqualTo(5), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    ''' <summary>The stock list printed after a filter typed in its filter bar (Izdvajanje) is cleared, by Svi or by leaving the filter bar, holds the articles the filter hid, as the list then shows them.</summary>
+    <Test>
+    Public Sub StockListPrintedAfterItsFilterIsClearedHoldsTheArticlesTheFilterHid()
+        Artikl("DOKF1") : Artikl("DOKF2")
+        Dim ispis As New List(Of String)
+        Kad(Of frmReport)(Sub(f)
+                              ispis.AddRange(Ekran.Prikazano(f).Cast(Of DataRowView).Select(Function(r) CStr(r("Sifra"))))
+                              f.Button1.PerformClick()
+                          End Sub)
+        For Each svi In {True, False}
+            Kad(Of frmRoba)(Sub(f)
+                                f.btnIzdvajanje.PerformClick()
+                                Dim g As DataGridView = f.C1TrueDBGrid1
+                                Dim x = g.GetColumnDisplayRectangle(g.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DataPropertyName = "Sifra").Index, False).X
+                                Dim filtar = g.Controls.OfType(Of TextBox).First(Function(t) t.Visible AndAlso t.Left = x)
+                                filtar.Focus()
+                                filtar.Text = "DOKF1"
+                                If svi Then f.rbtSvi.PerformClick() Else f.btnIzdvajanje.PerformClick()
+                                f.btnNaEkran.PerformClick()
+                                f.Close()
+                            End Sub)
+            Sesija.Glavna.mnuSkladiste.PerformClick()
+        Next
+        Assert.That(ispis.Where(Function(s) s = "DOKF2").Count(), [Is].EqualTo(2), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
 End Class
