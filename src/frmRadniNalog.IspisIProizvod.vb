@@ -534,7 +534,7 @@ Partial Public Class frmRadniNalog
         DokStavkeDV.Sort = "Datum, Counter"
         ' Takes rows up to the given date for this item, leaving out Tip 3. If no row matches, the
         ' price is 0.
-        DokStavkeDV.RowFilter = "Sifra='" + TSifra + "'" + FilterD + " AND Tip not in(3)"
+        DokStavkeDV.RowFilter = "Sifra='" + Replace(TSifra, "'", "''") + "'" + FilterD + " AND Tip not in(3)"
 
         If DokStavkeDV.Count > 0 Then
             Zadnja = DokStavkeDV.Item(DokStavkeDV.Count - 1)

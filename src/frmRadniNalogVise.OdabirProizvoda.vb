@@ -171,7 +171,7 @@ Partial Public Class frmRadniNalogVise
 
         DokStavkeDV.Sort = "Datum, Counter"
 
-        DokStavkeDV.RowFilter = "Sifra='" + TSifra + "'" + Odabrano + " AND Tip not in(3)"
+        DokStavkeDV.RowFilter = "Sifra='" + Replace(TSifra, "'", "''") + "'" + Odabrano + " AND Tip not in(3)"
 
         If DokStavkeDV.Count > 0 Then
             Dim r As DataRowView = DokStavkeDV(DokStavkeDV.Count - 1)

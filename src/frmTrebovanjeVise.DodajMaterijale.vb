@@ -324,7 +324,7 @@ Partial Public Class frmTrebovanjeVise
         ' The filter date is written as month/day/year inside # marks, the form DataView
         ' expressions expect, and the year always comes from ZDekl.GODINA rather than from the
         ' picked date. Tip 3 rows are excluded from the search.
-        DokStavkeDV.RowFilter = "Sifra='" + TSifra + "'" + datum2 + " AND Tip not in(3)"
+        DokStavkeDV.RowFilter = "Sifra='" + Replace(TSifra, "'", "''") + "'" + datum2 + " AND Tip not in(3)"
         If DokStavkeDV.Count > 0 Then
             Dim DokStavkeDRV As DataRowView = DokStavkeDV(DokStavkeDV.Count - 1)
             odgovor = DokStavkeDRV("NC")

@@ -171,7 +171,7 @@ Partial Public Class frmTrebovanjeVise
         datum = Month(TDatum).ToString + "/" + DateAndTime.Day(TDatum).ToString + "/" + GODINA.ToString
         FILTERNC = " AND Datum <= #" + datum + "#"
         NC = 0
-        DokStavkeDV3.RowFilter = "Sifra='" + TSifra + "'" + FILTERNC + " AND Tip not in(3)"  ''''samo ulazi
+        DokStavkeDV3.RowFilter = "Sifra='" + Replace(Convert.ToString(TSifra), "'", "''") + "'" + FILTERNC + " AND Tip not in(3)"  ''''samo ulazi
         If DokStavkeDV3.Count > 0 Then
             ' The last row in the view's current sort order is taken as the latest price, so this
             ' relies on DokStavkeDV3 being sorted by date.

@@ -38,8 +38,9 @@ Public Class RadniNalozi
         SkladisneFunkcije.OdrediGTekKol(Dekl.SklBroj)
     End Sub
 
-    ''' <summary>A product added in the products list gets a norm, and a work order for 3 of it lists the norm's material at
-    ''' 3 times its norm, and keeps a description longer than 30 characters, as its box takes up to 100.</summary>
+    ''' <summary>A product added in the products list gets a norm, and a work order for 3 of it lists the norm's materials (one
+    ''' whose code has an apostrophe) at 3 times their norm, and keeps a description longer than 30 characters, as its box
+    ''' takes up to 100.</summary>
     <Test>
     Public Sub WorkOrderTakesTheMaterialsOfTheProductsNorm()
         Artikl("RN-M1", "Lim", 0)
@@ -59,6 +60,8 @@ Public Class RadniNalozi
         End Sub)
         Sesija.Glavna.mnuListaProizvoda.PerformClick()
         Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT Sifra, Kolicina FROM Normativ WHERE SifrNorm='RN-P1'"), [Is].EqualTo({"RN-M1 2"}), Poruke)
+        Artikl("RN-M'1", "Cijev 1/2'", 0)
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Normativ (Red_br, SifrNorm, Sifra, Naziv, Jed_mj, Kolicina) VALUES (2, 'RN-P1', @p0, 'Cijev', 'kom', 1)", "RN-M'1")
         Ekran.KadSeOtvori(Of frmRadniNalogVise)(Sub(f)
             f.btnDodProizv.PerformClick()
             Upisi(f.C1TrueDBGrid2, "SifProiz", "RN-P1")
@@ -74,7 +77,7 @@ Public Class RadniNalozi
         End Sub)
         Sesija.Glavna.mnuRadniNalozi.PerformClick()
         Dim sql = "SELECT r.Sifra, r.NarKol FROM RadniNalozi r, RadNalProizv p WHERE r.Idb=p.Idb AND p.SifProiz='RN-P1' AND p.Kolicina=3"
-        Assert.That(Redovi(ZDekl.IMEMDB, sql), [Is].EqualTo({"RN-M1 6"}), Poruke)
+        Assert.That(Redovi(ZDekl.IMEMDB, sql), [Is].EquivalentTo({"RN-M1 6", "RN-M'1 3"}), Poruke)
         Assert.That(Redovi(ZDekl.IMEMDB, "SELECT l.Opis FROM ListRadNal l, RadNalProizv p WHERE l.Idb=p.Idb AND p.SifProiz='RN-P1'"), [Is].EqualTo({"Ormari za skladiste u drugoj hali, hitno"}), Poruke)
     End Sub
 
