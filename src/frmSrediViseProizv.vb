@@ -224,6 +224,7 @@ Public Class frmSrediViseProizv
                 If RadNalProizvDV.Count = 0 Then
                     NoviZapis = True
                     DR = dsSrediProizvode.Tables("RadNalProizv").NewRow
+                    DR("Red_br") = 1
                 Else
                     NoviZapis = False
                     'ponovo nadjimo koji red treba editovati....

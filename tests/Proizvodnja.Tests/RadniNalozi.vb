@@ -155,6 +155,34 @@ Public Class RadniNalozi
         Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT TekKol" & prodaja & " FROM Roba WHERE Sifra='RN-P12'"), [Is].EqualTo({"5"}), Poruke)
     End Sub
 
+    ''' <summary>A work order for one product, put into the list of its products by frmSrediViseProizv, takes another product in
+    ''' the window for several products, numbered after the first.</summary>
+    <Test>
+    Public Sub ListedWorkOrderForOneProductTakesAnotherProduct()
+        Artikl("RN-P13", "Klupa", 1)
+        Artikl("RN-P14", "Stolac", 1)
+        Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0))
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, SifraProizvoda, NazivProizvoda, Kolicina, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
+               "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 'RN-P13', 'Klupa', 5, 0, 0, 150, 0, 0, 0, 0)", idb, New Date(CInt(ZDekl.GODINA), 3, 1))
+        Ekran.KadSeOtvori(Of frmSrediViseProizv)(Sub(f) f.Button1.PerformClick())
+        Using sredi As New frmSrediViseProizv
+            sredi.ShowDialog()
+        End Using
+        Ekran.KadSeOtvori(Of frmRadniNalogVise)(Sub(f)
+            f.btnDodProizv.PerformClick()
+            ' The code is typed only into a line that was added.
+            If CType(f.C1TrueDBGrid2.DataSource, DataView).Count = 2 Then Upisi(f.C1TrueDBGrid2, "SifProiz", "RN-P14")
+            f.btnOK.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListRadNal)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Idb", idb)
+            f.btnOtvori.PerformClick()
+            f.Close()
+        End Sub)
+        Sesija.Glavna.mnuRadniNalozi.PerformClick()
+        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT SifProiz, Red_br FROM RadNalProizv WHERE Idb=" & idb & " ORDER BY Red_br"), [Is].EqualTo({"RN-P13 1", "RN-P14 2"}), Poruke)
+    End Sub
+
     ''' <summary>Opening stock of 10 at 2 shows in the warehouse's stock; an inventory that counts 7 gives a shortage of 3 in
     ''' the differences and leaves 7 in stock.</summary>
     <Test>
