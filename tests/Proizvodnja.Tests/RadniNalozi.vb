@@ -134,13 +134,7 @@ Public Class RadniNalozi
     Public Sub WorkOrderForOneProductHandedOverAfterItsProductIsListed()
         Artikl("RN-P12", "Klupa", 1)
         Dim prodaja = ProdajnoSkladiste()
-        Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0))
-        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, SifraProizvoda, NazivProizvoda, Kolicina, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
-               "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 'RN-P12', 'Klupa', 5, 0, 0, 150, 0, 0, 0, 0)", idb, New Date(CInt(ZDekl.GODINA), 3, 1))
-        Ekran.KadSeOtvori(Of frmSrediViseProizv)(Sub(f) f.Button1.PerformClick())
-        Using sredi As New frmSrediViseProizv
-            sredi.ShowDialog()
-        End Using
+        Dim idb = ListaniRadniNalog("RN-P12")
         NovaPredatnica(prodaja, idb, Sub(f)
             f.Button1.PerformClick()
             Try
@@ -161,13 +155,7 @@ Public Class RadniNalozi
     Public Sub ListedWorkOrderForOneProductTakesAnotherProduct()
         Artikl("RN-P13", "Klupa", 1)
         Artikl("RN-P14", "Stolac", 1)
-        Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0))
-        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, SifraProizvoda, NazivProizvoda, Kolicina, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
-               "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', 'RN-P13', 'Klupa', 5, 0, 0, 150, 0, 0, 0, 0)", idb, New Date(CInt(ZDekl.GODINA), 3, 1))
-        Ekran.KadSeOtvori(Of frmSrediViseProizv)(Sub(f) f.Button1.PerformClick())
-        Using sredi As New frmSrediViseProizv
-            sredi.ShowDialog()
-        End Using
+        Dim idb = ListaniRadniNalog("RN-P13")
         Ekran.KadSeOtvori(Of frmRadniNalogVise)(Sub(f)
             f.btnDodProizv.PerformClick()
             ' The code is typed only into a line that was added.
@@ -396,8 +384,19 @@ Public Class RadniNalozi
         Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT Sifra, Kolicina FROM Normativ WHERE SifrNorm='RN-P7' ORDER BY Sifra"), [Is].EqualTo({"RN-M5 3", "RN-M6 1"}), Poruke)
     End Sub
 
-    ''' <summary>Puts an article (a material when normativ is 0, a product when 1) into the list, with the columns the forms
-    ''' read, and kol of it at cijena in warehouse Skl.</summary>
+    ''' <summary>A work order for 5 pieces of the product sifra at 150, made for one product and put into the list of its
+    ''' products by frmSrediViseProizv, as the main window does on start with several products on a document.</summary>
+    Private Shared Function ListaniRadniNalog(sifra As String) As Integer
+        Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(Idb), 0) + 1 FROM ListRadNal").Rows(0)(0))
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO ListRadNal (Idb, Red_br, RbSort, Datum, Status, Opis, SifraProizvoda, NazivProizvoda, Kolicina, BrKomIzd, BrKomSkl, UkVr, UkNormVr, UkIzdNormVr, OdstPlus, OdstMinus) " &
+               "VALUES (@p0, @p0, @p0, @p1, ' ', 'RN', @p2, 'Klupa', 5, 0, 0, 150, 0, 0, 0, 0)", idb, New Date(CInt(ZDekl.GODINA), 3, 1), sifra)
+        Ekran.KadSeOtvori(Of frmSrediViseProizv)(Sub(f) f.Button1.PerformClick())
+        Using sredi As New frmSrediViseProizv
+            sredi.ShowDialog()
+        End Using
+        Return idb
+    End Function
+
     ''' <summary>The program's settings, saved as when its window is left, tell the wholesale program's stand-in the open
     ''' company and year; it makes the wholesale warehouse and books. Returns that warehouse's number.</summary>
     Private Shared Function ProdajnoSkladiste() As Object
@@ -426,6 +425,8 @@ Public Class RadniNalozi
         Sesija.Glavna.mnuPredatnice.PerformClick()
     End Sub
 
+    ''' <summary>Puts an article (a material when normativ is 0, a product when 1) into the list, with the columns the forms
+    ''' read, and kol of it at cijena in warehouse Skl.</summary>
     Private Shared Sub Artikl(sifra As String, naziv As String, normativ As Integer, Optional kol As Double = 0, Optional cijena As Double = 0)
         Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Roba (Rb, Sifra, Naziv, Artikl, Spec, SifraGrupe, Jed_mj, BarKod, PC, MPC, PCVal, PCsaPDV, StopaPDV, StopaPPotr, " &
                "TipPoreza, Proizvodac, Mjera, MinKol, Normativ, GotProizv, RobUsl, DodanArt, TekKol" & Skl & ", TekSaldN" & Skl & ", TekSaldP" & Skl & ") " &
