@@ -180,7 +180,7 @@ Public Class Dokumenti
 
     ''' <summary>Opens from list L the last saved document D of type tip with the article's line, changes allowed, deletes that line with Briši red and saves.</summary>
     Private Shared Sub BrisiRedak(Of L As Form, D As Form)(meni As ToolStripMenuItem, tip As Integer, sifra As String)
-        Dim idb = Baza("SELECT MAX(Idb) FROM DokStavke WHERE Tip=" & tip & " AND Sifra='" & sifra & "'").Rows(0)(0)
+        Dim idb = Sesija.Upit(ZDekl.IMEMDB, "SELECT MAX(Idb) FROM DokStavke WHERE Tip=@p0 AND Sifra=@p1", tip, sifra).Rows(0)(0)
         Kad(Of D)(Sub(f)
                       K(f, "chkOmogIzm").Checked = True
                       Dim dv = CType(K(f, "C1TrueDBGrid1").DataSource, DataView)

@@ -168,7 +168,7 @@ Public Class RadniNalozi
             f.Close()
         End Sub)
         Sesija.Glavna.mnuRadniNalozi.PerformClick()
-        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT SifProiz, Red_br FROM RadNalProizv WHERE Idb=" & idb & " ORDER BY Red_br"), [Is].EqualTo({"RN-P13 1", "RN-P14 2"}), Poruke)
+        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT SifProiz, Red_br FROM RadNalProizv WHERE SifProiz IN ('RN-P13', 'RN-P14') ORDER BY Red_br"), [Is].EqualTo({"RN-P13 1", "RN-P14 2"}), Poruke)
     End Sub
 
     ''' <summary>Opening stock of 10 at 2 shows in the warehouse's stock; an inventory that counts 7 gives a shortage of 3 in

@@ -40,10 +40,11 @@ Public Class Sesija
         Assert.That(ZDekl.IMEMDB, [Is].EqualTo("MatZ1_" & ZDekl.GODINA), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
-    ''' <summary>Runs a query on one of the company's databases, straight through SqlClient.</summary>
-    Friend Shared Function Upit(baza As String, sql As String) As DataTable
+    ''' <summary>Runs a query on one of the company's databases, straight through SqlClient, with @p0, @p1... taken from vrijednosti.</summary>
+    Friend Shared Function Upit(baza As String, sql As String, ParamArray vrijednosti() As Object) As DataTable
         Dim t As New DataTable
         Using da As New SqlDataAdapter(sql, "Server=" & Server & ";Database=" & baza & ";User Id=sa;Password=lozinka")
+            da.SelectCommand.Parameters.AddRange(vrijednosti.Select(Function(v, i) New SqlParameter("@p" & i, v)).ToArray())
             da.Fill(t)
         End Using
         Return t
