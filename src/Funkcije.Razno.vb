@@ -8,6 +8,18 @@ Partial Module Funkcije
         Return MessageBox.Show("Promjene nisu spremljene. Želite li ipak zatvoriti?", "Nordaza", MessageBoxButtons.YesNo) = DialogResult.No
     End Function
 
+    ''' <summary>Empties the article's values that a lookup of its code hands on (unit, article, spec, price, VAT, measure 1, kind, stock).</summary>
+    Public Sub IsprazniPreslArtikl()
+        preslJed_mj = ""
+        preslArtikl = ""
+        preslSpec = ""
+        preslPC = 0
+        preslStopaPDV = 0
+        preslMjera = 1
+        preslRobUsl = 0
+        PreslStanje = 0
+    End Sub
+
     ''' <summary>
     ''' The retail database holds the same documents as the materials one (TrgKnj, DokStavke,
     ''' InvListe, work orders...), which the forms read from IMEMDB, so it gets the same tables.

@@ -5,15 +5,8 @@ Partial Public Class frmTrebovanje
     Private Sub NadjiSifruURobi(ByVal TValue As Object)
         Dim TRAZIM As Object
 
-        ' A code missing from the list (or blank) gets these empty, not those of the code looked up before it.
-        preslJed_mj = ""
-        preslArtikl = ""
-        preslSpec = ""
-        preslPC = 0
-        preslStopaPDV = 0
-        preslMjera = 1
-        PreslRobUsl = 0
-        PreslStanje = 0
+        ' A code missing from the list (or blank) gets empty values, not those of the code looked up before it.
+        IsprazniPreslArtikl()
         Try
             ' A blank code is not looked up.
             If Trim(TValue) <> "" Then

@@ -343,15 +343,8 @@ Partial Public Class frmTrebovanjeVise
     Private Sub Table3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
     Private Sub NadjiSifruURobi(ByVal TValue As Object)
-        ' A code missing from the list (or blank) gets these empty, not those of the code looked up before it.
-        preslJed_mj = ""
-        preslArtikl = ""
-        preslSpec = ""
-        preslPC = 0
-        preslStopaPDV = 0
-        preslMjera = 1
-        preslRobUsl = 0
-        PreslStanje = 0
+        ' A code missing from the list (or blank) gets empty values, not those of the code looked up before it.
+        IsprazniPreslArtikl()
         Try
             If Trim(TValue) <> "" Then
                 Dim Pozicija
