@@ -141,6 +141,8 @@ Public Class frmPopraviNaN
         dsDataset.Clear()
         Dim Read_str1 = "select * from information_schema.tables"
 
+        ' TConnStr is pointed at the database checked; the program's own is put back at the end.
+        Dim StariConnStr = TConnStr
         TConnStr = SastaviConnStr(CStr(ImeBazeG))
 
         Dim SqLConnection1 As SqlConnection
@@ -178,6 +180,7 @@ Public Class frmPopraviNaN
         Finally
             If reader1 IsNot Nothing Then reader1.Close()
             SqLConnection1.Close()
+            TConnStr = StariConnStr
         End Try
     End Sub
 

@@ -317,6 +317,32 @@ Public Class Godina
         Assert.That(Stupac(malopr, "SELECT name FROM sysobjects WHERE type='U'"), Has.Member("TrgKnj").And.No.Member("Stari"), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    ''' <summary>The year's database checked with Opcije, PopraviNaN, Ispitaj i popravi podatke can then be deleted: the check leaves no connection naming it.</summary>
+    <Test>
+    Public Sub YearCheckedForNaNCanThenBeDeleted()
+        Dim baza = ZDekl.IMEMDB, veza = ZDekl.TConnStr, malopr = "MaloprZ1_" & ZDekl.GODINA
+        If Vrijednost("master", "SELECT COUNT(*) FROM sysdatabases WHERE name='" & malopr & "'") = 0 Then Sesija.Izvrsi("master", "CREATE DATABASE " & malopr)
+        Sesija.Izvrsi(malopr, "CREATE TABLE Stari (Broj int)")
+        Ekran.KadSeOtvori(Of frmOpcije)(Sub(f)
+                                            f.TabControl1.SelectedTab = f.TabPage3 : f.btnPopraviNaN.PerformClick() : f.Button1.PerformClick()
+                                        End Sub)
+        Ekran.KadSeOtvori(Of frmPopraviNaN)(Sub(f)
+                                                f.btnIspitajPopravi.PerformClick() : f.Close()
+                                            End Sub)
+        ' A failed drop leaves the dialog open.
+        Ekran.KadSeOtvori(Of frmBrisiGodinu)(Sub(f)
+                                                 f.btnNastavi.PerformClick() : f.chkUraIra.Checked = False : f.btnBrisi.PerformClick() : f.Close()
+                                             End Sub)
+        Try
+            ZDekl.TMODUL = 6 : ZDekl.IMEMDB = malopr
+            Sesija.Glavna.mnuOpcije.PerformClick()
+            Sesija.Glavna.mnuBrisiGod.PerformClick()
+        Finally
+            ZDekl.IMEMDB = baza : ZDekl.TConnStr = veza
+        End Try
+        Assert.That(Stupac(malopr, "SELECT name FROM sysobjects WHERE type='U'"), Has.Member("TrgKnj").And.No.Member("Stari"), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     ''' <summary>
     ''' A database saved as an XML data file and loaded back is dropped, made again and refilled from
     ''' the file: an article renamed after the save has its old name back, and no row is lost.
