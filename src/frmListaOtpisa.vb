@@ -370,6 +370,7 @@ Public Class frmListaOtpisa
                 drNewRow("Datum") = New Date(GODINA, 1, 1).ToShortDateString
             End If
             drNewRow("RucnaNiv") = 1
+            drNewRow("NV") = 0
             dsListaOtpisa.Tables("TrgKnj").Rows.Add(drNewRow)
             drNewRow.EndEdit()
             SpremiDataSet()
@@ -745,6 +746,7 @@ Public Class frmListaOtpisa
             drNewRow("Datum") = DateValue(DatumD).ToShortDateString
             drNewRow("IdbZPC") = -1
             drNewRow("RucnaNiv") = 1
+            drNewRow("NV") = 0
 
             dsListaOtpisa.Tables("TrgKnj").Rows.Add(drNewRow)
             drNewRow.EndEdit()

@@ -390,6 +390,7 @@ Public Class frmListaPovratnica
                 newRowTrgKnj("Datum") = New Date(ZDekl.GODINA, 1, 1).ToShortDateString
             End If
             newRowTrgKnj("RucnaNiv") = 1
+            newRowTrgKnj("NV") = 0
 
             dsListaPovratnica.Tables("TrgKnj").Rows.Add(newRowTrgKnj)
             newRowTrgKnj.EndEdit()
@@ -773,6 +774,7 @@ Public Class frmListaPovratnica
             newRowTrgKnj("Datum") = DateValue(DDat).ToShortDateString
             newRowTrgKnj("IdbZPC") = -1
             newRowTrgKnj("RucnaNiv") = 1
+            newRowTrgKnj("NV") = 0
             dsListaPovratnica.Tables("TrgKnj").Rows.Add(newRowTrgKnj)
             newRowTrgKnj.EndEdit()
 

@@ -520,6 +520,30 @@ Public Class Dokumenti
         Assert.That(Stanje("DOK17"), [Is].EqualTo(5), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    ''' <summary>Documents added to list L with its menu items menije (Dodaj redak, Ubaci redak), not yet opened, leave the list
+    ''' opening again without an error and with the total of its documents of type tip.</summary>
+    Private Shared Sub DodaniOstavljajuZbroj(Of L As Form)(meni As ToolStripMenuItem, tip As Integer, menije As Func(Of L, MenuItem()))
+        Kad(Of L)(Sub(f)
+                      For Each m In menije(f) : m.PerformClick() : Next
+                      f.Close()
+                  End Sub)
+        meni.PerformClick()
+        Dim ukupno = ""
+        Kad(Of L)(Sub(f)
+                      ukupno = K(f, "lblUkNV").Text
+                      f.Close()
+                  End Sub)
+        meni.PerformClick()
+        Assert.That(Ekran.Poruke, [Is].Empty)
+        Assert.That(ukupno, [Is].EqualTo(Format(CDbl(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(SUM(NV), 0) FROM TrgKnj WHERE Tip=@p0 AND BrSkl=@p1", tip, Dekl.SklBroj).Rows(0)(0)), "Standard")))
+    End Sub
+
+    <Test>
+    Public Sub WriteOffsAndReturnsAddedToTheirListsLeaveTheirTotals()
+        DodaniOstavljajuZbroj(Of frmListaOtpisa)(Sesija.Glavna.mnuOtpis, 14, Function(f) {f.mnuDodaj, f.mnuUbaci})
+        DodaniOstavljajuZbroj(Of frmListaPovratnica)(Sesija.Glavna.mnuPovratnice, 8, Function(f) {f.mnuDodaj, f.mnuUbaci})
+    End Sub
+
     ''' <summary>An issue for one product filled from the norm of a product marked in the products list: a material missing
     ''' from the article list takes no article name from the one before it, and the list of codes under a line keeps its filter.</summary>
     <Test>
