@@ -345,7 +345,7 @@ Partial Public Class frmTFirma
       Pozicija = _findRowJedanPoJedan0(TekSkladiste, "ImeSkl", SkladistaCM, SkladistaDV)
       If Pozicija > -1 Then
         ' ako ima ime skladita
-        SkladistaCM.Position = TPoz
+        SkladistaCM.Position = Pozicija
         DRV = SkladistaCM.Current
         DRow = DRV.Row
         If DRow.Item("Tip") = TTipSkl Then

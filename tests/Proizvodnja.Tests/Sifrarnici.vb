@@ -260,14 +260,19 @@ Public Class Sifrarnici
             Assert.That(Stupac("master", "SELECT name FROM master..sysdatabases"), [Is].SupersetOf({"MatZ" & nova(0) & "_" & ZDekl.GODINA, "UraIraZ" & nova(0) & "_" & ZDekl.GODINA}))
             Assert.That(Stupac("ListeZ" & nova(0), "SELECT ImeFirme FROM Postava"), [Is].EqualTo({"Druga firma"}))
         Finally
-            Kad(Of frmTFirma)(Sub(f) f.btnOK.PerformClick())
-            Kad(Of frmListaFirmi)(Sub(f)
-                                      Dim firme = CType(f.C1TrueDBGrid2.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CInt(r("Rbr"))).ToList()
-                                      f.BindingContext(f.C1TrueDBGrid2.DataSource).Position = firme.IndexOf(rb) : f.btnOtvori.PerformClick()
-                                  End Sub)
-            Sesija.Glavna.mnuFirme.PerformClick()
+            OtvoriFirmu(rb)
         End Try
         Assert.That(CInt(ZDekl.RbFirme), [Is].EqualTo(rb))
+    End Sub
+
+    ''' <summary>Opens the company rb from the company list (Firme, Otvori) and closes its data with OK.</summary>
+    Private Sub OtvoriFirmu(rb As Integer)
+        Kad(Of frmTFirma)(Sub(f) f.btnOK.PerformClick())
+        Kad(Of frmListaFirmi)(Sub(f)
+                                  Dim firme = CType(f.C1TrueDBGrid2.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) CInt(r("Rbr"))).ToList()
+                                  f.BindingContext(f.C1TrueDBGrid2.DataSource).Position = firme.IndexOf(rb) : f.btnOtvori.PerformClick()
+                              End Sub)
+        Sesija.Glavna.mnuFirme.PerformClick()
     End Sub
 
     ''' <summary>Warehouses: with changes enabled a warehouse is added and chosen with OK; it is saved and becomes the current one.</summary>
@@ -289,6 +294,10 @@ Public Class Sifrarnici
             Assert.That(Dekl.SklBroj, [Is].EqualTo(t.Rows(0)("Red_br")))
             Assert.That(ZDekl.GTekKol, [Is].EqualTo("TekKol" & t.Rows(0)("Red_br").ToString()))
             Assert.That(Sesija.Glavna.lblSkladiste.Text, [Is].EqualTo("Glavno"))
+            ' The company opened again (Firme, Otvori) keeps it.
+            OtvoriFirmu(CInt(ZDekl.RbFirme))
+            Provjeri()
+            Assert.That(Dekl.SklBroj, [Is].EqualTo(t.Rows(0)("Red_br")), String.Join(vbLf, Ekran.Poruke))
         Finally
             Dekl.SklBroj = sklBroj : Dekl.TekSkladiste = tekSkl
             OdrediGTekKol(sklBroj)
