@@ -297,6 +297,7 @@ Public Class frmDnevnik
                 IZZUL = "[" & Str(0) & ","
                 IZZUL = IZZUL + Str(1) + ","
                 IZZUL = IZZUL + Str(5) + ","
+                IZZUL = IZZUL + Str(14) + ","
                 IZZUL = IZZUL + Str(8) + ","
                 IZZUL = IZZUL + Str(6) + ","
                 IZZUL = IZZUL + Str(2) + ","

@@ -416,6 +416,18 @@ Public Class Dokumenti
         Primka("DOK4", "5", "2")
         Dokument(Of frmListaOtpisa, frmOtpis)(Sesija.Glavna.mnuOtpis, Sub(f) Stavka(f, "DOK4", "Kolicina", "2"))
         Assert.That(Stanje("DOK4"), [Is].EqualTo(3))
+        ' The journal printed on screen for all documents lists the write-off as its screen does.
+        Dim ispis As New List(Of Object)
+        Kad(Of frmReport)(Sub(f)
+                              ispis.AddRange(Ekran.Prikazano(f).Cast(Of DataRowView).Where(Function(r) r("Sifra") = "DOK4").Select(Function(r) r("Tip")))
+                              f.Button1.PerformClick()
+                          End Sub)
+        Kad(Of frmDnevnik)(Sub(f)
+                               f.btnNaEkran.PerformClick()
+                               f.Close()
+                           End Sub)
+        Sesija.Glavna.mnuDnevnik.PerformClick()
+        Assert.That(ispis, [Is].EquivalentTo({1, 14}))
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 
