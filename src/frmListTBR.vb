@@ -186,7 +186,8 @@ Public Class frmListTBR
 
 
             C1TrueDBGrid1.Focus()
-            ZDekl.PONISTI = False
+            ' A rate added is not one picked: PONISTI False goes back to the caller only from Preslikaj.
+            ZDekl.PONISTI = True
             C1TrueDBGrid1.Col = 0
 
 

@@ -106,7 +106,8 @@ Public Class Sifrarnici
 
     ''' <summary>
     ''' Tax rates: entering the grid's add-new row adds a rate numbered after the last one (RowColChange);
-    ''' its number cannot be typed while its rate is 0 (KeyPress); the rate typed is saved on exit.
+    ''' its number cannot be typed while its rate is 0 (KeyPress); the rate typed is saved when the list is closed
+    ''' with its X, which picks no rate (PONISTI True).
     ''' </summary>
     <Test>
     Public Sub TaxRateAddedFromGridsNewRowIsSaved()
@@ -119,7 +120,7 @@ Public Class Sifrarnici
                                Ekran.Cekaj(Function() f.dsListTbr.Tables(0).Rows.Count > n, 5)
                                tbr = Upisi(g, "Tbr", "9", False)
                                Upisi(g, "StopaPDV", "13")
-                               f.btnIzlaz.PerformClick()
+                               f.Close()
                            End Sub)
         Sesija.Glavna.mnuListaTarifnihBrojeva.PerformClick()
         Provjeri()
@@ -127,6 +128,7 @@ Public Class Sifrarnici
         Assert.That(t.Rows.Count, [Is].EqualTo(1))
         Assert.That(CInt(t.Rows(0)("Tbr")), [Is].EqualTo(prije.Select(Function(x) CInt(x)).DefaultIfEmpty(4).Max() + 1))
         Assert.That(tbr, [Is].EqualTo(CStr(t.Rows(0)("Tbr"))), "the number of a 0 % rate took a key")
+        Assert.That(ZDekl.PONISTI, [Is].True, "the list closed with its X after a rate was added")
     End Sub
 
     ''' <summary>Article groups: a group added with Dodaj, code then name typed in the grid, is saved on exit.</summary>
