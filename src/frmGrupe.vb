@@ -149,7 +149,8 @@ Public Class frmGrupe
             ListGrpCM.Position = ListGrpDV.Count
             C1TrueDBGrid1.Col = 0
             Me.C1TrueDBGrid1.Focus()
-            ZDekl.PONISTI = False
+            ' A group added is not one picked: PONISTI False goes back to the caller only from Preslikaj.
+            ZDekl.PONISTI = True
             C1TrueDBGrid1.Col = 0
         Catch ex As Exception
             MessageBox.Show(ex.Message)

@@ -131,7 +131,7 @@ Public Class Sifrarnici
         Assert.That(ZDekl.PONISTI, [Is].True, "the list closed with its X after a rate was added")
     End Sub
 
-    ''' <summary>Article groups: a group added with Dodaj, code then name typed in the grid, is saved on exit.</summary>
+    ''' <summary>Article groups: a group added with Dodaj, code then name typed in the grid, is saved when the list is closed with its X, which picks no group (PONISTI True).</summary>
     <Test>
     Public Sub ArticleGroupAddedInGridIsSaved()
         Kad(Of frmGrupe)(Sub(f)
@@ -139,11 +139,12 @@ Public Class Sifrarnici
                              f.btnDodaj.PerformClick()
                              Upisi(f.C1TrueDBGrid1, "Sifra", "G7")
                              Upisi(f.C1TrueDBGrid1, "Naziv", "Vijci")
-                             f.btnIzlaz.PerformClick()
+                             f.Close()
                          End Sub)
         Sesija.Glavna.mnuListaGrupa.PerformClick()
         Provjeri()
         Assert.That(Stupac(ZDekl.IMELISTMDB, "SELECT Naziv FROM ListGrp WHERE Sifra = 'G7'"), [Is].EqualTo({"Vijci"}))
+        Assert.That(ZDekl.PONISTI, [Is].True, "the list closed with its X after a group was added")
     End Sub
 
     ''' <summary>Employees: an employee added with Dodaj gets the next number and id; the name and code typed are saved.</summary>
