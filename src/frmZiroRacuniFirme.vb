@@ -79,7 +79,8 @@ Public Class frmZiroRacuniFirme
             lblRB.Text = ZDekl.RbFirme
             lblFirma.Text = ZDekl.ime_firme
 
-            ZDekl.PONISTI = False
+            ' Opens as given up (PONISTI True), which the window's X leaves as it is; Preslikaj answers the pick.
+            ZDekl.PONISTI = True
 
             Prevedi(Me, 0, ZDekl.JEZIK)
             SrediDugmadImages(Me)
@@ -147,7 +148,8 @@ Public Class frmZiroRacuniFirme
             ZiroRacuniFirmeCM.Position = ZiroRacuniFirmeDV.Count
             C1TrueDBGrid1.Col = 1
             C1TrueDBGrid1.Focus()
-            ZDekl.PONISTI = False
+            ' An account added is not one picked: PONISTI False goes back to the caller only from Preslikaj.
+            ZDekl.PONISTI = True
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -213,7 +215,7 @@ Public Class frmZiroRacuniFirme
                 End If
                 If row = vrow Then
                     DodajRed()
-                    If ZDekl.PONISTI = True Then
+                    If ZiroRacuniFirmeDV.Count = vrow Then 'no row added
                         C1TrueDBGrid1.MarqueeStyle = C1.Win.C1TrueDBGrid.MarqueeEnum.HighlightCell
                         C1TrueDBGrid1.Splits(0, 0).DisplayColumns("ZirRacun").Locked = True
                         btnBrisi.Enabled = False

@@ -328,6 +328,37 @@ Public Class Sifrarnici
         Assert.That(ZDekl.PONISTI, [Is].EqualTo(True), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
+    ''' <summary>
+    ''' The company's bank accounts (the company card's Žiro račun button) closed with its X pick none (PONISTI True),
+    ''' also once an account is added in the grid's new row, so the card keeps its own account; the account typed is saved.
+    ''' </summary>
+    <Test>
+    Public Sub CompanyAccountListClosedWithItsXPicksNone()
+        Dim ponisti As New List(Of Object), brisi = False
+        For Each dodaj In {False, True}
+            Kad(Of frmZiroRacuniFirme)(Sub(f)
+                                           If dodaj Then
+                                               Dim g = f.C1TrueDBGrid1, n = f.dsZiroRacuniFirme.Tables(0).Rows.Count
+                                               f.chkOmogIzmj.Checked = True
+                                               g.Row = CType(g, DataGridView).NewRowIndex
+                                               Ekran.Cekaj(Function() f.dsZiroRacuniFirme.Tables(0).Rows.Count > n, 5)
+                                               brisi = f.btnBrisi.Enabled
+                                               Upisi(g, "ZirRacun", "2360000-1101234565")
+                                           End If
+                                           f.Close()
+                                       End Sub)
+            ZDekl.PRESLIKAJ = False
+            Using f As New frmZiroRacuniFirme
+                f.ShowDialog()
+            End Using
+            Provjeri()
+            ponisti.Add(ZDekl.PONISTI)
+        Next
+        Assert.That(ponisti, [Is].EqualTo({True, True}), String.Join(vbLf, Ekran.Poruke))
+        Assert.That(brisi, "Briši stays enabled on the account added")
+        Assert.That(Sesija.Upit(ZDekl.IMELISTMDB, "SELECT RbFirme FROM ZiroRacuniFirme WHERE ZirRacun = @p0", "2360000-1101234565").Rows.Count, [Is].EqualTo(1))
+    End Sub
+
     ''' <summary>A new business year from the menu creates that year's module and URA/IRA databases; switching back keeps them.</summary>
     <Test>
     Public Sub NewBusinessYearCreatesItsDatabases()
