@@ -269,6 +269,7 @@ Public Class frmGrupe
     End Sub
 
     Private Sub btnPreslikaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreslikaj.Click
+        If ListGrpDV.Count = 0 Then Exit Sub
         ZDekl.PONISTI = False
         Dim rv As DataRowView
         rv = ListGrpCM.Current

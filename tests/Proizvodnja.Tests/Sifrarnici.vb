@@ -131,10 +131,12 @@ Public Class Sifrarnici
         Assert.That(ZDekl.PONISTI, [Is].True, "the list closed with its X after a rate was added")
     End Sub
 
-    ''' <summary>Article groups: a group added with Dodaj, code then name typed in the grid, is saved when the list is closed with its X, which picks no group (PONISTI True).</summary>
+    ''' <summary>Article groups: Preslikaj on the empty list picks nothing; a group added with Dodaj, code then name typed in the grid, is saved when the list is closed with its X, which picks no group (PONISTI True).</summary>
     <Test>
     Public Sub ArticleGroupAddedInGridIsSaved()
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "DELETE FROM ListGrp")
         Kad(Of frmGrupe)(Sub(f)
+                             f.btnPreslikaj.PerformClick()
                              f.chkOmogIzmj.Checked = True
                              f.btnDodaj.PerformClick()
                              Upisi(f.C1TrueDBGrid1, "Sifra", "G7")
