@@ -208,7 +208,8 @@ Public Class frmValute
 
             C1TrueDBGrid1.Col = 1
             C1TrueDBGrid1.Focus()
-            ZDekl.PONISTI = False
+            ' A currency added is not one picked: PONISTI False goes back to the caller only from Prikaži and Preslikaj.
+            ZDekl.PONISTI = True
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -268,7 +269,7 @@ Public Class frmValute
 
             If CrRow = MaxCount Then 'zadnje koji ima prazan Art_naziv
                 DodajRed()
-                If ZDekl.PONISTI = True Then
+                If dv.Count = MaxCount Then 'no row added
                     C1TrueDBGrid1.MarqueeStyle = MarqueeEnum.HighlightCell
                     C1TrueDBGrid1.Splits(0, 0).DisplayColumns("Valuta").Locked = True
                     btnBrisi.Enabled = False

@@ -191,8 +191,8 @@ Public Class Sifrarnici
     ''' Exchange rates: in the price recalculation's currency list, Prikaži opens the rates of the
     ''' chosen currency; a rate row added with Dodaj and its three rates typed are saved, and Preslikaj
     ''' on the cell of the first rate hands that rate and the currency to the recalculation. The
-    ''' currency list closed with its X, and Preslikaj on a currency without rates, pick nothing: the
-    ''' currency and the rate typed since stay.
+    ''' currency list closed with its X (after a currency is added with Dodaj), and Preslikaj on a
+    ''' currency without rates, pick nothing: the currency and the rate typed since stay.
     ''' </summary>
     <Test>
     Public Sub ExchangeRatePickedInItsCellGoesToThePriceRecalculation()
@@ -209,6 +209,8 @@ Public Class Sifrarnici
         Kad(Of frmValute)(Sub(f)
                               otvorena += 1
                               If valute(otvorena - 1) = "" Then
+                                  f.btnDodaj.PerformClick()
+                                  Upisi(f.C1TrueDBGrid1, "Valuta", "CHF")
                                   f.Close()
                                   Return
                               End If
