@@ -248,6 +248,8 @@ Partial Public Class frmPredatnica
                 RobaCM.Position = tr
                 Dim RCMC As DataRowView = RobaCM.Current
                 Dim rw As DataRow = RCMC.Row
+                ' The note leaves the stock of its own warehouse as it is: what goes back is the article's own.
+                ZDekl.PreslStanje = rw.Item(ZDekl.GTekKol) : ZDekl.PreslPSaldo = rw.Item(ZDekl.GTekSaldP) : ZDekl.PreslNSaldo = rw.Item(ZDekl.GTekSaldN)
                 rw.Item(ZDekl.GTekKol) = ZDekl.PreslStanje
                 rw.Item(ZDekl.GTekSaldP) = ZDekl.PreslPSaldo
                 rw.Item(ZDekl.GTekSaldN) = ZDekl.PreslNSaldo

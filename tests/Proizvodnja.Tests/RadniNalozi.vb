@@ -119,6 +119,7 @@ Public Class RadniNalozi
             f.btnOK.PerformClick()
         End Sub)
         Ekran.KadSeOtvori(Of frmListaPredatnica)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Idb", Sesija.Upit(ZDekl.IMEMDB, "SELECT Idb FROM Predatnice WHERE Sifra='RN-P2'").Rows(0)(0))
             f.btnOtvori.PerformClick()
             f.Close()
         End Sub)
@@ -147,6 +148,28 @@ Public Class RadniNalozi
         End Sub)
         Assert.That(Redovi("ROBZ" & ZDekl.RbFirme & "_" & ZDekl.GODINA, "SELECT Ulaz, NV FROM DokStavke WHERE Sifra='RN-P12'"), [Is].EqualTo({"5 150"}), Poruke)
         Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT TekKol" & prodaja & " FROM Roba WHERE Sifra='RN-P12'"), [Is].EqualTo({"5"}), Poruke)
+    End Sub
+
+    ''' <summary>A hand-over note whose lines are all deleted (Briši sve retke) is saved with OK and leaves the products' stock
+    ''' in the note's own warehouse as it was.</summary>
+    <Test>
+    Public Sub HandOverNoteClearedOfAllLinesLeavesTheirStockHere()
+        Artikl("RN-P16", "Klupa", 1, 3, 40)
+        Artikl("RN-P17", "Stolac", 1)
+        Dim prodaja = ProdajnoSkladiste()
+        Dim idb = ListaniRadniNalog("RN-P16")
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO RadNalProizv (Idb, Red_br, SifProiz, Naziv, Kolicina, BrKomIzd, BrKomSkl, UkRNPVr) VALUES (@p0, 2, 'RN-P17', 'Stolac', 2, 0, 0, 60)", idb)
+        Dim otvorena = True
+        NovaPredatnica(prodaja, idb, Sub(f)
+            f.Button1.PerformClick()
+            f.btnListaRN.PerformClick()
+            f.btnBrisiretke.PerformClick()
+            f.btnOK.PerformClick()
+            otvorena = f.Visible
+            If otvorena Then f.btnOdustani.PerformClick()
+        End Sub)
+        Assert.That(otvorena, [Is].False, Poruke)
+        Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT TekKol" & Skl & ", TekSaldN" & Skl & " FROM Roba WHERE Sifra='RN-P16'"), [Is].EqualTo({"3 120"}), Poruke)
     End Sub
 
     ''' <summary>A work order for one product, put into the list of its products by frmSrediViseProizv, takes another product in
