@@ -424,11 +424,11 @@ Public Class frmListaInventura
                     Drv6.Delete()
                 Next
                 InvListeDV.RowFilter = U
-                NOMERTE = _findRowJedanPoJedan0(ZDekl.IDB, "IdOtp", InvListeCM, InvListeDV)
+                NOMERTE = _findRowJedanPoJedan0(ZDekl.IDB, "IdOtp", UraIraCM, UraIraDV)
                 If NOMERTE > -1 Then
                     Dim Drv4 As DataRowView, Reset As DataRow
-                    InvListeCM.Position = NOMERTE
-                    Drv4 = InvListeCM.Current
+                    UraIraCM.Position = NOMERTE
+                    Drv4 = UraIraCM.Current
                     Reset = Drv4.Row
                     Reset("IdOtp") = -1
                     Reset.EndEdit()

@@ -275,6 +275,37 @@ Public Class RadniNalozi
         Assert.That(prikazan, [Is].EqualTo((idb + 1).ToString()), Poruke)
     End Sub
 
+    ''' <summary>An inventory deleted from the list (context menu Briši), while another warehouse has an inventory list,
+    ''' gives its article back the stock from before it.</summary>
+    <Test>
+    Public Sub DeletedInventoryGivesBackTheStockBeforeIt()
+        Artikl("RN-M9", "Zakovica", 0, 10, 2)
+        ' A receipt of its 10 pieces on the 2nd of January.
+        Dim primka = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT COALESCE(MAX(Idb), 0) + 1 FROM TrgKnj").Rows(0)(0)), dan = New Date(CInt(ZDekl.GODINA), 1, 2)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO TrgKnj (Idb, Tip, BrSkl, RbTK, Opis, Datum) VALUES (@p0, 1, @p1, 0, 'Primka', @p2)", primka, Skl, dan)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO DokStavke (Idb, Ids, Tip, BrSkl, RbTK, Datum, Sifra, Naziv, Jed_mj, StopaPDV, Mjera, Kolicina, NC, PC, NV, PV, Ulaz, Izlaz, Stanje, NSaldo, PSaldo) " &
+                      "VALUES (@p0, '1', 1, @p1, 0, @p2, 'RN-M9', 'Zakovica', 'kom', 0, 1, 10, 2, 2, 20, 20, 10, 0, 10, 20, 20)", primka, Skl, dan)
+        Ekran.KadSeOtvori(Of frmInventura)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Sifra", "RN-M9")
+            Upisi(f.C1TrueDBGrid1, "InvStanje", "7")
+            f.btnOK.PerformClick()
+        End Sub)
+        Ekran.KadSeOtvori(Of frmListaInventura)(Sub(f)
+            f.btnNova.PerformClick()
+            f.Close()
+        End Sub)
+        Sesija.Glavna.mnuInvent.PerformClick()
+        Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT MAX(Idb) FROM TrgKnj WHERE Tip=16 AND BrSkl=@p0", Skl).Rows(0)(0))
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO InvListe (BrSkl, Idb, Red_br, Sifra, InvStanje) VALUES (@p0, @p1, 1, 'RN-M9', 4)", Skl + 1, idb + 1)
+        Ekran.KadSeOtvori(Of frmListaInventura)(Sub(f)
+            Redak(f.C1TrueDBGrid1, "Idb", idb)
+            f.mnuBrisi.PerformClick()
+            f.Close()
+        End Sub)
+        Sesija.Glavna.mnuInvent.PerformClick()
+        Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT TekKol" & Skl & " FROM Roba WHERE Sifra='RN-M9'"), [Is].EqualTo({"10"}), Poruke)
+    End Sub
+
     ''' <summary>A material's code is refused as a work order's product, and the order given up on entry leaves nothing.</summary>
     <Test>
     Public Sub WorkOrderRefusesAMaterialAsProductAndLeavesNothingWhenGivenUp()
