@@ -411,7 +411,7 @@ Public Class frmListaInventura
                 Next
                 '-------------------------------
                 U = InvListeDV.RowFilter
-                InvListeDV.RowFilter = "Idb = " + Str(ZDekl.IDB)
+                InvListeDV.RowFilter = "Idb = " + Str(ZDekl.IDB) + " AND BrSkl=" + Str(Dekl.SklBroj)
                 For i = 0 To InvListeDV.Count - 1
                     Dim Drv6 As DataRowView
                     Drv6 = InvListeCM.Current
@@ -514,7 +514,7 @@ Public Class frmListaInventura
                         DokStavkeDV.RowFilter = Q
                         '--------------------------
                         Q = InvListeDV.RowFilter
-                        InvListeDV.RowFilter = "Idb = " + Str(PPIDB)
+                        InvListeDV.RowFilter = "Idb = " + Str(PPIDB) + " AND BrSkl=" + Str(Dekl.SklBroj)
                         For j = 0 To InvListeDV.Count - 1
                             Dim Drv6 As DataRowView
                             Drv6 = InvListeCM.Current

@@ -275,8 +275,8 @@ Public Class RadniNalozi
         Assert.That(prikazan, [Is].EqualTo((idb + 1).ToString()), Poruke)
     End Sub
 
-    ''' <summary>An inventory deleted from the list (context menu Briši), while another warehouse has an inventory list,
-    ''' gives its article back the stock from before it.</summary>
+    ''' <summary>An inventory deleted from the list (context menu Briši) gives its article back the stock from before it
+    ''' and leaves the list of another warehouse's inventory of the same ID number.</summary>
     <Test>
     Public Sub DeletedInventoryGivesBackTheStockBeforeIt()
         Artikl("RN-M9", "Zakovica", 0, 10, 2)
@@ -296,7 +296,7 @@ Public Class RadniNalozi
         End Sub)
         Sesija.Glavna.mnuInvent.PerformClick()
         Dim idb = CInt(Sesija.Upit(ZDekl.IMEMDB, "SELECT MAX(Idb) FROM TrgKnj WHERE Tip=16 AND BrSkl=@p0", Skl).Rows(0)(0))
-        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO InvListe (BrSkl, Idb, Red_br, Sifra, InvStanje) VALUES (@p0, @p1, 1, 'RN-M9', 4)", Skl + 1, idb + 1)
+        Sesija.Izvrsi(ZDekl.IMEMDB, "INSERT INTO InvListe (BrSkl, Idb, Red_br, Sifra, InvStanje) VALUES (@p0, @p1, 1, 'RN-M9', 4)", Skl + 1, idb)
         Ekran.KadSeOtvori(Of frmListaInventura)(Sub(f)
             Redak(f.C1TrueDBGrid1, "Idb", idb)
             f.mnuBrisi.PerformClick()
@@ -304,6 +304,7 @@ Public Class RadniNalozi
         End Sub)
         Sesija.Glavna.mnuInvent.PerformClick()
         Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT TekKol" & Skl & " FROM Roba WHERE Sifra='RN-M9'"), [Is].EqualTo({"10"}), Poruke)
+        Assert.That(Redovi(ZDekl.IMEMDB, "SELECT BrSkl FROM InvListe WHERE Sifra='RN-M9'"), [Is].EqualTo({(Skl + 1).ToString()}), Poruke)
     End Sub
 
     ''' <summary>A material's code is refused as a work order's product, and the order given up on entry leaves nothing.</summary>
