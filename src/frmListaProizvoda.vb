@@ -894,7 +894,7 @@ Public Class frmListaProizvoda
         RefreshTable(dsRobList, "Roba", TConnStr3, IMELISTMDB, StrSQLListe(1))
 
         Dim KOJI
-        KOJI = Funkcije._findRowJedanPoJedan0(Dekl.preslSifra, "Sifra", RobaCM, RobaDV)
+        KOJI = Funkcije._findRowJedanPoJedan0(ZDekl.preslSifraNorm, "Sifra", RobaCM, RobaDV)
         RobaCM.Position = KOJI
         dvR = RobaCM.Current
         drR = dvR.Row

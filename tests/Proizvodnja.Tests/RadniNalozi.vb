@@ -38,12 +38,14 @@ Public Class RadniNalozi
         SkladisneFunkcije.OdrediGTekKol(Dekl.SklBroj)
     End Sub
 
-    ''' <summary>A product added in the products list gets a norm, and a work order for 3 of it lists the norm's materials (one
+    ''' <summary>A product added in the products list gets a norm and is marked a finished product (GotProizv 0), though
+    ''' another product comes before it in the list, and a work order for 3 of it lists the norm's materials (one
     ''' whose code has an apostrophe) at 3 times their norm, and keeps a description longer than 30 characters, as its box
     ''' takes up to 100.</summary>
     <Test>
     Public Sub WorkOrderTakesTheMaterialsOfTheProductsNorm()
         Artikl("RN-M1", "Lim", 0)
+        Artikl("RN-P0", "Vrata", 1)
         Ekran.KadSeOtvori(Of fmTipArtikla)(Sub(f)
             f.btnDodaj.PerformClick()
             Upisi(f.C1TrueDBGrid1, "Sifra", "RN-M1")
@@ -60,6 +62,7 @@ Public Class RadniNalozi
         End Sub)
         Sesija.Glavna.mnuListaProizvoda.PerformClick()
         Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT Sifra, Kolicina FROM Normativ WHERE SifrNorm='RN-P1'"), [Is].EqualTo({"RN-M1 2"}), Poruke)
+        Assert.That(Redovi(ZDekl.IMELISTMDB, "SELECT GotProizv FROM Roba WHERE Sifra='RN-P1'"), [Is].EqualTo({"0"}), Poruke)
         Artikl("RN-M'1", "Cijev 1/2'", 0)
         Sesija.Izvrsi(ZDekl.IMELISTMDB, "INSERT INTO Normativ (Red_br, SifrNorm, Sifra, Naziv, Jed_mj, Kolicina) VALUES (2, 'RN-P1', @p0, 'Cijev', 'kom', 1)", "RN-M'1")
         Ekran.KadSeOtvori(Of frmRadniNalogVise)(Sub(f)
