@@ -789,7 +789,7 @@ Public Class fmTipArtikla
         End If
 
         ZDekl.dsRPT = dsTipArtikla
-        ZDekl.ReportFormula = "{Normativ.SifrNorm} = '" & ZDekl.preslSifraNorm & "'"
+        ZDekl.ReportFormula = "{Normativ.SifrNorm} = '" & Replace(ZDekl.preslSifraNorm, "'", "''") & "'"
         If DEST = 0 Then
             stampajReportNaEkran(ZDekl.OBLIK)
         Else

@@ -625,8 +625,8 @@ Public Class frmIzbArt
                 Dim FRMDataRV As DataRowView
                 FRMDataRV = RobaDV.Item(RedBr)
                 m = FRMDataRV.Item("Sifra")
-                strRPSifre = strRPSifre + "'" + m + "',"
-                p = p + "'" + m + "',"
+                strRPSifre = strRPSifre + "'" + Replace(Convert.ToString(m), "'", "''") + "',"
+                p = p + "'" + Replace(Convert.ToString(m), "'", "''") + "',"
                 strDnevnikArt = strDnevnikArt + " " + m + ","
                 SQLDnevnikArt = SQLDnevnikArt + "'" + Replace(Convert.ToString(m), "'", "''") + "',"
             Next
@@ -649,8 +649,8 @@ Public Class frmIzbArt
             For Each FRMDataRV In RobaDV
                 FrmDR = FRMDataRV.Row
                 m = FrmDR.Item("Sifra")
-                strRPSifre = strRPSifre + "'" + m + "',"
-                p = p + "'" + m + "',"
+                strRPSifre = strRPSifre + "'" + Replace(Convert.ToString(m), "'", "''") + "',"
+                p = p + "'" + Replace(Convert.ToString(m), "'", "''") + "',"
             Next
             strRPSifre = Strings.Left(strRPSifre, Len(strRPSifre) - 1)
             strRPSifre = strRPSifre + "]"
@@ -661,8 +661,8 @@ Public Class frmIzbArt
                 FRMDataRV1 = RobaCM.Current
                 preslSifra = FRMDataRV1.Item("Sifra")
                 SQLDnevnikArt = " AND Sifra = '" + Replace(Convert.ToString(preslSifra), "'", "''") + "'"
-                SQLRPDnevnikArt = " AND {DokStavke.Sifra} = '" + preslSifra + "'"
-                SQLRPDnevnikArt2 = " AND {RnStavke.Sifra} = '" + preslSifra + "'"
+                SQLRPDnevnikArt = " AND {DokStavke.Sifra} = '" + Replace(Convert.ToString(preslSifra), "'", "''") + "'"
+                SQLRPDnevnikArt2 = " AND {RnStavke.Sifra} = '" + Replace(Convert.ToString(preslSifra), "'", "''") + "'"
                 strDnevnikArt = preslSifra
             Else
                 SQLDnevnikArt = ""

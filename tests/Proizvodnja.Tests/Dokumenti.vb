@@ -54,8 +54,8 @@ Public Class Dokumenti
 
     ''' <summary>An article without stock, as the article list stores it (robUsl 0: a service).</summary>
     Private Shared Sub Artikl(sifra As String, Optional robUsl As Integer = 1, Optional normativ As Integer = 0)
-        Liste("INSERT INTO Roba (Rb,Sifra,Naziv,Artikl,Spec,BarKod,Jed_mj,SifraGrupe,PC,MPC,PCVal,Mjera,StopaPDV,PCsaPDV,TipPoreza,MinKol,Proizvodac,RobUsl,Normativ,GotProizv,Oznaka," &
-            ZDekl.GTekKol & "," & ZDekl.GTekSaldN & "," & ZDekl.GTekSaldP & ") VALUES (900,'" & sifra & "','Vijak " & sifra & "','Vijak','M8','','kom','',2,2.5,0,1,25,2.5,'0',0,''," & robUsl & "," & normativ & ",0,0,0,0,0)")
+        Sesija.Upit(ZDekl.IMELISTMDB, "INSERT INTO Roba (Rb,Sifra,Naziv,Artikl,Spec,BarKod,Jed_mj,SifraGrupe,PC,MPC,PCVal,Mjera,StopaPDV,PCsaPDV,TipPoreza,MinKol,Proizvodac,RobUsl,Normativ,GotProizv,Oznaka," &
+            ZDekl.GTekKol & "," & ZDekl.GTekSaldN & "," & ZDekl.GTekSaldP & ") VALUES (900,@p0,@p1,'Vijak','M8','','kom','',2,2.5,0,1,25,2.5,'0',0,''," & robUsl & "," & normativ & ",0,0,0,0,0)", sifra, "Vijak " & sifra)
     End Sub
 
     ''' <summary>As Ekran.KadSeOtvori; a failing action closes its form and fails the test.</summary>
@@ -244,6 +244,27 @@ Public Class Dokumenti
         ' The issue is valued at the average purchase price: (10 * 1.5 + 4 * 2) / 14.
         Assert.That(CDbl(Baza("SELECT NV FROM DokStavke WHERE Sifra='DOK1' AND Tip=23").Rows(0)(0)), [Is].EqualTo(6 * 23 / 14).Within(0.0001))
         Assert.That(Ekran.Poruke, [Is].Empty)
+    End Sub
+
+    ''' <summary>The stock cards printed on screen from the card picker (Kartice, Na ekran, no article marked) show the lines
+    ''' of its articles, also while one of their codes has an apostrophe.</summary>
+    <Test>
+    Public Sub StockCardsPrintedFromThePickerTakeACodeWithAnApostrophe()
+        Artikl("DOK'18") : Artikl("DOK19")
+        Primka("DOK19", "3", "2")
+        Dim ispis As New List(Of String)
+        Kad(Of frmReport)(Sub(f)
+                              ispis.AddRange(Ekran.Prikazano(f).Cast(Of DataRowView).Where(Function(r) r("Sifra").Equals("DOK19")).Select(Function(r) $"{r("Tip")} {r("Kolicina")}"))
+                              f.Button1.PerformClick()
+                          End Sub)
+        Kad(Of frmIzbArt)(Sub(f)
+                              f.btnNaEkran.PerformClick()
+                              f.Close()
+                          End Sub)
+        Sesija.Glavna.mnuKartice.PerformClick()
+        ' The code with the apostrophe goes again, as the year closing's filters (frmZakljucak) do not take one yet.
+        Sesija.Izvrsi(ZDekl.IMELISTMDB, "DELETE FROM Roba WHERE Sifra=@p0", "DOK'18")
+        Assert.That(ispis, [Is].EqualTo({"1 3"}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
     <Test>
