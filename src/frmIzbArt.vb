@@ -351,6 +351,8 @@ Public Class frmIzbArt
 
     Private Sub button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button4.Click
         SQLDnevnikArt = ""
+        SQLRPDnevnikArt = ""
+        strDnevnikArt = ""
         DUGME = False
         Me.Close()
 

@@ -686,6 +686,36 @@ Public Class Dokumenti
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 
+    ''' <summary>An article picked out for the journal, then given up in its picker (Izlaz), leaves the journal's printout,
+    ''' as its screen, at all articles.</summary>
+    <Test>
+    Public Sub JournalPrintoutDropsAnArticleGivenUpInThePicker()
+        Artikl("DOK20") : Artikl("DOK21")
+        Primka("DOK20", "5", "2")
+        Dim puta = 0, ispis As New List(Of Object)
+        Kad(Of frmIzbArt)(Sub(f)
+                              puta += 1
+                              f.C1TrueDBGrid1.Row = CType(f.C1TrueDBGrid1.DataSource, DataView).Find("DOK21")
+                              If puta = 1 Then f.btnPreslikaj.PerformClick() Else f.button4.PerformClick()
+                          End Sub)
+        Kad(Of frmIzdvajanjaDnevnik)(Sub(f)
+                                         f.btnArtikli.PerformClick()
+                                         f.btnArtikli.PerformClick()
+                                         f.btnPreslikaj.PerformClick()
+                                     End Sub)
+        Kad(Of frmReport)(Sub(f)
+                              ispis.AddRange(Ekran.Prikazano(f).Cast(Of DataRowView).Where(Function(r) r("Sifra").Equals("DOK20")).Select(Function(r) r("Kolicina")))
+                              f.Button1.PerformClick()
+                          End Sub)
+        Kad(Of frmDnevnik)(Sub(f)
+                               f.btnIzdvajanja.PerformClick()
+                               f.btnNaEkran.PerformClick()
+                               f.Close()
+                           End Sub)
+        Sesija.Glavna.mnuDnevnik.PerformClick()
+        Assert.That(ispis, [Is].EqualTo({5}), String.Join(vbLf, Ekran.Poruke))
+    End Sub
+
     ''' <summary>Document types picked with none ticked and that window then closed leave the journal's selection at all documents.</summary>
     <Test>
     Public Sub JournalWithNoDocumentTypeTickedShowsAllDocuments()
