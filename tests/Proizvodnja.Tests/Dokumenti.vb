@@ -178,6 +178,23 @@ Public Class Dokumenti
                                                                                    End Sub)
     End Sub
 
+    ''' <summary>The rows of the article sifra, as redak gives them, in the report that window F, opened with meni, shows with
+    ''' Na ekran after priprema.</summary>
+    Private Shared Function NaEkranu(Of F As Form)(meni As ToolStripMenuItem, sifra As String, redak As Func(Of DataRowView, Object), Optional priprema As Action(Of F) = Nothing) As List(Of Object)
+        Dim ispis As New List(Of Object)
+        Kad(Of frmReport)(Sub(r)
+                              ispis.AddRange(Ekran.Prikazano(r).Cast(Of DataRowView).Where(Function(v) v("Sifra").Equals(sifra)).Select(redak))
+                              r.Button1.PerformClick()
+                          End Sub)
+        Kad(Of F)(Sub(w)
+                      priprema?.Invoke(w)
+                      K(w, "btnNaEkran").PerformClick()
+                      w.Close()
+                  End Sub)
+        meni.PerformClick()
+        Return ispis
+    End Function
+
     ''' <summary>Opens from list L the last saved document D of type tip with the article's line, changes allowed, deletes that line with Briši red and saves.</summary>
     Private Shared Sub BrisiRedak(Of L As Form, D As Form)(meni As ToolStripMenuItem, tip As Integer, sifra As String)
         Dim idb = Sesija.Upit(ZDekl.IMEMDB, "SELECT MAX(Idb) FROM DokStavke WHERE Tip=@p0 AND Sifra=@p1", tip, sifra).Rows(0)(0)
@@ -252,16 +269,7 @@ Public Class Dokumenti
     Public Sub StockCardsPrintedFromThePickerTakeACodeWithAnApostrophe()
         Artikl("DOK'18") : Artikl("DOK19")
         Primka("DOK19", "3", "2")
-        Dim ispis As New List(Of String)
-        Kad(Of frmReport)(Sub(f)
-                              ispis.AddRange(Ekran.Prikazano(f).Cast(Of DataRowView).Where(Function(r) r("Sifra").Equals("DOK19")).Select(Function(r) $"{r("Tip")} {r("Kolicina")}"))
-                              f.Button1.PerformClick()
-                          End Sub)
-        Kad(Of frmIzbArt)(Sub(f)
-                              f.btnNaEkran.PerformClick()
-                              f.Close()
-                          End Sub)
-        Sesija.Glavna.mnuKartice.PerformClick()
+        Dim ispis = NaEkranu(Of frmIzbArt)(Sesija.Glavna.mnuKartice, "DOK19", Function(r) $"{r("Tip")} {r("Kolicina")}")
         ' The code with the apostrophe goes again, as the year closing's filters (frmZakljucak) do not take one yet.
         Sesija.Izvrsi(ZDekl.IMELISTMDB, "DELETE FROM Roba WHERE Sifra=@p0", "DOK'18")
         Assert.That(ispis, [Is].EqualTo({"1 3"}), String.Join(vbLf, Ekran.Poruke))
@@ -438,17 +446,7 @@ Public Class Dokumenti
         Dokument(Of frmListaOtpisa, frmOtpis)(Sesija.Glavna.mnuOtpis, Sub(f) Stavka(f, "DOK4", "Kolicina", "2"))
         Assert.That(Stanje("DOK4"), [Is].EqualTo(3))
         ' The journal printed on screen for all documents lists the write-off as its screen does.
-        Dim ispis As New List(Of Object)
-        Kad(Of frmReport)(Sub(f)
-                              ispis.AddRange(Ekran.Prikazano(f).Cast(Of DataRowView).Where(Function(r) r("Sifra") = "DOK4").Select(Function(r) r("Tip")))
-                              f.Button1.PerformClick()
-                          End Sub)
-        Kad(Of frmDnevnik)(Sub(f)
-                               f.btnNaEkran.PerformClick()
-                               f.Close()
-                           End Sub)
-        Sesija.Glavna.mnuDnevnik.PerformClick()
-        Assert.That(ispis, [Is].EquivalentTo({1, 14}))
+        Assert.That(NaEkranu(Of frmDnevnik)(Sesija.Glavna.mnuDnevnik, "DOK4", Function(r) r("Tip")), [Is].EquivalentTo({1, 14}))
         Assert.That(Ekran.Poruke, [Is].Empty)
     End Sub
 
@@ -692,7 +690,7 @@ Public Class Dokumenti
     Public Sub JournalPrintoutDropsAnArticleGivenUpInThePicker()
         Artikl("DOK20") : Artikl("DOK21")
         Primka("DOK20", "5", "2")
-        Dim puta = 0, ispis As New List(Of Object)
+        Dim puta = 0
         Kad(Of frmIzbArt)(Sub(f)
                               puta += 1
                               f.C1TrueDBGrid1.Row = CType(f.C1TrueDBGrid1.DataSource, DataView).Find("DOK21")
@@ -703,16 +701,7 @@ Public Class Dokumenti
                                          f.btnArtikli.PerformClick()
                                          f.btnPreslikaj.PerformClick()
                                      End Sub)
-        Kad(Of frmReport)(Sub(f)
-                              ispis.AddRange(Ekran.Prikazano(f).Cast(Of DataRowView).Where(Function(r) r("Sifra").Equals("DOK20")).Select(Function(r) r("Kolicina")))
-                              f.Button1.PerformClick()
-                          End Sub)
-        Kad(Of frmDnevnik)(Sub(f)
-                               f.btnIzdvajanja.PerformClick()
-                               f.btnNaEkran.PerformClick()
-                               f.Close()
-                           End Sub)
-        Sesija.Glavna.mnuDnevnik.PerformClick()
+        Dim ispis = NaEkranu(Of frmDnevnik)(Sesija.Glavna.mnuDnevnik, "DOK20", Function(r) r("Kolicina"), Sub(f) f.btnIzdvajanja.PerformClick())
         Assert.That(ispis, [Is].EqualTo({5}), String.Join(vbLf, Ekran.Poruke))
     End Sub
 

@@ -37,6 +37,25 @@ Public Class Godina
         Return Stupac(baza, sql).FirstOrDefault()
     End Function
 
+    ''' <summary>Makes the retail year's database (MaloprZ1, unless another test left it) with a table Stari in it, and runs
+    ''' koraci with it as the module's database (TMODUL 6), Briši godinu going on with Nastavi and Briši (a failed drop
+    ''' leaves the dialog open); the module's database and connection are put back after. Returns its name.</summary>
+    Private Shared Function UMaloprodaji(koraci As Action(Of String)) As String
+        Dim baza = ZDekl.IMEMDB, veza = ZDekl.TConnStr, malopr = "MaloprZ1_" & ZDekl.GODINA
+        If Sesija.Upit("master", "SELECT name FROM sysdatabases WHERE name=@p0", malopr).Rows.Count = 0 Then Sesija.Izvrsi("master", "CREATE DATABASE " & malopr)
+        Sesija.Izvrsi(malopr, "CREATE TABLE Stari (Broj int)")
+        Ekran.KadSeOtvori(Of frmBrisiGodinu)(Sub(f)
+                                                 f.btnNastavi.PerformClick() : f.chkUraIra.Checked = False : f.btnBrisi.PerformClick() : f.Close()
+                                             End Sub)
+        Try
+            ZDekl.TMODUL = 6 : ZDekl.IMEMDB = malopr
+            koraci(malopr)
+        Finally
+            ZDekl.IMEMDB = baza : ZDekl.TConnStr = veza
+        End Try
+        Return malopr
+    End Function
+
     ''' <summary>The installation folder (Alati, Arhiviranje): two directories above the program's, as the program reaches it.</summary>
     Private Shared Function Instalacija() As String
         Return IO.Directory.GetParent(IO.Directory.GetParent(AppDomain.CurrentDomain.SetupInformation.ApplicationBase).FullName).FullName
@@ -116,21 +135,11 @@ Public Class Godina
     ''' <summary>Deleting a year drops its database and makes it again, empty; for retail through FormirajBazuMalopr. The database so made can be deleted again.</summary>
     <Test>
     Public Sub DeletingTheYearLeavesAnEmptyDatabase()
-        Dim baza = ZDekl.IMEMDB, malopr = "MaloprZ1_" & ZDekl.GODINA
-        Sesija.Izvrsi("master", "CREATE DATABASE " & malopr)
-        Sesija.Izvrsi(malopr, "CREATE TABLE Stari (Broj int)")
-        ' A failed drop leaves the dialog open.
-        Ekran.KadSeOtvori(Of frmBrisiGodinu)(Sub(f)
-                                                 f.btnNastavi.PerformClick() : f.chkUraIra.Checked = False : f.btnBrisi.PerformClick() : f.Close()
-                                             End Sub)
-        Try
-            ZDekl.TMODUL = 6 : ZDekl.IMEMDB = malopr
-            Sesija.Glavna.mnuBrisiGod.PerformClick()
-            Sesija.Izvrsi(malopr, "CREATE TABLE Stari (Broj int)")
-            Sesija.Glavna.mnuBrisiGod.PerformClick()
-        Finally
-            ZDekl.IMEMDB = baza
-        End Try
+        Dim malopr = UMaloprodaji(Sub(baza)
+                                      Sesija.Glavna.mnuBrisiGod.PerformClick()
+                                      Sesija.Izvrsi(baza, "CREATE TABLE Stari (Broj int)")
+                                      Sesija.Glavna.mnuBrisiGod.PerformClick()
+                                  End Sub)
         StringAssert.Contains("knjigovodstvo za firmu " & ZDekl.ime_firme & " za godinu", Ekran.Poruke.FirstOrDefault())
         Assert.That(Stupac(malopr, "SELECT name FROM sysobjects WHERE type='U'"), [Is].SupersetOf({"TrgKnj", "DokStavke", "InvListe"}).And.Not.Contains("Stari"), String.Join(vbLf, Ekran.Poruke))
         Assert.That(Vrijednost(malopr, "SELECT COUNT(*) FROM DokStavke"), [Is].EqualTo(0))
@@ -288,28 +297,22 @@ Public Class Godina
     ''' <summary>The year's database just archived from the module can then be deleted: archiving leaves no connection naming it.</summary>
     <Test>
     Public Sub YearArchivedFromTheModuleCanThenBeDeleted()
-        Dim baza = ZDekl.IMEMDB, postava = ZDekl.PostavaPath, veza = ZDekl.TConnStr, malopr = "MaloprZ1_" & ZDekl.GODINA
-        ' DeletingTheYearLeavesAnEmptyDatabase may have left it.
-        If Vrijednost("master", "SELECT COUNT(*) FROM sysdatabases WHERE name='" & malopr & "'") = 0 Then Sesija.Izvrsi("master", "CREATE DATABASE " & malopr)
-        Sesija.Izvrsi(malopr, "CREATE TABLE Stari (Broj int)")
+        Dim postava = ZDekl.PostavaPath, veza = ZDekl.TConnStr, malopr = ""
         Ekran.KadSeOtvori(Of frmNovaArhiva)(Sub(f)
                                                 f.btnArhiviraj.PerformClick() : f.btnNatrag.PerformClick()
                                             End Sub)
         Ekran.KadSeOtvori(Of frmIzborArhive)(Sub(f)
                                                  f.btnSpremiN.PerformClick() : f.btnIzlaz.PerformClick()
                                              End Sub)
-        ' A failed drop leaves the dialog open.
-        Ekran.KadSeOtvori(Of frmBrisiGodinu)(Sub(f)
-                                                 f.btnNastavi.PerformClick() : f.chkUraIra.Checked = False : f.btnBrisi.PerformClick() : f.Close()
-                                             End Sub)
         Try
-            ' As after a start on databases that already exist, the connection names no database.
-            ZDekl.TConnStr = Text.RegularExpressions.Regex.Replace(veza, "DataBase=[^;]*", "DataBase=")
-            ZDekl.TMODUL = 6 : ZDekl.IMEMDB = malopr
-            Sesija.Glavna.mnuArhiviranje.PerformClick()
-            Sesija.Glavna.mnuBrisiGod.PerformClick()
+            malopr = UMaloprodaji(Sub()
+                                      ' As after a start on databases that already exist, the connection names no database.
+                                      ZDekl.TConnStr = Text.RegularExpressions.Regex.Replace(veza, "DataBase=[^;]*", "DataBase=")
+                                      Sesija.Glavna.mnuArhiviranje.PerformClick()
+                                      Sesija.Glavna.mnuBrisiGod.PerformClick()
+                                  End Sub)
         Finally
-            ZDekl.IMEMDB = baza : ZDekl.PostavaPath = postava : ZDekl.TConnStr = veza
+            ZDekl.PostavaPath = postava
             Dim dan = Vrijednost("Arhiva", "SELECT MAX(IDDnArh) FROM Arhive")
             Sesija.Izvrsi("Arhiva", "DELETE FROM Arhive WHERE IDDnArh=@p0", dan)
             Sesija.Izvrsi("Arhiva", "DELETE FROM DnevneArhive WHERE ID=@p0", dan)
@@ -320,26 +323,16 @@ Public Class Godina
     ''' <summary>The year's database checked with Opcije, PopraviNaN, Ispitaj i popravi podatke can then be deleted: the check leaves no connection naming it.</summary>
     <Test>
     Public Sub YearCheckedForNaNCanThenBeDeleted()
-        Dim baza = ZDekl.IMEMDB, veza = ZDekl.TConnStr, malopr = "MaloprZ1_" & ZDekl.GODINA
-        If Vrijednost("master", "SELECT COUNT(*) FROM sysdatabases WHERE name='" & malopr & "'") = 0 Then Sesija.Izvrsi("master", "CREATE DATABASE " & malopr)
-        Sesija.Izvrsi(malopr, "CREATE TABLE Stari (Broj int)")
         Ekran.KadSeOtvori(Of frmOpcije)(Sub(f)
                                             f.TabControl1.SelectedTab = f.TabPage3 : f.btnPopraviNaN.PerformClick() : f.Button1.PerformClick()
                                         End Sub)
         Ekran.KadSeOtvori(Of frmPopraviNaN)(Sub(f)
                                                 f.btnIspitajPopravi.PerformClick() : f.Close()
                                             End Sub)
-        ' A failed drop leaves the dialog open.
-        Ekran.KadSeOtvori(Of frmBrisiGodinu)(Sub(f)
-                                                 f.btnNastavi.PerformClick() : f.chkUraIra.Checked = False : f.btnBrisi.PerformClick() : f.Close()
-                                             End Sub)
-        Try
-            ZDekl.TMODUL = 6 : ZDekl.IMEMDB = malopr
-            Sesija.Glavna.mnuOpcije.PerformClick()
-            Sesija.Glavna.mnuBrisiGod.PerformClick()
-        Finally
-            ZDekl.IMEMDB = baza : ZDekl.TConnStr = veza
-        End Try
+        Dim malopr = UMaloprodaji(Sub()
+                                      Sesija.Glavna.mnuOpcije.PerformClick()
+                                      Sesija.Glavna.mnuBrisiGod.PerformClick()
+                                  End Sub)
         Assert.That(Stupac(malopr, "SELECT name FROM sysobjects WHERE type='U'"), Has.Member("TrgKnj").And.No.Member("Stari"), String.Join(vbLf, Ekran.Poruke))
     End Sub
 
